@@ -1,0 +1,45 @@
+Namespace EcArch
+''' <summary>
+''' Catalogue with groups at key 0, items at key 1 and a third table at key 2.
+''' </summary>
+Friend Class clsArchivioPompeCalore
+  Inherits clsGenericArchive
+
+  Public Sub New(ByVal vblnValvano As Boolean, ByVal veTipoArc As Valvano.EcDitte.eArcType, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
+    MyBase.New(vblnValvano, veTipoArc, vobjTipoFinestra, vblnAllReadOnly)
+  End Sub
+
+  '#################################################################################################################
+  '# Crea le tabelle che compongono l'archivio.
+  '#
+  Public Overrides Sub CreateTabs(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
+    Dim objTabelleGruppi As New clsTabGruppiPompeCalore(Me, vobjTipoFinestra, mblnAllReadOnly)
+    Dim objTabelleElementi As New clsTabElementiPompeCalore(Me, vobjTipoFinestra, mblnAllReadOnly)
+    ' The only table here built without the window type.
+    Dim objTabelleCurveCondRif As New clsTabCondRifPompeCalore(Me, mblnAllReadOnly)
+
+    ' Overwriting an existing key lets CreateTabs run again without a duplicate entry.
+    If (Tabelle.ContainsKey(0)) Then
+      Tabelle.Item(0) = objTabelleGruppi
+    Else
+      Tabelle.Add(0, objTabelleGruppi)
+    End If
+
+    If (Tabelle.ContainsKey(1)) Then
+      Tabelle.Item(1) = objTabelleElementi
+    Else
+      Tabelle.Add(1, objTabelleElementi)
+    End If
+
+    '*** Tabelle condizioni di riferimento ***
+    If (Tabelle.ContainsKey(2)) Then
+      Tabelle.Item(2) = objTabelleCurveCondRif
+    Else
+      Tabelle.Add(2, objTabelleCurveCondRif)
+    End If
+    ' These indexes must match the keys used above.
+    mintTabElementi = 1
+    mintTabGruppi = 0
+  End Sub
+End Class
+End Namespace
