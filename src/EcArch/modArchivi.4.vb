@@ -15,8 +15,6 @@ Partial Public Module modArchivi
     ''' Open archives are keyed by the integer from checkArcType. The routines below also index it
     ''' as archive type * 100 + database, so both forms must give the same key.
     ''' </summary>
-    Friend TabArchivi As Hashtable         ' HashTable dove verrà messo l'elenco dei descrittori delle tabelle
-    Friend Data As List(Of Hashtable)
 
 
     'NOTE !!!

@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 Friend Class clsArchivioScambiatori
     Inherits clsGenericArchive
 

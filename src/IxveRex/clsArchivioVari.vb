@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 Friend Class clsArchivioVari
     Inherits clsGenericArchive
 

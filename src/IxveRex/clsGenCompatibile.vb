@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 ''' <summary>
 ''' Setters store values as given, with no range or consistency checks.
 ''' </summary>

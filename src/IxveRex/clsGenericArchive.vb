@@ -1,6 +1,6 @@
 Option Strict Off
 
-Namespace IxveRex
+Namespace EcArch
 ''' <summary>
 ''' Base for the catalog archives. Subclasses register their tables in Tabelle by key and set
 ''' mintTabGruppi and mintTabElementi to those keys.

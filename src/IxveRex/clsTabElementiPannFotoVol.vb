@@ -3,7 +3,7 @@ Imports Valvano.ECGrid
 Imports common
 
 
-Namespace IxveRex
+Namespace EcArch
 Friend Class clsTabElementiPannFotoVol
     Inherits clsGenericElementsTable
 

@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 
     ''' <summary>
     ''' Table of solar collector products. createHelper defines the fields and loadData fills one

@@ -2,7 +2,7 @@ Imports Valvano
 Imports Valvano.EcDitte
 Imports Valvano.ECGrid
 
-Namespace IxveRex
+Namespace EcArch
 Friend Class clsTabElementiPannelli
     Inherits clsGenericElementsTable
 

@@ -1,7 +1,7 @@
 Imports Valvano
 Imports Valvano.EcDitte
 
-Namespace IxveRex
+Namespace EcArch
 Friend Class clsTabElementiPiccoliElementi
     Inherits clsGenericElementsTable
 
@@ -12,7 +12,7 @@ Friend Class clsTabElementiPiccoliElementi
 
     End Sub
 
-    Public Overrides Sub createHelper(ByVal vobjTipoFinestra As IxveRex.modConstants.eCodFinestra)
+    Public Overrides Sub createHelper(ByVal vobjTipoFinestra As EcArch.modConstants.eCodFinestra)
 
         mobjCaratterizzazione.Add(eArcPiccoliElementiTi.Codice, New TabHelper("Codice", VariantType.Long, False, False, False))
         mobjCaratterizzazione.Add(eArcPiccoliElementiTi.Pagina, New TabHelper("Pagina", VariantType.Long, False, False, False))

@@ -4,7 +4,7 @@ Imports Valvano.EcDitte
 Imports Valvano.modCalcoliPompeCaloreUNITS_11300
 Imports System.Data.Common
 
-Namespace IxveRex
+Namespace EcArch
 ''' <summary>
 ''' Field map and grid handling for the main table of the heat pump archive. Each field code is
 ''' registered with its column name and type, rows are filled from a DbDataReader, and clicks on

@@ -1,6 +1,6 @@
 Imports Valvano
 
-Namespace IxveRex
+Namespace EcArch
 Friend Class clsTabElementiTubi
     Inherits clsGenericElementsTable
 

@@ -1,9 +1,9 @@
 Imports Valvano
 Imports Valvano.EcDitte
 Imports Valvano.ECGrid
-Imports IxveRex.modUtility
-Imports IxveRex.modConstants
-Namespace IxveRex
+Imports EcArch.modUtility
+Imports EcArch.modConstants
+Namespace EcArch
 ''' <summary>
 ''' Grid table for the company archive (Anagrafiche, Ditte table), keyed by Pagina. Coded fields are
 ''' shown as labels while the cell value keeps the stored number or text.

@@ -1,9 +1,9 @@
 Imports Valvano
 Imports Valvano.EcDitte
 Imports Valvano.ECGrid
-Imports IxveRex.modUtility
-Imports IxveRex.modConstants
-Namespace IxveRex
+Imports EcArch.modUtility
+Imports EcArch.modConstants
+Namespace EcArch
 ''' <summary>
 ''' Grid table for the diffuser archive (Bocchette, Modelli table), keyed by Pagina.
 ''' </summary>

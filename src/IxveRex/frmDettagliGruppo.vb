@@ -1,7 +1,7 @@
 Imports Valvano
 Imports Valvano.ECGrid
 
-Namespace IxveRex
+Namespace EcArch
 Public Class frmDettagliGruppo
     Private meArchivio As EcDitte.eArcDB
     Private meTipoDettaglio As modConstants.eTipoDettaglio = modConstants.eTipoDettaglio.Inserimento

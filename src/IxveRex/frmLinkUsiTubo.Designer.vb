@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmLinkUsiTubo
     Inherits System.Windows.Forms.Form

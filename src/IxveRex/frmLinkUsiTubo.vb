@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 Public Class frmLinkUsiTubo
 
     Private mintArchivio As Integer = -1

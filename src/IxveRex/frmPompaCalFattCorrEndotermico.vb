@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 Public Class frmPompaCalFattCorrEndotermico
     Private mblnReadOnly As Boolean = False
     Public Sub New(ByVal vblnReadOnly As Boolean)

@@ -1,4 +1,4 @@
-Namespace IxveRex
+Namespace EcArch
 <Global.System.Reflection.Obfuscation(Exclude:=True, ApplyToMembers:=True)> _
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPrincipal

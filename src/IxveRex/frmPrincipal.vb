@@ -6,7 +6,7 @@ Imports Valvano.ECGrid
 Imports Valvano.EcDitte
 Imports Valvano.Stratigrafia
 
-Namespace IxveRex
+Namespace EcArch
 <Obfuscation(Exclude:=True, ApplyToMembers:=True)> _
 Friend Class frmPrincipal
 

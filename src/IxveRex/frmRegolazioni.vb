@@ -1,6 +1,6 @@
 Imports Valvano
 
-Namespace IxveRex
+Namespace EcArch
 Public Class frmRegolazioni
 
 #Region " Private objects and variables "

@@ -3,7 +3,7 @@ Option Explicit On
 Imports System.ComponentModel
 Imports Valvano
 
-Namespace IxveRex
+Namespace EcArch
 ''' <summary>
 ''' Dialog for the inner and outer frame sizes of one window. Values are read from and written back
 ''' to the shared Hashtable by fixed integer keys, so those keys must stay in step with the code

@@ -1,11 +1,11 @@
 Imports System.Data.OleDb
 Imports Microsoft.Win32
-Namespace IxveRex
+Namespace EcArch
 ''' <summary>
 ''' Lookup tables keyed by archive. When a member is added to eArcDB, each function here needs a
 ''' matching case, or the new archive silently falls to its default branch.
 ''' </summary>
-Public Module modUtility
+Partial Public Module modUtility
 
     ''' <summary>
     ''' Unlike the other functions, no Mod 100 is applied to the argument. A value carrying an

@@ -3,9 +3,8 @@ Option Explicit On
 
 Namespace My.Resources
     
-    Friend Module Resources
+    Partial Friend Module Resources
         
-        Private resourceCulture As Global.System.Globalization.CultureInfo
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Kg/H.

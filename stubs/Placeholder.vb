@@ -1,0 +1,2 @@
+Namespace Valvano
+End Namespace
