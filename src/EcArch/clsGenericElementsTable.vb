@@ -779,7 +779,7 @@ Friend MustInherit Class clsGenericElementsTable
                     ' Names of 4 characters or fewer count as no file. The warning is shown only
                     ' in editable archives.
                     If checkString(vobjRow.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value).Length > 4 Then
-                        lobjForm = New frmIMG(strPath, modUtility.checkString(vobjRow.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value), False, Me.mobjArchivio, CType(IIf(DataBase.Valvano, EcDitte.eArcType.Valvano, EcDitte.eArcType.UtileSuolo), EcDitte.eArcType), lidArc)
+                        lobjForm = New frmIMG(strPath, modUtility.checkString(vobjRow.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value), False, Me.mobjArchivio, CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), lidArc)
                         CType(lobjForm, frmIMG).stretchImage = True
                         lblnResult = (lobjForm.ShowDialog = DialogResult.Cancel)
                     Else
@@ -834,7 +834,7 @@ Friend MustInherit Class clsGenericElementsTable
             ' The three schemes go to the vintCampo column and to fields 17 and 18. Nothing is
             ' saved here.
             Case modConstants.eViewCommand.Schemi
-                Dim lschSchemi01 As New frmSchemi(mobjArchivio, mobjTipoTab, CType(IIf(DataBase.Valvano, EcDitte.eArcType.Valvano, EcDitte.eArcType.UtileSuolo), EcDitte.eArcType), _
+                Dim lschSchemi01 As New frmSchemi(mobjArchivio, mobjTipoTab, CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), _
                                                   checkInt(vobjRow.Cells(lintRow).Value))
                 If lschSchemi01.ShowDialog() = DialogResult.OK Then
                     vobjRow.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value = lschSchemi01.Schema01

@@ -345,8 +345,8 @@ Friend MustInherit Class clsGenericTable
                 ' manufacturer is only shown. The details form is forced read-only in
                 ' GestioneDitta.
                 If DataBase.ArcReadOnly OrElse TipoFinestra = eCodFinestra.GestioneDitta Then
-                    SelezionaDato(EcDitte.eArcDB.Ditte, EcDitte.eArcTable.DitteValvano, _
-                        CType(IIf(DataBase.Valvano, EcDitte.eArcType.DITE, EcDitte.eArcType.DITU), EcDitte.eArcType), modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value))
+                    SelezionaDato(EcDitte.eArcDB.Ditte, EcDitte.eArcTable.Gruppi, _
+                        CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value))
                     frmObj = New frmDettagliDitta(Data(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), _
                         modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value))
                     DirectCast(frmObj, frmDettagliDitta).ForceReadOnly = TipoFinestra = eCodFinestra.GestioneDitta
@@ -356,7 +356,7 @@ Friend MustInherit Class clsGenericTable
                     ' the Valvano archive or "u" otherwise.
                     mstrPathImages = CType(IIf(DataBase.Valvano, "e", "u"), String) & modUtility.checkString(vobjRow.Cells(lngPosImg1).Value)
                     lngArr(0) = EcDitte.eArcDB.Ditte
-                    If Selezione(gfrmOwner, lngArr, 0, False, EcDitte.eArcType.DITU, mstrPathImages) = 0 Then
+                    If Selezione(gfrmOwner, lngArr, 0, False, EcDitte.eArcType.US, mstrPathImages) = 0 Then
                         If modUtility.checkInt(CurrentRecord(0)) <> modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value) Then
                             ' lngOldKey and mstrOldDes receive the code and description of the
                             ' record just chosen in Selezione. That record replaces the row's
@@ -417,7 +417,7 @@ Friend MustInherit Class clsGenericTable
                             End If
 
                             If objStandardCommand = eViewCommand.IMG Then
-                                Dim frmImg As New frmIMG(mstrPathImages, mstrFile, False, mobjArchivio, CType(IIf(DataBase.Valvano, EcDitte.eArcType.DITE, EcDitte.eArcType.DITU), EcDitte.eArcType), modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value))
+                                Dim frmImg As New frmIMG(mstrPathImages, mstrFile, False, mobjArchivio, CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value))
                                 frmImg.stretchImage = True
                                 frmImg.ShowDialog()
                             Else
@@ -434,18 +434,18 @@ Friend MustInherit Class clsGenericTable
                 Dim lngImpiegoMainValue As Integer = 0
 
                 ' AndAlso binds tighter than OrElse, so this condition is three archive/field
-                ' pairs: CUUtente field 6, Caldaia field 12, BoilerUtente field 23. Each pair
+                ' pairs: PompeCalore field 6, Bruciatori field 12, Generatori field 23. Each pair
                 ' keeps its main use in another field: 14, 13 and 24, read in the Select below.
-                If mobjArchivio = EcDitte.eArcDB.CUUtente AndAlso vintCampo = 6 OrElse mobjArchivio = EcDitte.eArcDB.Caldaia AndAlso vintCampo = 12 OrElse mobjArchivio = EcDitte.eArcDB.BoilerUtente AndAlso vintCampo = 23 Then
+                If mobjArchivio = EcDitte.eArcDB.PompeCalore AndAlso vintCampo = 6 OrElse mobjArchivio = EcDitte.eArcDB.Bruciatori AndAlso vintCampo = 12 OrElse mobjArchivio = EcDitte.eArcDB.Generatori AndAlso vintCampo = 23 Then
                     blnImpiegoMain = True
 
                     mstrStringaImpiegoMain = My.Resources.strCombustPrincipale
                     Select Case mobjArchivio
-                        Case EcDitte.eArcDB.Caldaia
+                        Case EcDitte.eArcDB.Bruciatori
                             lngImpiegoMainValue = modUtility.checkInt(vobjRow.Cells(DirectCast(mobjCaratterizzazione(13), TabHelper).Position).Value)
-                        Case EcDitte.eArcDB.BoilerUtente
+                        Case EcDitte.eArcDB.Generatori
                             lngImpiegoMainValue = modUtility.checkInt(vobjRow.Cells(DirectCast(mobjCaratterizzazione(24), TabHelper).Position).Value)
-                        Case EcDitte.eArcDB.CUUtente
+                        Case EcDitte.eArcDB.PompeCalore
                             lngImpiegoMainValue = modUtility.checkInt(vobjRow.Cells(DirectCast(mobjCaratterizzazione(14), TabHelper).Position).Value)
                     End Select
                 End If
@@ -454,9 +454,9 @@ Friend MustInherit Class clsGenericTable
                     DataBase.ArcReadOnly, blnImpiegoMain, mstrStringaImpiegoMain, lngImpiegoMainValue)
 
                 If vstrString.Length > 0 Then frmImpieghi.Text = vstrString
-                ' For VentilConv field 2, the form also offers an "other" choice at bit 2^30
+                ' For Anagrafiche field 2, the form also offers an "other" choice at bit 2^30
                 ' (1073741824). Its free text is kept in field 20.
-                If mobjArchivio = EcDitte.eArcDB.VentilConv AndAlso vintCampo = 2 Then
+                If mobjArchivio = EcDitte.eArcDB.Anagrafiche AndAlso vintCampo = 2 Then
                     frmImpieghi.ShowAltro = True
                     frmImpieghi.BitAltro = 2 ^ 30
                     frmImpieghi.DescrizioneAltro = modUtility.checkString(vobjRow.Cells(DirectCast(mobjCaratterizzazione(20), TabHelper).Position).Value)
@@ -487,13 +487,13 @@ Friend MustInherit Class clsGenericTable
 
                         Dim intMainImpiego = 0
 
-                        If mobjArchivio = EcDitte.eArcDB.CUUtente AndAlso vintCampo = 6 OrElse mobjArchivio = EcDitte.eArcDB.Caldaia AndAlso vintCampo = 12 OrElse mobjArchivio = EcDitte.eArcDB.BoilerUtente AndAlso vintCampo = 23 Then
+                        If mobjArchivio = EcDitte.eArcDB.PompeCalore AndAlso vintCampo = 6 OrElse mobjArchivio = EcDitte.eArcDB.Bruciatori AndAlso vintCampo = 12 OrElse mobjArchivio = EcDitte.eArcDB.Generatori AndAlso vintCampo = 23 Then
                             Select Case mobjArchivio
-                                Case EcDitte.eArcDB.Caldaia
+                                Case EcDitte.eArcDB.Bruciatori
                                     vobjRow.Cells(DirectCast(mobjCaratterizzazione(13), TabHelper).Position).Value = frmImpieghi.ImpiegoMain
-                                Case EcDitte.eArcDB.BoilerUtente
+                                Case EcDitte.eArcDB.Generatori
                                     vobjRow.Cells(DirectCast(mobjCaratterizzazione(24), TabHelper).Position).Value = frmImpieghi.ImpiegoMain
-                                Case EcDitte.eArcDB.CUUtente
+                                Case EcDitte.eArcDB.PompeCalore
                                     vobjRow.Cells(DirectCast(mobjCaratterizzazione(14), TabHelper).Position).Value = frmImpieghi.ImpiegoMain
                             End Select
 
@@ -501,7 +501,7 @@ Friend MustInherit Class clsGenericTable
 
                         End If
 
-                        If mobjArchivio = EcDitte.eArcDB.VentilConv AndAlso vintCampo = 2 Then
+                        If mobjArchivio = EcDitte.eArcDB.Anagrafiche AndAlso vintCampo = 2 Then
                             vobjRow.Cells(DirectCast(mobjCaratterizzazione(20), TabHelper).Position).Value = frmImpieghi.DescrizioneAltro
                         End If
 
@@ -521,7 +521,7 @@ Friend MustInherit Class clsGenericTable
                     DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(vintCampo), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = My.Resources.strNo
                 End If
             Case eViewCommand.Schemi
-                Dim frmSchema As New frmSchemi(mobjArchivio, mobjTipoTab, CType(IIf(DataBase.Valvano, EcDitte.eArcType.DITE, EcDitte.eArcType.DITU), EcDitte.eArcType), _
+                Dim frmSchema As New frmSchemi(mobjArchivio, mobjTipoTab, CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), _
                     modUtility.checkInt(vobjRow.Cells(lngKey).Value))
                 If frmSchema.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' The three scheme names go into field vintCampo and into field slots 17 and
@@ -553,9 +553,9 @@ lblExit:
             ' Only fields at position 1 or higher are written. Position 0 is left alone.
             If DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position > 0 Then
                 If DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).CommandType = uecText.eCmdType.ComboBox Then
-                    ' For BoilerUtente, field 3's combo value is derived from the text in entry
+                    ' For Generatori, field 3's combo value is derived from the text in entry
                     ' 10, not from the entry itself. createSQLLoad reverses this mapping on save.
-                    If mobjArchivio = EcDitte.eArcDB.BoilerUtente AndAlso checkInt(itm.Key) = 3 Then
+                    If mobjArchivio = EcDitte.eArcDB.Generatori AndAlso checkInt(itm.Key) = 3 Then
                         DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).SelectedValue = modUtility.GetGenTipoAppComboValFromStr(checkString(vobjHashTab(10)))
                     Else
                         DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).SelectedValue = checkInt(itm.Value)
@@ -579,21 +579,21 @@ lblExit:
                         DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = My.Resources.strNo
                     End If
                 ElseIf checkInt(itm.Key) = lngArray(9) Then
-                    If mobjArchivio = EcDitte.eArcDB.Tubazione Then
+                    If mobjArchivio = EcDitte.eArcDB.Tubi Then
                         DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = modUtility.creaStrImpieghiTubi(modUtility.checkInt(CType(vobjRow.Cells(DirectCast(mobjCaratterizzazione(lngArray(0)), TabHelper).Position), UecTextDataGridViewCell).Value), DataBase.Valvano)
-                    ElseIf mobjArchivio = EcDitte.eArcDB.Caldaia Then
+                    ElseIf mobjArchivio = EcDitte.eArcDB.Bruciatori Then
                         Dim intMainUse As Integer = 0
                         If vobjHashTab.ContainsKey(13) Then
                             intMainUse = modUtility.checkInt(vobjHashTab.Item(13))
                         End If
                         DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = modUtility.creaStrImpieghi(mobjArchivio, mobjTipoTab, checkInt(itm.Key), modUtility.checkInt(itm.Value), intMainUse)
-                    ElseIf mobjArchivio = EcDitte.eArcDB.BoilerUtente Then
+                    ElseIf mobjArchivio = EcDitte.eArcDB.Generatori Then
                         Dim intMainUse As Integer = 0
                         If vobjHashTab.ContainsKey(24) Then
                             intMainUse = modUtility.checkInt(vobjHashTab.Item(24))
                         End If
                         DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(itm.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = modUtility.creaStrImpieghi(mobjArchivio, mobjTipoTab, checkInt(itm.Key), modUtility.checkInt(itm.Value), intMainUse)
-                    ElseIf mobjArchivio = EcDitte.eArcDB.CUUtente Then
+                    ElseIf mobjArchivio = EcDitte.eArcDB.PompeCalore Then
                         Dim intMainUse As Integer = 0
                         If vobjHashTab.ContainsKey(14) Then
                             intMainUse = modUtility.checkInt(vobjHashTab.Item(14))
@@ -633,9 +633,9 @@ lblExit:
                 ' Auto-number fields are sent only on insert, never on update.
                 If (DirectCast(mobjHashEntry.Value, TabHelper).Position >= 0 AndAlso Not DirectCast(mobjHashEntry.Value, TabHelper).IsFake) And Not DirectCast(mobjHashEntry.Value, TabHelper).OnlyRead And Not (Not vblnInsert And DirectCast(mobjHashEntry.Value, TabHelper).IsAutoNumber) Then
                     If DirectCast(DirectCast(vobjInserting, System.Windows.Forms.DataGridViewRow).Cells(DirectCast(mobjHashEntry.Value, TabHelper).Position), UecTextDataGridViewCell).CommandType = uecText.eCmdType.ComboBox Then
-                        ' BoilerUtente field 3 is stored as the value from
+                        ' Generatori field 3 is stored as the value from
                         ' GetGenTipoAppFromComboVal, not as the raw combo selection.
-                        If mobjArchivio = EcDitte.eArcDB.BoilerUtente AndAlso checkInt(mobjHashEntry.Key) = 3 Then
+                        If mobjArchivio = EcDitte.eArcDB.Generatori AndAlso checkInt(mobjHashEntry.Key) = 3 Then
                             mobjSqlLoad.SqlLoad(EnumToField(checkInt(mobjHashEntry.Key)), modUtility.GetGenTipoAppFromComboVal(checkInt(CType(DirectCast(vobjInserting, System.Windows.Forms.DataGridViewRow).Cells(DirectCast(mobjHashEntry.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).SelectedValue)), _
                                 DirectCast(mobjHashEntry.Value, TabHelper).TipoCampo)
                         Else
@@ -850,91 +850,91 @@ lblExit:
             Case EcDitte.eArcDB.Ditte
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(12), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Canne
+            Case EcDitte.eArcDB.Collettori
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(6), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.BoilerUtente
+            Case EcDitte.eArcDB.Generatori
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.CaldaiaUtente
+            Case EcDitte.eArcDB.CompCentrale
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(26), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.ChillUtente
+            Case EcDitte.eArcDB.Pompe
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo), CStr(DirectCast(mobjCaratterizzazione(4), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.ComboUtente
+            Case EcDitte.eArcDB.Radiatori
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.CTRUtente
+            Case EcDitte.eArcDB.Refrigeratori
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.CTRLUtente
+            Case EcDitte.eArcDB.Scambiatori
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}], [{3}]", _
                     CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(4), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Marche
+            Case EcDitte.eArcDB.UTA
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", _
                     CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Pompe
+            Case EcDitte.eArcDB.VentilConv
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Radiatori
+            Case EcDitte.eArcDB.Valvole
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(1), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.PZUtente
+            Case EcDitte.eArcDB.Vari
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(1), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Tubazione
+            Case EcDitte.eArcDB.Tubi
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(1), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.GruppoHP
+            Case EcDitte.eArcDB.CompL46
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Accumulo
+            Case EcDitte.eArcDB.Materiali
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(-2), TabHelper).NomeCampo), CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.CollettoriUtente
+            Case EcDitte.eArcDB.Strutture
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.PSUtente
+            Case EcDitte.eArcDB.PannelliFoto
                 ' Field 3 is sorted on its first 255 characters only.
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], substring([{2}], 1, 255), [{3}]", _
                     CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(4), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.SerbatoiUtente
+            Case EcDitte.eArcDB.Pannelli_Solari
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], substring([{2}], 1, 255), [{3}]", _
                     CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(4), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Pannelli
+            Case EcDitte.eArcDB.Sprinkler
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(7), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Freon
+            Case EcDitte.eArcDB.Idranti
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.Camere
+            Case EcDitte.eArcDB.Bocchette
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.ScambiatoriUtente
+            Case EcDitte.eArcDB.Antincendio
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.CUUtente
+            Case EcDitte.eArcDB.PompeCalore
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.ValvoleUtente
+            Case EcDitte.eArcDB.Finestre
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.RecuperatoriUtente
+            Case EcDitte.eArcDB.Piccoli_Elementi
                 strDefault = String.Format(" ORDER BY [{0}], [{1}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo))
-            Case EcDitte.eArcDB.UTAUtente
+            Case EcDitte.eArcDB.PannSoffitto
                 strDefault = String.Format(" ORDER BY [{0}], [{1}], [{2}]", CStr(DirectCast(mobjCaratterizzazione(lngTipoIdx), TabHelper).NomeCampo), _
                     CStr(DirectCast(mobjCaratterizzazione(2), TabHelper).NomeCampo), CStr(DirectCast(mobjCaratterizzazione(3), TabHelper).NomeCampo))
         End Select
@@ -1073,7 +1073,7 @@ lblExit:
 
             ' The new key is the current maximum plus one, for example 41 gives 42. An empty table
             ' yields no maximum; that result is forced up to 1 by the next line.
-            lngKey = modUtility.checkInt(modDBManagement.SqlFieldEx(DataBase.DBConnection, String.Concat("select max(", mstrChiave, ") from ", Me.Name), eTypes.NONE, VariantType.Integer)) + 1
+            lngKey = modUtility.checkInt(modDBManagement.SqlFieldEx(DataBase.DBConnection, String.Concat("select max(", mstrChiave, ") from ", Me.Name), 0, VariantType.Integer)) + 1
             If lngKey <= 0 Then lngKey = 1
             Return lngKey
         End Get

@@ -5,7 +5,7 @@ Imports Valvano.ECGrid
 Namespace EcArch
 
     ''' <summary>
-    ''' Grid table for COEFFICIENTI in EnergSistemi. It has no details or insert dialog: both return
+    ''' Grid table for COEFFICIENTI in Pompe. It has no details or insert dialog: both return
     ''' False without opening a form.
     ''' </summary>
     Friend Class clsTabCoefficientiPompe
@@ -15,7 +15,7 @@ Namespace EcArch
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                        ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.EnergSistemi, _
+            MyBase.New(eArcDB.Pompe, _
                        eArcTable.Coefficienti, _
                        robjArchivio, _
                        eCodFinestra.Gestione, _
@@ -137,5 +137,14 @@ Namespace EcArch
 
     End Class
 
+
+    ''' <summary>
+    ''' Field numbers of COEFFICIENTI604 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcCoeffPompeColl
+        Id = 0
+        Pagina = 1
+        Valore = 2
+    End Enum
 
 End Namespace

@@ -3,7 +3,7 @@ Imports Valvano.ECGrid
 
 Namespace EcArch
     ''' <summary>
-    ''' Grid table for CONDRIF in EnergPompeCalore. It has no details or insert dialog: both return
+    ''' Grid table for CONDRIF in PompeCalore. It has no details or insert dialog: both return
     ''' False.
     ''' </summary>
     Friend Class clsTabCondRifPompeCalore
@@ -11,8 +11,8 @@ Namespace EcArch
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                        ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.EnergPompeCalore, _
-                       eArcTable.CondizioniRiferimento, _
+            MyBase.New(eArcDB.PompeCalore, _
+                       eArcTable.Dettagli, _
                        robjArchivio, _
                        eCodFinestra.Gestione, _
                        vblnAllReadOnly, _
@@ -35,7 +35,7 @@ Namespace EcArch
                                       New TabHelper("TempSorgCalda", VariantType.Double))
 
             ' Runs after the map is filled, so it sees all six fields.
-            createCols(eArcDB.EnergPompeCalore, eArcTable.CondizioniRiferimento)
+            createCols(eArcDB.PompeCalore, eArcTable.Dettagli)
 
         End Sub
         Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -91,4 +91,16 @@ Namespace EcArch
 
 
     End Class
+    ''' <summary>
+    ''' Field numbers of CONDRIF3102 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcCondRifPompeCalore
+        ID = 0
+        IDPagina = 1
+        Pu = 2
+        COP_GUE = 3
+        TempSorgFredda = 4
+        TempSorgCalda = 5
+    End Enum
+
 End Namespace

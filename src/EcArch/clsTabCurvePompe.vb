@@ -4,7 +4,7 @@ Imports Valvano.ECGrid
 Namespace EcArch
 
     ''' <summary>
-    ''' Grid table for CURVE in EnergSistemi. It has no details or insert dialog: both return False
+    ''' Grid table for CURVE in Pompe. It has no details or insert dialog: both return False
     ''' without opening a form.
     ''' </summary>
     Friend Class clsTabCurvePompe
@@ -13,8 +13,8 @@ Namespace EcArch
 #Region "Costruttore"
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                        ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.EnergSistemi, _
-                       eArcTable.Curve, _
+            MyBase.New(eArcDB.Pompe, _
+                       eArcTable.Dettagli, _
                        robjArchivio, _
                        eCodFinestra.Gestione, _
                        vblnAllReadOnly, _
@@ -44,7 +44,7 @@ Namespace EcArch
 
 
             ' Runs after the map is filled, so columns exist for all seven curve fields.
-            createCols(eArcDB.EnergSistemi, eArcTable.Curve)
+            createCols(eArcDB.Pompe, eArcTable.Dettagli)
 
         End Sub
 
@@ -125,5 +125,18 @@ Namespace EcArch
 #End Region
 
     End Class
+
+    ''' <summary>
+    ''' Field numbers of CURVE602 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcCurvePompeColl
+        CodCurva = 0
+        Pagina = 1
+        Descrizione = 2
+        Velocita = 3
+        LimitiW1 = 4
+        LimitiW2 = 5
+        Punti = 6
+    End Enum
 
 End Namespace

@@ -4,19 +4,50 @@ Imports Valvano.ECGrid
 Namespace EcArch
 
     ''' <summary>
-    ''' Field map for DETTAGLI in EnergStrutture. It has no details or insert dialog: both return
+    ''' Field map for DETTAGLI in Strutture. It has no details or insert dialog: both return
     ''' False.
     ''' </summary>
     Friend Class clsTabDettagliStrutture
 
         Inherits clsGenericElementsTable
 
+#Region "Indici dei campi"
+        ' Field numbers of the layer rows (the keys registered in createHelper), as modStratigrafia
+        ' reads and writes them. The layer table stores the old material code in CodMateriale and
+        ' the new one in CodMaterialeNEW (see UpdateIntercapedineREAD/SAVE).
+        Friend Const iKeyElemStrutturaEXT As Integer = eArcDettaglioStruttura.ID
+        Friend Const iKeyS As Integer = eArcDettaglioStruttura.Strato
+        Friend Const iSpess As Integer = eArcDettaglioStruttura.Spessore
+        Friend Const iFKEY_MATER As Integer = eArcDettaglioStruttura.CodMateriale
+        Friend Const iFKEY_MATER_old As Integer = eArcDettaglioStruttura.CodMaterialeNEW
+        Friend Const iMat_DESCRIZIONE As Integer = eArcDettaglioStruttura.Descrizione
+        Friend Const iMat_FAMIGLIA As Integer = eArcDettaglioStruttura.IDFamiglia
+        Friend Const iMat_SPESS As Integer = eArcDettaglioStruttura.SpessoreStd
+        Friend Const iMat_CONDUTTIVITA As Integer = eArcDettaglioStruttura.Conduttivita
+        Friend Const iMat_MAGG As Integer = eArcDettaglioStruttura.Maggiorazione
+        Friend Const iMat_PERM_P50 As Integer = eArcDettaglioStruttura.Permeanza50
+        Friend Const iMat_PERM_P95 As Integer = eArcDettaglioStruttura.Permeanza95
+        Friend Const iMat_CAPTERM As Integer = eArcDettaglioStruttura.CapTerm
+        Friend Const iMat_MASSAVOL As Integer = eArcDettaglioStruttura.MassaVol
+        Friend Const iMat_DISEGNO As Integer = eArcDettaglioStruttura.Disegno
+        Friend Const iMat_CODPAN As Integer = eArcDettaglioStruttura.CodPannello
+        Friend Const iMat_PASSOMAX As Integer = eArcDettaglioStruttura.PassoMax
+        Friend Const iMat_PASSOMIN As Integer = eArcDettaglioStruttura.PassoMin
+        Friend Const iMat_PASSOSTEP As Integer = eArcDettaglioStruttura.PassoStep
+        Friend Const iMat_HBUGNA As Integer = eArcDettaglioStruttura.HBugna
+        Friend Const iMat_NORMA_RIF As Integer = eArcDettaglioStruttura.NormaRiferimento
+        Friend Const iMat_RESIST As Integer = eArcDettaglioStruttura.Resistenza
+        Friend Const iMat_MASS As Integer = eArcDettaglioStruttura.MassaSup
+        Friend Const iMat_TRASMITTANZA As Integer = eArcDettaglioStruttura.Trasmittanza
+        Friend Const iMat_IMG_PATH As Integer = eArcDettaglioStruttura.PathFileIMG
+#End Region
+
 #Region "Costruttore"
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                        ByVal vblnAllReadOnly As Boolean)
             ' The same table enum and name are used by clsTabDettagliVari. Only the database
             ' argument tells the two apart.
-            MyBase.New(eArcDB.EnergStrutture, _
+            MyBase.New(eArcDB.Strutture, _
                        eArcTable.Dettagli, _
                        robjArchivio, _
                        eCodFinestra.Gestione, _
@@ -147,4 +178,35 @@ Namespace EcArch
 #End Region
 
     End Class
+    ''' <summary>
+    ''' Field numbers of DETTAGLI2302 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcDettaglioStruttura
+        ID = 0
+        Strato = 1
+        CodMateriale = 2
+        Descrizione = 3
+        Spessore = 4
+        Conduttivita = 5
+        CapTerm = 6
+        Maggiorazione = 7
+        Permeanza50 = 8
+        Permeanza95 = 9
+        MassaVol = 10
+        MassaSup = 11
+        Resistenza = 12
+        Trasmittanza = 13
+        SpessoreStd = 14
+        Disegno = 15
+        IDFamiglia = 16
+        PathFileIMG = 17
+        PassoMax = 18
+        PassoMin = 19
+        CodPannello = 20
+        PassoStep = 21
+        HBugna = 22
+        NormaRiferimento = 23
+        CodMaterialeNEW = 99
+    End Enum
+
 End Namespace

@@ -4,7 +4,7 @@ Imports Valvano.ECGrid
 Namespace EcArch
 
     ''' <summary>
-    ''' Field map for DETTAGLI in EnergVari. It has no details or insert dialog: both return False.
+    ''' Field map for DETTAGLI in Vari. It has no details or insert dialog: both return False.
     ''' </summary>
     Friend Class clsTabDettagliVari
         Inherits clsGenericElementsTable
@@ -14,7 +14,7 @@ Namespace EcArch
                        ByVal vblnAllReadOnly As Boolean)
             ' The same table enum and name are used by clsTabDettagliStrutture. Only the database
             ' argument tells the two apart.
-            MyBase.New(eArcDB.EnergVari, _
+            MyBase.New(eArcDB.Vari, _
                        eArcTable.Dettagli, _
                        robjArchivio, _
                        eCodFinestra.Gestione, _
@@ -90,4 +90,15 @@ Namespace EcArch
 #End Region
 
     End Class
+    ''' <summary>
+    ''' Field numbers of DETTAGLI1602 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcDettagliVari
+        ID = 0
+        Descrizione = 1
+        IDPagina = 2
+        PathFileIMG = 3
+        Quantita = 4
+    End Enum
+
 End Namespace

@@ -4,7 +4,7 @@ Imports Valvano.ECGrid
 
 Namespace EcArch
     ''' <summary>
-    ''' Grid table for the DITTE table of InstDB. Each entry in mobjCaratterizzazione maps a field
+    ''' Grid table for the DITTE table of Ditte. Each entry in mobjCaratterizzazione maps a field
     ''' code to a database column and a grid cell position.
     ''' </summary>
     Friend Class clsTabDitte
@@ -15,8 +15,8 @@ Namespace EcArch
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                    ByVal vobjTipoFinestra As eCodFinestra, _
                    ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.InstDB, _
-                       eArcTable.Ditte, _
+            MyBase.New(eArcDB.Ditte, _
+                       eArcTable.Gruppi, _
                        robjArchivio, _
                        vobjTipoFinestra, _
                        vblnAllReadOnly, _
@@ -46,7 +46,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(eArcDittaTg.Telefono, New TabHelper("Telefono", VariantType.String))
             mobjCaratterizzazione.Add(eArcDittaTg.Ordine, New TabHelper("Ordine", VariantType.Short))
 
-            createCols(eArcDB.InstDB, eArcTable.Ditte)
+            createCols(eArcDB.Ditte, eArcTable.Gruppi)
 
         End Sub
 
@@ -104,10 +104,10 @@ Namespace EcArch
             '
             Select Case CType(vintCampo, eArcDittaTg)
                 Case eArcDittaTg.HasConfigurazione
-                    StandardViewCommands(eViewCommand.LinkConfigurazioni, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NotValue, vintCampo, -1, vobjRow, "", "", Nothing, -100)
 
                 Case eArcDittaTg.HasListini
-                    StandardViewCommands(eViewCommand.LinkListini, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NotValue, vintCampo, -1, vobjRow, "", "", Nothing, -100)
 
             End Select
 
@@ -198,9 +198,9 @@ Namespace EcArch
 
         Public Overrides ReadOnly Property Nodes() As TreeNode()
             Get
-                Return createNode(eGestioneDB.Valvano, _
-                                  eArcDB.InstDB, _
-                                  eArcTable.Ditte, _
+                Return createNode(eArcDittaTg.ditta, _
+                                  eArcDB.Ditte, _
+                                  eArcTable.Gruppi, _
                                   0, _
                                   True)
             End Get

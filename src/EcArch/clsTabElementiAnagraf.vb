@@ -7,7 +7,7 @@ Namespace EcArch
 
 
         Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(Valvano.EcDitte.eArcDB.AnagraficheProtette, Valvano.EcDitte.eArcTable.Anagrafiche, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            MyBase.New(Valvano.EcDitte.eArcDB.Anagrafiche, Valvano.EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -128,7 +128,7 @@ Namespace EcArch
             blnSelected = False
             ' Only the first record returned for the code is shown.
             htbTempTabella = SelectDato(CInt(intIDElemento))(0)
-            frmDettagli = New frmDettagliElemento(Valvano.EcDitte.eArcDB.AnagraficheProtette, mobjCaratterizzazione, htbTempTabella, _
+            frmDettagli = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Anagrafiche, mobjCaratterizzazione, htbTempTabella, _
                                                  CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), _
                                                   vintIDDitta, vobjGridElementi)
             ' Returns True only when the dialog is confirmed and the archive is not read-only. A
@@ -152,11 +152,11 @@ Namespace EcArch
                 htbTempTabella(CInt(Valvano.EcDitte.eArcAnagrafTi.Codice)) = intNewKey
                 ' IDGruppo has no entry in mobjCaratterizzazione, so it is passed only through
                 ' this table.
-                htbTempTabella(CInt(Valvano.EcDitte.eArcAnagrafTi.IDGruppo)) = vintIDGruppo
+                htbTempTabella(CInt(Valvano.EcDitte.eArcAnagrafTi.Pagina)) = vintIDGruppo
 
                 Dim intTempIDPosition As Integer
                 'ricavo la posizione che individua il codice delle risorse una volta per tutte.
-                intTempIDPosition = CInt(DataBase.TabGruppi.infoTabella(eArcGruppiTi.IDRisorsa, eDatoTabella.PosizioneRiga))
+                intTempIDPosition = CInt(DataBase.TabGruppi.infoTabella(eArcAnagrafTg.Settore, eDatoTabella.PosizioneRiga))
                 ' Settore is prefilled with the group's IDRisorsa value, the same cell that
                 ' SetColumnsVisibility reads as a bit mask. It must stay above 0, or CheckDato
                 ' rejects it.
@@ -164,7 +164,7 @@ Namespace EcArch
                 ' The birth date defaults to the current date and time, so the dialog never opens
                 ' on an empty date.
                 htbTempTabella(CInt(Valvano.EcDitte.eArcAnagrafTi.DataNascita)) = Now
-                frmDettagli = New frmDettagliElemento(Valvano.EcDitte.eArcDB.AnagraficheProtette, mobjCaratterizzazione, _
+                frmDettagli = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Anagrafiche, mobjCaratterizzazione, _
                                                                         htbTempTabella, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If frmDettagli.ShowDialog = DialogResult.OK Then
                     ' The dialog's values are copied into a new table before insert. InsertDato
@@ -186,11 +186,11 @@ Namespace EcArch
                 Case Valvano.EcDitte.eArcAnagrafTi.Note
                     ' Note is edited as free text. Settore is picked as a foreign key. DataNascita
                     ' uses the date editor. All other fields ignore the command.
-                    StandardViewCommands(eViewCommand.EditValue, vintCampo, 15, vobjROw)
+                    StandardViewCommands(eViewCommand.Note, vintCampo, 15, vobjROw)
                 Case Valvano.EcDitte.eArcAnagrafTi.Settore
-                    StandardViewCommands(eViewCommand.SelectForeignKey, vintCampo, -1, vobjROw, , "Settore", vobjGRuppiRow, 16)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjROw, , "Settore", vobjGRuppiRow, 16)
                 Case Valvano.EcDitte.eArcAnagrafTi.DataNascita
-                    StandardViewCommands(eViewCommand.EditDate, vintCampo, -1, vobjROw)
+                    StandardViewCommands(eViewCommand.Data, vintCampo, -1, vobjROw)
             End Select
         End Sub
 
@@ -228,8 +228,8 @@ Namespace EcArch
             objTabElementi = DataBase.TrovaTabella(1)
 
             'DitteAbilita
-            lngAbilitaModifica = checkLong(vobjRowGruppo.Cells(checkInt(objTabGruppi.infoTabella(eArcGruppiTi.DitaAbilitaModifica, eDatoTabella.PosizioneRiga))).Value)
-            lngElementoAttivo = checkLong(vobjRowGruppo.Cells(checkInt(objTabGruppi.infoTabella(eArcGruppiTi.IDRisorsa, eDatoTabella.PosizioneRiga))).Value)
+            lngAbilitaModifica = checkLong(vobjRowGruppo.Cells(checkInt(objTabGruppi.infoTabella(eArcAnagrafTg.TipoDitta, eDatoTabella.PosizioneRiga))).Value)
+            lngElementoAttivo = checkLong(vobjRowGruppo.Cells(checkInt(objTabGruppi.infoTabella(eArcAnagrafTg.Settore, eDatoTabella.PosizioneRiga))).Value)
 
             'Se  DitaAbilitaModifica = 1 allora sei abilitato a modificare l'anagrafica
             blnAbilitaModifica = (lngAbilitaModifica And 1L) <> 0L

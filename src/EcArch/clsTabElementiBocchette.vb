@@ -20,33 +20,33 @@ Namespace EcArch
         End Sub
 
         ''' <summary>
-        ''' Every field is registered with fieldShow and fieldList set to False. loadData walks this
-        ''' collection, so a field missing here gets no cell value when rows are loaded.
+        ''' loadData walks this collection, so a field missing here gets no cell value when rows are
+        ''' loaded.
         ''' </summary>
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
             'OK
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCodice), New TabHelper("Codice", VariantType.Long, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPagina), New TabHelper("Pagina", VariantType.Long, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDescrizione), New TabHelper("Descrizione", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDiametro), New TabHelper("Diametro", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato1), New TabHelper("Lato1", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato2), New TabHelper("Lato2", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCodice), New TabHelper("Codice", VariantType.Long))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPagina), New TabHelper("Pagina", VariantType.Long))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDescrizione), New TabHelper("Descrizione", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDiametro), New TabHelper("Diametro", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato1), New TabHelper("Lato1", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato2), New TabHelper("Lato2", VariantType.Single))
 
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPortNom), New TabHelper("PortNom", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDpNom), New TabHelper("DPNom", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNote), New TabHelper("Note", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPrezzo), New TabHelper("Prezzo", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPathFileImg), New TabHelper("PathFileIMG", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCertificazione), New TabHelper("Certificazione", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNorme), New TabHelper("Norme", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAmbienti), New TabHelper("Ambienti", VariantType.Integer, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBcocchScheda), New TabHelper("Scheda", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCosto), New TabHelper("Costo", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema01), New TabHelper("Schema01", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema02), New TabHelper("Schema02", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema03), New TabHelper("Schema03", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPortNom), New TabHelper("PortNom", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDpNom), New TabHelper("DPNom", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNote), New TabHelper("Note", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPrezzo), New TabHelper("Prezzo", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPathFileImg), New TabHelper("PathFileIMG", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCertificazione), New TabHelper("Certificazione", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNorme), New TabHelper("Norme", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAmbienti), New TabHelper("Ambienti", VariantType.Integer))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBcocchScheda), New TabHelper("Scheda", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCosto), New TabHelper("Costo", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema01), New TabHelper("Schema01", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema02), New TabHelper("Schema02", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema03), New TabHelper("Schema03", VariantType.String))
             ' Called only after every helper has been added, with the same pair given to the base
             ' constructor.
             createCols(28, 1)
@@ -132,7 +132,7 @@ Namespace EcArch
             ' Only the first record returned for the code is used.
             objDatoSel = SelectDato(intCodice)(0)
 
-            With New frmDettagliElemento(eArcDB.arcBocchette, mobjCaratterizzazione, objDatoSel, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+            With New frmDettagliElemento(eArcDB.Bocchette, mobjCaratterizzazione, objDatoSel, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
                 ' And does not short-circuit, so the dialog always opens; the read-only flag only
                 ' affects the result.
                 If .ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -164,7 +164,7 @@ Namespace EcArch
                 objDato.Add(CInt(eArcBocchetteTi.arcBocchCodice), intKey)
                 objDato.Add(CInt(eArcBocchetteTi.arcBocchPagina), vintIDGruppo)
 
-                With New frmDettagliElemento(eArcDB.arcBocchette, mobjCaratterizzazione, objDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                With New frmDettagliElemento(eArcDB.Bocchette, mobjCaratterizzazione, objDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         ' The dialog values are copied into a new Hashtable, inserted, then shown
                         ' in vobjRow. On cancel nothing is inserted and False is returned.
@@ -194,17 +194,17 @@ Namespace EcArch
                     ' the cell at the position of mobjCaratterizzazione.Item(0). checkInt turns
                     ' the code into an integer before it is joined into the SQL text.
                     stringa = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & _
-                                " where codice=" & checkInt(vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(0), TabHelper).Position).Value), eErrorHandling.fldSenzaControlli, VariantType.String))
+                                " where codice=" & checkInt(vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(0), TabHelper).Position).Value), 0, VariantType.String))
                     StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcBocchetteTi.arcBocchAltroAmbiente, vobjROw, stringa)
                 Case eArcBocchetteTi.arcBocchPathFileImg
                     ' The image view receives the name of the table at index 0 of the archive.
-                    StandardViewCommands(eViewCommand.View, vintCampo, eArcBocchetteTi.arcBocchAltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, eArcBocchetteTi.arcBocchAltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
                 Case eArcBocchetteTi.arcBcocchScheda
-                    StandardViewCommands(eViewCommand.Bool, vintCampo, -1, vobjROw, String.Empty)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, String.Empty)
                 Case eArcBocchetteTi.arcBocchNote
-                    StandardViewCommands(eViewCommand.RunFile, vintCampo, eArcBocchetteTi.arcBocchAltroAmbiente, vobjROw, String.Empty)
+                    StandardViewCommands(eViewCommand.Note, vintCampo, eArcBocchetteTi.arcBocchAltroAmbiente, vobjROw, String.Empty)
                 Case eArcBocchetteTi.arcBocchSchema01
-                    StandardViewCommands(eViewCommand.Collegamento, vintCampo, -1, vobjROw, String.Empty)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw, String.Empty)
                 Case eArcBocchetteTi.arcBocchAltroAmbiente, eArcBocchetteTi.arcBocchCosto
             End Select
         End Sub

@@ -20,32 +20,32 @@ Namespace EcArch
         End Sub
 
         ''' <summary>
-        ''' Every field is registered with fieldShow and fieldList set to False. loadData walks this
-        ''' collection, so a field missing here gets no cell value when rows are loaded.
+        ''' loadData walks this collection, so a field missing here gets no cell value when rows are
+        ''' loaded.
         ''' </summary>
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
 
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAccessori), New TabHelper("Accessori", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAmbienti), New TabHelper("Ambienti", VariantType.Integer, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCertificazione), New TabHelper("Certificazione", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCodice), New TabHelper("Codice", VariantType.Long, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPathFileIMG), New TabHelper("PathFileIMG", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucModello), New TabHelper("Modello", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNorme), New TabHelper("Norme", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNote), New TabHelper("Note", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPagina), New TabHelper("Pagina", VariantType.Long, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotElettrica), New TabHelper("PotElettrica", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMax), New TabHelper("PotMassima", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMin), New TabHelper("PotMinima", VariantType.Single, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPrezzo), New TabHelper("Prezzo", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSerie), New TabHelper("Serie", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucScheda), New TabHelper("Scheda", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCosto), New TabHelper("Costo", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema01), New TabHelper("Schema01", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema02), New TabHelper("Schema02", VariantType.String, fieldShow:=False, fieldList:=False))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema03), New TabHelper("Schema03", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAccessori), New TabHelper("Accessori", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAmbienti), New TabHelper("Ambienti", VariantType.Integer))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCertificazione), New TabHelper("Certificazione", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCodice), New TabHelper("Codice", VariantType.Long))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPathFileIMG), New TabHelper("PathFileIMG", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucModello), New TabHelper("Modello", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNorme), New TabHelper("Norme", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNote), New TabHelper("Note", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPagina), New TabHelper("Pagina", VariantType.Long))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotElettrica), New TabHelper("PotElettrica", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMax), New TabHelper("PotMassima", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMin), New TabHelper("PotMinima", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPrezzo), New TabHelper("Prezzo", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSerie), New TabHelper("Serie", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucScheda), New TabHelper("Scheda", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCosto), New TabHelper("Costo", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema01), New TabHelper("Schema01", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema02), New TabHelper("Schema02", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema03), New TabHelper("Schema03", VariantType.String))
             ' Called only after every helper has been added, with the same pair given to the base
             ' constructor.
             createCols(2, 1)
@@ -129,7 +129,7 @@ Namespace EcArch
 
             objDatoSel = SelectDato(intCodice)(0)
 
-            With New frmDettagliElemento(eArcDB.arcBruciatori, mobjCaratterizzazione, objDatoSel, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+            With New frmDettagliElemento(eArcDB.Bruciatori, mobjCaratterizzazione, objDatoSel, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
                 ' And does not short-circuit, so the dialog always opens; the read-only flag only
                 ' affects the result.
                 If .ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -159,7 +159,7 @@ Namespace EcArch
                 objDato.Add(CInt(eArcBrucTi.arcbrucCodice), intKey)
                 objDato.Add(CInt(eArcBrucTi.arcbrucPagina), vintIDGruppo)
 
-                With New frmDettagliElemento(eArcDB.arcBruciatori, mobjCaratterizzazione, objDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                With New frmDettagliElemento(eArcDB.Bruciatori, mobjCaratterizzazione, objDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         ' The dialog values are copied into a new Hashtable, inserted, then shown
                         ' in vobjRow. On cancel nothing is inserted.
@@ -187,17 +187,17 @@ Namespace EcArch
                     ' AltroAmbiente is read fresh for the code found in the cell at the position
                     ' of mobjCaratterizzazione.Item(0). checkInt turns it into an integer before
                     ' it is joined into the SQL text.
-                    stringa = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & " where codice=" & checkInt(vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(0), TabHelper).Position).Value), eErrorHandling.fldSenzaControlli, VariantType.String))
+                    stringa = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & " where codice=" & checkInt(vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(0), TabHelper).Position).Value), 0, VariantType.String))
                     StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcBrucTi.arcbrucAltroAmbiente, vobjROw, stringa)
                 Case eArcBrucTi.arcbrucPathFileIMG
                     ' The image view receives the name of the table at index 0 of the archive.
-                    StandardViewCommands(eViewCommand.View, vintCampo, eArcBrucTi.arcbrucAltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, eArcBrucTi.arcbrucAltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
                 Case eArcBrucTi.arcbrucScheda
-                    StandardViewCommands(eViewCommand.Bool, vintCampo, -1, vobjROw, String.Empty)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, String.Empty)
                 Case eArcBrucTi.arcbrucNote
-                    StandardViewCommands(eViewCommand.RunFile, vintCampo, eArcBrucTi.arcbrucAltroAmbiente, vobjROw, String.Empty)
+                    StandardViewCommands(eViewCommand.Note, vintCampo, eArcBrucTi.arcbrucAltroAmbiente, vobjROw, String.Empty)
                 Case eArcBrucTi.arcbrucSchema01
-                    StandardViewCommands(eViewCommand.Collegamento, vintCampo, -1, vobjROw, String.Empty)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw, String.Empty)
             End Select
 
         End Sub

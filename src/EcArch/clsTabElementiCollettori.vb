@@ -15,7 +15,7 @@ Class clsTabElementiCollettori
 Inherits clsGenericElementsTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.ValvanoCollettori, eArcTable.Collettori, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.Collettori, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
     ' Popola Helper: Caratterizzazione col. tabelle
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -78,7 +78,7 @@ Inherits clsGenericElementsTable
         mobjCaratterizzazione.Add(eArcCollTi.Schema03, New TabHelper("Schema03", VariantType.String, False, False, False))
 
         'creo colonne
-        createCols(1, eArcTable.Collettori)
+        createCols(1, eArcTable.Elementi)
     End Sub
 
     ' Carica colonne grid
@@ -166,7 +166,7 @@ Inherits clsGenericElementsTable
         ' Takes the first of the records returned for that code.
         objHashT = SelectDato(vintIDElemento)(0)
         ' The archive flag chooses between the DettagliValvano and DettagliUtente detail modes.
-        Dim frmDettagli As New frmDettagliElemento(eArcDB.ValvanoCollettori, mobjCaratterizzazione, objHashT, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        Dim frmDettagli As New frmDettagliElemento(eArcDB.Collettori, mobjCaratterizzazione, objHashT, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
         ' Returns True only when the dialog closes with OK and the archive is writable. On a
         ' read-only archive, OK still returns False.
         If frmDettagli.ShowDialog() = DialogResult.OK And (Not DataBase.ArcReadOnly) Then ShowDetailsForm = True
@@ -187,7 +187,7 @@ Inherits clsGenericElementsTable
             ' id.
             objHashT.Item(eArcCollTi.Codice) = vintIDElemento
             objHashT.Item(eArcCollTi.Pagina) = vintIDGruppo
-            Dim frmDett = New frmDettagliElemento(eArcDB.ValvanoCollettori, mobjCaratterizzazione, objHashT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            Dim frmDett = New frmDettagliElemento(eArcDB.Collettori, mobjCaratterizzazione, objHashT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If frmDett.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' A new Hashtable is built from the dialog's values and used for both the insert
                 ' and the view update.
@@ -217,7 +217,7 @@ Inherits clsGenericElementsTable
                 Dim strAltroAmbiente As String = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " + Name + " where codice=" + CStr(checkInt(vobjROw.Cells(CType(mobjCaratterizzazione(eArcCollTi.Codice), TabHelper).Position).Value)), 0, Microsoft.VisualBasic.VariantType.String))
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcCollTi.AltroAmbiente, vobjROw, strAltroAmbiente)
             Case eArcCollTi.PathFileIMG
-                StandardViewCommands(eViewCommand.Imago, vintCampo, eArcCollTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcCollTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcCollTi.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, eArcCollTi.AltroAmbiente, vobjROw)
             Case eArcCollTi.Scheda
@@ -266,7 +266,7 @@ Inherits clsGenericElementsTable
                 End If
             ' Only Schema01 opens a diagram editor. Schema02 and Schema03 have no case here.
             Case eArcCollTi.Schema01
-                StandardViewCommands(eViewCommand.Schema, vintCampo, eArcCollTi.NULL, vobjROw)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, eArcCollTi.NULL, vobjROw)
         End Select
     End Sub
 

@@ -15,8 +15,8 @@ Class clsTabElementiCompAntinc
     Inherits clsGenericElementsTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        ' The ValvanoCompAntinc database is paired here with the eArcTable.Collettori table id.
-        MyBase.New(eArcDB.ValvanoCompAntinc, eArcTable.Collettori, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        ' The Antincendio database is paired here with the eArcTable.Elementi table id.
+        MyBase.New(eArcDB.Antincendio, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
 
     ' Popola Helper: Caratterizzazione col. tabelle
@@ -62,7 +62,7 @@ Class clsTabElementiCompAntinc
         mobjCaratterizzazione.Add(eArcCompAntincTi.Costo, New TabHelper("Costo", VariantType.String, False, False, False))
 
         ' Columns are created from the database id passed here together with the table id.
-        createCols(eArcDB.ValvanoCompAntinc, eArcTable.Collettori)
+        createCols(eArcDB.Antincendio, eArcTable.Elementi)
     End Sub
 
     ' Carica colonne grid - Eredito e modifico x customizzare
@@ -142,7 +142,7 @@ Class clsTabElementiCompAntinc
         objHashT = SelectDato(vintIDElemento)(0)
 
         ' IIf returns Object, so the result is cast back to eTipoDettaglio.
-        Dim frmDettagli As New frmDettagliElemento(eArcDB.ValvanoCompAntinc, mobjCaratterizzazione, objHashT, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
+        Dim frmDettagli As New frmDettagliElemento(eArcDB.Antincendio, mobjCaratterizzazione, objHashT, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
         ' An OK on a read-only archive still returns False.
         If frmDettagli.ShowDialog() = DialogResult.OK And (Not DataBase.ArcReadOnly) Then ShowDetailsForm = True
     End Function
@@ -162,7 +162,7 @@ Class clsTabElementiCompAntinc
             ' Pagina is set to the selected group id.
             objHashT.Item(eArcCompAntincTi.Pagina) = vintIDGruppo
 
-            Dim frmDett = New frmDettagliElemento(eArcDB.ValvanoCompAntinc, mobjCaratterizzazione, objHashT, _
+            Dim frmDett = New frmDettagliElemento(eArcDB.Antincendio, mobjCaratterizzazione, objHashT, _
                                                   eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If frmDett.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' The dialog's values are copied into a new table that feeds both the insert and
@@ -191,7 +191,7 @@ Class clsTabElementiCompAntinc
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcCompAntincTi.AltroAmbiente, vobjROw, strAltroAmbiente)
 
             Case eArcCompAntincTi.PathFileIMG
-                StandardViewCommands(eViewCommand.Imago, vintCampo, eArcCompAntincTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcCompAntincTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcCompAntincTi.Scheda
                 ' Scheda passes -1 as its related field.
                 StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw)

@@ -7,7 +7,7 @@ Friend Class clsTabElementiCompCentr
     Inherits clsGenericElementsTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.arcCompCentr, eArcTable.arcElementiCompCentr, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.CompCentrale, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
 
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -42,7 +42,7 @@ Friend Class clsTabElementiCompCentr
         mobjCaratterizzazione.Add(CInt(eArcCompCentrTi.Schema02), New TabHelper("Schema02", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(CInt(eArcCompCentrTi.Schema03), New TabHelper("Schema03", VariantType.String, False, False, False))
 
-        createCols(eArcDB.arcCompCentr, eArcTable.arcElementiCompCentr)
+        createCols(eArcDB.CompCentrale, eArcTable.Elementi)
     End Sub
 
     Public Overrides Sub loadData(ByRef robjDBReader As Common.DbDataReader)
@@ -114,7 +114,7 @@ Friend Class clsTabElementiCompCentr
         ' This takes the first record returned for the row's Codice, so a record with that code
         ' must exist.
         Dim Hash As Hashtable = SelectDato(intNewDBPosizione)(0)
-        FrmDettagli = New frmDettagliElemento(eArcDB.arcCompCentr, mobjCaratterizzazione, Hash, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        FrmDettagli = New frmDettagliElemento(eArcDB.CompCentrale, mobjCaratterizzazione, Hash, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
         ' This returns True only when the dialog is confirmed and the archive is writable.
         If FrmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             AggiornaMovimento = True
@@ -136,7 +136,7 @@ Friend Class clsTabElementiCompCentr
             Hash(CInt(eArcCompCentrTi.Codice)) = intNewKey
             Hash(CInt(eArcCompCentrTi.Pagina)) = vintIDGruppo
 
-            FrmDettagli = New frmDettagliElemento(eArcDB.arcCompCentr, mobjCaratterizzazione, Hash, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            FrmDettagli = New frmDettagliElemento(eArcDB.CompCentrale, mobjCaratterizzazione, Hash, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If FrmDettagli.ShowDialog() = DialogResult.OK Then
 
                 ' The dialog values are copied into a new table before they are inserted. The row
@@ -164,17 +164,17 @@ Friend Class clsTabElementiCompCentr
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw, strStringa)
 
             Case eArcCompCentrTi.PathFileIMG
-                StandardViewCommands(eViewCommand.ImageSelector, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw, DataBase.TrovaTabella(0).Name)
 
             Case eArcCompCentrTi.Note
-                StandardViewCommands(eViewCommand.AttachTestoTxtEditor, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw)
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw)
 
             Case eArcCompCentrTi.Scheda
-                StandardViewCommands(eViewCommand.FileSelector, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcCompCentrTi.Altroambiente, vobjROw)
 
             Case eArcCompCentrTi.Schema01
                 ' Schema01 passes -1 as the related field.
-                StandardViewCommands(eViewCommand.SchemaSelector, vintCampo, -1, vobjROw)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw)
 
         End Select
 

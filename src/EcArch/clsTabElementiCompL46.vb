@@ -7,7 +7,7 @@ Friend Class clsTabElementiCompL46
     Inherits clsGenericElementsTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.arcCompL46, eArcTable.arcElementiCompL46, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.CompL46, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
 
 
@@ -32,7 +32,7 @@ Friend Class clsTabElementiCompL46
         mobjCaratterizzazione.Add(CInt(eArcCompL46Ti.Costo), New TabHelper("Costo", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(CInt(eArcCompL46Ti.Serie), New TabHelper("Serie", VariantType.String, False, False, False))
 
-        createCols(eArcDB.arcCompL46, eArcTable.arcElementiCompL46)
+        createCols(eArcDB.CompL46, eArcTable.Elementi)
     End Sub
 
     Public Overrides Sub loadData(ByRef robjDBReader As Common.DbDataReader)
@@ -98,7 +98,7 @@ Friend Class clsTabElementiCompL46
         Dim AggiornaMovimento As Boolean = False
         ' This takes the first record for the row's Codice, so a record with that code must exist.
         Dim Hash As Hashtable = SelectDato(intNewDBPosizione)(0)
-        FrmDettagli = New frmDettagliElemento(eArcDB.arcCompL46, mobjCaratterizzazione, Hash, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        FrmDettagli = New frmDettagliElemento(eArcDB.CompL46, mobjCaratterizzazione, Hash, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
         ' This returns True only when the dialog is confirmed and the archive is writable.
         If FrmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             AggiornaMovimento = True
@@ -119,7 +119,7 @@ Friend Class clsTabElementiCompL46
             ' The key and the group link through Pagina are preset before the dialog opens.
             Hash(CInt(eArcCompL46Ti.Pagina)) = vintIDGruppo
 
-            FrmDettagli = New frmDettagliElemento(eArcDB.arcCompL46, mobjCaratterizzazione, Hash, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            FrmDettagli = New frmDettagliElemento(eArcDB.CompL46, mobjCaratterizzazione, Hash, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If FrmDettagli.ShowDialog() = DialogResult.OK Then
 
                 ' The dialog values are copied, inserted, and then used to refresh the row.
@@ -148,12 +148,12 @@ Friend Class clsTabElementiCompL46
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw, strStringa)
 
             Case eArcCompL46Ti.PathFileIMG
-                StandardViewCommands(eViewCommand.ImageSelector, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcCompL46Ti.Note
-                StandardViewCommands(eViewCommand.AttachTestoTxtEditor, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw)
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw)
 
             Case eArcCompL46Ti.Scheda
-                StandardViewCommands(eViewCommand.FileSelector, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcCompL46Ti.Altroambiente, vobjROw)
 
         End Select
 

@@ -22,7 +22,7 @@ Friend Class clsTabElementiFinestre
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
         ' Binds this table to the windows database and table; the last argument is passed as an
         ' empty string.
-        MyBase.New(eArcDB.enuFinestre, eArcTable.enuTabFinestre, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Finestre, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
 #Region "Worksheet proprietites"
@@ -120,7 +120,7 @@ Friend Class clsTabElementiFinestre
         mobjCaratterizzazione.Add(CInt(eArcFinestreTi.dblAltezzaFinestra), New TabHelper("HFinestra", VariantType.Double, False, False, False))
 
         '*************** creazione delle colonne *******************
-        createCols(eArcDB.enuFinestre, eArcTable.enuTabFinestre)
+        createCols(eArcDB.Finestre, eArcTable.Elementi)
     End Sub
 #End Region
 
@@ -233,7 +233,7 @@ Friend Class clsTabElementiFinestre
 
         ' The detail kind follows DataBase.Valvano. The form also gets the helper dictionary, so
         ' it sees the same fields as the grid.
-        Dim frmDettaglio As New frmDettagliElemento(eArcDB.enuFinestre, mobjCaratterizzazione, objCurrentRow, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
+        Dim frmDettaglio As New frmDettagliElemento(eArcDB.Finestre, mobjCaratterizzazione, objCurrentRow, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
         '**** mostra il form N.B. il dialog viene qua salvato ****
         If frmDettaglio.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             ' Returns True only when the dialog ends with OK and the archive is not read-only; the
@@ -280,7 +280,7 @@ Friend Class clsTabElementiFinestre
 
             ' The record was already inserted above, so the form edits an existing row. On cancel
             ' it is removed again further down.
-            frmDettago = New frmDettagliElemento(eArcDB.enuFinestre, mobjCaratterizzazione, objCurrentRow, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            frmDettago = New frmDettagliElemento(eArcDB.Finestre, mobjCaratterizzazione, objCurrentRow, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If frmDettago.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 '********** aggiorna la chiave primaria nel caso in cui fosse cambiata*************
                 objCurrentRow = frmDettago.Valori
@@ -361,8 +361,8 @@ Friend Class clsTabElementiFinestre
                 ' for window 42 this gives "@1@=42".
                 strCriterio = String.Format("@{0}@={1}", 1, intKey)
                 Dim frmPotFonoIsol As New frmPotFonoisolante(intKey, _
-                                                             eArcDB.enuFinestre, _
-                                                             CType(IIf(DataBase.Valvano, EcDitte.eArcType.Valvano, EcDitte.eArcType.Utente), EcDitte.eArcType), _
+                                                             eArcDB.Finestre, _
+                                                             CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), _
                                                              modConstants.eStruttureFreqCalc.eRw, False)
                 '******************* PASSA I PARAMETRI NECESSARI PER IL CALCOLO ***********
                 frmPotFonoIsol.IndiceUnico = checkBool(IIf(checkInt(vobjROw.Cells(CInt(infoTabella(eArcFinestreTi.blnIndiceRwUnico, modConstants.eDatoTabella.PosizioneRiga))).Value) = 1, True, False))
@@ -382,7 +382,7 @@ Friend Class clsTabElementiFinestre
                     vobjROw.Cells(CInt(infoTabella(eArcFinestreTi.dblCtr, modConstants.eDatoTabella.PosizioneRiga))).Value = frmPotFonoIsol.Ctr
                     vobjROw.Cells(CInt(infoTabella(eArcFinestreTi.blnIndiceRwUnico, modConstants.eDatoTabella.PosizioneRiga))).Value = IIf(frmPotFonoIsol.IndiceUnico, 1, 0)
                     '**************** salva la frequenza *****************
-                    Dim tabFreq As clsTabFrequenzeFinestre = CType(DataBase.TrovaTabella(eArcTable.enuTabFrequenzeFinestre), clsTabFrequenzeFinestre)
+                    Dim tabFreq As clsTabFrequenzeFinestre = CType(DataBase.TrovaTabella(eArcTable.Dettagli), clsTabFrequenzeFinestre)
                     ' The branches below read the matches through modArchivi.CurrentRecord and
                     ' AvanzaDato, so the filter must run first.
                     tabFreq.FiltraDati(strCriterio, "")
@@ -440,7 +440,7 @@ Friend Class clsTabElementiFinestre
 
             Case eArcFinestreTi.strPathFileIMG
                 ' The image command gets the name of the groups table as its extra argument.
-                StandardViewCommands(modConstants.eViewCommand.Immagine, vintCampo, 23, vobjROw, DataBase.TrovaTabella(eArcTable.enuTabGruppi).Name, "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, 23, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name, "", Nothing, -100)
 
             Case eArcFinestreTi.strSch
                 ' The sheet command passes -1 where the other commands pass 23.
@@ -471,9 +471,9 @@ Friend Class clsTabElementiFinestre
     Friend Overrides Sub SetColumnsVisibility(ByVal vobjRowGruppo As DataGridViewRow, ByVal vgrdElementi As DataGridView)
         ' The use value Impieghi comes from the selected group row and is treated as a bit set by
         ' IsElemColumnVisible.
-        Dim tabGruppi As clsGenericTable = DirectCast(DataBase.TrovaTabella(eArcTable.enuTabGruppi), clsGenericTable)
-        Dim tabElementi As clsGenericElementsTable = DirectCast(DataBase.TrovaTabella(eArcTable.enuTabFinestre), clsGenericElementsTable)
-        Dim objImpieghi As Integer = CInt(vobjRowGruppo.Cells(CInt(tabGruppi.infoTabella(clsGenericTable.eFinestreGruppi.Impieghi, modConstants.eDatoTabella.PosizioneRiga))).Value)
+        Dim tabGruppi As clsGenericTable = DirectCast(DataBase.TrovaTabella(eArcTable.Gruppi), clsGenericTable)
+        Dim tabElementi As clsGenericElementsTable = DirectCast(DataBase.TrovaTabella(eArcTable.Elementi), clsGenericElementsTable)
+        Dim objImpieghi As Integer = CInt(vobjRowGruppo.Cells(CInt(tabGruppi.infoTabella(eArcFinestreTg.Impieghi, modConstants.eDatoTabella.PosizioneRiga))).Value)
 
         ' With no grid nothing is changed. Columns not listed here keep their current visibility.
         If vgrdElementi IsNot Nothing Then
@@ -538,4 +538,34 @@ Friend Class clsTabElementiFinestre
 #End Region
 
 End Class
+    ''' <summary>
+    ''' Indexes of the sixteen third-octave bands (100 to 3150 Hz) in the R() array of the
+    ''' sound-insulation dialog; FREQUENZE3202 stores band i in field i + 3.
+    ''' </summary>
+    Friend Enum eFrequenze
+        Hz_100 = 0
+        Hz_125 = 1
+        Hz_160 = 2
+        Hz_200 = 3
+        Hz_250 = 4
+        Hz_315 = 5
+        Hz_400 = 6
+        Hz_500 = 7
+        Hz_630 = 8
+        Hz_800 = 9
+        Hz_1000 = 10
+        Hz_1250 = 11
+        Hz_1600 = 12
+        Hz_2000 = 13
+        Hz_2500 = 14
+        Hz_3150 = 15
+    End Enum
+
+    ''' <summary>
+    ''' Value of RWIndiceUnico when Rw is given as a single index (as the dialogs store it).
+    ''' </summary>
+    Friend Enum eFinestreIndRw
+        Unico = 1
+    End Enum
+
 End Namespace

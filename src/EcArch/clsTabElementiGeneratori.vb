@@ -17,7 +17,7 @@ Namespace EcArch
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
             ' This table is always bound to the generator archive and its elements table.
-            MyBase.New(eArcDB.eElGene, eArcTable.tabElementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            MyBase.New(eArcDB.Generatori, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
         End Sub
 
         ''' <summary>
@@ -81,7 +81,7 @@ Namespace EcArch
 
             ' createCols must run after the map is filled, because it assigns each entry the grid
             ' Position used by every other method.
-            Me.createCols(eArcDB.eElGene, eArcTable.tabElementi)
+            Me.createCols(eArcDB.Generatori, eArcTable.Elementi)
             ' On a read-only archive these three command-driven fields are also marked read-only
             ' in the grid.
             If DataBase.ArcReadOnly Then
@@ -168,7 +168,7 @@ Namespace EcArch
             ' user archive.
             TypeDettagli = IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)
 
-            frmDettagli = New frmDettagliElemento(eArcDB.eElGene, Me.mobjCaratterizzazione, hashCurrentState, TypeDettagli, vintIDDitta, vobjGridElementi)
+            frmDettagli = New frmDettagliElemento(eArcDB.Generatori, Me.mobjCaratterizzazione, hashCurrentState, TypeDettagli, vintIDDitta, vobjGridElementi)
             ' recupero i dati 
             If frmDettagli.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRet = True
@@ -193,7 +193,7 @@ Namespace EcArch
                 hshInfoDato(CInt(eArcGenTi.eGene_Codice)) = intChiave
                 hshInfoDato(CInt(eArcGenTi.eGene_Pagina)) = vintIDGruppo
                 ' apro la finestra passandogli la chiave inserita
-                frmDettagli = New frmDettagliElemento(eArcDB.eElGene, mobjCaratterizzazione, hshInfoDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                frmDettagli = New frmDettagliElemento(eArcDB.Generatori, mobjCaratterizzazione, hshInfoDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 ' apro la finestra
                 If frmDettagli.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     ' predispongo il codice per l'inserimento su DB
@@ -221,8 +221,8 @@ Namespace EcArch
             Dim bytDB(0) As eArcDB
             Select Case CType(vintCampo, eArcGenTi)
                 Case eArcGenTi.eGene_ImgFile1
-                    Dim strTabella As String = DataBase.TrovaTabella(eArcTable.tabGruppi).Name
-                    StandardViewCommands(eViewCommand.Immagine, vintCampo, eArcGenTi.eGene_Ambiente, vobjRow, strTabella, "")
+                    Dim strTabella As String = DataBase.TrovaTabella(eArcTable.Gruppi).Name
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, eArcGenTi.eGene_Ambiente, vobjRow, strTabella, "")
                 Case eArcGenTi.eGene_note
                     StandardViewCommands(eViewCommand.Note, vintCampo, eArcGenTi.eGene_Ambiente, vobjRow, "", "")
                 Case eArcGenTi.eGene_kv
@@ -266,7 +266,7 @@ Namespace EcArch
                     ' The pump lookup is skipped entirely on a read-only archive, so the cell
                     ' cannot change here.
                     If Not DataBase.ArcReadOnly Then
-                        bytDB(0) = eArcDB.eElPomp
+                        bytDB(0) = eArcDB.Pompe
                         Dim nCodicePompa As String = ""
                         Dim strDatoPompaFromElem As String = checkString(vobjRow.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value)
                         ' Only a numeric stored code becomes a preselection key, prefixed with
@@ -276,14 +276,14 @@ Namespace EcArch
                         End If
                         ' The row cell changes only when the selection returns 0 and a current
                         ' record exists. It then receives the first field of that record.
-                        If Selezione(gfrmOwner, bytDB, -1, False, eArcType.eArchivio, nCodicePompa, Nothing, Nothing, Nothing, Nothing) = 0 Then
+                        If Selezione(gfrmOwner, bytDB, -1, False, eArcType.US, nCodicePompa, Nothing, Nothing, Nothing, Nothing) = 0 Then
                             If Not CurrentRecord Is Nothing Then
                                 vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcGenTi.eGene_CodPompa)), TabHelper).Position).Value = CurrentRecord(0)
                             End If
                         End If
                     End If
                 Case eArcGenTi.eGene_GruppoTermico
-                    bytDB(0) = eArcDB.eGruppTerm
+                    bytDB(0) = eArcDB.Bruciatori
                     Dim tmpkey As String = ""
                     ' The stored text is "code-group-name", so only the part before the first dash
                     ' is used as the lookup key. For example, "12-A-B" gives the key "u12". A
@@ -296,7 +296,7 @@ Namespace EcArch
                         tmpkey = "u" & tmpSt
                     End If
 
-                    If Selezione(gfrmOwner, bytDB, -1, False, eArcType.eArchivio, tmpkey, Nothing, Nothing, Nothing, Nothing) = 0 Then
+                    If Selezione(gfrmOwner, bytDB, -1, False, eArcType.US, tmpkey, Nothing, Nothing, Nothing, Nothing) = 0 Then
                         If Not CurrentRecord Is Nothing Then
                             ' This rebuilds the same three-part format that the parse above
                             ' expects. Keep the two in step if the separator or the order of the
@@ -305,7 +305,7 @@ Namespace EcArch
                         End If
                     End If
                 Case eArcGenTi.eGene_PFumiPositiva
-                    StandardViewCommands(eViewCommand.SiNo, vintCampo, eArcGenTi.eGene_PFumiPositiva, vobjRow, "", "")
+                    StandardViewCommands(eViewCommand.NotValue, vintCampo, eArcGenTi.eGene_PFumiPositiva, vobjRow, "", "")
                 Case eArcGenTi.eGene_Ambienti
                     ' AltroAmbiente is read from the database by row code, not from the grid. The
                     ' code goes through checkInt, so only an integer is appended to the query
@@ -315,7 +315,7 @@ Namespace EcArch
                 Case eArcGenTi.eGene_scheda
                     StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "")
                 Case eArcGenTi.eGene_Schema01
-                    StandardViewCommands(eViewCommand.Schema, vintCampo, -1, vobjRow, "", "")
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow, "", "")
             End Select
 
         End Sub
@@ -336,14 +336,14 @@ Namespace EcArch
         End Sub
 
         Friend Overrides Sub SetColumnsVisibility(ByVal vobjRowGruppo As DataGridViewRow, ByVal vgrdElementi As DataGridView)
-            Dim dbGruppi As clsGenericTable = CType(DataBase.TrovaTabella(eArcTable.tabGruppi), clsGenericTable)
-            Dim dbElem As clsGenericElementsTable = CType(DataBase.TrovaTabella(eArcTable.tabElementi), clsGenericElementsTable)
+            Dim dbGruppi As clsGenericTable = CType(DataBase.TrovaTabella(eArcTable.Gruppi), clsGenericTable)
+            Dim dbElem As clsGenericElementsTable = CType(DataBase.TrovaTabella(eArcTable.Elementi), clsGenericElementsTable)
 
             ' The three group values drive which element columns are visible. The application type
             ' is first converted from its combo value.
-            Dim nTipoApp As Integer = GetGenTipoAppFromComboVal(checkInt(vobjRowGruppo.Cells(checkInt(dbGruppi.infoTabella(eGruppiInfo.eGru_TipoApp, eDatoTabella.PosizioneRiga))).Value))
-            Dim nTipoPot As Integer = checkInt(vobjRowGruppo.Cells(checkInt(dbGruppi.infoTabella(eGruppiInfo.eGru_PonUtNom_rid, eDatoTabella.PosizioneRiga))).Value)
-            Dim nTipo As Integer = checkInt(vobjRowGruppo.Cells(checkInt(dbGruppi.infoTabella(eGruppiInfo.eGru_Tipo_produzione, eDatoTabella.PosizioneRiga))).Value)
+            Dim nTipoApp As Integer = GetGenTipoAppFromComboVal(checkInt(vobjRowGruppo.Cells(checkInt(dbGruppi.infoTabella(eArcGenTg.GruppoIscrizioneTipoC2, eDatoTabella.PosizioneRiga))).Value))
+            Dim nTipoPot As Integer = checkInt(vobjRowGruppo.Cells(checkInt(dbGruppi.infoTabella(eArcGenTg.GruppoIscrizioneTipoC6, eDatoTabella.PosizioneRiga))).Value)
+            Dim nTipo As Integer = checkInt(vobjRowGruppo.Cells(checkInt(dbGruppi.infoTabella(eArcGenTg.GruppoIscrizioneTipoC1, eDatoTabella.PosizioneRiga))).Value)
 
             ' With no grid there is nothing to toggle, but the group values above are still read.
             If vgrdElementi IsNot Nothing Then

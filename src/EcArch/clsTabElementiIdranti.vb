@@ -11,7 +11,7 @@ Friend Class clsTabElementiIdranti
     Inherits clsGenericElementsTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.ElementiIdranti, eArcTable.Elementi_T1, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Idranti, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
     Public Overloads Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -85,7 +85,7 @@ Friend Class clsTabElementiIdranti
                         New TabHelper("DNLancia", vbString, False, False, False))
         ' This must follow every registration above, so that all fields exist before the columns
         ' are created.
-        createCols(eArcDB.ElementiIdranti, eArcTable.Elementi_T1)
+        createCols(eArcDB.Idranti, eArcTable.Elementi)
     End Sub
 
     Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -168,7 +168,7 @@ Friend Class clsTabElementiIdranti
         'recupera i dati della caratteristica indicata nella griglia dalla struttura DATI
         hshValori = SelectDato(intChiaveprimaria)(0)
         'crea il form di dettagli
-        objDettagli = New frmDettagliElemento(eArcDB.ElementiIdranti, mobjCaratterizzazione, hshValori, _
+        objDettagli = New frmDettagliElemento(eArcDB.Idranti, mobjCaratterizzazione, hshValori, _
                                                 CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), _
                                                 vintIDDitta, vobjGridElementi)
         'mette in visualizazzione il form
@@ -203,7 +203,7 @@ Friend Class clsTabElementiIdranti
 
 
             'crea il form di dettagli per inserire il valore
-            objDettagli = New frmDettagliElemento(eArcDB.ElementiIdranti, mobjCaratterizzazione, hshValori, _
+            objDettagli = New frmDettagliElemento(eArcDB.Idranti, mobjCaratterizzazione, hshValori, _
                                                 eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             'mette in visualizazzione il form
@@ -252,11 +252,11 @@ Friend Class clsTabElementiIdranti
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, strValore)
             Case eArcIdrantiTi.PathFileIMG
                 'recupera il nome della tabella primaria
-                StandardViewCommands(eViewCommand.AprirelazSingola, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcIdrantiTi.Note
-                StandardViewCommands(eViewCommand.DettagliTXT, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, "")
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, "")
             Case eArcIdrantiTi.Scheda
-                StandardViewCommands(eViewCommand.DettagliTXT_HTML, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, String.Empty)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcIdrantiTi.AltroAmbiente, vobjROw, String.Empty)
         End Select
     End Sub
     ''' <summary>

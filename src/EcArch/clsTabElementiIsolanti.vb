@@ -11,7 +11,7 @@ Friend Class clsTabElementiIsolanti
     Inherits clsGenericElementsTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.ElementiIsolanti, eArcTable.Elementi_T1, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Isolanti, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
     Public Overloads Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -63,7 +63,7 @@ Friend Class clsTabElementiIsolanti
 
         ' This must follow every registration above, so that all fields exist before the columns
         ' are created.
-        createCols(eArcDB.ElementiIsolanti, eArcTable.Elementi_T1)
+        createCols(eArcDB.Isolanti, eArcTable.Elementi)
     End Sub
 
     Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -156,7 +156,7 @@ Friend Class clsTabElementiIsolanti
         'recupera i dati della caratteristica indicata nella griglia dalla struttura DATI
         hshValori = SelectDato(intChiaveprimaria)(0)
         'crea il form di dettagli
-        objDettagli = New frmDettagliElemento(eArcDB.ElementiIsolanti, mobjCaratterizzazione, hshValori, _
+        objDettagli = New frmDettagliElemento(eArcDB.Isolanti, mobjCaratterizzazione, hshValori, _
                                                 CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), _
                                                 vintIDDitta, vobjGridElementi)
         'mette in visualizazzione il form
@@ -193,7 +193,7 @@ Friend Class clsTabElementiIsolanti
             'inserisce il record se nn ci sono campi obbligatori vuoti
             InsertDato(hshValori)
             'crea il form di dettagli passand0 dai valori di default
-            objDettagli = New frmDettagliElemento(eArcDB.ElementiIsolanti, mobjCaratterizzazione, hshValori, _
+            objDettagli = New frmDettagliElemento(eArcDB.Isolanti, mobjCaratterizzazione, hshValori, _
                                                 eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             'mette in visualizazzione il form
@@ -239,9 +239,9 @@ Friend Class clsTabElementiIsolanti
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcIsolTi.AltroAmbiente, vobjROw, strValore)
             Case eArcIsolTi.PathFileIMG
                 'recupera il nome della tabella primaria
-                StandardViewCommands(eViewCommand.AprirelazSingola, vintCampo, eArcIsolTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcIsolTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcIsolTi.Note
-                StandardViewCommands(eViewCommand.DettagliTXT, vintCampo, eArcIsolTi.AltroAmbiente, vobjROw, "")
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcIsolTi.AltroAmbiente, vobjROw, "")
             Case eArcIsolTi.Spessori
                 Dim frmSpessore As frmSpessoreIsolanti
                 'recupera la chiave primaria nn è necessario effettuare controlli
@@ -262,7 +262,7 @@ Friend Class clsTabElementiIsolanti
                     End If
                 End If
             Case eArcIsolTi.Scheda
-                StandardViewCommands(eViewCommand.DettagliTXT_HTML, vintCampo, -1, vobjROw, String.Empty)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, String.Empty)
         End Select
 
     End Sub

@@ -12,9 +12,12 @@ Namespace EcArch
     Friend Class clsTabElementiMateriali
         Inherits clsGenericElementsTable
 
+        ' Key field (Codice) of the materials, as modStratigrafia filters them.
+        Friend Const iKeyP As Integer = eArcMatTi.enuCodice
+
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
             ' Binds this table to the materials archive and its MatTi table.
-            MyBase.New(eArcDB.enuMateriali, eArcTable.enuMatTi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+            MyBase.New(eArcDB.Materiali, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
         End Sub
 
         '*******************************************************************************
@@ -68,7 +71,7 @@ Namespace EcArch
                                 ' For usage, the display text is built from the integer code,
                                 ' while Value keeps the integer itself. That integer is what
                                 ' CheckDato validates.
-                                DirectCast(objDgrRow.Cells(DirectCast(dicItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.enuMateriali, eArcTable.enuMatTi, eArcMatTi.enuImpiego, checkInt(robjDBReader.Item(DirectCast(dicItem.Value, TabHelper).NomeCampo)))
+                                DirectCast(objDgrRow.Cells(DirectCast(dicItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Materiali, eArcTable.Elementi, eArcMatTi.enuImpiego, checkInt(robjDBReader.Item(DirectCast(dicItem.Value, TabHelper).NomeCampo)))
                                 objDgrRow.Cells(DirectCast(dicItem.Value, TabHelper).Position).Value = checkInt(robjDBReader.Item(DirectCast(dicItem.Value, TabHelper).NomeCampo))
                             Case Else
                                 ' Every other field is converted using the type declared for it in
@@ -103,7 +106,7 @@ Namespace EcArch
             'recupero di tutti i valori di tutti i campi dal database
             dicValori = SelectDato(intKey)(0)
             'visualizza il dettaglio
-            Dim objDett As New frmDettagliElemento(eArcDB.enuMateriali, mobjCaratterizzazione, dicValori, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
+            Dim objDett As New frmDettagliElemento(eArcDB.Materiali, mobjCaratterizzazione, dicValori, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
             ' The dialog is always shown. A refresh is requested only when it closes with OK and
             ' the archive is writable.
             If objDett.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -133,14 +136,14 @@ Namespace EcArch
             intKey = NuovaChiave
             If intKey > 0 Then
                 dicValori.Item(eArcMatTi.enuCodice) = intKey
-                dicValori.Item(eArcMatTi.enuLink) = vintIDGruppo 'il codice del gruppo al quale è legato il dato
+                dicValori.Item(eArcMatTi.enuPagina) = vintIDGruppo 'il codice del gruppo al quale è legato il dato
                 'vado a vedere a quale gruppo ROOT sono legato e memorizzo la norma associata.
                 If Not vobjGRuppiRow Is Nothing Then
                     Dim ColNorme As Integer
-                    ColNorme = CInt(DataBase.TabGruppi.infoTabella(arcGruppi.enuNorme, eDatoTabella.PosizioneRiga))
+                    ColNorme = CInt(DataBase.TabGruppi.infoTabella(eArcMatGruppoTg.NormaUni, eDatoTabella.PosizioneRiga))
                     dicValori.Item(eArcMatTi.enuNorme) = checkString(vobjGRuppiRow.Cells(ColNorme).Value)
                 End If
-                objDett = New frmDettagliElemento(eArcDB.enuMateriali, mobjCaratterizzazione, dicValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                objDett = New frmDettagliElemento(eArcDB.Materiali, mobjCaratterizzazione, dicValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If objDett.ShowDialog = DialogResult.OK Then
                     ' The form's values are copied into a new table before use.
                     dicValori = New Hashtable(objDett.Valori)
@@ -162,9 +165,9 @@ Namespace EcArch
                 Case eArcMatTi.enuPathFileIMG
                     ' The image path is handled by the text-file command, using the name of table
                     ' 0.
-                    StandardViewCommands(eViewCommand.enuTextFile, vintCampo, -1, vobjROw, DataBase.TrovaTabella(0).Name)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjROw, DataBase.TrovaTabella(0).Name)
                 Case eArcMatTi.enuNote
-                    StandardViewCommands(eViewCommand.enuNote, vintCampo, -1, vobjROw)
+                    StandardViewCommands(eViewCommand.Note, vintCampo, -1, vobjROw)
                 Case eArcMatTi.enuConduttivita
                     ' The calculator starts from the row's current transmittance, resistance,
                     ' conductivity and standard thickness.
@@ -191,10 +194,10 @@ Namespace EcArch
                         vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(eArcMatTi.enuTipoDisegno), TabHelper).Position).Value = DirectCast(objFrmCalcolo, frmTipoDisegno).Classe
                     End If
                 Case eArcMatTi.enuPathFileScheda
-                    StandardViewCommands(eViewCommand.enuBrowseFile, vintCampo, -1, vobjROw)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw)
                 Case eArcMatTi.enuImpiego
 
-                    StandardViewCommands(eViewCommand.enuImpianto, vintCampo, -1, vobjROw, , , vobjGRuppiRow)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjROw, , , vobjGRuppiRow)
 
 
                 ' These fields have no command attached.
@@ -263,7 +266,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(eArcMatTi.enuImpiego, New TabHelper("Impiego", VariantType.Long))
 
             'definizione delle colonne della tabella 
-            createCols(eArcDB.enuMateriali, eArcTable.enuMatTi)
+            createCols(eArcDB.Materiali, eArcTable.Elementi)
 
             'Imposto il filtro SOLO in lettura.
             If DataBase.ArcReadOnly Then

@@ -1,4 +1,5 @@
 Imports EcArch.modConstants
+Imports Valvano.EcDitte
 Imports Valvano.EcDitte.eArcPannSoffittoTi
 Imports Valvano.ECGrid
 
@@ -18,8 +19,8 @@ Namespace EcArch
         ''' <remarks></remarks>
         Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, vblnAllReadOnly As Boolean)
             ' The trailing empty string is passed to the base constructor as it stands. The
-            ' database and the table are both the ElementiPannSoffitto entries.
-            MyBase.New(Valvano.EcDitte.eArcDB.ElementiPannSoffitto, Valvano.EcDitte.eArcTable.ElementiPannSoffitto, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            ' database and the table are both the PannSoffitto entries.
+            MyBase.New(Valvano.EcDitte.eArcDB.PannSoffitto, Valvano.EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
         End Sub
         ''' <summary>
         ''' Crea l' helper per identificare che cosa visualizzare ed in che ordine
@@ -79,7 +80,7 @@ Namespace EcArch
                 .Add(Costo, New TabHelper("Costo", VariantType.String, False, False, False))
                 .Add(ContAcquaModulo, New TabHelper("ContAcquaModulo", VariantType.Double, False, False, False))
                 ' createCols reads the helper just built, so every Add must come before this call.
-                createCols(Valvano.EcDitte.eArcDB.ElementiPannSoffitto, Valvano.EcDitte.eArcTable.ElementiPannSoffitto)
+                createCols(Valvano.EcDitte.eArcDB.PannSoffitto, Valvano.EcDitte.eArcTable.Elementi)
             End With
         End Sub
 
@@ -138,7 +139,7 @@ Namespace EcArch
                                 Dim blnOpenedConn As Boolean = False
                                 ' Runs one extra query per record. Pipes are found by matching
                                 ' their pagina column against this panel's Codice.
-                                strQuery = "select IDArchTubi from " & DataBase.TrovaTabella(Valvano.EcDitte.eArcDB.ElementiTubiPannello).Name & " where pagina=" & checkInt(robjDBReader(DirectCast(mobjCaratterizzazione(Codice), TabHelper).NomeCampo))
+                                strQuery = "select IDArchTubi from " & DataBase.TrovaTabella(Valvano.EcDitte.eArcTable.Dettagli).Name & " where pagina=" & checkInt(robjDBReader(DirectCast(mobjCaratterizzazione(Codice), TabHelper).NomeCampo))
                                 objReader = eseguiQuery(strQuery, DataBase.DBConnection, blnOpenedConn)
                                 While objReader.Read()
                                     strValore &= checkString(objReader("IDArchTubi")) & ","
@@ -178,7 +179,7 @@ Namespace EcArch
             objHashT = SelectDato(intElementID)(0)
 
             ' Which detail mode is used depends only on DataBase.Valvano.
-            objFrmAggContabili = New frmDettagliElemento(Valvano.EcDitte.eArcDB.ElementiPannSoffitto, mobjCaratterizzazione, _
+            objFrmAggContabili = New frmDettagliElemento(Valvano.EcDitte.eArcDB.PannSoffitto, mobjCaratterizzazione, _
                                                         objHashT, CType(IIf(DataBase.Valvano = True, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
 
             ' Both sides of And are always evaluated. The result is True only when the dialog
@@ -218,7 +219,7 @@ Namespace EcArch
 
                 ' The row already exists in the database, so the dialog works on a stored record.
                 ' Cancelling deletes it again below.
-                objFrmElemento = New frmDettagliElemento(Valvano.EcDitte.eArcDB.ElementiPannSoffitto, mobjCaratterizzazione, hashBreakers, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                objFrmElemento = New frmDettagliElemento(Valvano.EcDitte.eArcDB.PannSoffitto, mobjCaratterizzazione, hashBreakers, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If objFrmElemento.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' A copy of the dialog values is taken, and both the update and the grid
                     ' refresh use that copy.
@@ -260,10 +261,10 @@ Namespace EcArch
                     strTmp = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & " where codice=" & checkInt(vobjROw.Cells(DirectCast(mobjCaratterizzazione(Codice), TabHelper).Position).Value), 0, VariantType.String))
                     StandardViewCommands(eViewCommand.Ambienti, vintCampo, AltroAmbiente, vobjROw, strTmp, "")
                 Case PathFileIMG
-                    strNomeTabella = DataBase.TrovaTabella(Valvano.EcDitte.eArcDB.ElementiSchedaTecn).Name
-                    StandardViewCommands(eViewCommand.ShowTablePage, vintCampo, AltroAmbiente, vobjROw, strNomeTabella, "")
+                    strNomeTabella = DataBase.TrovaTabella(Valvano.EcDitte.eArcTable.Gruppi).Name
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, AltroAmbiente, vobjROw, strNomeTabella, "")
                 Case Note
-                    StandardViewCommands(eViewCommand.ShowFilePage, vintCampo, AltroAmbiente, vobjROw, "", "")
+                    StandardViewCommands(eViewCommand.Note, vintCampo, AltroAmbiente, vobjROw, "", "")
                 Case Tubazioni
                     objFrmDettLM = New frmTubazioniPannelli(checkInt(vobjROw.Cells(0).Value), DataBase)
 
@@ -328,7 +329,7 @@ Namespace EcArch
 
                 Case Scheda
                     ' Scheda opens the production cost command, with -1 as the related field.
-                    StandardViewCommands(eViewCommand.CostoProduzione, vintCampo, -1, vobjROw, "", "")
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "", "")
             End Select
         End Sub
 
@@ -353,7 +354,7 @@ Namespace EcArch
                     If checkInt(objCurrent.Key) = Tubazioni Then
                         strValue = String.Empty
                         Dim strQuery As String
-                        strQuery = "select IDArchTubi from " & DataBase.TrovaTabella(Valvano.EcDitte.eArcDB.ElementiTubiPannello).Name & " where pagina=" & checkInt(vobjDataReader(DirectCast(mobjCaratterizzazione(Codice), TabHelper).NomeCampo))
+                        strQuery = "select IDArchTubi from " & DataBase.TrovaTabella(Valvano.EcDitte.eArcTable.Dettagli).Name & " where pagina=" & checkInt(vobjDataReader(DirectCast(mobjCaratterizzazione(Codice), TabHelper).NomeCampo))
                         objReader = eseguiQuery(strQuery, DataBase.DBConnection, blnOpenedConn)
                         While objReader.Read()
                             strValue &= checkString(objReader("IDArchTubi")) & ","

@@ -12,7 +12,7 @@ Namespace EcArch
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                        ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.mCircolatore, eArcTable.ElementiPompe, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            MyBase.New(eArcDB.Pompe, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -46,7 +46,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(CInt(eArcPompeTi.Schema02), New TabHelper("Schema02", VariantType.String, False, False, False))
             mobjCaratterizzazione.Add(CInt(eArcPompeTi.Schema03), New TabHelper("Schema03", VariantType.String, False, False, False))
             ' Columns are created only after every field is registered.
-            createCols(eArcDB.mCircolatore, eArcTable.ElementiPompe)
+            createCols(eArcDB.Pompe, eArcTable.Elementi)
         End Sub
 
         Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -110,7 +110,7 @@ Namespace EcArch
 
             ' Assumes the key matches at least one record.
             htbCurrValue = SelectDato(intCodice).Item(0)
-            Dim frmDEttagli As New frmDettagliElemento(eArcDB.mCircolatore, mobjCaratterizzazione, htbCurrValue, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
+            Dim frmDEttagli As New frmDettagliElemento(eArcDB.Pompe, mobjCaratterizzazione, htbCurrValue, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
             ' A change is reported only when the dialog returns OK and the archive is not
             ' read-only.
             If frmDEttagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -132,7 +132,7 @@ Namespace EcArch
                 Valori.Item(CInt(eArcPompeTi.Chiave)) = intCodice
                 Valori.Item(CInt(eArcPompeTi.Pagina)) = vintIDGruppo
                 InsertDato(Valori)
-                Dim frmDEttagli As New frmDettagliElemento(eArcDB.mCircolatore, mobjCaratterizzazione, Valori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                Dim frmDEttagli As New frmDettagliElemento(eArcDB.Pompe, mobjCaratterizzazione, Valori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If frmDEttagli.ShowDialog() = DialogResult.OK Then
                     ' The dialog's values are copied into a new table before they are written and
                     ' shown in the grid.
@@ -162,18 +162,18 @@ Namespace EcArch
                     StandardViewCommands(eViewCommand.Ambienti, vintCampo, CInt(eArcPompeTi.altroambiente), vobjROw, strAmb)
                 Case eArcPompeTi.IMGFileName
                     strTableName = DataBase.TrovaTabella(0).Name
-                    StandardViewCommands(eViewCommand.ImageViewer, vintCampo, CInt(eArcPompeTi.altroambiente), vobjROw, strTableName)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, CInt(eArcPompeTi.altroambiente), vobjROw, strTableName)
                 Case eArcPompeTi.Note
-                    StandardViewCommands(eViewCommand.ShowNote, vintCampo, CInt(eArcPompeTi.altroambiente), vobjROw, "")
+                    StandardViewCommands(eViewCommand.Note, vintCampo, CInt(eArcPompeTi.altroambiente), vobjROw, "")
                 Case eArcPompeTi.Modello
 
                     Dim intLetturaElemento As eArcType
-                    intLetturaElemento = CType(IIf(DataBase.Valvano, eArcType.mReadOnlyExt, eArcType.mRead), eArcType)
+                    intLetturaElemento = CType(IIf(DataBase.Valvano, eArcType.EC, eArcType.US), eArcType)
                     Dim objForm As New frmModPompa(intLetturaElemento, ElementsGrid)
                     Dim objtable As clsGenericTable
                     ' The archive key combines the access mode, multiplied by 100, with the
                     ' database identifier.
-                    objtable = CType(CType(TabArchivi.Item(CInt(intLetturaElemento * 100 + eArcDB.mCircolatore)), clsGenericArchive).TrovaTabella(0), clsGenericTable)
+                    objtable = CType(CType(TabArchivi.Item(CInt(intLetturaElemento * 100 + eArcDB.Pompe)), clsGenericArchive).TrovaTabella(0), clsGenericTable)
 
                     Dim strCod As String = checkString(vobjROw.Cells(CType(infoTabella(eArcPompeTi.Modello, eDatoTabella.PosizioneRiga), Integer)).Value)
                     Dim strGruppo As String = checkString(vobjGRuppiRow.Cells(CInt(objtable.infoTabella(1, eDatoTabella.PosizioneRiga))).Value)
@@ -181,16 +181,16 @@ Namespace EcArch
                     objForm.ShowDialog()
                     ElementsGrid.BeginEdit(True)
                 Case eArcPompeTi.Scheda
-                    StandardViewCommands(eViewCommand.ApriFile, vintCampo, -1, vobjROw, "")
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "")
                 Case eArcPompeTi.Schema01
-                    StandardViewCommands(eViewCommand.ApriSchema, vintCampo, -1, vobjROw, "")
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw, "")
             End Select
 
         End Sub
 
         Friend Overrides Sub SetColumnsVisibility(ByVal vobjRowGruppo As System.Windows.Forms.DataGridViewRow, ByVal vgrdElementi As System.Windows.Forms.DataGridView)
             Dim objTblGruppi As clsGenericTable = CType(DataBase.TrovaTabella(0), clsGenericTable)
-            Dim objTblElementi As clsGenericElementsTable = CType(DataBase.TrovaTabella(eArcTable.ElementiPompe), clsGenericElementsTable)
+            Dim objTblElementi As clsGenericElementsTable = CType(DataBase.TrovaTabella(eArcTable.Elementi), clsGenericElementsTable)
             ' The usage value comes from group field 9 of the selected group row.
             Dim intImpiego As Integer = checkInt(vobjRowGruppo.Cells(checkInt(objTblGruppi.infoTabella(9, eDatoTabella.PosizioneRiga))).Value)
             vgrdElementi.Columns(CInt(objTblElementi.infoTabella(eArcPompeTi.Motore, eDatoTabella.PosizioneRiga))).Visible = IsElemColumnVisible(eArcPompeTi.Motore, intImpiego)

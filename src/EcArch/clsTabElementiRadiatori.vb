@@ -9,7 +9,7 @@ Friend Class clsTabElementiRadiatori
 
 #Region "Create"
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(DB_ARC_RADIAT_TI, DB_TABRADIAT, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.Radiatori, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
         ' Cleared first because adding a key that is already present would fail on a repeated
@@ -43,7 +43,7 @@ Friend Class clsTabElementiRadiatori
         mobjCaratterizzazione.Add(eArcRadiatTi.Schema02, New TabHelper("Schema02", VariantType.String))
         mobjCaratterizzazione.Add(eArcRadiatTi.Schema03, New TabHelper("Schema03", VariantType.String))
         ' Runs after the map is complete, so the columns are built from every field.
-        createCols(DB_ARC_RADIAT_TI, DB_TABRADIAT)
+        createCols(eArcDB.Radiatori, eArcTable.Elementi)
     End Sub
 #End Region
 
@@ -115,7 +115,7 @@ Friend Class clsTabElementiRadiatori
         ' The details mode depends on which database is open.
         intPosizione = CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente))
 
-        Dim objFrmDettagli As New frmDettagliElemento(DB_ARC_RADIAT_TI, mobjCaratterizzazione, hshValori, CType(intPosizione, eTipoDettaglio), vintIDDitta, vobjGridElementi)
+        Dim objFrmDettagli As New frmDettagliElemento(eArcDB.Radiatori, mobjCaratterizzazione, hshValori, CType(intPosizione, eTipoDettaglio), vintIDDitta, vobjGridElementi)
 
         ' And, not AndAlso, so both sides are evaluated. The dialog always opens, but a refresh is
         ' requested only when it closes with OK and the archive is writable.
@@ -140,7 +140,7 @@ Friend Class clsTabElementiRadiatori
             ' The new record is pre-filled with its key and the owning group, stored in the Pagina
             ' field.
             hshValori.Item(eArcRadiatTi.Pagina) = vintIDGruppo
-            objFrmDettagli = New frmDettagliElemento(DB_ARC_RADIAT_TI, mobjCaratterizzazione, hshValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            objFrmDettagli = New frmDettagliElemento(eArcDB.Radiatori, mobjCaratterizzazione, hshValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If objFrmDettagli.ShowDialog() = DialogResult.OK Then
                 ' InsertDato and UpdateView both work on this one copy of the dialog values.
                 hshValori = New Hashtable(objFrmDettagli.Valori)
@@ -163,13 +163,13 @@ Friend Class clsTabElementiRadiatori
                 strAltroAmbienti = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & " where codice=" & checkInt(vobjROw.Cells(CType(mobjCaratterizzazione(eArcRadiatTi.Codice), TabHelper).Position).Value), 0, VariantType.String))
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcRadiatTi.AltroAmbiente, vobjROw, strAltroAmbienti)
             Case eArcRadiatTi.PathFileIMG
-                StandardViewCommands(eViewCommand.ViewImage, vintCampo, eArcRadiatTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcRadiatTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcRadiatTi.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, eArcRadiatTi.AltroAmbiente, vobjROw)
             Case eArcRadiatTi.Scheda
                 StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcRadiatTi.AltroAmbiente, vobjROw)
             Case eArcRadiatTi.Schema01
-                StandardViewCommands(eViewCommand.ShemaPosa, vintCampo, -1, vobjROw)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw)
         End Select
     End Sub
 #End Region

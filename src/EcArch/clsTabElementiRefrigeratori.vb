@@ -10,7 +10,7 @@ Friend Class clsTabElementiRefrigeratori
     Inherits clsGenericElementsTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.TabElementiRefrigeratori, eArcTable.TabelleRiferimento, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.Refrigeratori, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
 
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -45,7 +45,7 @@ Friend Class clsTabElementiRefrigeratori
         mobjCaratterizzazione.Add(CInt(eArcRefrigTi.DpKv), New TabHelper("DpKv", VariantType.Double, False, False, False))
         mobjCaratterizzazione.Add(CInt(eArcRefrigTi.PortKv), New TabHelper("PortKv", VariantType.Double, False, False, False))
 
-        createCols(eArcDB.TabElementiRefrigeratori, eArcTable.TabelleRiferimento)
+        createCols(eArcDB.Refrigeratori, eArcTable.Elementi)
 
         ' In a read-only archive the pump code column is locked, so the pump cannot be changed
         ' from the grid.
@@ -123,7 +123,7 @@ Friend Class clsTabElementiRefrigeratori
 
         CurrentKey = checkInt(vobjRow.Cells(CInt(infoTabella(eArcRefrigTi.Codice, eDatoTabella.PosizioneRiga))).Value)
         CurrentRecord = SelectDato(CurrentKey)(0)
-        Dim oDetails As New frmDettagliElemento(eArcDB.TabElementiRefrigeratori, mobjCaratterizzazione, CurrentRecord, _
+        Dim oDetails As New frmDettagliElemento(eArcDB.Refrigeratori, mobjCaratterizzazione, CurrentRecord, _
                                                 IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), _
                                                 vintIDDitta, vobjGridElementi)
         'Se è stata modificata la griglia, ricarico tutto
@@ -160,7 +160,7 @@ Friend Class clsTabElementiRefrigeratori
             'Memorizzo gli elementi non gestiti in modo automatico
             CurrentRecord.Item(CInt(eArcRefrigTi.Codice)) = lngNewKey
             CurrentRecord.Item(CInt(eArcRefrigTi.Pagina)) = vintIDGruppo
-            oDetails = New frmDettagliElemento(eArcDB.TabElementiRefrigeratori, mobjCaratterizzazione, CurrentRecord, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            oDetails = New frmDettagliElemento(eArcDB.Refrigeratori, mobjCaratterizzazione, CurrentRecord, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If oDetails.ShowDialog() = DialogResult.OK Then
                 ' The form's values are copied into a new Hashtable, so the record inserted and
                 ' shown in the grid is separate from the form's own collection.
@@ -195,11 +195,11 @@ Friend Class clsTabElementiRefrigeratori
             Case eArcRefrigTi.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, eArcRefrigTi.AltroAmbiente, vobjROw, "")
             Case eArcRefrigTi.PathFileIMG
-                StandardViewCommands(eViewCommand.Immagine, vintCampo, eArcRefrigTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcRefrigTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
             Case eArcRefrigTi.Scheda
                 StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "")
             Case eArcRefrigTi.CodPompa
-                alstrDbMain(0) = eArcDB.TabElementiPompe
+                alstrDbMain(0) = eArcDB.Pompe
                 strFiltroModello = ""
                 Dim strCodice As String = checkString(vobjROw.Cells(DirectCast(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value)
                 ' A numeric current code becomes the filter "u" followed by that code. An empty or
@@ -209,7 +209,7 @@ Friend Class clsTabElementiRefrigeratori
                 End If
                 ' The cell changes only when the selection returns 0 and a record was chosen, so
                 ' cancelling keeps the current pump.
-                If modArchivi.Selezione(modArchivi.gfrmOwner, alstrDbMain, -1, False, eArcType.Elementi, strFiltroModello, Nothing, Nothing, Nothing, Nothing) = 0 AndAlso modArchivi.CurrentRecord IsNot Nothing Then
+                If modArchivi.Selezione(modArchivi.gfrmOwner, alstrDbMain, -1, False, eArcType.US, strFiltroModello, Nothing, Nothing, Nothing, Nothing) = 0 AndAlso modArchivi.CurrentRecord IsNot Nothing Then
                     vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcRefrigTi.CodPompa)), TabHelper).Position).Value = modArchivi.CurrentRecord(0)
                 End If
             Case eArcRefrigTi.Kv

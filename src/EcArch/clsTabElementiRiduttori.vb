@@ -11,11 +11,11 @@ Partial Friend Class clsTabElementiRiduttori
     Inherits clsGenericElementsTable
 
     ''' <summary>
-    ''' Binds this table to the Riduttori_Disconnettori archive and the RiduTirodTi table, passing
+    ''' Binds this table to the Riduttori archive and the RiduTirodTi table, passing
     ''' the window type and the read-only flag through to the base class.
     ''' </summary>
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Riduttori_Disconnettori, eArcTable.RiduTirodTi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Riduttori, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
     ''' <summary>
     ''' Configura l'helper
@@ -59,7 +59,7 @@ Partial Friend Class clsTabElementiRiduttori
 
         ' The full field list is registered before this call, which builds the grid columns for
         ' this table.
-        createCols(eArcDB.Riduttori_Disconnettori, eArcTable.RiduTirodTi)
+        createCols(eArcDB.Riduttori, eArcTable.Elementi)
 
         ' In a read-only archive the Ar column is locked, because Ar is otherwise edited through
         ' the reference-area dialog.
@@ -152,7 +152,7 @@ Partial Friend Class clsTabElementiRiduttori
         ht = SelectDato(ID)(0)
 
         ' The detail mode depends on DataBase.Valvano.
-        objForm = New frmDettagliElemento(eArcDB.Riduttori_Disconnettori, mobjCaratterizzazione, ht, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        objForm = New frmDettagliElemento(eArcDB.Riduttori, mobjCaratterizzazione, ht, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
         ' The dialog is always shown, but True is returned only on OK in a writable archive, so a
         ' read-only archive never reports a change.
@@ -175,9 +175,9 @@ Partial Friend Class clsTabElementiRiduttori
             ' Codice and IDGruppo are preset so the new record has its key and its group before
             ' the user edits it.
             ht(eArcRiduttTi.Codice) = intNewKey
-            ht(eArcRiduttTi.IDGruppo) = vintIDGruppo
+            ht(eArcRiduttTi.Pagina) = vintIDGruppo
 
-            objForm = New frmDettagliElemento(eArcDB.Riduttori_Disconnettori, mobjCaratterizzazione, ht, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            objForm = New frmDettagliElemento(eArcDB.Riduttori, mobjCaratterizzazione, ht, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             If objForm.ShowDialog = DialogResult.OK Then
                 ' The form values are copied into a new Hashtable, which is then both inserted and
@@ -245,30 +245,30 @@ Partial Friend Class clsTabElementiRiduttori
             Case eArcRiduttTi.PathFileIMG
 
                 ' The image command receives the name of the Gruppi table as its extra argument.
-                StandardViewCommands(eViewCommand.VaiFileIMG, vintCampo, eArcRiduttTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcRiduttTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name)
 
             Case eArcRiduttTi.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, eArcRiduttTi.AltroAmbiente, vobjROw)
 
             Case eArcRiduttTi.Scheda
                 'si deve trattare solo un PDF
-                StandardViewCommands(eViewCommand.VaiScheda, vintCampo, eArcRiduttTi.AltroAmbiente, vobjROw)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcRiduttTi.AltroAmbiente, vobjROw)
 
             ' Schema01 is opened as a certification document, and -1 is passed in place of a
             ' related field.
             Case eArcRiduttTi.Schema01   'apertura certificazione se esiste oppure messaggio di errore
-                StandardViewCommands(eViewCommand.VaiCertificazione, vintCampo, -1, vobjROw)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw)
         End Select
 
     End Sub
 
     Friend Overrides Sub SetColumnsVisibility(vobjRowGruppo As DataGridViewRow, vgrdElementi As DataGridView)
         Dim objTabGruppi As clsGenericTable = DataBase.TrovaTabella(eArcTable.Gruppi)
-        Dim objTabElementi As clsGenericElementsTable = DataBase.TrovaTabella(eArcTable.RiduTirodTi)
+        Dim objTabElementi As clsGenericElementsTable = DataBase.TrovaTabella(eArcTable.Elementi)
         Dim lngCalcolatore As Long
 
         ' The calculator code comes from the selected group row, not from the element row.
-        lngCalcolatore = checkLong(vobjRowGruppo.Cells(checkInt(objTabGruppi.infoTabella(eArcGruppi.Calcolatore, eDatoTabella.PosizioneRiga))).Value)
+        lngCalcolatore = checkLong(vobjRowGruppo.Cells(checkInt(objTabGruppi.infoTabella(eArcRiduttTg.Impiego, eDatoTabella.PosizioneRiga))).Value)
         ' The Ar column is visible only when bit 0 of the calculator code is set, e.g. 5 (binary
         ' 101) shows it and 4 (binary 100) hides it.
         vgrdElementi.Columns(CInt(objTabElementi.infoTabella(eArcRiduttTi.Ar, eDatoTabella.PosizioneRiga))).Visible = (lngCalcolatore And 1L) > 0

@@ -16,7 +16,7 @@ Friend Class clsTabElementiRotoliPannelli
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
         ' Always opened as a management window and tagged "ROTOLI".
-        MyBase.New(eArcDB.Rotoli_e_Pannelli_Radianti, eArcTable.RotoliElem, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "ROTOLI")
+        MyBase.New(eArcDB.Pannelli, eArcTable.Archivio, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "ROTOLI")
     End Sub
 
     Public Overrides Sub createHelper(vobjTipoFinestra As eCodFinestra)
@@ -61,4 +61,13 @@ Friend Class clsTabElementiRotoliPannelli
     End Property
 
 End Class
+    ''' <summary>
+    ''' Field numbers of ROTOLI2103 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eRotoli
+        Codice = 0
+        Length = 1
+        Pagina = 2
+    End Enum
+
 End Namespace

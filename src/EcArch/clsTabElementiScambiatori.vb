@@ -20,7 +20,7 @@ Namespace EcArch
 
             ' Binds this table to the heat exchanger database and its catalogue table; the other
             ' arguments go to the base class unchanged.
-            MyBase.New(eArcDB.Scambiatori, eArcTable.ScambTi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+            MyBase.New(eArcDB.Scambiatori, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
 
         End Sub
 
@@ -294,10 +294,10 @@ Namespace EcArch
                 Case eArcScambTi.FileImmagine
 
                     'Utilizza la tabella della risorsa
-                    StandardViewCommands(eViewCommand.ImageAttrecchiDocumento, vintCampo, eArcScambTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcDB.Generali).Name)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, eArcScambTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name)
                 Case eArcScambTi.Note
                     'Utilizza la risorsa popolata nella proprietà DataSource di DataGridViewComboBoxCell
-                    StandardViewCommands(eViewCommand.InputBoxEx, eArcScambTi.AltroAmbiente, vintCampo, vobjROw, "")
+                    StandardViewCommands(eViewCommand.Note, eArcScambTi.AltroAmbiente, vintCampo, vobjROw, "")
 
                 ' Each value falls back to 0 if its cell cannot be read, so the form always opens.
                 Case eArcScambTi.K
@@ -343,10 +343,10 @@ Namespace EcArch
 
                 Case eArcScambTi.Scheda
                     ' -1 passes no linked field.
-                    StandardViewCommands(eViewCommand.Documento, vintCampo, -1, vobjROw)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw)
 
                 Case eArcScambTi.Schema01
-                    StandardViewCommands(eViewCommand.ImageArchTR, vintCampo, -1, vobjROw)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjROw)
 
             End Select
         End Sub

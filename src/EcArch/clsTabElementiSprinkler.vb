@@ -13,7 +13,7 @@ Friend Class clsTabElementiSprinkler
 
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.TabElementiSprinkler, eArcTable.TabElementiSprinkler, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Sprinkler, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
     Public Overloads Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -47,7 +47,7 @@ Friend Class clsTabElementiSprinkler
         mobjCaratterizzazione.Add(eArcSprinkTi.TempIntervento, New TabHelper("TempIntervento", VariantType.Double, False, False, False))
 
         ' Columns are built from the map above, so it must be complete before this call.
-        createCols(eArcDB.TabElementiSprinkler, eArcTable.TabElementiSprinkler)
+        createCols(eArcDB.Sprinkler, eArcTable.Elementi)
     End Sub
 
     Public Overloads Overrides Sub loadData(ByRef robjDBReader As Data.Common.DbDataReader)
@@ -127,7 +127,7 @@ Friend Class clsTabElementiSprinkler
         ' Only the first record returned for the key is used.
         vRowData = SelectDato(intID)(0)
 
-        Dim ArchivioForm As New frmDettagliElemento(eArcDB.TabElementiSprinkler, Me.mobjCaratterizzazione, vRowData, IIf(dataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        Dim ArchivioForm As New frmDettagliElemento(eArcDB.Sprinkler, Me.mobjCaratterizzazione, vRowData, IIf(dataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
         ' The dialog is always shown; True is returned only when it closes with OK and the archive
         ' is writable.
@@ -153,7 +153,7 @@ Friend Class clsTabElementiSprinkler
             ' already filled.
             vConstRowData.Item(eArcSprinkTi.Pagina) = vintIDGruppo
 
-            Dim frmDettagliElemento As New frmDettagliElemento(eArcDB.TabElementiSprinkler, Me.mobjCaratterizzazione, vConstRowData, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            Dim frmDettagliElemento As New frmDettagliElemento(eArcDB.Sprinkler, Me.mobjCaratterizzazione, vConstRowData, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             If frmDettagliElemento.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' The form's values are copied before they are inserted and then used to refresh
@@ -181,11 +181,11 @@ Friend Class clsTabElementiSprinkler
                 Me.StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, strPath)
 
             Case eArcSprinkTi.PathFileIMG
-                Me.StandardViewCommands(eViewCommand.Immagine, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, dataBase.TrovaTabella(0).Name)
+                Me.StandardViewCommands(eViewCommand.IMG, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, dataBase.TrovaTabella(0).Name)
             Case eArcSprinkTi.Note
-                Me.StandardViewCommands(eViewCommand.EditText, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, String.Empty)
+                Me.StandardViewCommands(eViewCommand.Note, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, String.Empty)
             Case eArcSprinkTi.Scheda
-                Me.StandardViewCommands(eViewCommand.PDF, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, String.Empty)
+                Me.StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcSprinkTi.AltroAmbiente, vobjROw, String.Empty)
             Case Else
                 'do nothing
         End Select

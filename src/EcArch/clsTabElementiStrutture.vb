@@ -9,14 +9,18 @@ Imports Valvano.ECUtility
 
 Namespace EcArch
 ''' <summary>
-''' Grid table for the structure elements archive (InputElementi in EcMaster). Cells are addressed
+''' Grid table for the structure elements archive (InputElementi in Strutture). Cells are addressed
 ''' through the field codes registered in createHelper.
 ''' </summary>
 Friend Class clsTabElementiStrutture
     Inherits clsGenericElementsTable
 
+    ' Key field (Codice) of the structures; modStratigrafia also filters the layer rows and the
+    ' panels by this field number, which is 0 (Codice) in those tables as well.
+    Friend Const iKeyP As Integer = eArcStrutTi.Codice
+
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.EcMaster, eArcTable.InputElementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Strutture, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
     'metodo che crea la collection di dati che poi popola la grid
@@ -63,7 +67,7 @@ Friend Class clsTabElementiStrutture
 
         ' The columns are built from the helper entries, so all entries must be added before this
         ' call.
-        createCols(eArcDB.EcMaster, eArcTable.InputElementi)
+        createCols(eArcDB.Strutture, eArcTable.Elementi)
     End Sub
 
     'carica i dati nella griglia
@@ -158,7 +162,7 @@ Friend Class clsTabElementiStrutture
         Dato = SelectDato(intKey).Item(0)
 
         'form di dettaglio
-        objForm = New frmDettagliElemento(eArcDB.EcMaster, mobjCaratterizzazione, Dato, IIf(DataBase.Valvano = True, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        objForm = New frmDettagliElemento(eArcDB.Strutture, mobjCaratterizzazione, Dato, IIf(DataBase.Valvano = True, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
         ' "And" evaluates both sides. In a read-only archive the dialog still opens, but the
         ' function returns False.
@@ -183,14 +187,13 @@ Friend Class clsTabElementiStrutture
         ' A key of zero or less means no new key was available. Then nothing is inserted, no
         ' dialog opens and the function returns False.
         If intnuovaChiave > 0 Then
-            InitCurrentRecord(intnuovaChiave)
             Dato(0) = intnuovaChiave
             Dato(1) = vintIDGruppo
             ' Field 12 is ProvDati, so a new element starts with eProvenienzaDati.Altro as its
             ' data source. Field 1 ("Pagina" in createHelper) takes the group id.
             Dato(12) = eProvenienzaDati.Altro
 
-            modArchivi.FiltraDati(eArcDB.EcMaster, eArcTable.GruppiElementi, IIf(DataBase.Valvano = True, eArcType.Std, eArcType.Prj), "@" & 0 & "@=" & vintIDGruppo, "")
+            modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Gruppi, IIf(DataBase.Valvano = True, eArcType.EC, eArcType.US), "@" & 0 & "@=" & vintIDGruppo, "")
 
             checkInt(modArchivi.CurrentRecord(3))
 
@@ -199,7 +202,7 @@ Friend Class clsTabElementiStrutture
             InsertDato(Dato)
 
             'form di dettaglio
-            objForm = New frmDettagliElemento(eArcDB.EcMaster, mobjCaratterizzazione, Dato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            objForm = New frmDettagliElemento(eArcDB.Strutture, mobjCaratterizzazione, Dato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             If objForm.ShowDialog = Windows.Forms.DialogResult.OK Then
 
@@ -227,20 +230,20 @@ Friend Class clsTabElementiStrutture
         Dim strFilter As String = String.Empty
 
         If DataBase.Valvano = True Then
-            arcType = eArcType.Std
+            arcType = eArcType.EC
         Else
-            arcType = eArcType.Prj
+            arcType = eArcType.US
         End If
 
         ' selezione delle pagine da visualizzare
         Select Case CType(vintCampo, eArcStrutTi)
             Case eArcStrutTi.PathFileIMG
 
-                StandardViewCommands(eViewCommand.ImpostaPercorsoImmagine, vintCampo, -1, vobjROw, DataBase.TrovaTabella(eArcTable.GruppiElementi).Name, "", Nothing, -100)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name, "", Nothing, -100)
 
             Case eArcStrutTi.NoteTec
 
-                StandardViewCommands(eViewCommand.ImpostaNotaMemo, vintCampo, -1, vobjROw, "", "", Nothing, -100)
+                StandardViewCommands(eViewCommand.Note, vintCampo, -1, vobjROw, "", "", Nothing, -100)
 
             Case eArcStrutTi.Spessore
 
@@ -278,7 +281,7 @@ Friend Class clsTabElementiStrutture
                     Dim intMetodo As Integer = checkInt(vobjROw.Cells(infoTabella(eArcStrutTi.Tipo, eDatoTabella.PosizioneRiga)).Value)
 
                     Select Case CType(vobjROw.Tag, eFamStrutture)
-                        Case eFamStrutture.Pareti, eFamStrutture.PareteBasse, eFamStrutture.PareteDivisoria
+                        Case eFamStrutture.Pareti, eFamStrutture.Infissi, eFamStrutture.Elementi
 
                             ' Methods other than these three, and families other than walls and
                             ' Solette, leave TpTrasm at whatever the form already holds.
@@ -307,11 +310,11 @@ Friend Class clsTabElementiStrutture
                             ' This value is a column position in the groups grid, not a family.
                             ' The family itself is read from the cell at that position in
                             ' vobjGRuppiRow.
-                            Dim intFamiglia As Integer = DataBase.TabGruppi.infoTabella(eArcStrGrTi.Tipo, eDatoTabella.PosizioneRiga)
+                            Dim intFamiglia As Integer = DataBase.TabGruppi.infoTabella(eArcStrutTg.Tipo, eDatoTabella.PosizioneRiga)
 
                             salvaListaStrati(checkInt(vobjROw.Cells(infoTabella(eArcStrutTi.Codice, eDatoTabella.PosizioneRiga)).Value), _
                                         .Spessore, arcType, .Strati, _
-                                        CType(DataBase.TrovaTabella(eArcTable.DettaglioElementi), clsTabDettagliStrutture), _
+                                        CType(DataBase.TrovaTabella(eArcTable.Dettagli), clsTabDettagliStrutture), _
                                         CType(vobjGRuppiRow.Cells(intFamiglia).Value, eFamStrutture))
                         End If
 
@@ -347,7 +350,7 @@ Friend Class clsTabElementiStrutture
                 Dim TipoFrequenza As eStruttureFreqCalc = IIf(vintCampo = eArcStrutTi.PotFonoIsol, eStruttureFreqCalc.eRw, eStruttureFreqCalc.eLw)
 
                 ' se c'è indice unico si cancellano tutte le eventuali frequenze precedentemente inserite
-                Dim strFiltro As String = String.Format("@{0}@={1} AND @{2}@={3}", CInt(eArcStrut_Ind.Ind_Eco), intCodElemento, CInt(eArcStrut_Ind.TipoFreq), CInt(TipoFrequenza))
+                Dim strFiltro As String = String.Format("@{0}@={1} AND @{2}@={3}", CInt(eArcTabFrequenzeStrutture.fldPagina), intCodElemento, CInt(eArcTabFrequenzeStrutture.fldTipoCalcolo), CInt(TipoFrequenza))
 
                 Dim blnApplicaRw As Boolean = False
 
@@ -358,7 +361,7 @@ Friend Class clsTabElementiStrutture
                     blnApplicaRw = True
                 End If
 
-                objFormFono = New frmPotFonoisolante(intCodElemento, eArcDB.EcMaster, arcType, TipoFrequenza, blnApplicaRw)
+                objFormFono = New frmPotFonoisolante(intCodElemento, eArcDB.Strutture, arcType, TipoFrequenza, blnApplicaRw)
 
                 If TipoFrequenza = eStruttureFreqCalc.eRw Then
                     objFormFono.IndiceUnico = checkBool(IIf(checkInt(vobjROw.Cells(infoTabella(eArcStrutTi.RWIndiceUnico, eDatoTabella.PosizioneRiga)).Value) = 1, True, False))
@@ -392,7 +395,7 @@ Friend Class clsTabElementiStrutture
                         vobjROw.Cells(infoTabella(eArcStrutTi.LWIndiceUnico, eDatoTabella.PosizioneRiga)).Value = IIf(objFormFono.IndiceUnico = True, 1, 0)
                     End If
 
-                    Dim ClFrequenze As clsTabFrequenzeStrutture = CType(DataBase.TrovaTabella(eArcTable.FrequenzeElementi), clsTabFrequenzeStrutture)
+                    Dim ClFrequenze As clsTabFrequenzeStrutture = CType(DataBase.TrovaTabella(eArcTable.Archivio), clsTabFrequenzeStrutture)
 
                     ' The lookups below read the filtered rows through modArchivi.CurrentRecord,
                     ' so this filter has to run right before them. After it, CurrentRecord is
@@ -415,22 +418,22 @@ Friend Class clsTabElementiStrutture
                         ' entries.
                         Dim datoFreq As New Hashtable()
 
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq0125), objFormFono.R(0))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq025), objFormFono.R(1))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq05), objFormFono.R(2))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq1), objFormFono.R(3))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq2), objFormFono.R(4))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq4), objFormFono.R(5))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq8), objFormFono.R(6))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq16), objFormFono.R(7))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq125), objFormFono.R(8))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq250), objFormFono.R(9))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq500), objFormFono.R(10))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq1000), objFormFono.R(11))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq2000), objFormFono.R(12))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq4000), objFormFono.R(13))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq8000), objFormFono.R(14))
-                        datoFreq.Add(CInt(eArcStrut_Ind.Freq16000), objFormFono.R(15))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v100), objFormFono.R(0))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v125), objFormFono.R(1))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v160), objFormFono.R(2))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v200), objFormFono.R(3))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v250), objFormFono.R(4))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v315), objFormFono.R(5))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v400), objFormFono.R(6))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v500), objFormFono.R(7))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v630), objFormFono.R(8))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v800), objFormFono.R(9))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v1000), objFormFono.R(10))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v1250), objFormFono.R(11))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v1600), objFormFono.R(12))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v2000), objFormFono.R(13))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v2500), objFormFono.R(14))
+                        datoFreq.Add(CInt(eArcTabFrequenzeStrutture.v3150), objFormFono.R(15))
 
                         ' No band row exists yet, so one is inserted with a new key, the element
                         ' code and the frequency type. Otherwise UpdateDato rewrites every row
@@ -438,9 +441,9 @@ Friend Class clsTabElementiStrutture
                         If modArchivi.CurrentRecord Is Nothing Then
                             ' se la frequenza è nuova
                             ' inserisce i campi mancanti a livello di aggiornamento dato
-                            datoFreq.Add(CInt(eArcStrut_Ind.Codice), ClFrequenze.NuovaChiave)
-                            datoFreq.Add(CInt(eArcStrut_Ind.Ind_Eco), intCodElemento)
-                            datoFreq.Add(CInt(eArcStrut_Ind.TipoFreq), CInt(TipoFrequenza))
+                            datoFreq.Add(CInt(eArcTabFrequenzeStrutture.fldCodice), ClFrequenze.NuovaChiave)
+                            datoFreq.Add(CInt(eArcTabFrequenzeStrutture.fldPagina), intCodElemento)
+                            datoFreq.Add(CInt(eArcTabFrequenzeStrutture.fldTipoCalcolo), CInt(TipoFrequenza))
 
                             ClFrequenze.InsertDato(datoFreq)
 
@@ -453,7 +456,7 @@ Friend Class clsTabElementiStrutture
 
             Case eArcStrutTi.Scheda
 
-                StandardViewCommands(eViewCommand.ImpostaPercorsoScheda, vintCampo, -1, vobjROw, "", "", Nothing, -100)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "", "", Nothing, -100)
 
         End Select
     End Sub
@@ -489,10 +492,10 @@ Friend Class clsTabElementiStrutture
     Friend Overrides Sub SetColumnsVisibility(ByVal vobjRowGruppo As DataGridViewRow, ByVal vgrdElementi As DataGridView)
 
         Dim grdElementi As DataGridView = vgrdElementi
-        Dim objClTabGruppi As clsGenericTable = DirectCast(DataBase.TrovaTabella(eArcTable.GruppiElementi), clsGenericTable)
-        Dim objClTabDettaglio As clsGenericElementsTable = DirectCast(DataBase.TrovaTabella(eArcTable.InputElementi), clsGenericElementsTable)
-        Dim tipoStrutt As eFamStrutture = CType(vobjRowGruppo.Cells(objClTabGruppi.infoTabella(eArcStrGrTi.Tipo, eDatoTabella.PosizioneRiga)).Value, eFamStrutture)
-        Dim impieghi As Integer = CInt(vobjRowGruppo.Cells(objClTabGruppi.infoTabella(eArcStrGrTi.Impieghi, eDatoTabella.PosizioneRiga)).Value)
+        Dim objClTabGruppi As clsGenericTable = DirectCast(DataBase.TrovaTabella(eArcTable.Gruppi), clsGenericTable)
+        Dim objClTabDettaglio As clsGenericElementsTable = DirectCast(DataBase.TrovaTabella(eArcTable.Elementi), clsGenericElementsTable)
+        Dim tipoStrutt As eFamStrutture = CType(vobjRowGruppo.Cells(objClTabGruppi.infoTabella(eArcStrutTg.Tipo, eDatoTabella.PosizioneRiga)).Value, eFamStrutture)
+        Dim impieghi As Integer = CInt(vobjRowGruppo.Cells(objClTabGruppi.infoTabella(eArcStrutTg.Cat, eDatoTabella.PosizioneRiga)).Value)
 
         ' With no grid there is nothing to toggle and the method does nothing.
         If grdElementi IsNot Nothing Then
@@ -531,7 +534,7 @@ Friend Class clsTabElementiStrutture
         Dim IsSoletta = (eTipoStrutt = eFamStrutture.Solette)
         ' Tests one bit of the Impieghi mask. Any value with the fonAcustica bit set counts as
         ' acoustic use, whatever its other bits.
-        Dim appAcustica As Boolean = CBool(intImpieghi And eImpieghi.fonAcustica)
+        Dim appAcustica As Boolean = CBool(intImpieghi And eStruttImpiego.eCalcoloAcustico)
         ' Solette count both as a floor for Lw and as a ceiling for transmittance.
         Dim isPavimento = (eTipoStrutt = eFamStrutture.Pavimenti OrElse eTipoStrutt = eFamStrutture.Solette)
 
@@ -605,4 +608,13 @@ Friend Class clsTabElementiStrutture
         Return blnRet
     End Function
 End Class
+    ''' <summary>
+    ''' Values of the element field Tipo (combo strComboDesc_23_1_20): the transmittance method.
+    ''' </summary>
+    Friend Enum eMetodoTrasmittanza
+        NTCParete = 1
+        NTCVuotoTd = 2
+        VuotoTa = 3
+    End Enum
+
 End Namespace

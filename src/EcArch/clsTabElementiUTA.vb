@@ -3,7 +3,7 @@ Imports Valvano.ECGrid
 
 Namespace EcArch
 ''' <summary>
-''' Archive table for air-handling units (at11UTA). It holds the field map, loads the grid with
+''' Archive table for air-handling units (UTA). It holds the field map, loads the grid with
 ''' discontinued colouring, and runs the detail and insert dialogs and the context commands.
 ''' </summary>
 Friend Class clsTabElementiUTA
@@ -14,7 +14,7 @@ Friend Class clsTabElementiUTA
     '****************************************************
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.at11UTA, eArcTable.ArchiviElementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.UTA, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
     '****************************************************
     'Data creazione: 22/01/09
@@ -57,7 +57,7 @@ Friend Class clsTabElementiUTA
         mobjCaratterizzazione.Add(eArcUTATi.DpKpost, New TabHelper("DpKvPost", VariantType.Double, False))
         mobjCaratterizzazione.Add(eArcUTATi.portataKpost, New TabHelper("PortKvPost", VariantType.Double, False))
         ' Columns are created only after every entry is in the map.
-        createCols(eArcDB.at11UTA, eArcTable.ArchiviElementi)
+        createCols(eArcDB.UTA, eArcTable.Elementi)
     End Sub
     '****************************************************
     'Data creazione: 22/01/09
@@ -131,7 +131,7 @@ Friend Class clsTabElementiUTA
         Dim nRecord As Integer = checkInt(vobjRow.Cells(CInt(infoTabella(0, eDatoTabella.PosizioneRiga))).Value)
         Dim blnModificato As Boolean = False
         lstRecord = SelectDato(nRecord)(0)
-        Dim dlg As New frmDettagliElemento(eArcDB.at11UTA, mobjCaratterizzazione, lstRecord, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
+        Dim dlg As New frmDettagliElemento(eArcDB.UTA, mobjCaratterizzazione, lstRecord, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
         ' With And both sides are evaluated, so the dialog is always shown. True comes back only
         ' on OK with a writable archive, and nothing is saved here.
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -152,9 +152,9 @@ Friend Class clsTabElementiUTA
 
         If nuovaCodice > 0 Then
             lstRecord(0) = nuovaCodice
-            lstRecord(eArcUTATi.gruppo) = vintIDGruppo
+            lstRecord(eArcUTATi.pagina) = vintIDGruppo
 
-            Dim dlg As New frmDettagliElemento(eArcDB.at11UTA, mobjCaratterizzazione, lstRecord, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            Dim dlg As New frmDettagliElemento(eArcDB.UTA, mobjCaratterizzazione, lstRecord, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' The record returned by the dialog replaces the one built here, and it is
                 ' inserted before the view is updated with it.
@@ -183,10 +183,10 @@ Friend Class clsTabElementiUTA
             Case eArcUTATi.PathFileIMG
                 ' The image command receives the name of the StampaOffertaImgs table, not a file
                 ' path.
-                StandardViewCommands(eViewCommand.ShowImage, vintCampo, eArcUTATi.altroAmbiente, vobjRow, DataBase.TrovaTabella(eArcDB.StampaOffertaImgs).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcUTATi.altroAmbiente, vobjRow, DataBase.TrovaTabella(eArcTable.Gruppi).Name)
 
             Case eArcUTATi.note
-                StandardViewCommands(eViewCommand.ShowText, vintCampo, eArcUTATi.altroAmbiente, vobjRow, "")
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcUTATi.altroAmbiente, vobjRow, "")
 
             Case eArcUTATi.KCaldo
 
@@ -290,7 +290,7 @@ Friend Class clsTabElementiUTA
 
             Case eArcUTATi.schedaTec
                 ' -1 passes no second field to the technical sheet command.
-                StandardViewCommands(eViewCommand.ShowScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
         End Select
     End Sub
 

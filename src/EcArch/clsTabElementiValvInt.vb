@@ -21,8 +21,8 @@ Namespace EcArch
         Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                    ByVal vobjTipoFinestra As eCodFinestra, _
                    ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.Edificio, _
-                      eArcTable.ValvIntEl, _
+            MyBase.New(eArcDB.ValvoleIntercettazione, _
+                      eArcTable.Elementi, _
                       robjArchivio, _
                       vobjTipoFinestra, _
                       vblnAllReadOnly, _
@@ -66,7 +66,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(eArcValvIntTi.Schema03, New TabHelper("Schema03", VariantType.String, False, False, False))
             ' Columns are built only after every field has been added, since they come from this
             ' collection.
-            createCols(eArcDB.Edificio, eArcTable.ValvIntEl)
+            createCols(eArcDB.ValvoleIntercettazione, eArcTable.Elementi)
         End Sub
 
         Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -142,7 +142,7 @@ Namespace EcArch
             ' This takes the first record returned for the code, so a matching record must exist.
             Dim tblValori As Hashtable = SelectDato(intCodice).Item(0)
 
-            Dim frmTmp As New frmDettagliElemento(eArcDB.Edificio, mobjCaratterizzazione, _
+            Dim frmTmp As New frmDettagliElemento(eArcDB.ValvoleIntercettazione, mobjCaratterizzazione, _
                                                   tblValori, CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), vintIDDitta, vobjGridElementi)
 
 
@@ -167,7 +167,7 @@ Namespace EcArch
                 ' The new item is placed on the page of the selected group.
                 tblValori(CInt(eArcValvIntTi.Pagina)) = vintIDGruppo
 
-                frmTmp = New frmDettagliElemento(eArcDB.Edificio, mobjCaratterizzazione, _
+                frmTmp = New frmDettagliElemento(eArcDB.ValvoleIntercettazione, mobjCaratterizzazione, _
                                              tblValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
                 If frmTmp.ShowDialog = DialogResult.OK Then
@@ -205,21 +205,21 @@ Namespace EcArch
                 Case eArcValvIntTi.PathFileIMG
 
 
-                    StandardViewCommands(eViewCommand.ApriFileImmagini, vintCampo, eArcValvIntTi.AltroAmbiente, vobjRow, _
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, eArcValvIntTi.AltroAmbiente, vobjRow, _
                                          DataBase.TrovaTabella(0).Name)
 
 
 
                 Case eArcValvIntTi.Note
-                    StandardViewCommands(eViewCommand.EditMemo, vintCampo, eArcValvIntTi.AltroAmbiente, vobjRow, String.Empty)
+                    StandardViewCommands(eViewCommand.Note, vintCampo, eArcValvIntTi.AltroAmbiente, vobjRow, String.Empty)
 
                 Case eArcValvIntTi.Scheda
-                    StandardViewCommands(eViewCommand.EditFinestra, vintCampo, eArcValvIntTi.AltroAmbiente, vobjRow, String.Empty)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcValvIntTi.AltroAmbiente, vobjRow, String.Empty)
 
                 Case eArcValvIntTi.Schema01
                     ' This command uses NoViewCommand as its extra field, unlike the other cell
                     ' commands.
-                    StandardViewCommands(eViewCommand.ApriSchema, vintCampo, eArcValvIntTi.NoViewCommand, vobjRow, String.Empty)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, eArcValvIntTi.NoViewCommand, vobjRow, String.Empty)
 
             End Select
 

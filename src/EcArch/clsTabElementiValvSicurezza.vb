@@ -6,7 +6,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, vobjTipoFinestra As modConstants.eCodFinestra, vblnAllReadOnly As Boolean)
-            MyBase.New(EcDitte.eArcDB.essenzialiArch, EcDitte.eArcTable.ElementiValvSicur, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            MyBase.New(EcDitte.eArcDB.ValvoleSicurezza, EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
 
         End Sub
 
@@ -52,7 +52,7 @@ Namespace EcArch
 
             ' Runs only once the map is complete, so the columns are built from the full set of
             ' fields.
-            createCols(EcDitte.eArcDB.essenzialiArch, EcDitte.eArcTable.ElementiValvSicur)
+            createCols(EcDitte.eArcDB.ValvoleSicurezza, EcDitte.eArcTable.Elementi)
         End Sub
 
         Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -121,7 +121,7 @@ Namespace EcArch
             ' matching record is shown.
             intChiave = checkInt(vobjRow.Cells(CInt(infoTabella(0, modConstants.eDatoTabella.PosizioneRiga))).Value)
             newRowData = SelectDato(intChiave).Item(0)
-            Dim objDetailsForm As New frmDettagliElemento(EcDitte.eArcDB.essenzialiArch, mobjCaratterizzazione, newRowData, IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+            Dim objDetailsForm As New frmDettagliElemento(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, newRowData, IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
             ' The dialog opens even on a read-only archive. OK counts as committed only if the
             ' archive is writable, and nothing is saved here.
             If objDetailsForm.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -139,8 +139,8 @@ Namespace EcArch
                 ' The new key and the group are set before the dialog so the insert form starts
                 ' with them.
                 newRowData(EcDitte.eArcValvSicTi.codice) = intNewKey
-                newRowData(EcDitte.eArcValvSicTi.idGruppo) = vintIDGruppo
-                Dim objDetailsForm As New frmDettagliElemento(EcDitte.eArcDB.essenzialiArch, mobjCaratterizzazione, newRowData, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                newRowData(EcDitte.eArcValvSicTi.pagina) = vintIDGruppo
+                Dim objDetailsForm As New frmDettagliElemento(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, newRowData, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If objDetailsForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' The values from the dialog replace the preset ones. They are saved first and
                     ' then shown in the list, so the grid matches what was inserted.
@@ -166,11 +166,11 @@ Namespace EcArch
                     'eseguo:
                     StandardViewCommands(modConstants.eViewCommand.Ambienti, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, strAmbienti, "")
                 Case EcDitte.eArcValvSicTi.imgElemento
-                    StandardViewCommands(modConstants.eViewCommand.ImageViewer, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, DataBase.TrovaTabella(EcDitte.eArcDB.immaginiArchivio).Name, "")
+                    StandardViewCommands(modConstants.eViewCommand.IMG, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, DataBase.TrovaTabella(EcDitte.eArcTable.Gruppi).Name, "")
                 Case EcDitte.eArcValvSicTi.note
-                    StandardViewCommands(modConstants.eViewCommand.AltraTabella, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, "", "")
+                    StandardViewCommands(modConstants.eViewCommand.Note, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, "", "")
                 Case EcDitte.eArcValvSicTi.scheda
-                    StandardViewCommands(modConstants.eViewCommand.PDF, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, "", "")
+                    StandardViewCommands(modConstants.eViewCommand.Scheda, CInt(vintCampo), EcDitte.eArcValvSicTi.esplicitazioneAltroAmbiente, vobjRow, "", "")
                 Case EcDitte.eArcValvSicTi.k
                     ' Each value is read on its own with a fallback of 0, so one bad cell does not
                     ' block the others and the editor opens with zeros.
@@ -212,7 +212,7 @@ Namespace EcArch
                 Case EcDitte.eArcValvSicTi.schema000
                     ' Only schema000 has a viewer command. Schema02 and Schema03 have no case
                     ' here.
-                    StandardViewCommands(modConstants.eViewCommand.graphSchema, vintCampo, -1, vobjRow, "", "")
+                    StandardViewCommands(modConstants.eViewCommand.Schemi, vintCampo, -1, vobjRow, "", "")
             End Select
 
         End Sub

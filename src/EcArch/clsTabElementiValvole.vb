@@ -7,7 +7,7 @@ Friend Class clsTabElementiValvole
     Inherits clsGenericElementsTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(Valvano.EcDitte.eArcDB.elem_valvgen, Valvano.EcDitte.eArcTable.elem_tratt_miscvalv, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(Valvano.EcDitte.eArcDB.Valvole, Valvano.EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
 
     ''' <summary>
@@ -58,10 +58,10 @@ Friend Class clsTabElementiValvole
         ' NumRegolazioni is not a stored column. It is the number of GIRI sub-table rows grouped
         ' by their Pagina and matched to this table's Codice. The LEFT JOIN keeps valves that have
         ' no such rows, and their count comes back NULL.
-        mstrJoinedTables = "SELECT * FROM " + Name + " LEFT JOIN (SELECT Pagina As pag, COUNT(*) as NumRegolazioni FROM " + modUtility.creaNome(Valvano.EcDitte.eArcDB.elem_valvgen, Valvano.EcDitte.eArcTable.sottoelem_valvgen_giri, "GIRI") + " GROUP BY Pagina) As g ON " + Name + ".Codice=g.pag"
+        mstrJoinedTables = "SELECT * FROM " + Name + " LEFT JOIN (SELECT Pagina As pag, COUNT(*) as NumRegolazioni FROM " + modUtility.creaNome(Valvano.EcDitte.eArcDB.Valvole, Valvano.EcDitte.eArcTable.Dettagli, "GIRI") + " GROUP BY Pagina) As g ON " + Name + ".Codice=g.pag"
         mblnCondixioniPrecedenti = False
         ' Columns are created after the field map and the query are set.
-        createCols(Valvano.EcDitte.eArcDB.elem_valvgen, Valvano.EcDitte.eArcTable.elem_tratt_miscvalv)
+        createCols(Valvano.EcDitte.eArcDB.Valvole, Valvano.EcDitte.eArcTable.Elementi)
     End Sub
 
     ''' <summary>
@@ -132,7 +132,7 @@ Friend Class clsTabElementiValvole
         ' edited.
         intPosizioneChiave = modUtility.checkInt(vobjRow.Cells(CInt(infoTabella(Valvano.EcDitte.eArcValvGenTi.Codice, modConstants.eDatoTabella.PosizioneRiga))).Value)
         dict = SelectDato(intPosizioneChiave)(0)
-        Dim dlg As New frmDettagliElemento(Valvano.EcDitte.eArcDB.elem_valvgen, mobjCaratterizzazione, dict, IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        Dim dlg As New frmDettagliElemento(Valvano.EcDitte.eArcDB.Valvole, mobjCaratterizzazione, dict, IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
         ' `And` does not short-circuit, so the dialog is always shown. In a read-only archive the
         ' result is False even after OK.
@@ -158,7 +158,7 @@ Friend Class clsTabElementiValvole
             ' The placeholder row holds only Codice and the group's Pagina. The dialog then edits
             ' it in place.
             InsertDato(dict)
-            Dim dlg As New frmDettagliElemento(Valvano.EcDitte.eArcDB.elem_valvgen, mobjCaratterizzazione, dict, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            Dim dlg As New frmDettagliElemento(Valvano.EcDitte.eArcDB.Valvole, mobjCaratterizzazione, dict, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If dlg.ShowDialog = DialogResult.OK Then
                 ' The dialog's values are copied before they are used to update the store and the
                 ' view.
@@ -188,11 +188,11 @@ Friend Class clsTabElementiValvole
                 strAmbiente = modUtility.checkString(modDBManagement.SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " + Name + " where codice=" + modUtility.checkInt(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(Valvano.EcDitte.eArcValvGenTi.Codice)), TabHelper).Position).Value).ToString, 0, VariantType.String))
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, Valvano.EcDitte.eArcValvGenTi.AltroAmbiente, vobjRow, strAmbiente)
             Case Valvano.EcDitte.eArcValvGenTi.PathFileIMG
-                StandardViewCommands(eViewCommand.ApriDocumento, vintCampo, Valvano.EcDitte.eArcValvGenTi.AltroAmbiente, vobjRow, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, Valvano.EcDitte.eArcValvGenTi.AltroAmbiente, vobjRow, DataBase.TrovaTabella(0).Name)
             Case Valvano.EcDitte.eArcValvGenTi.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, Valvano.EcDitte.eArcValvGenTi.AltroAmbiente, vobjRow)
             Case Valvano.EcDitte.eArcValvGenTi.Scheda
-                StandardViewCommands(eViewCommand.IntestazioneNomeScheda, vintCampo, Valvano.EcDitte.eArcValvGenTi.AltroAmbiente, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, Valvano.EcDitte.eArcValvGenTi.AltroAmbiente, vobjRow)
             Case Valvano.EcDitte.eArcValvGenTi.K
                 ' Each value is read in its own Try, so a missing or unreadable cell becomes 0
                 ' without affecting the others.
@@ -269,7 +269,7 @@ Friend Class clsTabElementiValvole
                     End If
                 End If
             Case Valvano.EcDitte.eArcValvGenTi.NumRegolazioni
-                Dim frm1 As New EcArch.frmRegolazioni(modUtility.checkInt(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(Valvano.EcDitte.eArcValvGenTi.Codice)), TabHelper).Position).Value), CType(IIf(DataBase.Valvano, Valvano.EcDitte.eArcType.generic, Valvano.EcDitte.eArcType.utente), Valvano.EcDitte.eArcType), DataBase.ArcReadOnly)
+                Dim frm1 As New EcArch.frmRegolazioni(modUtility.checkInt(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(Valvano.EcDitte.eArcValvGenTi.Codice)), TabHelper).Position).Value), CType(IIf(DataBase.Valvano, Valvano.EcDitte.eArcType.EC, Valvano.EcDitte.eArcType.US), Valvano.EcDitte.eArcType), DataBase.ArcReadOnly)
 
                 ' The regulation count and its Yes/No text are refreshed after every close,
                 ' whatever the dialog result.
@@ -277,7 +277,7 @@ Friend Class clsTabElementiValvole
                 vobjRow.Cells(CType(infoTabella(Valvano.EcDitte.eArcValvGenTi.NumRegolazioni, modConstants.eDatoTabella.PosizioneRiga), Integer)).Value = frm1.NumRegolazioni
                 CType(vobjRow.Cells(CType(infoTabella(Valvano.EcDitte.eArcValvGenTi.NumRegolazioni, modConstants.eDatoTabella.PosizioneRiga), Integer)), Valvano.ECGrid.UecTextDataGridViewCell).DisplayValue = modUtility.checkString(IIf(frm1.NumRegolazioni > 0, My.Resources.strSi, My.Resources.strNo))
             Case Valvano.EcDitte.eArcValvGenTi.Schema01
-                StandardViewCommands(eViewCommand.ApriSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
             Case Valvano.EcDitte.eArcValvGenTi.Prezzo
                 ' Prezzo has no action.
                 Exit Sub
@@ -322,12 +322,12 @@ Friend Class clsTabElementiValvole
     ''' Shows or hides columns from the selected group row.
     ''' </summary>
     Friend Overloads Overrides Sub SetColumnsVisibility(ByVal vobjRowGruppo As System.Windows.Forms.DataGridViewRow, ByVal vgrdElementi As System.Windows.Forms.DataGridView)
-        ' The regulation column is visible only when the group's ComposizioneMulti flag is set.
-        Dim blnIsVisible As Boolean = modUtility.checkBool(vobjRowGruppo.Cells(modUtility.checkInt(DataBase.TabGruppi.infoTabella(TabGruppi.ComposizioneMulti, modConstants.eDatoTabella.PosizioneRiga))).Value)
+        ' The regulation column is visible only when the group's Regolabile flag is set.
+        Dim blnIsVisible As Boolean = modUtility.checkBool(vobjRowGruppo.Cells(modUtility.checkInt(DataBase.TabGruppi.infoTabella(Valvano.EcDitte.eArcValvGenTg.Regolabile, modConstants.eDatoTabella.PosizioneRiga))).Value)
         vgrdElementi.Columns(CInt(infoTabella(Valvano.EcDitte.eArcValvGenTi.NumRegolazioni, modConstants.eDatoTabella.PosizioneRiga))).Visible = blnIsVisible
 
         ' Impiego is treated as bit flags by IsElemColumnVisible.
-        Dim impiego As Integer = modUtility.checkInt(vobjRowGruppo.Cells(modUtility.checkInt(DataBase.TabGruppi.infoTabella(TabGruppi.Impiego, modConstants.eDatoTabella.PosizioneRiga))).Value)
+        Dim impiego As Integer = modUtility.checkInt(vobjRowGruppo.Cells(modUtility.checkInt(DataBase.TabGruppi.infoTabella(Valvano.EcDitte.eArcValvGenTg.Impiego, modConstants.eDatoTabella.PosizioneRiga))).Value)
         vgrdElementi.Columns(CInt(infoTabella(Valvano.EcDitte.eArcValvGenTi.K, modConstants.eDatoTabella.PosizioneRiga))).Visible = IsElemColumnVisible(Valvano.EcDitte.eArcValvGenTi.K, impiego)
         vgrdElementi.Columns(CInt(infoTabella(Valvano.EcDitte.eArcValvGenTi.Esp_n, modConstants.eDatoTabella.PosizioneRiga))).Visible = IsElemColumnVisible(Valvano.EcDitte.eArcValvGenTi.Esp_n, impiego)
         vgrdElementi.Columns(CInt(infoTabella(Valvano.EcDitte.eArcValvGenTi.Portata_eq, modConstants.eDatoTabella.PosizioneRiga))).Visible = IsElemColumnVisible(Valvano.EcDitte.eArcValvGenTi.Portata_eq, impiego)

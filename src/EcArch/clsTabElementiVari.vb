@@ -9,7 +9,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, vobjTipoFinestra As modConstants.eCodFinestra, vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.EcArch, eArcTable.ARC_ElementiVari, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            MyBase.New(eArcDB.Vari, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
         End Sub
 
         Public Overrides Sub createHelper(vobjTipoFinestra As eCodFinestra)
@@ -38,7 +38,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(CType(eArcVariTi.Portk, Integer), New TabHelper("PortK", VariantType.Double, False, False, False))
             mobjCaratterizzazione.Add(CType(eArcVariTi.Misura, Integer), New TabHelper("Misura", VariantType.String, False, False, False))
 
-            createCols(eArcDB.EcArch, eArcTable.ARC_ElementiVari)
+            createCols(eArcDB.Vari, eArcTable.Elementi)
         End Sub
 
         Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -95,7 +95,7 @@ Namespace EcArch
             Dim intPos As Integer = checkInt(vobjRow.Cells(CType(Me.infoTabella(CType(eArcVariTi.Codice, Integer), eDatoTabella.PosizioneRiga), Integer)).Value)
             Dim blnReturn As Boolean = False
             Dim objDato As Hashtable = SelectDato(intPos)(0)
-            Dim objDett As New frmDettagliElemento(eArcDB.EcArch, mobjCaratterizzazione, objDato, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
+            Dim objDett As New frmDettagliElemento(eArcDB.Vari, mobjCaratterizzazione, objDato, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
 
             ' The dialog opens even for a read-only archive. True is returned only when it closes
             ' with OK and the archive is writable.
@@ -120,7 +120,7 @@ Namespace EcArch
                 ' Pagina takes the group id, which links the new record to the group it is
                 ' inserted in.
                 objListaValori(CType(eArcVariTi.Pagina, Integer)) = vintIDGruppo
-                objDett = New frmDettagliElemento(eArcDB.EcArch, mobjCaratterizzazione, objListaValori,
+                objDett = New frmDettagliElemento(eArcDB.Vari, mobjCaratterizzazione, objListaValori,
                                                   eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
                 If objDett.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -151,11 +151,11 @@ Namespace EcArch
                     ' column was clicked.
                     StandardViewCommands(eViewCommand.Ambienti, vintCampo, CType(eArcVariTi.AltroAmbiente, Integer), vobjRow, strAmbienti)
                 Case eArcVariTi.PathFileIMG
-                    StandardViewCommands(eViewCommand.AllegatoAdElemento, vintCampo, CType(eArcVariTi.AltroAmbiente, Integer), vobjRow, DataBase.TrovaTabella(0).Name)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, CType(eArcVariTi.AltroAmbiente, Integer), vobjRow, DataBase.TrovaTabella(0).Name)
                 Case eArcVariTi.Note
                     StandardViewCommands(eViewCommand.Note, vintCampo, CType(eArcVariTi.AltroAmbiente, Integer), vobjRow, String.Empty)
                 Case eArcVariTi.Schede
-                    StandardViewCommands(eViewCommand.AprivociMenu, vintCampo, CType(eArcVariTi.AltroAmbiente, Integer), vobjRow, String.Empty)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, CType(eArcVariTi.AltroAmbiente, Integer), vobjRow, String.Empty)
                 Case eArcVariTi.K
                     ' Each value is read in its own Try block with a fallback of 0. A missing
                     ' column or an unreadable value then zeroes only that input, not the others.
@@ -201,7 +201,7 @@ Namespace EcArch
             ' Table 0 supplies the group row layout and table 1 the element column positions.
             Dim table As clsGenericTable = CType(DataBase.TrovaTabella(0), clsGenericTable)
             Dim elementsTbl As clsGenericElementsTable = CType(DataBase.TrovaTabella(1), clsGenericElementsTable)
-            Dim blnCalcPErdite As Boolean = checkBool(vobjRowGruppo.Cells(checkInt(table.infoTabella(CType(eArcPagineSez.CalcolaPerdite, Integer), eDatoTabella.PosizioneRiga))).Value)
+            Dim blnCalcPErdite As Boolean = checkBool(vobjRowGruppo.Cells(checkInt(table.infoTabella(CType(eArcVariTg.CalcPerdite, Integer), eDatoTabella.PosizioneRiga))).Value)
 
             Dim setVisibilityAction = New Action(Of eArcVariTi)(
                 Sub(elemCol)

@@ -19,9 +19,9 @@ Friend Class clsTabElementiVasiChiusi
     Public Sub New(ByRef robjArchivio As clsGenericArchive,
                    vobjTipoFinestra As modConstants.eCodFinestra,
                    vblnAllReadOnly As Boolean)
-        ' The table is bound to the Ardb database and its Elementi table. All field handling is in
+        ' The table is bound to the Vasi database and its Elementi table. All field handling is in
         ' the overrides below.
-        MyBase.New(Valvano.EcDitte.eArcDB.Ardb, Valvano.EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(Valvano.EcDitte.eArcDB.Vasi, Valvano.EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
 
     End Sub
 
@@ -183,7 +183,7 @@ Friend Class clsTabElementiVasiChiusi
         'creo il form dei dettagli
         Dim objForm As frmDettagliElemento
         ' The detail mode follows DataBase.Valvano: Valvano data or user data.
-        objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Ardb, mobjCaratterizzazione, objData, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Vasi, mobjCaratterizzazione, objData, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
         ' OK counts as a change only when the archive is writable. In a read-only archive the
         ' caller is told nothing changed.
@@ -229,7 +229,7 @@ Friend Class clsTabElementiVasiChiusi
             ' group.
             objData(CInt(Valvano.EcDitte.eArcVasiTi.Pagina)) = vintIDGruppo
             'creo il form 
-            objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Ardb, mobjCaratterizzazione, objData, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Vasi, mobjCaratterizzazione, objData, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             'controllo che la chiave generata sia diversa da zero altrimenti significa
             'che l'utente non ha i permessi per aggiungere nuovi dati o che supera il limite di elementi consentiti
@@ -276,20 +276,20 @@ Friend Class clsTabElementiVasiChiusi
 
             Case Valvano.EcDitte.eArcVasiTi.Immagini
                 strNomeTabella = DataBase.TrovaTabella(0).Name
-                StandardViewCommands(eViewCommand.Immagini, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, strNomeTabella, "", Nothing, -100)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, strNomeTabella, "", Nothing, -100)
 
             Case Valvano.EcDitte.eArcVasiTi.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, "", "", Nothing, -100)
 
             Case Valvano.EcDitte.eArcVasiTi.Collaudato
-                StandardViewCommands(eViewCommand.Flag, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(eViewCommand.NotValue, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcVasiTi.Scheda
-                StandardViewCommands(eViewCommand.TextEdit, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, Valvano.EcDitte.eArcVasiTi.AltroAmbiente, vobjRow, "", "", Nothing, -100)
 
             Case Valvano.EcDitte.eArcVasiTi.Schema01
                 ' Only Schema01 has a file command here. The -1 passes no companion field.
                 ' Schema02 and Schema03 get no command.
-                StandardViewCommands(eViewCommand.File, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
         End Select
     End Sub
 

@@ -2,7 +2,7 @@ Imports Valvano.EcDitte
 Imports Valvano.ECGrid
 Namespace EcArch
 ''' <summary>
-''' Archive table for fan-coil units in the DB_Vent database. It builds the field map, fills grid
+''' Archive table for fan-coil units in the VentilConv database. It builds the field map, fills grid
 ''' rows from a reader, and sends cell commands to the matching dialogs.
 ''' </summary>
 Friend Class clsTabElementiVentilconv
@@ -12,7 +12,7 @@ Friend Class clsTabElementiVentilconv
             ByVal vobjTipoFinestra As modConstants.eCodFinestra, _
             ByVal vblnAllReadOnly As Boolean)
 
-        MyBase.New(eArcDB.DB_Vent, eArcTable.VENTILCONV, _
+        MyBase.New(eArcDB.VentilConv, eArcTable.Elementi, _
                    robjArchivio, vobjTipoFinestra, _
                    vblnAllReadOnly, "")
     End Sub
@@ -107,7 +107,7 @@ Friend Class clsTabElementiVentilconv
         mobjCaratterizzazione.Add(eArcVentilCTi.Schema03, _
                                   New TabHelper("Schema03", VariantType.String, False, False, False))
 
-        createCols(eArcDB.DB_Vent, eArcTable.VENTILCONV)
+        createCols(eArcDB.VentilConv, eArcTable.Elementi)
     End Sub
 
     ''' <summary>
@@ -192,7 +192,7 @@ Friend Class clsTabElementiVentilconv
         ' Only the first record returned for that position is used.
         Dim colValori As Hashtable = SelectDato(intRowPos)(0)
 
-        With New frmDettagliElemento(eArcDB.DB_Vent, mobjCaratterizzazione, _
+        With New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
                                      colValori, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), _
                                      vintIDDitta, vobjGridElementi)
 
@@ -215,7 +215,7 @@ Friend Class clsTabElementiVentilconv
         If intnewKey > 0 Then
             colValori(eArcVentilCTi.Codice) = intnewKey
             colValori(eArcVentilCTi.Pagina) = vintIDGruppo
-            With New frmDettagliElemento(eArcDB.DB_Vent, mobjCaratterizzazione, _
+            With New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
                                         colValori, eTipoDettaglio.Inserimento, _
                                          vintIDDitta, vobjGridElementi)
 
@@ -250,13 +250,13 @@ Friend Class clsTabElementiVentilconv
 
             Case eArcVentilCTi.PathFileIMG
                 ' The datasheet command receives the name of the fan-coil group table.
-                StandardViewCommands(eViewCommand.SchedaTecnica, vintCampo, eArcVentilCTi.AltroAmbiente, vobjRow, DataBase.TrovaTabella(eArcTable.GRUPPI_VENT).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcVentilCTi.AltroAmbiente, vobjRow, DataBase.TrovaTabella(eArcTable.Gruppi).Name)
 
             Case eArcVentilCTi.Note
-                StandardViewCommands(eViewCommand.NewNotaViewer, vintCampo, eArcVentilCTi.AltroAmbiente, vobjRow, "")
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcVentilCTi.AltroAmbiente, vobjRow, "")
 
             Case eArcVentilCTi.Scheda
-                StandardViewCommands(eViewCommand.ShowFile, vintCampo, eArcVentilCTi.AltroAmbiente, vobjRow, "", "")
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, eArcVentilCTi.AltroAmbiente, vobjRow, "", "")
             ' Each value is read in its own Try. A missing or unreadable cell then defaults to 0
             ' without affecting the others, and the dialog opens with 0 in that field.
             Case eArcVentilCTi.K
@@ -302,7 +302,7 @@ Friend Class clsTabElementiVentilconv
 
                 ' -1 is passed where the other commands pass AltroAmbiente, so no second field is
                 ' tied to this command.
-                StandardViewCommands(eViewCommand.Apparecchio3DOnLine, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow, "")
         End Select
     End Sub
 

@@ -4,7 +4,7 @@ Imports Valvano.ECGrid
 
 Namespace EcArch
 ''' <summary>
-''' Acoustic band table for windows in the Windows database, table FREQUENZE_FINESTRE under the name
+''' Acoustic band table for windows in the Finestre database, table FREQUENZE_FINESTRE under the name
 ''' "FREQUENZE". It only defines fields and a key generator. Loading, dialogs and commands are left
 ''' empty.
 ''' </summary>
@@ -13,7 +13,7 @@ Friend Class clsTabFrequenzeFinestre
 
     Sub New(ByRef robjArchivio As clsGenericArchive, _
             ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Windows, eArcTable.FREQUENZE_FINESTRE, _
+        MyBase.New(eArcDB.Finestre, eArcTable.Dettagli, _
                    robjArchivio, modConstants.eCodFinestra.Gestione, vblnAllReadOnly, "FREQUENZE")
     End Sub
     ''' <summary>
@@ -118,7 +118,7 @@ End Class
 
 
 ''' <summary>
-''' Same layout as clsTabFrequenzeFinestre, bound to the WindowsPiccoliElementi database with the
+''' Same layout as clsTabFrequenzeFinestre, bound to the Piccoli_Elementi database with the
 ''' same table and name. The two field lists are identical, band for band.
 ''' </summary>
 Friend Class clsTabFrequenzePiccoliElementi
@@ -126,7 +126,7 @@ Friend Class clsTabFrequenzePiccoliElementi
 
     Sub New(ByRef robjArchivio As clsGenericArchive, _
             ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.WindowsPiccoliElementi, eArcTable.FREQUENZE_FINESTRE, _
+        MyBase.New(eArcDB.Piccoli_Elementi, eArcTable.Dettagli, _
                    robjArchivio, modConstants.eCodFinestra.Gestione, vblnAllReadOnly, "FREQUENZE")
     End Sub
     ''' <summary>
@@ -224,4 +224,28 @@ Friend Class clsTabFrequenzePiccoliElementi
 
     End Property
 End Class
+    ''' <summary>
+    ''' Field numbers of FREQUENZE3202 and FREQUENZE3302 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcFrequenzeFeFinestraTi
+        Codice = 0
+        Pagina = 1
+        Codice100 = 3
+        Codice125 = 4
+        Codice160 = 5
+        Codice200 = 6
+        Codice250 = 7
+        Codice315 = 8
+        Codice400 = 9
+        Codice500 = 10
+        Codice630 = 11
+        Codice800 = 12
+        Codice1000 = 13
+        Codice1250 = 14
+        Codice1600 = 15
+        Codice2000 = 16
+        Codice2500 = 17
+        Codice3150 = 18
+    End Enum
+
 End Namespace

@@ -12,7 +12,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.TabFrequenzeStrutture, eArcTable.Archivio, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "FREQUENZE")
+            MyBase.New(eArcDB.Strutture, eArcTable.Archivio, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "FREQUENZE")
         End Sub
         ''' <summary>
         ''' Each band's database field is named by its frequency, so the first TabHelper argument is
@@ -85,4 +85,29 @@ Namespace EcArch
 
         End Property
     End Class
+    ''' <summary>
+    ''' Field numbers of FREQUENZE2303 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabFrequenzeStrutture
+        fldCodice = 0
+        fldPagina = 1
+        fldTipoCalcolo = 2
+        v100 = 3
+        v125 = 4
+        v160 = 5
+        v200 = 6
+        v250 = 7
+        v315 = 8
+        v400 = 9
+        v500 = 10
+        v630 = 11
+        v800 = 12
+        v1000 = 13
+        v1250 = 14
+        v1600 = 15
+        v2000 = 16
+        v2500 = 17
+        v3150 = 18
+    End Enum
+
 End Namespace

@@ -11,7 +11,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.TabGiri, eArcTable.Tabella, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "GIRI")
+            MyBase.New(eArcDB.Valvole, eArcTable.Dettagli, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "GIRI")
         End Sub
 
         ''' <summary>
@@ -66,4 +66,16 @@ Namespace EcArch
 
         End Property
     End Class
+    ''' <summary>
+    ''' Field numbers of GIRI1502 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabGiriValvole
+        fldPagina = 0
+        fldPosizione = 1
+        fldKv = 2
+        fldCodice = 3
+        pr_DpK = 4
+        pr_PortK = 5
+    End Enum
+
 End Namespace

@@ -17,7 +17,7 @@ Friend Class clsTabGruppiBruciatori
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
         ' tabella base non ha campi linkati a tabelle di collegamento.
 
-        MyBase.New(eArcDB.Bruc, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Bruciatori, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
     End Sub
 
@@ -60,13 +60,13 @@ Friend Class clsTabGruppiBruciatori
         ' inner join drops any group whose IDMarca has no matching brand code. The trailing tokens
         ' follow "codice" with no space, so the text put in their place must bring its own
         ' separator.
-        mstrJoinedTables = "select * from (select * from " & Name & " left join (SELECT pagina as pag, max(potmassima) as ma, min(potminima) as mi FROM " & creaNome(eArcDB.Bruc, eArcTable.Dati) & " GROUP BY pagina)as f on " & Name & ".pagina=f.pag) as " & Name & " inner join (select codice,ditta from " & NomeDitta & ") as " & NomeDitta & " on " & Name & ".idmarca=" & NomeDitta & ".codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
+        mstrJoinedTables = "select * from (select * from " & Name & " left join (SELECT pagina as pag, max(potmassima) as ma, min(potminima) as mi FROM " & creaNome(eArcDB.Bruciatori, eArcTable.Elementi) & " GROUP BY pagina)as f on " & Name & ".pagina=f.pag) as " & Name & " inner join (select codice,ditta from " & NomeDitta & ") as " & NomeDitta & " on " & Name & ".idmarca=" & NomeDitta & ".codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
 
         mblnCondixioniPrecedenti = False
 
         ' Columns are built from the helper list, so every field has to be added above before this
         ' call.
-        createCols(eArcDB.Bruc, eArcTable.Gruppi)
+        createCols(eArcDB.Bruciatori, eArcTable.Gruppi)
 
         If DataBase.ArcReadOnly Then
             CampoReadOnly(eArcBrucTg.Aggiornamento, eDatoTabella.PosizioneRiga)
@@ -163,13 +163,13 @@ Friend Class clsTabGruppiBruciatori
                         Case eArcBrucTg.Impiego
                             ' The label is derived from the usage code. Value keeps the integer
                             ' code for comparison.
-                            CType(objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Bruc, eArcTable.Gruppi, CInt(Elemento.Key), checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo)))
+                            CType(objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Bruciatori, eArcTable.Gruppi, CInt(Elemento.Key), checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo)))
                             objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position).Value = checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo))
                         Case eArcBrucTg.NomeCombustibile
                             ' The fuel label also depends on CombustMain, which is read from the
                             ' same reader row. That field must be in the query even if it has no
                             ' visible column.
-                            CType(objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Bruc, eArcTable.Gruppi, CInt(Elemento.Key), checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo)), checkInt(robjDBReader(CType(mobjCaratterizzazione(CInt(eArcBrucTg.CombustMain)), TabHelper).NomeCampo)))
+                            CType(objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Bruciatori, eArcTable.Gruppi, CInt(Elemento.Key), checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo)), checkInt(robjDBReader(CType(mobjCaratterizzazione(CInt(eArcBrucTg.CombustMain)), TabHelper).NomeCampo)))
                             objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position).Value = checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo))
                         Case Else
                             objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position).Value = checkNull(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo), CType(Elemento.Value, TabHelper).TipoCampo)
@@ -207,7 +207,7 @@ Friend Class clsTabGruppiBruciatori
         ' objDettagli(0) assumes the page filter matched at least one record. An empty list throws
         ' here. Before this, key -1 is filled from the RangePot cell when the record came back
         ' without mi and ma.
-        objForm = New frmDettagliGruppo(eArcDB.Bruc, mobjCaratterizzazione, objDettagli(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        objForm = New frmDettagliGruppo(eArcDB.Bruciatori, mobjCaratterizzazione, objDettagli(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
 
         ' The grid is refreshed only when the dialog is confirmed and the archive is writable.
         If objForm.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -229,7 +229,7 @@ Friend Class clsTabGruppiBruciatori
         arrValori = New Hashtable
         blnRefresh = False
 
-        objForm = New frmDettagliGruppo(eArcDB.Bruc, mobjCaratterizzazione, arrValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        objForm = New frmDettagliGruppo(eArcDB.Bruciatori, mobjCaratterizzazione, arrValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
 
         If objForm.ShowDialog() = DialogResult.OK Then
             ' Copy the form values before inserting them. The record is written with InsertDato
@@ -256,23 +256,23 @@ Friend Class clsTabGruppiBruciatori
         Select Case CType(vintCampo, eArcBrucTg)
             Case eArcBrucTg.Pagina
             Case eArcBrucTg.Ditta
-                StandardViewCommands(eViewCommand.Catalogo_AZIENDA, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcBrucTg.Aggiornamento
-                StandardViewCommands(eViewCommand.Storico_AGGIORNAMENTI, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcBrucTg.IdxMarca
             Case eArcBrucTg.PathFileIMG
-                StandardViewCommands(eViewCommand.Foto_IMMAGINE, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
 
             Case eArcBrucTg.Scheda
-                StandardViewCommands(eViewCommand.Altri_DATI, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
 
             Case eArcBrucTg.Impiego
-                StandardViewCommands(eViewCommand.Catalogo_DESCRITTORE, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameBruc))
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameBruc))
             Case eArcBrucTg.NomeCombustibile
-                StandardViewCommands(eViewCommand.Catalogo_DESCRITTORE, vintCampo, -1, vobjRow, , My.Resources.strCombustibili)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, , My.Resources.strCombustibili)
             Case eArcBrucTg.Schema01
-                StandardViewCommands(eViewCommand.Foto_SCHEMA, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
         End Select
     End Sub
 
@@ -282,7 +282,7 @@ Friend Class clsTabGruppiBruciatori
     ''' </summary>
     Public Overrides Sub UpdateFieldDisplayValue(vobjRow As DataGridViewRow, objCurrent As DictionaryEntry)
         If checkInt(objCurrent.Key) = eArcBrucTg.NomeCombustibile Then
-            CType(vobjRow.Cells(CType(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Bruc, eArcTable.Gruppi, checkInt(objCurrent.Key), checkInt(objCurrent.Value), checkInt(CType(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcBrucTg.CombustMain)), TabHelper).Position), UecTextDataGridViewCell).Value))
+            CType(vobjRow.Cells(CType(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Bruciatori, eArcTable.Gruppi, checkInt(objCurrent.Key), checkInt(objCurrent.Value), checkInt(CType(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcBrucTg.CombustMain)), TabHelper).Position), UecTextDataGridViewCell).Value))
         End If
     End Sub
 

@@ -15,7 +15,7 @@ Friend Class clsTabGruppiCollettori
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
         'tabelle non linkate.
-        MyBase.New(eArcDB.Coll, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Collettori, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 #End Region
 
@@ -42,7 +42,7 @@ Friend Class clsTabGruppiCollettori
 
         ' Columns are built from the helper list, so every field has to be added above before this
         ' call.
-        createCols(eArcDB.Coll, eArcTable.Gruppi)
+        createCols(eArcDB.Collettori, eArcTable.Gruppi)
 
         If DataBase.ArcReadOnly Then
             CampoReadOnly(2, eDatoTabella.PosizioneRiga)
@@ -79,7 +79,7 @@ Friend Class clsTabGruppiCollettori
                         ' The label is derived from the usage code, while Value keeps the integer
                         ' code.
                         Case eArcCollTg.Impiego
-                            CType(objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Coll, eArcTable.Gruppi, CInt(Elemento.Key), checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo)))
+                            CType(objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Collettori, eArcTable.Gruppi, CInt(Elemento.Key), checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo)))
                             objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position).Value = checkInt(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo))
                         Case Else
                             objDGVRow.Cells(CType(Elemento.Value, TabHelper).Position).Value = checkNull(robjDBReader(CType(Elemento.Value, TabHelper).NomeCampo), CType(Elemento.Value, TabHelper).TipoCampo)
@@ -108,7 +108,7 @@ Friend Class clsTabGruppiCollettori
         ' throws there.
         objDettagli = FiltraDati("@" & eArcCollTg.Pagina & "@=" & intCodice, "")
 
-        objForm = New frmDettagliGruppo(eArcDB.Coll, mobjCaratterizzazione, objDettagli(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        objForm = New frmDettagliGruppo(eArcDB.Collettori, mobjCaratterizzazione, objDettagli(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
         objForm.ShowDialog()
 
         ' Refresh only when the dialog is confirmed and the archive is writable.
@@ -130,7 +130,7 @@ Friend Class clsTabGruppiCollettori
 
         arrValori = New Hashtable
         blnRefresh = False
-        objForm = New frmDettagliGruppo(eArcDB.Coll, mobjCaratterizzazione, arrValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        objForm = New frmDettagliGruppo(eArcDB.Collettori, mobjCaratterizzazione, arrValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
 
         If objForm.ShowDialog() = DialogResult.OK Then
             ' Copy the form values before inserting them. The database insert comes first, then
@@ -153,19 +153,19 @@ Friend Class clsTabGruppiCollettori
         Select Case CType(vintCampo, eArcCollTg)
             Case eArcCollTg.Pagina
             Case eArcCollTg.Ditta
-                StandardViewCommands(eViewCommand.Catalogo_AZIENDA, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcCollTg.Aggiornamento
-                StandardViewCommands(eViewCommand.Storico_AGGIORNAMENTI, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcCollTg.PathFileIMG
-                StandardViewCommands(eViewCommand.Foto_IMMAGINE, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case eArcCollTg.Scheda
-                StandardViewCommands(eViewCommand.Altri_DATI, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
             Case eArcCollTg.Impiego
-                StandardViewCommands(eViewCommand.Catalogo_DESCRITTORE, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameColl))
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameColl))
             Case eArcCollTg.Serie
             Case eArcCollTg.Schema01
-                StandardViewCommands(eViewCommand.Foto_SCHEMA, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
         End Select
     End Sub
 

@@ -117,15 +117,15 @@ Friend Class clsTabGruppiCompAntinc
         Select Case CType(vintCampo, eArcCompAntincTg)
             Case eArcCompAntincTg.Ditta
                 ' Only the columns listed here have a command. Any other column does nothing.
-                StandardViewCommands(eViewCommand.Insert, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcCompAntincTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.FiltroMesi, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcCompAntincTg.Scheda
-                StandardViewCommands(eViewCommand.InsDocum, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case eArcCompAntincTg.Impiego
-                StandardViewCommands(eViewCommand.ImportElenco, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
             Case eArcCompAntincTg.PathFileIMG
-                StandardViewCommands(eViewCommand.InsertIMG, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
         End Select
     End Sub
 

@@ -10,7 +10,7 @@ Friend Class clsTabGruppiCompCentr
     Inherits clsGenericTable
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra,
             ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Impianto_Clima, eArcTable.gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.CompCentrale, eArcTable.gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -51,7 +51,7 @@ Friend Class clsTabGruppiCompCentr
         mobjCaratterizzazione.Add(CInt(eArcCompCentrTg.Schema01), New TabHelper("Schema01", VariantType.String))
         mobjCaratterizzazione.Add(CInt(eArcCompCentrTg.Schema02), New TabHelper("Schema02", VariantType.String))
         mobjCaratterizzazione.Add(CInt(eArcCompCentrTg.Schema03), New TabHelper("Schema03", VariantType.String))
-        createCols(eArcDB.Impianto_Clima, eArcTable.gruppi)
+        createCols(eArcDB.CompCentrale, eArcTable.gruppi)
         If DataBase.ArcReadOnly Then
             CampoReadOnly(eArcCompCentrTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
         End If
@@ -87,7 +87,7 @@ Friend Class clsTabGruppiCompCentr
                             Case eArcCompCentrTg.Impiego
                                 ' The cell shows the text built from the Impiego code, while Value
                                 ' keeps the integer code.
-                                CType(lobjTempRow.Cells(.Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Impianto_Clima, eArcTable.gruppi, eArcCompCentrTg.Impiego, checkInt(robjDBReader.Item(.NomeCampo)))
+                                CType(lobjTempRow.Cells(.Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.CompCentrale, eArcTable.gruppi, eArcCompCentrTg.Impiego, checkInt(robjDBReader.Item(.NomeCampo)))
 
                                 lobjTempRow.Cells(.Position).Value = checkInt(robjDBReader.Item(.NomeCampo))
                             Case Else
@@ -111,7 +111,7 @@ Friend Class clsTabGruppiCompCentr
 
         ' At least one match is expected, because an empty list throws on lintRecord(0).
         lintRecord = FiltraDati("@" & eArcCompCentrTg.Pagina & "@=" & lintIDMArca, String.Empty)
-        Dim f As New frmDettagliGruppo(eArcDB.Impianto_Clima, mobjCaratterizzazione, lintRecord(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Dim f As New frmDettagliGruppo(eArcDB.CompCentrale, mobjCaratterizzazione, lintRecord(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
         If lintRecord(0).ContainsKey(CInt(eArcCompCentrTg.IDtipologia)) Then
             lintPreviousTipoId = checkInt(lintRecord(0)(CInt(eArcCompCentrTg.IDtipologia)))
         End If
@@ -130,7 +130,7 @@ Friend Class clsTabGruppiCompCentr
     Public Overrides Function ShowInsertForm(ByRef vobjRow As Windows.Forms.DataGridViewRow) As Boolean
         Dim lHashData As New Hashtable
         Dim lblnDoUpdate As Boolean = False
-        Dim f As New frmDettagliGruppo(eArcDB.Impianto_Clima, mobjCaratterizzazione, lHashData, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        Dim f As New frmDettagliGruppo(eArcDB.CompCentrale, mobjCaratterizzazione, lHashData, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
         If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' A new record has no previous tipologia, so the detail update always runs. It runs
             ' before the values are copied and inserted.
@@ -150,20 +150,20 @@ Friend Class clsTabGruppiCompCentr
                                             Optional ByVal ElementsGrid As Valvano.ECGrid.UecDataGridView = Nothing)
         Select Case CType(vintCampo, eArcCompCentrTg)
             Case eArcCompCentrTg.Ditta
-                StandardViewCommands(eViewCommand.Insert, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcCompCentrTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.FiltroMesi, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcCompCentrTg.PathFileIMG
-                StandardViewCommands(eViewCommand.InsertIMG, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case eArcCompCentrTg.Scheda
-                StandardViewCommands(eViewCommand.InsDocum, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case eArcCompCentrTg.Impiego
                 ' Unlike the other columns, Impiego also passes a title built from the archive
                 ' name.
-                StandardViewCommands(eViewCommand.ImportElenco, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameCompCentr))
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameCompCentr))
             Case eArcCompCentrTg.Schema01
                 ' Only Schema01 has a command. Schema02 and Schema03 do nothing.
-                StandardViewCommands(eViewCommand.InsSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
         End Select
     End Sub
 

@@ -5,7 +5,7 @@ Friend Class clsTabGruppiCompL46
     Inherits clsGenericTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(Valvano.EcDitte.eArcDB.GruppiCompL46, DataBase.TableName.NONE, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(Valvano.EcDitte.eArcDB.CompL46, Valvano.EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
 
@@ -28,7 +28,7 @@ Friend Class clsTabGruppiCompL46
         ' replaces them must bring its own leading space or keyword.
         mstrJoinedTables = "select * from " & Name & ", (select codice,ditta from " & modUtility.NomeDitta & ") as c where " & Name & ".idmarca=c.codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
 
-        createCols(Valvano.EcDitte.eArcDB.GruppiCompL46, 0)
+        createCols(Valvano.EcDitte.eArcDB.CompL46, 0)
         ' This runs after createCols so the column already exists. In a read-only archive the
         ' last-update cell cannot be edited.
         If (DataBase.ArcReadOnly) Then
@@ -70,7 +70,7 @@ Friend Class clsTabGruppiCompL46
                         ' The cell shows the text built from the stored integer, but its Value
                         ' keeps the integer itself.
                         Case Valvano.EcDitte.eArcCompL46Tg.Impieghi
-                            CType(lobjRow.Cells(CType(lobjDVE.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = modUtility.creaStrImpieghi(Valvano.EcDitte.eArcDB.GruppiCompL46, 0, Valvano.EcDitte.eArcCompL46Tg.Impieghi, modUtility.checkInt(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo)))
+                            CType(lobjRow.Cells(CType(lobjDVE.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = modUtility.creaStrImpieghi(Valvano.EcDitte.eArcDB.CompL46, 0, Valvano.EcDitte.eArcCompL46Tg.Impieghi, modUtility.checkInt(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo)))
                             CType(lobjRow.Cells(CType(lobjDVE.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).Value = modUtility.checkInt(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo)) 'Impiego
                         Case Else
                             lobjRow.Cells(CType(lobjDVE.Value, TabHelper).Position).Value = modUtility.checkNull(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo), CType(lobjDVE.Value, TabHelper).TipoCampo)
@@ -91,7 +91,7 @@ Friend Class clsTabGruppiCompL46
         Dim lstr As List(Of Hashtable) = FiltraDati("@" & Valvano.EcDitte.eArcCompL46Tg.Pagina & "@=" & lintPos, String.Empty)
 
         'apro la forma per le modifiche 
-        Dim TabDetails As New frmDettagliGruppo(Valvano.EcDitte.eArcDB.GruppiCompL46, mobjCaratterizzazione, lstr(0), IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Dim TabDetails As New frmDettagliGruppo(Valvano.EcDitte.eArcDB.CompL46, mobjCaratterizzazione, lstr(0), IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
 
         ' A read-only archive returns False even after OK, so the caller writes nothing.
         If (TabDetails.ShowDialog = System.Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
@@ -107,7 +107,7 @@ Friend Class clsTabGruppiCompL46
         Dim RowData As New Hashtable
         Dim blnRet As Boolean = False
 
-        insertForm = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.GruppiCompL46, mobjCaratterizzazione, RowData, modConstants.eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        insertForm = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.CompL46, mobjCaratterizzazione, RowData, modConstants.eTipoDettaglio.Inserimento, vobjRow.DataGridView)
         If insertForm.ShowDialog = DialogResult.OK Then
             ' The values are copied out of the dialog's Valori before use. The record is inserted
             ' first and the grid row is updated afterwards. On cancel nothing is inserted and
@@ -126,16 +126,16 @@ Friend Class clsTabGruppiCompL46
         'Selezione della marca da 1 a 1 
         Select Case vintCampo
             Case Valvano.EcDitte.eArcCompL46Tg.Venditore
-                StandardViewCommands(modConstants.eViewCommand.SelezionaDalDB, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcCompL46Tg.Scheda
-                StandardViewCommands(modConstants.eViewCommand.CaricaFile, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcCompL46Tg.PathlogoMarca
-                StandardViewCommands(modConstants.eViewCommand.SfogliaFile, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcCompL46Tg.UltimoAggiornamento
-                StandardViewCommands(modConstants.eViewCommand.RefreshData, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcCompL46Tg.Impieghi
                 ' The dialog title is the archive name formatted into strImpieghiArchivio.
-                StandardViewCommands(modConstants.eViewCommand.SelezionaMultiploDalDB, vintCampo, -1, vobjRow, "", String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameBocchette), Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameBocchette), Nothing, -100)
         End Select
     End Sub
 

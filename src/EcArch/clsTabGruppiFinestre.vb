@@ -5,7 +5,7 @@ Friend Class clsTabGruppiFinestre
     Inherits clsGenericTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(Valvano.EcDitte.eArcDB.GruppiFinestre, DataBase.TableName.NONE, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(Valvano.EcDitte.eArcDB.Finestre, Valvano.EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
     End Sub
 
@@ -23,7 +23,7 @@ Friend Class clsTabGruppiFinestre
         mobjCaratterizzazione.Add(CInt(Valvano.EcDitte.eArcFinestreTg.Impieghi), New TabHelper("Impiego", VariantType.Long, False, False, False))
 
 
-        createCols(Valvano.EcDitte.eArcDB.GruppiFinestre, 0)
+        createCols(Valvano.EcDitte.eArcDB.Finestre, 0)
         ' This comes after createCols so the column exists. A read-only archive locks the
         ' last-update cell.
         If (DataBase.ArcReadOnly) Then
@@ -62,7 +62,7 @@ Friend Class clsTabGruppiFinestre
                         Case Valvano.EcDitte.eArcFinestreTg.Impieghi
                             ' The text is built from the integer code. The cell displays that text
                             ' but keeps the integer as Value.
-                            Dim lstrImpieghi As String = modUtility.creaStrImpieghi(Valvano.EcDitte.eArcDB.GruppiFinestre, 0, Valvano.EcDitte.eArcFinestreTg.Impieghi, modUtility.checkInt(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo)))
+                            Dim lstrImpieghi As String = modUtility.creaStrImpieghi(Valvano.EcDitte.eArcDB.Finestre, 0, Valvano.EcDitte.eArcFinestreTg.Impieghi, modUtility.checkInt(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo)))
                             CType(lobjRow.Cells(CType(lobjDVE.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = lstrImpieghi
                             CType(lobjRow.Cells(CType(lobjDVE.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).Value = modUtility.checkInt(robjDBReader(CType(lobjDVE.Value, TabHelper).NomeCampo))
                         Case Else
@@ -85,7 +85,7 @@ Friend Class clsTabGruppiFinestre
         Dim lstr As List(Of Hashtable) = FiltraDati("@" & Valvano.EcDitte.eArcFinestreTg.Pagina & "@=" & lintPos, String.Empty)
 
         ''apro la forma per le modifiche 
-        Dim TabDetails As New frmDettagliGruppo(Valvano.EcDitte.eArcDB.GruppiFinestre, mobjCaratterizzazione, lstr(0), IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Dim TabDetails As New frmDettagliGruppo(Valvano.EcDitte.eArcDB.Finestre, mobjCaratterizzazione, lstr(0), IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
 
         'questo serve a dire che ho apportato modifiche e che di conseguenza le devo scrivere su DB
         If (TabDetails.ShowDialog = System.Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
@@ -101,7 +101,7 @@ Friend Class clsTabGruppiFinestre
         Dim RowData As New Hashtable
         Dim blnRet As Boolean = False
 
-        insertForm = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.GruppiFinestre, mobjCaratterizzazione, RowData, modConstants.eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        insertForm = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.Finestre, mobjCaratterizzazione, RowData, modConstants.eTipoDettaglio.Inserimento, vobjRow.DataGridView)
         If insertForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             ' The dialog's values are copied into a new table before use. The record is inserted
             ' and then the grid row is refreshed from the same data. On cancel neither happens and
@@ -120,15 +120,15 @@ Friend Class clsTabGruppiFinestre
         'Selezione della marca da 1 a 1 
         Select Case vintCampo
             Case Valvano.EcDitte.eArcFinestreTg.Venditore
-                StandardViewCommands(modConstants.eViewCommand.SelezionaDalDB, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcFinestreTg.Scheda
-                StandardViewCommands(modConstants.eViewCommand.CaricaFile, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcFinestreTg.PathlogoMarca
-                StandardViewCommands(modConstants.eViewCommand.SfogliaFile, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcFinestreTg.UltimoAggiornamento
-                StandardViewCommands(modConstants.eViewCommand.RefreshData, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcFinestreTg.Impieghi
-                StandardViewCommands(modConstants.eViewCommand.SelezionaMultiploDalDB, vintCampo, -1, vobjRow, "", String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameFinestre), Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameFinestre), Nothing, -100)
         End Select
     End Sub
 

@@ -8,7 +8,7 @@ Friend Class clsTabGruppiGeneratori
     Inherits clsGenericTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(EcDitte.eArcDB.Gen, EcDitte.eArcTable.tbelencoPagine, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.Generatori, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
     End Sub
 
@@ -22,12 +22,12 @@ Friend Class clsTabGruppiGeneratori
         'Aggiunge in caratterizzazione tutte le colonne delle tabella
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.Pagina), New TabHelper("Pagina", VariantType.Long, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.UltimoAggiornamento), New TabHelper("UltimoAggiornamento", VariantType.String, False, False, False))
-        mobjCaratterizzazione.Add(CInt(eUtenteColonne.UtenteIDMarca), New TabHelper("IDMarca", VariantType.Long, False, False, False))
+        mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.UtenteIDMarca), New TabHelper("IDMarca", VariantType.Long, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.PathFileIMG), New TabHelper("PathFileIMG", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.Ditta), New TabHelper("Ditta", VariantType.String, True, False, False))
         ' RangePot, mi and ma are not columns of the page table. They come from the join built
         ' below.
-        mobjCaratterizzazione.Add(CInt(eGruppoColonne.PotNomGruppo), New TabHelper("RangePot", VariantType.String, True, False, False))
+        mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.PotNomGruppo), New TabHelper("RangePot", VariantType.String, True, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.Serie), New TabHelper("Serie", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.GruppoIscrizionePaginaTipoC1), New TabHelper("strTipo", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.GruppoIscrizionePaginaTipoC2), New TabHelper("strTipoApp", VariantType.String, False, False, False))
@@ -43,8 +43,8 @@ Friend Class clsTabGruppiGeneratori
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.GruppoIscrizioneTipoC5), New TabHelper("TipoCombustione", VariantType.Integer, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.GruppoIscrizioneTipoIspesl), New TabHelper("TipoISPESL", VariantType.Integer, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.GruppoIscrizioneTipoC6), New TabHelper("TipoPotenza", VariantType.Integer, False, False, False))
-        mobjCaratterizzazione.Add(CInt(eGruppoColonne.PotutnomMin), New TabHelper("mi", VariantType.Single, True, False, False))
-        mobjCaratterizzazione.Add(CInt(eGruppoColonne.PotutnomMassima), New TabHelper("ma", VariantType.Single, True, False, False))
+        mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.PotutnomMin), New TabHelper("mi", VariantType.Single, True, False, False))
+        mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.PotutnomMassima), New TabHelper("ma", VariantType.Single, True, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.Scheda), New TabHelper("Scheda", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.Impiego), New TabHelper("Impiego", VariantType.Long, False, False, False))
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcGenTg.Combustibile), New TabHelper("Combustibile", VariantType.Integer, False, False, False))
@@ -60,14 +60,14 @@ Friend Class clsTabGruppiGeneratori
         ' space, so the text put in their place must start with its own separator.
         mstrJoinedTables = "select * from " & _
             "(select * from " & Name & " " & _
-            "left join (SELECT pagina as pag, max(potutnom) as ma, min(potutnom) as mi FROM " & creaNome(EcDitte.eArcDB.Gen, EcDitte.eArcTable.tbpagine, "DATI") & " " & _
+            "left join (SELECT pagina as pag, max(potutnom) as ma, min(potutnom) as mi FROM " & creaNome(EcDitte.eArcDB.Generatori, EcDitte.eArcTable.Elementi, "DATI") & " " & _
             "GROUP BY pagina)as f on " & Name & ".pagina=f.pag) as " & Name & " " & _
             "inner join (select codice,ditta from " & NomeDitta & ") as " & NomeDitta & " on " & Name & ".idmarca=" & NomeDitta & ".codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
 
         mblnCondixioniPrecedenti = False
 
         'Crea le colonne della grid
-        createCols(EcDitte.eArcDB.Gen, EcDitte.eArcTable.tbelencoPagine)
+        createCols(EcDitte.eArcDB.Generatori, EcDitte.eArcTable.Gruppi)
 
         ' In a read-only archive the last-update column is locked as well.
         If DataBase.ArcReadOnly Then
@@ -102,11 +102,11 @@ Friend Class clsTabGruppiGeneratori
                     ' filled for it.
                     If .Position >= 0 Then
                         ' Keys from several enums are matched here by their numeric value, so
-                        ' eGruppoColonne and eDatoTabella cases still work under the eArcGenTg
+                        ' eDatoTabella cases still work under the eArcGenTg
                         ' cast.
                         Select Case CType(objgruppo.Key, EcDitte.eArcGenTg)
 
-                            Case eGruppoColonne.PotNomGruppo
+                            Case EcDitte.eArcGenTg.PotNomGruppo
                                 ' The range is shown as "mi - ma", for example 24 and 35 give "24
                                 ' - 35". This depends on the mi and ma columns from the joined
                                 ' query.
@@ -125,14 +125,14 @@ Friend Class clsTabGruppiGeneratori
                                 End If
 
                             Case EcDitte.eArcGenTg.Impiego
-                                CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Gen, 0, CType(objgruppo.Key, EcDitte.eArcGenTg), checkInt(robjDBReader.Item(.NomeCampo)))
+                                CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Generatori, 0, CType(objgruppo.Key, EcDitte.eArcGenTg), checkInt(robjDBReader.Item(.NomeCampo)))
                                 CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader.Item(.NomeCampo))
 
                             Case EcDitte.eArcGenTg.Combustibile
                                     ' The fuel text needs both this field and CombustMain from the
                                     ' same reader row, so CombustMain must be present in the query
                                     ' result.
-                                    CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Gen, 0, CType(objgruppo.Key, EcDitte.eArcGenTg), checkInt(robjDBReader.Item(.NomeCampo)), checkInt(robjDBReader.Item(mobjCaratterizzazione(CInt(EcDitte.eArcGenTg.CombustMain)).NomeCampo)))
+                                    CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Generatori, 0, CType(objgruppo.Key, EcDitte.eArcGenTg), checkInt(robjDBReader.Item(.NomeCampo)), checkInt(robjDBReader.Item(mobjCaratterizzazione(CInt(EcDitte.eArcGenTg.CombustMain)).NomeCampo)))
                                     CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader.Item(.NomeCampo))
 
                             ' TipoC2 is handled below, and TipoISPESL falls through to the plain
@@ -143,7 +143,7 @@ Friend Class clsTabGruppiGeneratori
                             Case EcDitte.eArcGenTg.GruppoIscrizioneTipoC2
                                 ' The combo value for this column is derived from a text field of
                                 ' the row rather than from its own integer field.
-                                CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).SelectedValue = GetGenTipoAppComboValFromStr(robjDBReader.Item(mobjCaratterizzazione(CInt(EcDitte.eArcGenTg.strTipoAppGruppo)).NomeCampo))
+                                CType(ObjrigaTabella.Cells(.Position), UecTextDataGridViewCell).SelectedValue = GetGenTipoAppComboValFromStr(robjDBReader.Item(mobjCaratterizzazione(CInt(EcDitte.eArcGenTg.GruppoIscrizionePaginaTipoC2)).NomeCampo))
 
                             ' Columns marked NoVal are deliberately left empty.
                             Case eDatoTabella.NoVal
@@ -180,7 +180,7 @@ Friend Class clsTabGruppiGeneratori
                 Dim objgruppo As DictionaryEntry = CType(oggetto, DictionaryEntry)
 
                 Try
-                    If CType(objgruppo.Key, eGruppoColonne) = eGruppoColonne.PotNomGruppo Then
+                    If CType(objgruppo.Key, EcDitte.eArcGenTg) = EcDitte.eArcGenTg.PotNomGruppo Then
                         Tabella.Add(objgruppo.Key, checkString(vobjDataReader.Item("mi")) & " - " & checkString(vobjDataReader.Item("ma")))
                     Else
                         ' A field missing from the reader raises IndexOutOfRangeException and is
@@ -203,7 +203,7 @@ Friend Class clsTabGruppiGeneratori
     'Visualizza form di dettaglio
     Public Overrides Function ShowDetailsForm(ByVal vobjRow As DataGridViewRow) As Boolean
 
-        Dim lintPagina As Integer = checkInt(vobjRow.Cells(CInt(infoTabella(eGruppoColonne.Pagina, eDatoTabella.PosizioneRiga))).Value)
+        Dim lintPagina As Integer = checkInt(vobjRow.Cells(CInt(infoTabella(EcDitte.eArcGenTg.Pagina, eDatoTabella.PosizioneRiga))).Value)
 
         Dim dittaRow As Collections.Generic.List(Of Hashtable)
 
@@ -211,15 +211,15 @@ Friend Class clsTabGruppiGeneratori
 
         ' Filters on the page code, for example page 12 gives "@<Pagina code>@=12". At least one
         ' row must match, because an empty list makes dittaRow(0) throw.
-        dittaRow = FiltraDati("@" & CInt(eGruppoColonne.Pagina) & "@=" & lintPagina, String.Empty)
+        dittaRow = FiltraDati("@" & CInt(EcDitte.eArcGenTg.Pagina) & "@=" & lintPagina, String.Empty)
 
         ' When the filtered row has no range entry, for example because mi and ma were not in the
         ' result, the range is taken from the grid cell instead.
-        If Not dittaRow(0).ContainsKey(CInt(eGruppoColonne.PotNomGruppo)) Then
-            dittaRow(0)(CInt(eGruppoColonne.PotNomGruppo)) = vobjRow.Cells(CInt(infoTabella(eGruppoColonne.PotNomGruppo, eDatoTabella.PosizioneRiga))).Value
+        If Not dittaRow(0).ContainsKey(CInt(EcDitte.eArcGenTg.PotNomGruppo)) Then
+            dittaRow(0)(CInt(EcDitte.eArcGenTg.PotNomGruppo)) = vobjRow.Cells(CInt(infoTabella(EcDitte.eArcGenTg.PotNomGruppo, eDatoTabella.PosizioneRiga))).Value
         End If
 
-        With New frmDettagliGruppo(EcDitte.eArcDB.Gen, mobjCaratterizzazione, dittaRow(0), CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), vobjRow.DataGridView)
+        With New frmDettagliGruppo(EcDitte.eArcDB.Generatori, mobjCaratterizzazione, dittaRow(0), CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), vobjRow.DataGridView)
             ' Returns True only when the dialog is confirmed and the archive is writable. Both
             ' sides are always evaluated.
             If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -240,7 +240,7 @@ Friend Class clsTabGruppiGeneratori
         ShowInsertForm = False
 
         ' Insert mode starts from an empty hashtable.
-        lobjFrm = New frmDettagliGruppo(EcDitte.eArcDB.Gen, mobjCaratterizzazione, lhshtGruppi, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        lobjFrm = New frmDettagliGruppo(EcDitte.eArcDB.Generatori, mobjCaratterizzazione, lhshtGruppi, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
 
         If lobjFrm.ShowDialog() = DialogResult.OK Then
 
@@ -263,19 +263,19 @@ Friend Class clsTabGruppiGeneratori
         Select Case CType(vintCampo, EcDitte.eArcGenTg)
 
             Case EcDitte.eArcGenTg.Ditta
-                StandardViewCommands(eViewCommand.SelezionaDitta, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case EcDitte.eArcGenTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.ModificaData, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case EcDitte.eArcGenTg.PathFileIMG
-                StandardViewCommands(eViewCommand.VisualizzaImmagine, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case EcDitte.eArcGenTg.Scheda
-                StandardViewCommands(eViewCommand.VisualizzaScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case EcDitte.eArcGenTg.Impiego 'Impiego non gestisce la visualizzazione dei dati
-                StandardViewCommands(eViewCommand.SelezionaImpieghi, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameGen))
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, , String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameGen))
             Case EcDitte.eArcGenTg.Combustibile
-                StandardViewCommands(eViewCommand.SelezionaImpieghi, vintCampo, -1, vobjRow, , My.Resources.strCombustibili)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, , My.Resources.strCombustibili)
             Case EcDitte.eArcGenTg.Schema01
-                StandardViewCommands(eViewCommand.VisualizzaSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
             ' These columns have no view command.
             Case EcDitte.eArcGenTg.CombustMain, EcDitte.eArcGenTg.PotutnomMin, EcDitte.eArcGenTg.PotutnomMassima 'default
 
@@ -288,7 +288,7 @@ Friend Class clsTabGruppiGeneratori
         ' of the same row.
         If checkInt(objCurrent.Key) = EcDitte.eArcGenTg.Combustibile Then
             CType(vobjRow.Cells(CType(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = _
-                                creaStrImpieghi(EcDitte.eArcDB.Gen, 0, checkInt(objCurrent.Key), checkInt(objCurrent.Value), _
+                                creaStrImpieghi(EcDitte.eArcDB.Generatori, 0, checkInt(objCurrent.Key), checkInt(objCurrent.Value), _
                                                 checkInt(CType(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(EcDitte.eArcGenTg.CombustMain)), TabHelper).Position), UecTextDataGridViewCell).Value))
         End If
 
@@ -297,7 +297,7 @@ Friend Class clsTabGruppiGeneratori
     Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()
         Get
 
-            Return createNode(CInt(EcDitte.eArcDB.Ute), CInt(eUtenteColonne.UtenteIDMarca), 0, CInt(EcDitte.eArcGenTg.Serie), False)
+            Return createNode(CInt(EcDitte.eArcGenTg.Ditta), CInt(EcDitte.eArcGenTg.UtenteIDMarca), 0, CInt(EcDitte.eArcGenTg.Serie), False)
 
         End Get
     End Property

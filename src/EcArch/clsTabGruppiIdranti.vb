@@ -88,7 +88,7 @@ Friend Class clsTabGruppiIdranti
                         Case EcDitte.eArcIdrantiTg.Impiego
                             ' The stored code goes through checkInt. The cell shows the usage text
                             ' built from it, while Value keeps the number for editing.
-                            CType(mobjNewRecord.Cells(CType(oDict.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArchivio.Idranti, 0, EcDitte.eArcIdrantiTg.Impiego, checkInt(robjDBReader.Item(CType(oDict.Value, TabHelper).NomeCampo)))
+                            CType(mobjNewRecord.Cells(CType(oDict.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Idranti, 0, EcDitte.eArcIdrantiTg.Impiego, checkInt(robjDBReader.Item(CType(oDict.Value, TabHelper).NomeCampo)))
 
                             CType(mobjNewRecord.Cells(CType(oDict.Value, TabHelper).Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader.Item(CType(oDict.Value, TabHelper).NomeCampo))
 
@@ -168,18 +168,18 @@ Friend Class clsTabGruppiIdranti
 
 
             Case EcDitte.eArcIdrantiTg.NomeDitta
-                Me.StandardViewCommands(eViewCommand.MostraGruppo, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIdrantiTg.UltimoAggiornamento
-                Me.StandardViewCommands(eViewCommand.EditValore, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
 
             Case EcDitte.eArcIdrantiTg.PathFileimg
-                Me.StandardViewCommands(eViewCommand.InserisciFile, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIdrantiTg.Scheda
-                Me.StandardViewCommands(eViewCommand.ShowWebLink, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIdrantiTg.Impiego
                 ' Only the usage column passes a title, which the checklist editor receives as
                 ' "Impieghi idrante".
-                Me.StandardViewCommands(eViewCommand.ShowCheckList, vintCampo, -1, vobjRow, "", "Impieghi idrante", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "Impieghi idrante", Nothing, -100)
             ' IdGruppo, Serie and Tipo have no cell command.
             Case Else
         End Select
@@ -188,7 +188,7 @@ Friend Class clsTabGruppiIdranti
     Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()
         Get
             ' Nodes go under the manufacturer level, built from the IdGruppo and Serie columns.
-            Nodes = Me.createNode(eArchivioTree.NODI_DITTA, -1, EcDitte.eArcIdrantiTg.IdGruppo, EcDitte.eArcIdrantiTg.Serie, False)
+            Nodes = Me.createNode(EcDitte.eArcIdrantiTg.NomeDitta, -1, EcDitte.eArcIdrantiTg.IdGruppo, EcDitte.eArcIdrantiTg.Serie, False)
         End Get
 
     End Property

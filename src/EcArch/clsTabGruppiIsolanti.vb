@@ -72,7 +72,7 @@ Friend Class clsTabGruppiIsolanti
                         Case EcDitte.eArcIsolTg.Impiego
                             ' The cell shows the usage text built from the stored code, while
                             ' Value keeps the checkInt number.
-                            CType(mobjNewRecord.Cells(CType(oDict.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArchivio.Isolanti, 0, EcDitte.eArcIsolTg.Impiego, checkInt(robjDBReader.Item(CType(oDict.Value, TabHelper).NomeCampo)))
+                            CType(mobjNewRecord.Cells(CType(oDict.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Isolanti, 0, EcDitte.eArcIsolTg.Impiego, checkInt(robjDBReader.Item(CType(oDict.Value, TabHelper).NomeCampo)))
                             CType(mobjNewRecord.Cells(CType(oDict.Value, TabHelper).Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader.Item(CType(oDict.Value, TabHelper).NomeCampo))
                         Case Else
                             ' Remaining columns are converted by checkNull according to each
@@ -138,16 +138,16 @@ Friend Class clsTabGruppiIsolanti
 
         Select Case CType(vintCampo, EcDitte.eArcIsolTg)
             Case EcDitte.eArcIsolTg.NomeDitta
-                Me.StandardViewCommands(eViewCommand.MostraGruppo, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIsolTg.UltimoAggiornamento
-                Me.StandardViewCommands(eViewCommand.EditValore, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIsolTg.PathFileimg
-                Me.StandardViewCommands(eViewCommand.InserisciFile, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIsolTg.Scheda
-                Me.StandardViewCommands(eViewCommand.ShowWebLink, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case EcDitte.eArcIsolTg.Impiego
                 ' Unlike the other group tables, no title is passed to the checklist editor here.
-                Me.StandardViewCommands(eViewCommand.ShowCheckList, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Else
                 'DO Nothing
         End Select
@@ -157,7 +157,7 @@ Friend Class clsTabGruppiIsolanti
     Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()
         Get
             ' There is no Serie column, so IdGruppo is passed for both column arguments.
-            Nodes = Me.createNode(eArchivioTree.NODI_DITTA, -1, EcDitte.eArcIsolTg.IdGruppo, EcDitte.eArcIsolTg.IdGruppo, False)
+            Nodes = Me.createNode(EcDitte.eArcIsolTg.NomeDitta, -1, EcDitte.eArcIsolTg.IdGruppo, EcDitte.eArcIsolTg.IdGruppo, False)
         End Get
 
     End Property

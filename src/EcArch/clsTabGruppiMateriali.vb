@@ -14,7 +14,7 @@ Friend Class clsTabGruppiMateriali
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
 
-        MyBase.New(eArcDB.Materiali, eArcTable.MateriPagine, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Materiali, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
     End Sub
 
@@ -53,7 +53,7 @@ Friend Class clsTabGruppiMateriali
         mstrJoinedTables = "select * from " & Me.Name & ", (select codice,ditta from " & modUtility.NomeDitta & ") as c where " & Me.Name & ".idmarca=c.codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
 
         ' Columns are built only once the map holds every field.
-        createCols(eArcDB.Materiali, eArcTable.MateriPagine)
+        createCols(eArcDB.Materiali, eArcTable.Gruppi)
 
         If DataBase.ArcReadOnly Then CampoReadOnly(eArcMatGruppoTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
 
@@ -81,7 +81,7 @@ Friend Class clsTabGruppiMateriali
                 dic = objEnumerator.Current
 
                 If CType(dic.Value, TabHelper).Position >= 0 Then
-                    Select Case CType(dic.Key, eArcMatTg)
+                    Select Case CType(dic.Key, eArcMatGruppoTg)
 
                         Case eArcMatGruppoTg.Famiglia
                             ' Famiglia is shown through the cell's SelectedValue rather than
@@ -104,7 +104,7 @@ Friend Class clsTabGruppiMateriali
                         Case eArcMatGruppoTg.Impiego
                             ' The number is kept in Value; the readable list of uses is built only
                             ' for display.
-                            CType(objRow.Cells(CType(dic.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Materiali, eArcTable.MateriPagine, eArcMatGruppoTg.Impiego, checkInt(robjDBReader.Item(CType(dic.Value, TabHelper).NomeCampo)))
+                            CType(objRow.Cells(CType(dic.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Materiali, eArcTable.Gruppi, eArcMatGruppoTg.Impiego, checkInt(robjDBReader.Item(CType(dic.Value, TabHelper).NomeCampo)))
                             objRow.Cells(CType(dic.Value, TabHelper).Position).Value = checkInt(robjDBReader.Item(CType(dic.Value, TabHelper).NomeCampo))
 
                         Case Else
@@ -177,13 +177,13 @@ Friend Class clsTabGruppiMateriali
         Dim frmClassi As Form = Nothing
         Dim dct As Hashtable
 
-        Select Case CType(vintCampo, eArcMatTg)
+        Select Case CType(vintCampo, eArcMatGruppoTg)
             Case eArcMatGruppoTg.Ditta
-                StandardViewCommands(eViewCommand.Dettagli, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "")
             Case eArcMatGruppoTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.CercaUltimoAggiornamento, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "")
             Case eArcMatGruppoTg.PathFileIMG
-                StandardViewCommands(eViewCommand.Foto, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "")
 
             Case eArcMatGruppoTg.TipoDis
                 ' The current drawing type is passed in, and the form follows the archive's
@@ -197,18 +197,18 @@ Friend Class clsTabGruppiMateriali
                     vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcMatGruppoTg.TipoDis)), TabHelper).Position).Value = CType(frmClassi, frmTipoDisegno).Classe
                     dct = New Hashtable
                     dct.Add(17, CType(frmClassi, frmTipoDisegno).Classe)
-                    modArchivi.UpdateDato(eArcDB.Materiali, eArcTable.MateriElementi, dct, "@" & 1 & "@=" & checkString(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcMatGruppoTg.Pagina)), TabHelper).Position).Value))
+                    modArchivi.UpdateDato(eArcDB.Materiali, eArcTable.Elementi, dct, "@" & 1 & "@=" & checkString(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcMatGruppoTg.Pagina)), TabHelper).Position).Value))
                 End If
 
                 Exit Select
 
             Case eArcMatGruppoTg.Scheda
                 'serve la scheda: richiama l'uploader
-                StandardViewCommands(eViewCommand.Upload, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "")
 
             Case eArcMatGruppoTg.Impiego
                 'mando in esecuzione Documenti
-                StandardViewCommands(eViewCommand.Documenti, vintCampo, -1, vobjRow, "", "", Nothing, eCodServizio.SelezioneImpieghi)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, eArcMatTi.enuImpiego)
 
             ' These fields, like any code not listed, run no command.
             Case eArcMatGruppoTg.NormaUni, eArcMatGruppoTg.IDMarca, eArcMatGruppoTg.Descrizione
@@ -231,7 +231,7 @@ Friend Class clsTabGruppiMateriali
 
         Dim Valore As Boolean
 
-        Select Case CType(vintcodiceCampo, eArcMatTg)
+        Select Case CType(vintcodiceCampo, eArcMatGruppoTg)
 
             Case eArcMatGruppoTg.Famiglia
                 If Not vobjValore Is Nothing Then Valore = True Else Valore = False

@@ -143,17 +143,17 @@ Namespace EcArch
             ' Each clickable column starts one standard command. Other fields do nothing.
             Select Case CType(vintCampo, eArcPannFotTg)
                 Case eArcPannFotTg.Ditta
-                    StandardViewCommands(modConstants.eViewCommand.Downloads, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannFotTg.UltimoAggiornamento
-                    StandardViewCommands(modConstants.eViewCommand.Update, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannFotTg.PathFileIMG
-                    StandardViewCommands(modConstants.eViewCommand.EditFileImmagine, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannFotTg.Scheda
-                    StandardViewCommands(modConstants.eViewCommand.EditFileScheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannFotTg.Impiego
-                    StandardViewCommands(modConstants.eViewCommand.Impiego, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannFotTg.Schema01
-                    StandardViewCommands(modConstants.eViewCommand.EditFileSchema, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.Schemi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 ' Serie, Descrizione and Tipo are listed with no command, so clicking them does
                 ' nothing.
                 Case eArcPannFotTg.Serie, eArcPannFotTg.Descrizione, eArcPannFotTg.Tipo

@@ -11,7 +11,7 @@ Namespace EcArch
         Inherits clsGenericTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.PannelliSoffitto, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.PannSoffitto, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
         End Sub
 
@@ -31,7 +31,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(CInt(eArcPannSoffittoTg.Impiego), New TabHelper("Impiego", VariantType.Long, False, False, False))
 
             ' All fields are registered before the columns are created.
-            createCols(eArcDB.PannelliSoffitto, eArcTable.Gruppi)
+            createCols(eArcDB.PannSoffitto, eArcTable.Gruppi)
 
             ' In a read-only archive the last-update column is locked as well.
             If DataBase.ArcReadOnly = True Then
@@ -68,7 +68,7 @@ Namespace EcArch
                             ' The cell shows the text from creaStrImpieghi, and Value holds the
                             ' integer code from checkInt.
                             Case eArcPannSoffittoTg.Impiego
-                                CType(vobjRow.Cells(vintColIndex), ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.PannelliSoffitto, eArcTable.Gruppi, eArcPannSoffittoTg.Impiego, checkInt(robjDBReader(CType(vobjkey.Value, TabHelper).NomeCampo)))
+                                CType(vobjRow.Cells(vintColIndex), ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.PannSoffitto, eArcTable.Gruppi, eArcPannSoffittoTg.Impiego, checkInt(robjDBReader(CType(vobjkey.Value, TabHelper).NomeCampo)))
                                 vobjRow.Cells(vintColIndex).Value = checkInt(robjDBReader(CType(vobjkey.Value, TabHelper).NomeCampo))
                             Case Else
                                 vobjRow.Cells(vintColIndex).Value = checkNull(robjDBReader(CType(vobjkey.Value, TabHelper).NomeCampo), CType(vobjkey.Value, TabHelper).TipoCampo)
@@ -93,7 +93,7 @@ Namespace EcArch
             ' Looks the row up by Pagina. With id 12 the filter ends in "@=12".
             vobjDati = FiltraDati("@" & eArcPannSoffittoTg.Pagina & "@=" & vintMarcaId, String.Empty)
             ' An empty filter result makes vobjDati(0) throw, so the row must exist in the data.
-            objfrmSheet = New frmDettagliGruppo(eArcDB.PannelliSoffitto, mobjCaratterizzazione, vobjDati(0), _
+            objfrmSheet = New frmDettagliGruppo(eArcDB.PannSoffitto, mobjCaratterizzazione, vobjDati(0), _
                                     IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             If objfrmSheet.ShowDialog = System.Windows.Forms.DialogResult.OK And DataBase.ArcReadOnly = False Then
                 vblnRes = True
@@ -109,7 +109,7 @@ Namespace EcArch
             Dim vobjDati As New Hashtable
             Dim vblnRes As Boolean
             vblnRes = False
-            objfrmInsertMarca = New frmDettagliGruppo(eArcDB.PannelliSoffitto, mobjCaratterizzazione, vobjDati, modConstants.eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+            objfrmInsertMarca = New frmDettagliGruppo(eArcDB.PannSoffitto, mobjCaratterizzazione, vobjDati, modConstants.eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             If objfrmInsertMarca.ShowDialog() = DialogResult.OK Then
                 ' The values are copied out of the dialog, then inserted, and then shown in the
                 ' row, in that order.
@@ -126,15 +126,15 @@ Namespace EcArch
             ' Each clickable column maps to one standard command. Other fields start none.
             Select Case CType(vintCampo, eArcPannSoffittoTg)
                 Case eArcPannSoffittoTg.Ditta
-                    StandardViewCommands(modConstants.eViewCommand.Downloads, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannSoffittoTg.UltimoAggiornamento
-                    StandardViewCommands(modConstants.eViewCommand.Update, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannSoffittoTg.PathFileIMG
-                    StandardViewCommands(modConstants.eViewCommand.EditFileImmagine, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannSoffittoTg.Scheda
-                    StandardViewCommands(modConstants.eViewCommand.EditFileScheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcPannSoffittoTg.Impiego
-                    StandardViewCommands(modConstants.eViewCommand.Impiego, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(modConstants.eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 ' Serie and Descrizione are listed with no command.
                 Case eArcPannSoffittoTg.Serie, eArcPannSoffittoTg.Descrizione
             End Select

@@ -11,7 +11,7 @@ Friend Class clsTabGruppiPannSol
     Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                     ByVal vobjTipoFinestra As eCodFinestra, _
                     ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Pannelli_Solari, eArcTable.PaginePannSolTg, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Pannelli_Solari, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
         ' Cleared first so a repeated call rebuilds the map; Add rejects a key that is already
@@ -33,7 +33,7 @@ Friend Class clsTabGruppiPannSol
         mobjCaratterizzazione.Add(eArcPannSolTg.PaginePannSolTg_Schema02, New TabHelper("Schema02", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(eArcPannSolTg.PaginePannSolTg_Schema03, New TabHelper("Schema03", VariantType.String, False, False, False))
 
-        createCols(eArcDB.Pannelli_Solari, eArcTable.PaginePannSolTg)
+        createCols(eArcDB.Pannelli_Solari, eArcTable.Gruppi)
 
         ' The update-time column is locked only when the whole archive is read-only.
         If DataBase.ArcReadOnly Then
@@ -74,7 +74,7 @@ Friend Class clsTabGruppiPannSol
                             Case eArcPannSolTg.PaginePannSolTg_Impiego
                                 ' The readable list of uses goes to DisplayValue, and the integer
                                 ' stays in Value for later commands.
-                                CType(lrow.Cells(DirectCast(.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Pannelli_Solari, eArcTable.PaginePannSolTg, eArcPannSolTg.PaginePannSolTg_Impiego, checkInt(robjDBReader(DirectCast(.Value, TabHelper).NomeCampo)))
+                                CType(lrow.Cells(DirectCast(.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Pannelli_Solari, eArcTable.Gruppi, eArcPannSolTg.PaginePannSolTg_Impiego, checkInt(robjDBReader(DirectCast(.Value, TabHelper).NomeCampo)))
                                 CType(lrow.Cells(DirectCast(.Value, TabHelper).Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader(DirectCast(.Value, TabHelper).NomeCampo))
                             Case Else
                                 lrow.Cells(DirectCast(.Value, TabHelper).Position).Value = checkNull(robjDBReader(DirectCast(.Value, TabHelper).NomeCampo), DirectCast(.Value, TabHelper).TipoCampo)
@@ -135,17 +135,17 @@ Friend Class clsTabGruppiPannSol
         ' Columns not listed here, Schema02 and Schema03 among them, have no command.
         Select Case vintCampo
             Case eArcPannSolTg.PaginePannSolTg_Marca
-                StandardViewCommands(eViewCommand.ViewDetails, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcPannSolTg.PaginePannSolTg_UpdTime
-                StandardViewCommands(eViewCommand.ViewLastUpdate, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcPannSolTg.PaginePannSolTg_PathFileIMG
-                StandardViewCommands(eViewCommand.SelectImageFile, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case eArcPannSolTg.PaginePannSolTg_SchedaTecnica
-                StandardViewCommands(eViewCommand.ViewFile, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case eArcPannSolTg.PaginePannSolTg_Impiego
-                StandardViewCommands(eViewCommand.ViewCorrelations, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
             Case eArcPannSolTg.PaginePannSolTg_Schema01
-                StandardViewCommands(eViewCommand.ViewSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
         End Select
     End Sub
     Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()

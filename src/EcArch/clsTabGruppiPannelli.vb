@@ -14,7 +14,7 @@ Friend Class clsTabGruppiPannelli
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
 
-        MyBase.New(eArcDB.Pannelli, eArcTable.PannelliPagine, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Pannelli, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
     End Sub
 
@@ -41,7 +41,7 @@ Friend Class clsTabGruppiPannelli
         mobjCaratterizzazione.Add(CInt(eArcPannGruppoTg.Impiego), New TabHelper("Impiego", VariantType.Long, False, False, False))
 
         ' Columns are built only once the map holds every field.
-        createCols(eArcDB.Pannelli, eArcTable.PannelliPagine)
+        createCols(eArcDB.Pannelli, eArcTable.Gruppi)
 
         If DataBase.ArcReadOnly Then CampoReadOnly(eArcPannGruppoTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
 
@@ -70,7 +70,7 @@ Friend Class clsTabGruppiPannelli
 
                 If CType(dic.Value, TabHelper).Position >= 0 Then
 
-                    Select Case CType(dic.Key, eArcPannTg)
+                    Select Case CType(dic.Key, eArcPannGruppoTg)
 
                         Case eArcPannGruppoTg.PathFileIMG, eArcPannGruppoTg.Scheda
 
@@ -87,7 +87,7 @@ Friend Class clsTabGruppiPannelli
                         Case eArcPannGruppoTg.Impiego
                             ' The number is kept in Value; the readable list of uses is built only
                             ' for display.
-                            CType(objRow.Cells(CType(dic.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Pannelli, eArcTable.PannelliPagine, eArcPannGruppoTg.Impiego, checkInt(robjDBReader.Item(CType(dic.Value, TabHelper).NomeCampo)))
+                            CType(objRow.Cells(CType(dic.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Pannelli, eArcTable.Gruppi, eArcPannGruppoTg.Impiego, checkInt(robjDBReader.Item(CType(dic.Value, TabHelper).NomeCampo)))
                             objRow.Cells(CType(dic.Value, TabHelper).Position).Value = checkInt(robjDBReader.Item(CType(dic.Value, TabHelper).NomeCampo))
 
                         Case Else
@@ -158,19 +158,19 @@ Friend Class clsTabGruppiPannelli
     ''' </summary>
     Public Overrides Sub ViewExecuteCommand(ByVal vintCampo As Integer, ByVal vobjRow As DataGridViewRow, ByVal vobjGRuppiRow As DataGridViewRow, Optional ByVal GruppiTbl As IGenericTable = Nothing, Optional ByVal ElementsGrid As ECGrid.UecDataGridView = Nothing)
 
-        Select Case CType(vintCampo, eArcPannTg)
+        Select Case CType(vintCampo, eArcPannGruppoTg)
             Case eArcPannGruppoTg.Ditta
-                StandardViewCommands(eViewCommand.Dettagli, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "")
             Case eArcPannGruppoTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.CercaUltimoAggiornamento, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "")
             Case eArcPannGruppoTg.PathFileIMG
-                StandardViewCommands(eViewCommand.Foto, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "")
             Case eArcPannGruppoTg.Scheda
                 'serve la scheda: richiama l'uploader
-                StandardViewCommands(eViewCommand.Upload, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "")
             Case eArcPannGruppoTg.Impiego
                 'mando in esecuzione Documenti
-                StandardViewCommands(eViewCommand.Documenti, vintCampo, -1, vobjRow, "")
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "")
             Case eArcPannGruppoTg.Serie, eArcPannGruppoTg.IDMarca
         End Select
 

@@ -12,7 +12,7 @@ Friend Class clsTabGruppiPiccoliElementi
     Public Sub New(ByRef robjArchivio As clsGenericArchive, _
                     ByVal vobjTipoFinestra As eCodFinestra, _
                     ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Piccoli_Elementi, eArcTable.PiccoliElementiTg, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Piccoli_Elementi, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
         ' Cleared first so a repeated call rebuilds the map; Add rejects a key that is already
@@ -28,7 +28,7 @@ Friend Class clsTabGruppiPiccoliElementi
         mobjCaratterizzazione.Add(eArcPiccoliElementiTg.PiccoliElemTg_Scheda, New TabHelper("Scheda", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(eArcPiccoliElementiTg.PiccoliElemTg_Impiego, New TabHelper("Impiego", VariantType.Long, False, False, False))
 
-        createCols(eArcDB.Piccoli_Elementi, eArcTable.PiccoliElementiTg)
+        createCols(eArcDB.Piccoli_Elementi, eArcTable.Gruppi)
 
         ' The update-time column is locked only when the whole archive is read-only.
         If DataBase.ArcReadOnly Then
@@ -117,13 +117,13 @@ Friend Class clsTabGruppiPiccoliElementi
         ' Impiego and Descrizione have no command here.
         Select Case vintCampo
             Case eArcPiccoliElementiTg.PiccoliElemTg_Marca
-                StandardViewCommands(eViewCommand.ViewDetails, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcPiccoliElementiTg.PiccoliElemTg_UpdTime
-                StandardViewCommands(eViewCommand.ViewLastUpdate, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcPiccoliElementiTg.PiccoliElemTg_PathFileIMG
-                StandardViewCommands(eViewCommand.SelectImageFile, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case eArcPiccoliElementiTg.PiccoliElemTg_Scheda
-                StandardViewCommands(eViewCommand.ViewFile, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
         End Select
     End Sub
     Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()

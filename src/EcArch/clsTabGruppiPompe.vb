@@ -18,7 +18,7 @@ Friend Class clsTabGruppiPompe
     Inherits clsGenericTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Pompe, eArcTable.Pagine, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Pompe, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -144,19 +144,19 @@ Friend Class clsTabGruppiPompe
         ' Fields not listed here have no command, and the call does nothing.
         Select Case vintCampo
             Case eArcPompeTg.Ditta
-                StandardViewCommands(eViewCommand.MarcheDistributori, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcPompeTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.UltimoAgGruppo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcPompeTg.PathFileIMG
-                StandardViewCommands(eViewCommand.ImmagineGruppo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case eArcPompeTg.Elettronica
-                StandardViewCommands(eViewCommand.ElettronicaGruppo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NotValue, vintCampo, -1, vobjRow)
             Case eArcPompeTg.Scheda
-                StandardViewCommands(eViewCommand.SchedaGruppo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case eArcPompeTg.Impiego
-                StandardViewCommands(eViewCommand.ElementiCombo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
             Case eArcPompeTg.Schema01
-                StandardViewCommands(eViewCommand.SchemaGruppo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
         End Select
     End Sub
 
@@ -176,7 +176,7 @@ Friend Class clsTabGruppiPompe
 
     Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()
         Get
-            Return createNode(eArcGruppi.Pompe, -1, eArcPompeTg.Pagina, eArcPompeTg.Tipo, False)
+            Return createNode(eArcPompeTg.Ditta, -1, eArcPompeTg.Pagina, eArcPompeTg.Tipo, False)
         End Get
     End Property
 

@@ -7,7 +7,7 @@ Imports Valvano.EcLib
 
 Namespace EcArch
     ''' <summary>
-    ''' Grid table for the heat pump catalogue pages in the DBCalcoloPompaCalore database, one row
+    ''' Grid table for the heat pump catalogue pages in the PompeCalore database, one row
     ''' per page record.
     ''' </summary>
     Friend Class clsTabGruppiPompeCalore
@@ -19,7 +19,7 @@ Namespace EcArch
         ''' </summary>
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
             ' Nome della tabella con la definizione delle pagine
-            MyBase.New(eArcDB.DBCalcoloPompaCalore, eArcTable.TabPagineMain, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.PompeCalore, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
         End Sub
 
         ''' <summary>
@@ -73,7 +73,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(17, New TabHelper("Schema03", VariantType.String, False, False, False))
 
             ' Crea le colonne
-            createCols(eArcDB.DBCalcoloPompaCalore, eArcTable.TabPagineMain)
+            createCols(eArcDB.PompeCalore, eArcTable.Gruppi)
 
             ' Imposta i campi non modificabili dall'utente
             If DataBase.ArcReadOnly = True Then
@@ -127,19 +127,19 @@ Namespace EcArch
                         ' from it.
                         Case eArcPompeCaloreTg.Impiego
                             ' Impiego
-                            Dim strTestoImp As String = creaStrImpieghi(eArcDB.DBCalcoloPompaCalore, 0, eArcPompeCaloreTg.Impiego, checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)))
+                            Dim strTestoImp As String = creaStrImpieghi(eArcDB.PompeCalore, 0, eArcPompeCaloreTg.Impiego, checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)))
                             CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = strTestoImp
                             objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position).Value = checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo))
                         Case eArcPompeCaloreTg.Servizio
                             ' Servizio
-                            CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.DBCalcoloPompaCalore, 0, CType(objCurrent.Key, eArcPompeCaloreTg), checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)))
+                            CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.PompeCalore, 0, CType(objCurrent.Key, eArcPompeCaloreTg), checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)))
                             objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position).Value = checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo))
                         ' The text also depends on the main fuel variant. It is read from the same
                         ' reader record, so that column must be in the query even if it is not
                         ' visible.
                         Case eArcPompeCaloreTg.Combustibile
                             ' Combustibile
-                            CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.DBCalcoloPompaCalore, 0, CType(objCurrent.Key, eArcPompeCaloreTg), checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)), checkInt(robjDBReader(DirectCast(mobjCaratterizzazione(eArcPompeCaloreTg.VarCombustibileMain), TabHelper).NomeCampo)))
+                            CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.PompeCalore, 0, CType(objCurrent.Key, eArcPompeCaloreTg), checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)), checkInt(robjDBReader(DirectCast(mobjCaratterizzazione(eArcPompeCaloreTg.VarCombustibileMain), TabHelper).NomeCampo)))
                             objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position).Value = checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo))
                         ' Cell enabling runs on the partly filled row, right after the pump type
                         ' value is stored.
@@ -188,7 +188,7 @@ Namespace EcArch
             objInfo = FiltraDati("@" & eArcPompeCaloreTg.Pagina & "@=" & intKey, String.Empty)
 
             ' Carica i valori correnti nella finestra
-            FormSer = New frmDettagliGruppo(eArcDB.DBCalcoloPompaCalore, mobjCaratterizzazione, objInfo(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
+            FormSer = New frmDettagliGruppo(eArcDB.PompeCalore, mobjCaratterizzazione, objInfo(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
             ' "And" does not short-circuit, but the dialog is always shown anyway. On a read-only
             ' archive an OK still returns False.
             If FormSer.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -209,7 +209,7 @@ Namespace EcArch
 
             htbValori = New Collections.Hashtable
             ' Carica i valori correnti nella finestra
-            FormSer = New frmDettagliGruppo(eArcDB.DBCalcoloPompaCalore, mobjCaratterizzazione, htbValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+            FormSer = New frmDettagliGruppo(eArcDB.PompeCalore, mobjCaratterizzazione, htbValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             If FormSer.ShowDialog = DialogResult.OK Then
                 ' The dialog values are copied into a new table before they are inserted and
                 ' shown.
@@ -232,37 +232,37 @@ Namespace EcArch
             Select Case CType(vintCampo, eArcPompeCaloreTg)
 
                 Case eArcPompeCaloreTg.Ditta
-                    StandardViewCommands(eViewCommand.SelezioneArc, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
 
                 Case eArcPompeCaloreTg.Ultimo_Aggiornamento
-                    StandardViewCommands(eViewCommand.AggiornamentoTabella, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
 
                 Case eArcPompeCaloreTg.Scheda
-                    StandardViewCommands(eViewCommand.ApriScheda, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
                 Case eArcPompeCaloreTg.PathFileIMG
                     ' The field code passed is the same as vintCampo, which equals PathFileIMG in
                     ' this branch.
-                    StandardViewCommands(eViewCommand.SelezioneImg, CInt(eArcPompeCaloreTg.PathFileIMG), -1, vobjRow)
+                    StandardViewCommands(eViewCommand.IMG, CInt(eArcPompeCaloreTg.PathFileIMG), -1, vobjRow)
 
                 Case eArcPompeCaloreTg.Impiego
                     ' Impiego
-                    StandardViewCommands(eViewCommand.SelezioneMultiplaTabella, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
 
 
                 ' Servizio and Combustibile use the same multiple choice as Impiego, with a
                 ' resource title for the picker.
                 Case eArcPompeCaloreTg.Servizio
                     'servizio
-                    StandardViewCommands(eViewCommand.SelezioneMultiplaTabella, vintCampo, -1, vobjRow, "", My.Resources.strServizi)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", My.Resources.strServizi)
 
 
                 Case eArcPompeCaloreTg.Combustibile
                     'combustibile
-                    StandardViewCommands(eViewCommand.SelezioneMultiplaTabella, vintCampo, -1, vobjRow, "", My.Resources.strCombustibili)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", My.Resources.strCombustibili)
 
                 Case eArcPompeCaloreTg.Schema01 'Path schema
-                    StandardViewCommands(eViewCommand.ApriSchema, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
 
                 Case Else
             End Select
@@ -276,11 +276,11 @@ Namespace EcArch
         ''' </summary>
         Public Overrides Sub UpdateFieldDisplayValue(ByVal vobjRow As System.Windows.Forms.DataGridViewRow, ByVal objCurrent As System.Collections.DictionaryEntry)
             If CheckInt(objCurrent.Key) = eArcPompeCaloreTg.Servizio Then
-                CType(vobjRow.Cells(DirectCast(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.DBCalcoloPompaCalore, 0, CheckInt(objCurrent.Key), CheckInt(objCurrent.Value))
+                CType(vobjRow.Cells(DirectCast(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.PompeCalore, 0, CheckInt(objCurrent.Key), CheckInt(objCurrent.Value))
             ElseIf CheckInt(objCurrent.Key) = eArcPompeCaloreTg.Combustibile Then
                 ' The fuel text reads the main fuel variant from this row's cell, so that cell
                 ' must already hold the current value.
-                CType(vobjRow.Cells(DirectCast(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.DBCalcoloPompaCalore, 0, CheckInt(objCurrent.Key), CheckInt(objCurrent.Value), CheckInt(DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(eArcPompeCaloreTg.VarCombustibileMain), TabHelper).Position), UecTextDataGridViewCell).Value))
+                CType(vobjRow.Cells(DirectCast(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.PompeCalore, 0, CheckInt(objCurrent.Key), CheckInt(objCurrent.Value), CheckInt(DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(eArcPompeCaloreTg.VarCombustibileMain), TabHelper).Position), UecTextDataGridViewCell).Value))
             End If
 
             Return

@@ -7,7 +7,7 @@ Imports Valvano.EcLib
 
 Namespace EcArch
     ''' <summary>
-    ''' Grid table for the radiator catalogue pages in the DBRadiatori database, one row per page
+    ''' Grid table for the radiator catalogue pages in the Radiatori database, one row per page
     ''' record.
     ''' </summary>
     Friend Class clsTabGruppiRadiatori
@@ -15,7 +15,7 @@ Namespace EcArch
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
             ' Nome della tabella con la definizione delle pagine
-            MyBase.New(eArcDB.DBRadiatori, eArcTable.TabPagineMain, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.Radiatori, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
         End Sub
 
         ''' <summary>
@@ -53,7 +53,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(eArcRadiatTg.Schema03, New TabHelper("Schema03", VariantType.String, False, False, False))
 
             ' Crea le colonne
-            createCols(eArcDB.DBRadiatori, eArcTable.TabPagineMain)
+            createCols(eArcDB.Radiatori, eArcTable.Gruppi)
 
             ' Imposta i campi non modificabili dall'utente
             If DataBase.ArcReadOnly = True Then
@@ -106,7 +106,7 @@ Namespace EcArch
                         ' built from it.
                         Case eArcRadiatTg.Impiego
                             ' Impiego
-                            CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.DBRadiatori, 0, eArcRadiatTg.Impiego, checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)))
+                            CType(objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Radiatori, 0, eArcRadiatTg.Impiego, checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo)))
                             objNewRow.Cells(DirectCast(objCurrent.Value, TabHelper).Position).Value = checkInt(robjDBReader(DirectCast(objCurrent.Value, TabHelper).NomeCampo))
                         Case Else
 
@@ -145,7 +145,7 @@ Namespace EcArch
             objInfo = FiltraDati("@" & eArcRadiatTg.Pagina & "@=" & intKey, String.Empty)
 
             ' Carica i valori correnti nella finestra
-            FormSer = New frmDettagliGruppo(eArcDB.DBRadiatori, mobjCaratterizzazione, objInfo(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
+            FormSer = New frmDettagliGruppo(eArcDB.Radiatori, mobjCaratterizzazione, objInfo(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
             ' On a read-only archive an OK still returns False, so no refresh follows.
             If FormSer.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 ' Rinfresco
@@ -165,7 +165,7 @@ Namespace EcArch
 
             htbValori = New Collections.Hashtable
             ' Carica i valori correnti nella finestra
-            FormSer = New frmDettagliGruppo(eArcDB.DBRadiatori, mobjCaratterizzazione, htbValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+            FormSer = New frmDettagliGruppo(eArcDB.Radiatori, mobjCaratterizzazione, htbValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             If FormSer.ShowDialog = DialogResult.OK Then
                 ' The dialog values are copied into a new table before they are inserted and
                 ' shown.
@@ -188,25 +188,25 @@ Namespace EcArch
             Select Case CType(vintCampo, eArcRadiatTg)
 
                 Case eArcRadiatTg.Ditta
-                    StandardViewCommands(eViewCommand.SelezioneArc, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
 
                 Case eArcRadiatTg.Ultimo_Aggiornamento
-                    StandardViewCommands(eViewCommand.AggiornamentoTabella, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
 
                 Case eArcRadiatTg.Scheda
-                    StandardViewCommands(eViewCommand.ApriScheda, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
                 Case eArcRadiatTg.PathFileIMG
                     ' The field code passed is the same as vintCampo, which equals PathFileIMG in
                     ' this branch.
-                    StandardViewCommands(eViewCommand.SelezioneImg, CInt(eArcRadiatTg.PathFileIMG), -1, vobjRow)
+                    StandardViewCommands(eViewCommand.IMG, CInt(eArcRadiatTg.PathFileIMG), -1, vobjRow)
 
                 Case eArcRadiatTg.Impiego
                     ' Impiego
-                    StandardViewCommands(eViewCommand.SelezioneMultiplaTabella, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
 
                 Case eArcRadiatTg.Schema01 'Path schema
-                    StandardViewCommands(eViewCommand.ApriSchema, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
 
             End Select
 

@@ -17,7 +17,7 @@ Namespace EcArch
                        ByVal vobjTipoFinestra As modConstants.eCodFinestra, _
                        ByVal vblnAllReadOnly As Boolean)
 
-            MyBase.New(eArcDB.GruppiRefrigeratori, eArcTable.None, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.Refrigeratori, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
         End Sub
 
@@ -53,7 +53,7 @@ Namespace EcArch
             mstrJoinedTables = "select * " & _
             "from(select * from " & Me.Name & " " & _
             "left join (SELECT pagina as pag, max(potnominale) as ma, min(potnominale) as mi " & _
-            "FROM " & modUtility.creaNome(eArcDB.GruppiRefrigeratori, eArcTable.Dati, "DATI") & " " & _
+            "FROM " & modUtility.creaNome(eArcDB.Refrigeratori, eArcTable.Elementi, "DATI") & " " & _
             "GROUP BY pagina)as f on " & Me.Name & ".pagina=f.pag) as " & Me.Name & " " & _
             "inner join (select codice,ditta from " & modUtility.NomeDitta & ") as " & modUtility.NomeDitta & " " & _
             "on " & Me.Name & ".idmarca=" & modUtility.NomeDitta & ".codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
@@ -65,7 +65,7 @@ Namespace EcArch
             ' written on that name still apply to the joined result.
             mblnCondixioniPrecedenti = False
             'toglie in automatico la colonna del join per le ditte 20/09/2011
-            createCols(eArcDB.GruppiRefrigeratori, eArcTable.None)
+            createCols(eArcDB.Refrigeratori, eArcTable.Gruppi)
             If DataBase.ArcReadOnly Then
                 CampoReadOnly(eArcRefrigTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
             End If
@@ -152,7 +152,7 @@ Namespace EcArch
                         Case eArcRefrigTg.Impiego
                             ' The display shows the usage text built for the code, while Value
                             ' keeps the integer code.
-                            DirectCast(objRow.Cells(DirectCast(de.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.GruppiRefrigeratori, eArcTable.None, eArcRefrigTg.Impiego, modUtility.checkInt(robjDBReader.Item(DirectCast(de.Value, TabHelper).NomeCampo)))
+                            DirectCast(objRow.Cells(DirectCast(de.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Refrigeratori, eArcTable.Gruppi, eArcRefrigTg.Impiego, modUtility.checkInt(robjDBReader.Item(DirectCast(de.Value, TabHelper).NomeCampo)))
                             objRow.Cells(DirectCast(de.Value, TabHelper).Position).Value = modUtility.checkInt(robjDBReader.Item(DirectCast(de.Value, TabHelper).NomeCampo))
                         Case Else
                             ' Every other field is converted to its declared TipoCampo by
@@ -193,7 +193,7 @@ Namespace EcArch
                 objListItem(eArcRefrigTg.RangePot) = vobjRow.Cells(infoTabella(eArcRefrigTg.RangePot, eDatoTabella.PosizioneRiga)).Value
             End If
             ' Catalogue databases open the Valvano detail mode; all others open the user mode.
-            objdettagli = New frmDettagliGruppo(eArcDB.GruppiRefrigeratori, _
+            objdettagli = New frmDettagliGruppo(eArcDB.Refrigeratori, _
                                                 mobjCaratterizzazione, _
                                                 objColl.Item(0), _
                                                 IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
@@ -217,7 +217,7 @@ Namespace EcArch
             Dim objColl As New Hashtable
             Dim objdettagli As frmDettagliGruppo
             Dim blnReturn As Boolean = False
-            objdettagli = New frmDettagliGruppo(eArcDB.GruppiRefrigeratori, _
+            objdettagli = New frmDettagliGruppo(eArcDB.Refrigeratori, _
                                               mobjCaratterizzazione, _
                                               objColl, _
                                               eTipoDettaglio.Inserimento, _
@@ -250,23 +250,23 @@ Namespace EcArch
             Select Case vintCampo
                 Case eArcRefrigTg.Ditta
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriCollegamento, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
 
                 Case eArcRefrigTg.UltimoAggiornamento
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriCalendario, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
 
                 Case eArcRefrigTg.pathFileIMG
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriIMG, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
 
                 Case eArcRefrigTg.Scheda
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriPDF, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
                 Case eArcRefrigTg.Impiego
                     'lancio un comando su di una select di tipo checklistbox
-                    StandardViewCommands(eViewCommand.ApriCheckListBox, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
             End Select
 
         End Sub

@@ -16,13 +16,13 @@ Namespace EcArch
                        ByVal vobjTipoFinestra As modConstants.eCodFinestra, _
                        ByVal vblnAllReadOnly As Boolean)
 
-            MyBase.New(eArcDB.GruppiRiduttori, eArcTable.None, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.Riduttori, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
         End Sub
 
         ''' <summary>
         ''' The field list is rebuilt from empty on each call, and createCols then builds the
-        ''' GruppiRiduttori columns from it.
+        ''' Riduttori columns from it.
         ''' </summary>
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
             mobjCaratterizzazione.Clear()
@@ -42,7 +42,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(eArcRiduttTg.schema02, New TabHelper("Schema02", VariantType.String, False, False, False))
             mobjCaratterizzazione.Add(eArcRiduttTg.schema03, New TabHelper("Schema03", VariantType.String, False, False, False))
 
-            createCols(eArcDB.GruppiRiduttori, eArcTable.None)
+            createCols(eArcDB.Riduttori, eArcTable.Gruppi)
             If DataBase.ArcReadOnly Then
                 CampoReadOnly(eArcRiduttTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
             End If
@@ -81,7 +81,7 @@ Namespace EcArch
                         Case eArcRiduttTg.Impiego
                             ' The display shows the usage text, while Value keeps the integer code
                             ' that CheckDato tests.
-                            DirectCast(objRow.Cells(DirectCast(de.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.GruppiRiduttori, eArcTable.None, eArcRiduttTg.Impiego, modUtility.checkInt(robjDBReader.Item(DirectCast(de.Value, TabHelper).NomeCampo)))
+                            DirectCast(objRow.Cells(DirectCast(de.Value, TabHelper).Position), ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Riduttori, eArcTable.Gruppi, eArcRiduttTg.Impiego, modUtility.checkInt(robjDBReader.Item(DirectCast(de.Value, TabHelper).NomeCampo)))
                             objRow.Cells(DirectCast(de.Value, TabHelper).Position).Value = modUtility.checkInt(robjDBReader.Item(DirectCast(de.Value, TabHelper).NomeCampo))
                         Case Else
                             ' Every other field, schema02 and schema03 included, is converted to
@@ -109,7 +109,7 @@ Namespace EcArch
             'filtro i dati per recuperare le hash table che servono.
             objColl = FiltraDati("@" & eArcRiduttTg.Pagina & "@=" & idGruppo, String.Empty)
 
-            objdettagli = New frmDettagliGruppo(eArcDB.GruppiRiduttori, _
+            objdettagli = New frmDettagliGruppo(eArcDB.Riduttori, _
                                                 mobjCaratterizzazione, _
                                                 objColl.Item(0), _
                                                 IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
@@ -133,7 +133,7 @@ Namespace EcArch
             Dim objColl As New Hashtable
             Dim objdettagli As frmDettagliGruppo
             Dim blnReturn As Boolean = False
-            objdettagli = New frmDettagliGruppo(eArcDB.GruppiRiduttori, _
+            objdettagli = New frmDettagliGruppo(eArcDB.Riduttori, _
                                               mobjCaratterizzazione, _
                                               objColl, _
                                               eTipoDettaglio.Inserimento, _
@@ -163,27 +163,27 @@ Namespace EcArch
             Select Case vintCampo
                 Case eArcRiduttTg.Ditta
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriCollegamento, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
 
                 Case eArcRiduttTg.UltimoAggiornamento
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriCalendario, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
 
                 Case eArcRiduttTg.pathFileIMG
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriIMG, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
 
                 Case eArcRiduttTg.Impiego
                     'lancio un comando su di una select di tipo checklistbox
-                    StandardViewCommands(eViewCommand.ApriCheckListBox, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
 
                 Case eArcRiduttTg.Scheda
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriPDF, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
                 Case eArcRiduttTg.schema01
                     'lancio un comando su di una select , quindi lancio comando visualizza 
-                    StandardViewCommands(eViewCommand.ApriSchema, vintCampo, -1, vobjRow)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
             End Select
 
         End Sub

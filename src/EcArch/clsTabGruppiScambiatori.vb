@@ -12,7 +12,7 @@ Class clsTabGruppiScambiatori
 
         ' Binds this instance to the heat-exchanger archive and its PagineDiGruppo table, so the
         ' field codes below must come from eArcScambTg.
-        MyBase.New(EcDitte.eArcDB.ArchivioScambiatori, EcDitte.eArcTable.PagineDiGruppo, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.Scambiatori, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
 
 
@@ -45,7 +45,7 @@ Class clsTabGruppiScambiatori
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcScambTg.Schema03), New TabHelper("Schema03", VariantType.String, False, False, False))
 
         ' Columns are created only after every field has been registered above.
-        createCols(EcDitte.eArcDB.ArchivioScambiatori, EcDitte.eArcTable.PagineDiGruppo)
+        createCols(EcDitte.eArcDB.Scambiatori, EcDitte.eArcTable.Gruppi)
 
         ' UltimoAggiornamento is locked only when the archive is read-only. Otherwise it stays as
         ' createCols left it.
@@ -113,7 +113,7 @@ Class clsTabGruppiScambiatori
                             ' The cell shows the text built by creaStrImpieghi but stores the
                             ' integer code in Value, so the row carries the code, not the text.
                             Case EcDitte.eArcScambTg.Impiego
-                                CType(objRow.Cells(CType(.Value, TabHelper).Position), EcGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.ArchivioScambiatori, EcDitte.eArcTable.PagineDiGruppo, EcDitte.eArcScambTg.Impiego, checkInt(robjDBReader(CType(.Value, TabHelper).NomeCampo)))
+                                CType(objRow.Cells(CType(.Value, TabHelper).Position), EcGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Scambiatori, EcDitte.eArcTable.Gruppi, EcDitte.eArcScambTg.Impiego, checkInt(robjDBReader(CType(.Value, TabHelper).NomeCampo)))
                                 CType(objRow.Cells(CType(.Value, TabHelper).Position), EcGrid.UecTextDataGridViewCell).Value = checkInt(robjDBReader(CType(.Value, TabHelper).NomeCampo))
                             Case Else ' qualsiasi altro campo
                                 ' The value is converted by checkNull according to the field's
@@ -148,7 +148,7 @@ Class clsTabGruppiScambiatori
         Dim objList As List(Of System.Collections.Hashtable) = FiltraDati("@" & EcDitte.eArcScambTg.Pagina & "@=" & lngPosizione, String.Empty)
 
         ' - Decide come impostare la visualizzazione
-        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.ArchivioScambiatori, mobjCaratterizzazione, objList(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.Scambiatori, mobjCaratterizzazione, objList(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
         ' Nothing is written here. The result only tells the caller to refresh the grid, and it is
         ' True just for OK on a writable archive. With And, the dialog is always shown before the
         ' read-only flag is checked.
@@ -174,7 +174,7 @@ Class clsTabGruppiScambiatori
         Dim blnRitorno As Boolean = False
 
         ' The insert dialog starts from an empty value set.
-        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.ArchivioScambiatori, mobjCaratterizzazione, objValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.Scambiatori, mobjCaratterizzazione, objValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
 
         If objForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
@@ -206,17 +206,17 @@ Class clsTabGruppiScambiatori
         ' Apparecchio, FluidoPrimario, Schema02 and Schema03, does nothing.
         Select Case vintCampo
             Case EcDitte.eArcScambTg.Ditta
-                StandardViewCommands(eViewCommand.EditDitta, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case EcDitte.eArcScambTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.EditData, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case EcDitte.eArcScambTg.Img
-                StandardViewCommands(eViewCommand.EditImage, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case EcDitte.eArcScambTg.Scheda
-                StandardViewCommands(eViewCommand.EditScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case EcDitte.eArcScambTg.Impiego
-                StandardViewCommands(eViewCommand.EditImpiego, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
             Case EcDitte.eArcScambTg.Schema01
-                StandardViewCommands(eViewCommand.EditSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
 
 
 

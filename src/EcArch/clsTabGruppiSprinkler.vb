@@ -13,7 +13,7 @@ Class clsTabGruppiSprinkler
 
         ' Binds this instance to the sprinkler archive and its PagineDiGruppo table, so the field
         ' codes below must come from eArcSprinkTg.
-        MyBase.New(EcDitte.eArcDB.ArchivioSprinkler, EcDitte.eArcTable.PagineDiGruppo, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.Sprinkler, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
     End Sub
 
@@ -41,7 +41,7 @@ Class clsTabGruppiSprinkler
         ' CheckDato validates.
         mobjCaratterizzazione.Add(CInt(EcDitte.eArcSprinkTg.Tipologia), New TabHelper("Tipologia", VariantType.Integer, False, False, False))
 
-        createCols(EcDitte.eArcDB.ArchivioSprinkler, EcDitte.eArcTable.PagineDiGruppo)
+        createCols(EcDitte.eArcDB.Sprinkler, EcDitte.eArcTable.Gruppi)
 
         ' UltimoAggiornamento is locked only when the archive is read-only.
         If DataBase.ArcReadOnly Then
@@ -105,7 +105,7 @@ Class clsTabGruppiSprinkler
                             ' The displayed text comes from creaStrImpieghi, while Value keeps the
                             ' integer code.
                             Case EcDitte.eArcSprinkTg.Impiego ' ### Eccezione per questo campo
-                                CType(objRow.Cells(CType(.Value, TabHelper).Position), EcGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.ArchivioSprinkler, EcDitte.eArcTable.PagineDiGruppo, EcDitte.eArcSprinkTg.Impiego, checkInt(robjDBReader(CType(.Value, TabHelper).NomeCampo)))
+                                CType(objRow.Cells(CType(.Value, TabHelper).Position), EcGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Sprinkler, EcDitte.eArcTable.Gruppi, EcDitte.eArcSprinkTg.Impiego, checkInt(robjDBReader(CType(.Value, TabHelper).NomeCampo)))
                                 CType(objRow.Cells(CType(.Value, TabHelper).Position), EcGrid.UecTextDataGridViewCell).Value = checkInt(robjDBReader(CType(.Value, TabHelper).NomeCampo))
                             Case Else ' qualsiasi altro campo
                                 ' Tipologia lands here and is converted by checkNull as an
@@ -141,7 +141,7 @@ Class clsTabGruppiSprinkler
         Dim objList As List(Of System.Collections.Hashtable) = FiltraDati("@" & EcDitte.eArcSprinkTg.Pagina & "@=" & lngPosizione, String.Empty)
 
         ' - Decide come impostare la visualizzazione
-        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.ArchivioSprinkler, mobjCaratterizzazione, objList(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.Sprinkler, mobjCaratterizzazione, objList(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
         ' Nothing is saved here. True only asks the caller to refresh the grid after OK on a
         ' writable archive.
         If objForm.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -166,7 +166,7 @@ Class clsTabGruppiSprinkler
         Dim blnRitorno As Boolean = False
 
         ' The insert dialog starts from an empty value set.
-        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.ArchivioSprinkler, mobjCaratterizzazione, objValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        Dim objForm As New frmDettagliGruppo(EcDitte.eArcDB.Sprinkler, mobjCaratterizzazione, objValori, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
 
         If objForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
@@ -197,15 +197,15 @@ Class clsTabGruppiSprinkler
         ' Codes not listed, including Pagina, Serie and Tipologia, run no command.
         Select Case vintCampo
             Case EcDitte.eArcSprinkTg.Ditta
-                StandardViewCommands(eViewCommand.EditDitta, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case EcDitte.eArcSprinkTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.EditData, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case EcDitte.eArcSprinkTg.Img
-                StandardViewCommands(eViewCommand.EditImage, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case EcDitte.eArcSprinkTg.Scheda
-                StandardViewCommands(eViewCommand.EditScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case EcDitte.eArcSprinkTg.Impiego ' ### Eccezione per questo campo
-                StandardViewCommands(eViewCommand.EditImpiego, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
 
         End Select
     End Sub

@@ -11,7 +11,7 @@ Namespace EcArch
 
         Sub New(ByRef robjArchivio As clsGenericArchive, vobjTipoFinestra As eCodFinestra, vblnAllReadOnly As Boolean)
 
-            MyBase.New(eArcDB.GruppiStrutture, eArcTable.Tabelle, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.Strutture, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
         End Sub
 
@@ -30,7 +30,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(CInt(eArcStrutTg.Tipo), New TabHelper("Tipo", VariantType.Integer, False, False, False))
             mobjCaratterizzazione.Add(CInt(eArcStrutTg.Scheda), New TabHelper("Scheda", VariantType.String, False, False, False))
 
-            createCols(eArcDB.GruppiStrutture, eArcTable.Tabelle)
+            createCols(eArcDB.Strutture, eArcTable.Gruppi)
 
             ' In a read-only archive the last-update cell cannot be edited either.
             If DataBase.ArcReadOnly Then
@@ -76,7 +76,7 @@ Namespace EcArch
                             ' The display shows the usage text built from the category code, while
                             ' Value keeps the integer code for validation and later rebuilds.
                             Case eArcStrutTg.Cat
-                                CType(objRow.Cells.Item(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.GruppiStrutture, eArcTable.Tabelle, eArcStrutTg.Cat, checkInt(robjDBReader.Item(CType(objCurrent.Value, TabHelper).NomeCampo)))
+                                CType(objRow.Cells.Item(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Strutture, eArcTable.Gruppi, eArcStrutTg.Cat, checkInt(robjDBReader.Item(CType(objCurrent.Value, TabHelper).NomeCampo)))
                                 CType(objRow.Cells.Item(CType(objCurrent.Value, TabHelper).Position), DataGridViewCell).Value = checkInt(robjDBReader.Item(CType(objCurrent.Value, TabHelper).NomeCampo))
                             Case Else
                                 objRow.Cells(CType(objCurrent.Value, TabHelper).Position).Value = checkNull(robjDBReader.Item(CType(objCurrent.Value, TabHelper).NomeCampo), CType(objCurrent.Value, TabHelper).TipoCampo)
@@ -103,7 +103,7 @@ Namespace EcArch
             strRighe = FiltraDati("@" & eArcStrutTg.Pag & "@=" & intPagina, String.Empty)
 
             ' Expects the filter to match at least one row; an empty result throws on Item(0).
-            Dim f As New frmDettagliGruppo(eArcDB.GruppiStrutture, mobjCaratterizzazione, strRighe.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+            Dim f As New frmDettagliGruppo(eArcDB.Strutture, mobjCaratterizzazione, strRighe.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             ' Returns True only when the dialog is confirmed and the archive is writable, so a
             ' read-only archive never reports a change.
             If f.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then blnRet = True
@@ -115,7 +115,7 @@ Namespace EcArch
 
             Dim newHash As New Hashtable
             Dim blnRet As Boolean = False
-            Dim f As New frmDettagliGruppo(eArcDB.GruppiStrutture, mobjCaratterizzazione, newHash, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+            Dim f As New frmDettagliGruppo(eArcDB.Strutture, mobjCaratterizzazione, newHash, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
 
             ' Nothing is written unless the dialog is confirmed; cancelling leaves the table
             ' untouched.
@@ -138,15 +138,15 @@ Namespace EcArch
 
             Select Case CType(vintCampo, eArcStrutTg)
                 Case eArcStrutTg.Ditta
-                    StandardViewCommands(eViewCommand.EsecuzioneLink, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcStrutTg.UltimoAggiornamento
-                    StandardViewCommands(eViewCommand.AggiornaDaTabStorico, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcStrutTg.PathFile
-                    StandardViewCommands(eViewCommand.ApriDocWEB, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcStrutTg.Scheda
-                    StandardViewCommands(eViewCommand.ApriDocExe, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcStrutTg.Cat
-                    StandardViewCommands(eViewCommand.RichiestaImpiegoPagina, vintCampo, -1, vobjRow, "", String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameStrutture), Nothing, -100)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameStrutture), Nothing, -100)
             End Select
 
         End Sub
@@ -163,7 +163,7 @@ Namespace EcArch
             ' Only the category field has a derived display text; every other field shows its
             ' value directly.
             If checkInt(objCurrent.Key) = eArcStrutTg.Cat Then
-                CType(vobjRow.Cells(CType(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.GruppiStrutture, eArcTable.Tabelle, checkInt(objCurrent.Key), checkInt(objCurrent.Value))
+                CType(vobjRow.Cells(CType(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Strutture, eArcTable.Gruppi, checkInt(objCurrent.Key), checkInt(objCurrent.Value))
             End If
 
         End Sub

@@ -11,7 +11,7 @@ Namespace EcArch
 
         Sub New(ByRef robjArchivio As clsGenericArchive, vobjTipoFinestra As eCodFinestra, vblnAllReadOnly As Boolean)
 
-            MyBase.New(eArcDB.Tubi, eArcTable.Tabelle, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(eArcDB.Tubi, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
 
         End Sub
 
@@ -56,7 +56,7 @@ Namespace EcArch
 
             mblnCondixioniPrecedenti = False
 
-            createCols(eArcDB.Tubi, eArcTable.Tabelle)
+            createCols(eArcDB.Tubi, eArcTable.Gruppi)
 
             If DataBase.ArcReadOnly Then
                 CampoReadOnly(eArcTubiTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
@@ -166,13 +166,13 @@ Namespace EcArch
 
             Select Case CType(vintCampo, eArcTubiTg)
                 Case eArcTubiTg.Ditta
-                    StandardViewCommands(eViewCommand.EsecuzioneLink, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcTubiTg.UltimoAggiornamento
-                    StandardViewCommands(eViewCommand.AggiornaDaTabStorico, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcTubiTg.PathFile
-                    StandardViewCommands(eViewCommand.ApriDocWEB, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcTubiTg.Note
-                    StandardViewCommands(eViewCommand.ApriNote, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Note, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case eArcTubiTg.Impiego
                     ' The page number from the row identifies the pipe whose usage links are
                     ' edited.
@@ -191,7 +191,7 @@ Namespace EcArch
                         CType(vobjRow.Cells(indiceImpieghi), UecTextDataGridViewCell).DisplayValue = creaStrImpieghiTubi(nuovoTubo, DataBase.Valvano)
                     End If
                 Case eArcTubiTg.Scheda
-                    StandardViewCommands(eViewCommand.ApriDocExe, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             End Select
 
         End Sub

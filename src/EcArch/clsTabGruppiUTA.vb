@@ -1,7 +1,7 @@
 Namespace EcArch
 ''' <summary>
 ''' Grid table for the pages of air-handling unit groups. Each loaded row is one page read from the
-''' CollUTAGruppi table.
+''' UTA table.
 ''' </summary>
 Friend Class clsTabGruppiUTA
     Inherits clsGenericTable
@@ -9,8 +9,8 @@ Friend Class clsTabGruppiUTA
     Sub New(ByRef robjArchivio As clsGenericArchive, _
             ByVal vobjTipoFinestra As modConstants.eCodFinestra, _
             ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(Valvano.EcDitte.eArcDB.CollUTAGruppi, _
-                   Valvano.EcDitte.eArcTable.CollUTAGruppi, _
+        MyBase.New(Valvano.EcDitte.eArcDB.UTA, _
+                   Valvano.EcDitte.eArcTable.Gruppi, _
                    robjArchivio, _
                    vobjTipoFinestra, _
                    vblnAllReadOnly, _
@@ -38,7 +38,7 @@ Friend Class clsTabGruppiUTA
         mobjCaratterizzazione.Add(Valvano.EcDitte.eArcUTATg.Impiego, New TabHelper("Impiego", VariantType.Long))
 
 
-        Me.createCols(Valvano.EcDitte.eArcDB.CollUTAGruppi, 0)
+        Me.createCols(Valvano.EcDitte.eArcDB.UTA, 0)
 
         ' When the archive is read-only, this is the only column set read-only here.
         If DataBase.ArcReadOnly Then
@@ -80,7 +80,7 @@ Friend Class clsTabGruppiUTA
                         Case Valvano.EcDitte.eArcUTATg.Impiego
                             ' The cell shows the usage text built from the code, while Value keeps
                             ' the integer code returned by checkInt.
-                            DirectCast(mobjRow.Cells(CType(mobjDict.Value, TabHelper).Position), Valvano.ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(Valvano.EcDitte.eArcDB.CollUTAGruppi, 0, Valvano.EcDitte.eArcUTATg.Impiego, modUtility.checkInt(robjDBReader.Item(CType(mobjDict.Value, TabHelper).NomeCampo)))
+                            DirectCast(mobjRow.Cells(CType(mobjDict.Value, TabHelper).Position), Valvano.ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(Valvano.EcDitte.eArcDB.UTA, 0, Valvano.EcDitte.eArcUTATg.Impiego, modUtility.checkInt(robjDBReader.Item(CType(mobjDict.Value, TabHelper).NomeCampo)))
                             DirectCast(mobjRow.Cells(CType(mobjDict.Value, TabHelper).Position), Valvano.ECGrid.UecTextDataGridViewCell).Value = modUtility.checkInt(robjDBReader.Item(CType(mobjDict.Value, TabHelper).NomeCampo))
                         Case Else
                             ' All other fields are stored after checkNull converts them by the
@@ -112,7 +112,7 @@ Friend Class clsTabGruppiUTA
 
         ' FiltraDati must return at least one group for this page, because Item(0) on an empty
         ' list throws. If pages repeat, only the first match is shown.
-        dlgFrmDett = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.CollUTAGruppi, mobjCaratterizzazione, mlstrDatiGruppo.Item(0),
+        dlgFrmDett = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.UTA, mobjCaratterizzazione, mlstrDatiGruppo.Item(0),
                                            CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
         ' Here OK alone reports a change. This method itself writes nothing to the archive.
         If dlgFrmDett.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -128,7 +128,7 @@ Friend Class clsTabGruppiUTA
         Dim lblnModificato As Boolean
 
         lblnModificato = False
-        dlgFrmDettInsGrp = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.CollUTAGruppi, mobjCaratterizzazione, mlstrDatiGruppo, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        dlgFrmDettInsGrp = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.UTA, mobjCaratterizzazione, mlstrDatiGruppo, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
         ' Nothing is inserted when the dialog is cancelled or the archive is read-only.
         If dlgFrmDettInsGrp.ShowDialog() = System.Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             mlstrDatiGruppo = New Hashtable(dlgFrmDettInsGrp.Valori)
@@ -145,17 +145,17 @@ Friend Class clsTabGruppiUTA
         ' Each clickable field maps to one standard command. Fields not listed do nothing.
         Select Case CType(vintCampo, Valvano.EcDitte.eArcUTATg)
             Case Valvano.EcDitte.eArcUTATg.ditta
-                Me.StandardViewCommands(eViewCommand.Link, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcUTATg.UltimoAggiornamento
-                Me.StandardViewCommands(eViewCommand.Aggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcUTATg.scheda
-                Me.StandardViewCommands(eViewCommand.FilterInn, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcUTATg.pathFileImg
-                Me.StandardViewCommands(eViewCommand.VisualizzaImmagine, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             ' Series and device fields are matched only so that they trigger no command.
             Case Valvano.EcDitte.eArcUTATg.serie, Valvano.EcDitte.eArcUTATg.Apparecchio
             Case Valvano.EcDitte.eArcUTATg.Impiego
-                Me.StandardViewCommands(eViewCommand.Impiego, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
         End Select
     End Sub
 

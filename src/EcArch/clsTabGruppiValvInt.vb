@@ -1,6 +1,6 @@
 Namespace EcArch
 ''' <summary>
-''' Grid table for the pages of valve groups. Each loaded row is one page read from the CollValvINT
+''' Grid table for the pages of valve groups. Each loaded row is one page read from the ValvoleIntercettazione
 ''' table.
 ''' </summary>
 Friend Class clsTabGruppiValvInt
@@ -9,8 +9,8 @@ Friend Class clsTabGruppiValvInt
     Sub New(ByRef robjArchivio As clsGenericArchive, _
             ByVal vobjTipoFinestra As modConstants.eCodFinestra, _
             ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(Valvano.EcDitte.eArcDB.CollValvINT, _
-                   Valvano.EcDitte.eArcTable.CollValvINT, _
+        MyBase.New(Valvano.EcDitte.eArcDB.ValvoleIntercettazione, _
+                   Valvano.EcDitte.eArcTable.Gruppi, _
                    robjArchivio, _
                    vobjTipoFinestra, _
                    vblnAllReadOnly, _
@@ -43,7 +43,7 @@ Friend Class clsTabGruppiValvInt
         mobjCaratterizzazione.Add(Valvano.EcDitte.eArcValvIntTg.schema03, New TabHelper("Schema03", VariantType.String))
 
 
-        Me.createCols(Valvano.EcDitte.eArcDB.CollValvINT, 0)
+        Me.createCols(Valvano.EcDitte.eArcDB.ValvoleIntercettazione, 0)
 
         ' When the archive is read-only, this is the only column set read-only here.
         If DataBase.ArcReadOnly Then
@@ -85,7 +85,7 @@ Friend Class clsTabGruppiValvInt
                         Case Valvano.EcDitte.eArcValvIntTg.Impiego
                             ' The cell shows the usage text built from the code, while Value keeps
                             ' the integer code returned by checkInt.
-                            DirectCast(mobjRow.Cells(CType(mobjDict.Value, TabHelper).Position), Valvano.ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(Valvano.EcDitte.eArcDB.CollValvINT, 0, Valvano.EcDitte.eArcValvIntTg.Impiego, modUtility.checkInt(robjDBReader.Item(CType(mobjDict.Value, TabHelper).NomeCampo)))
+                            DirectCast(mobjRow.Cells(CType(mobjDict.Value, TabHelper).Position), Valvano.ECGrid.UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(Valvano.EcDitte.eArcDB.ValvoleIntercettazione, 0, Valvano.EcDitte.eArcValvIntTg.Impiego, modUtility.checkInt(robjDBReader.Item(CType(mobjDict.Value, TabHelper).NomeCampo)))
                             DirectCast(mobjRow.Cells(CType(mobjDict.Value, TabHelper).Position), Valvano.ECGrid.UecTextDataGridViewCell).Value = modUtility.checkInt(robjDBReader.Item(CType(mobjDict.Value, TabHelper).NomeCampo))
                         Case Else
                             ' All other fields, Schema02 and Schema03 included, are stored after
@@ -114,7 +114,7 @@ Friend Class clsTabGruppiValvInt
 
         ' FiltraDati must return at least one group, because Item(0) on an empty list throws. If
         ' pages repeat, only the first match is shown.
-        dlgFrmDett = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.CollValvINT, mobjCaratterizzazione, mlstrDatiGruppo.Item(0),
+        dlgFrmDett = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.ValvoleIntercettazione, mobjCaratterizzazione, mlstrDatiGruppo.Item(0),
                                            CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
         ' A change is reported only when the dialog ends with OK and the archive is writable.
         If dlgFrmDett.ShowDialog() = System.Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -130,7 +130,7 @@ Friend Class clsTabGruppiValvInt
         Dim lblnModificato As Boolean
 
         lblnModificato = False
-        dlgFrmDettInsGrp = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.CollValvINT, mobjCaratterizzazione, mlstrDatiGruppo, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        dlgFrmDettInsGrp = New frmDettagliGruppo(Valvano.EcDitte.eArcDB.ValvoleIntercettazione, mobjCaratterizzazione, mlstrDatiGruppo, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
         ' Here the insert depends only on the dialog result.
         If dlgFrmDettInsGrp.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             mlstrDatiGruppo = New Hashtable(dlgFrmDettInsGrp.Valori)
@@ -149,19 +149,19 @@ Friend Class clsTabGruppiValvInt
         ' and Schema03, do nothing.
         Select Case CType(vintCampo, Valvano.EcDitte.eArcValvIntTg)
             Case Valvano.EcDitte.eArcValvIntTg.ditta
-                Me.StandardViewCommands(eViewCommand.Link, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcValvIntTg.UltimoAggiornamento
-                Me.StandardViewCommands(eViewCommand.Aggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcValvIntTg.scheda
-                Me.StandardViewCommands(eViewCommand.FilterInn, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcValvIntTg.pathFileImg
-                Me.StandardViewCommands(eViewCommand.VisualizzaImmagine, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcValvIntTg.schema01
                 ' schema01 opens a form through the standard command rather than a link or an
                 ' image.
-                Me.StandardViewCommands(eViewCommand.OpenForm, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             Case Valvano.EcDitte.eArcValvIntTg.Impiego
-                Me.StandardViewCommands(eViewCommand.Impiego, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                Me.StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
         End Select
     End Sub
 

@@ -4,7 +4,7 @@ Imports Valvano.ECGrid
 
 Namespace EcArch
 ''' <summary>
-''' Table of safety-valve group pages in the DBSicurServer database. It keeps the general valve
+''' Table of safety-valve group pages in the ValvoleSicurezza database. It keeps the general valve
 ''' table's layout but has no Categoria or Regolabile field.
 ''' </summary>
 Friend Class clsTabGruppiValvSicurezza
@@ -14,7 +14,7 @@ Friend Class clsTabGruppiValvSicurezza
     ' COSTRUTTORI
     '-------------------------------------------------------------------------------
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(EcDitte.eArcDB.DBSicurServer, EcDitte.eArcTable.ArcTabGruppiValvolaSicurezza, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.ValvoleSicurezza, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
     '-------------------------------------------------------------------------------
@@ -28,20 +28,20 @@ Friend Class clsTabGruppiValvSicurezza
             ' are already there.
             .Clear()
             .Add(EcDitte.eArcValvSicTg.Pagina, New TabHelper("Pagina", VariantType.Long))
-            .Add(EcDitte.eArcValvSicTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento"))
+            .Add(EcDitte.eArcValvSicTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento", VariantType.String))
             .Add(EcDitte.eArcValvSicTg.IDMarca, New TabHelper("IDMarca", VariantType.Long))
-            .Add(EcDitte.eArcValvSicTg.PathImmagine, New TabHelper("PathFileIMG"))
+            .Add(EcDitte.eArcValvSicTg.PathImmagine, New TabHelper("PathFileIMG", VariantType.String))
             .Add(EcDitte.eArcValvSicTg.Ditta, New TabHelper("Ditta", VariantType.String, True))
             ' Scheda uses the default type, as PathImmagine does. Its cell shows only Sì or No and
             ' holds the stored text or an empty string.
-            .Add(EcDitte.eArcValvSicTg.Scheda, New TabHelper("Scheda"))
+            .Add(EcDitte.eArcValvSicTg.Scheda, New TabHelper("Scheda", VariantType.String))
             .Add(EcDitte.eArcValvSicTg.Impiego, New TabHelper("Impiego", VariantType.Long))
             .Add(EcDitte.eArcValvSicTg.Schema1, New TabHelper("Schema01", VariantType.String))
             .Add(EcDitte.eArcValvSicTg.Schema2, New TabHelper("Schema02", VariantType.String))
             .Add(EcDitte.eArcValvSicTg.Schema3, New TabHelper("Schema03", VariantType.String))
         End With
         '   crea le colonne delle tabelle se finestra principale
-        createCols(EcDitte.eArcDB.DBSicurServer, EcDitte.eArcTable.ArcTabGruppiValvolaSicurezza)
+        createCols(EcDitte.eArcDB.ValvoleSicurezza, EcDitte.eArcTable.Gruppi)
 
         ' Only the date stamp is locked on a read-only archive. With no Regolabile field, there is
         ' no toggle to lock.
@@ -84,7 +84,7 @@ Friend Class clsTabGruppiValvSicurezza
 
                         ' Value keeps the integer code, and the text is built from that same code.
                         Case EcDitte.eArcValvSicTg.Impiego
-                            CType(objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.DBSicurServer, EcDitte.eArcTable.ArcTabGruppiValvolaSicurezza, EcDitte.eArcValvSicTg.Impiego, checkInt(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo)))
+                            CType(objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.ValvoleSicurezza, EcDitte.eArcTable.Gruppi, EcDitte.eArcValvSicTg.Impiego, checkInt(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo)))
                             CType(objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo))
 
                         Case Else
@@ -115,7 +115,7 @@ Friend Class clsTabGruppiValvSicurezza
         '   recupera dati da DB
         objListaTrovati = FiltraDati("@" & eArcValvSicTg.Pagina & "@=" & intIDPagina, String.Empty)
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.DBSicurServer, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        With New frmDettagliGruppo(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             '   se confermato e db non in sola lettura allora potrai modificare
             If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRetValue = True
@@ -134,7 +134,7 @@ Friend Class clsTabGruppiValvSicurezza
         '   inizializzazioni
         ShowInsertForm = False
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.DBSicurServer, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        With New frmDettagliGruppo(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             '   se torna hai fatto clic su conferma
             If .ShowDialog() = DialogResult.OK Then
                 '   ok introdotto, aggiorna il db
@@ -157,25 +157,25 @@ Friend Class clsTabGruppiValvSicurezza
     Public Overrides Sub ViewExecuteCommand(ByVal vintCampo As Integer, ByVal vobjRow As System.Windows.Forms.DataGridViewRow, ByVal vobjGRuppiRow As System.Windows.Forms.DataGridViewRow, Optional ByVal GruppiTbl As IGenericTable = Nothing, Optional ByVal ElementsGrid As UecDataGridView = Nothing)
         Select Case vintCampo
             Case EcDitte.eArcValvSicTg.Ditta
-                StandardViewCommands(eViewCommand.LookupHelper, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvSicTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.UpdateDate, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvSicTg.PathImmagine
                 '   visualizza il dato
-                StandardViewCommands(eViewCommand.ShowCurrentDetail, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvSicTg.Scheda
                 '   visualizza il dato
-                StandardViewCommands(eViewCommand.ShowScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvSicTg.Impiego
-                StandardViewCommands(eViewCommand.DragDrop, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvSicTg.Schema1
                 '   visualizza il dato
-                StandardViewCommands(eViewCommand.ShowSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
 
         End Select
     End Sub

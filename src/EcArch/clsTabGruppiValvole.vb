@@ -4,7 +4,7 @@ Imports Valvano.ECGrid
 
 Namespace EcArch
 ''' <summary>
-''' Table of general valve-group pages in the DBVentServer database. Each row is one catalogue page.
+''' Table of general valve-group pages in the Valvole database. Each row is one catalogue page.
 ''' Attached file paths show in the grid as yes/no markers instead of as text.
 ''' </summary>
 Friend Class clsTabGruppiValvole
@@ -14,7 +14,7 @@ Friend Class clsTabGruppiValvole
     ' COSTRUTTORI
     '-------------------------------------------------------------------------------
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(EcDitte.eArcDB.DBVentServer, EcDitte.eArcTable.ArcTabGruppiValvolaTG, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
     '-------------------------------------------------------------------------------
@@ -27,11 +27,11 @@ Friend Class clsTabGruppiValvole
             ' Cleared first so a repeated call rebuilds the field map rather than adding keys that
             ' are already there.
             .Clear()
-            .Add(EcDitte.eArcValvGenTg.Categoria, New TabHelper("Categoria"))
+            .Add(EcDitte.eArcValvGenTg.Categoria, New TabHelper("Categoria", VariantType.String))
             .Add(EcDitte.eArcValvGenTg.Pagina, New TabHelper("Pagina", VariantType.Long))
-            .Add(EcDitte.eArcValvGenTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento"))
+            .Add(EcDitte.eArcValvGenTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento", VariantType.String))
             .Add(EcDitte.eArcValvGenTg.IDMarca, New TabHelper("IDMarca", VariantType.Long))
-            .Add(EcDitte.eArcValvGenTg.PathImmagine, New TabHelper("PathFileIMG"))
+            .Add(EcDitte.eArcValvGenTg.PathImmagine, New TabHelper("PathFileIMG", VariantType.String))
             .Add(EcDitte.eArcValvGenTg.Ditta, New TabHelper("Ditta", VariantType.String, True))
             .Add(EcDitte.eArcValvGenTg.Regolabile, New TabHelper("Regolabile", VariantType.Boolean))
             .Add(EcDitte.eArcValvGenTg.Scheda, New TabHelper("Scheda", VariantType.String))
@@ -43,7 +43,7 @@ Friend Class clsTabGruppiValvole
             .Add(EcDitte.eArcValvGenTg.Schema3, New TabHelper("Schema03", VariantType.String))
         End With
         '   crea le colonne delle tabelle se finestra principale
-        createCols(EcDitte.eArcDB.DBVentServer, EcDitte.eArcTable.ArcTabGruppiValvolaTG)
+        createCols(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Gruppi)
 
         ' These are the two fields changed in place by the UpdateDate and SwitchBoolean cell
         ' commands, so they are locked when the archive is read-only.
@@ -100,7 +100,7 @@ Friend Class clsTabGruppiValvole
                         ' Value keeps the integer code. The readable text is built by
                         ' creaStrImpieghi from that same code, so the two stay in step.
                         Case EcDitte.eArcValvGenTg.Impiego
-                            CType(objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.DBVentServer, EcDitte.eArcTable.ArcTabGruppiValvolaTG, EcDitte.eArcValvGenTg.Impiego, checkInt(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo)))
+                            CType(objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Gruppi, EcDitte.eArcValvGenTg.Impiego, checkInt(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo)))
                             CType(objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position), UecTextDataGridViewCell).Value = checkInt(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo))
                         Case Else
                             objNewRow.Cells(CType(objCurrent.Value, TabHelper).Position).Value = checkNull(robjDBReader(CType(objCurrent.Value, TabHelper).NomeCampo), CType(objCurrent.Value, TabHelper).TipoCampo)
@@ -132,7 +132,7 @@ Friend Class clsTabGruppiValvole
         '   recupera dati da DB
         objListaTrovati = FiltraDati("@" & eArcValvGenTg.Pagina & "@=" & intIDPagina, String.Empty)
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.DBVentServer, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        With New frmDettagliGruppo(EcDitte.eArcDB.Valvole, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             '   se confermato e db non in sola lettura allora potrai modificare
             If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRetValue = True
@@ -152,7 +152,7 @@ Friend Class clsTabGruppiValvole
         '   inizializzazioni
         ShowInsertForm = False
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.DBVentServer, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        With New frmDettagliGruppo(EcDitte.eArcDB.Valvole, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             '   se torna hai fatto clic su conferma
             If .ShowDialog() = DialogResult.OK Then
                 '   ok introdotto, aggiorna il db
@@ -176,28 +176,28 @@ Friend Class clsTabGruppiValvole
     Public Overrides Sub ViewExecuteCommand(ByVal vintCampo As Integer, ByVal vobjRow As System.Windows.Forms.DataGridViewRow, ByVal vobjGruppiRow As System.Windows.Forms.DataGridViewRow, Optional ByVal GruppiTbl As IGenericTable = Nothing, Optional ByVal ElementsGrid As UecDataGridView = Nothing)
         Select Case vintCampo
             Case EcDitte.eArcValvGenTg.Ditta
-                StandardViewCommands(eViewCommand.LookupHelper, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvGenTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.UpdateDate, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvGenTg.PathImmagine
                 '   visualizza il dato
-                StandardViewCommands(eViewCommand.ShowCurrentDetail, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvGenTg.Regolabile
-                StandardViewCommands(eViewCommand.SwitchBoolean, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NotValue, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvGenTg.Scheda
                 '   visualizza il dato
-                StandardViewCommands(eViewCommand.ShowScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvGenTg.Impiego
-                StandardViewCommands(eViewCommand.DragDrop, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
 
             Case EcDitte.eArcValvGenTg.Schema1
                 '   visualizza il dato
-                StandardViewCommands(eViewCommand.ShowSchema, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
 
         End Select
     End Sub

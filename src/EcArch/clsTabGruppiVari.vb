@@ -1,6 +1,7 @@
+Imports Valvano
 Namespace EcArch
     ''' <summary>
-    ''' Grid handler for the PAGINE table of the ValvanoUtente database. It lists groups of
+    ''' Grid handler for the PAGINE table of the Vari database. It lists groups of
     ''' miscellaneous devices with the company name, the attachment flags, the Impiego value and the
     ''' CalcPerdite flag.
     ''' </summary>
@@ -14,7 +15,7 @@ Namespace EcArch
         ''' uses the same table name, but against the VasiChiusiUtente database.
         ''' </summary>
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(EcDitte.eArcDB.ValvanoUtente, EcDitte.eArcTable.PAGINE, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            MyBase.New(EcDitte.eArcDB.Vari, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
         End Sub
         ''' <summary>
         ''' Costruisce il set dei campi caratterizzanti la tabella
@@ -27,7 +28,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(EcDitte.eArcVariTg.Tipo, New TabHelper("Tipo", VariantType.String))
             mobjCaratterizzazione.Add(EcDitte.eArcVariTg.Pagina, New TabHelper("Pagina", VariantType.Long))
             mobjCaratterizzazione.Add(EcDitte.eArcVariTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento", VariantType.String))
-            mobjCaratterizzazione.Add(EcDitte.eArcElementi.IDMarca, New TabHelper("IDMarca", VariantType.Long))
+            mobjCaratterizzazione.Add(EcDitte.eArcVariTg.IDMarca, New TabHelper("IDMarca", VariantType.Long))
             mobjCaratterizzazione.Add(EcDitte.eArcVariTg.PathFileIMG, New TabHelper("PathFileIMG", VariantType.String))
             mobjCaratterizzazione.Add(EcDitte.eArcVariTg.NomeDitta, New TabHelper("Ditta", VariantType.String, True))
             mobjCaratterizzazione.Add(EcDitte.eArcVariTg.Scheda, New TabHelper("Scheda", VariantType.String))
@@ -39,7 +40,7 @@ Namespace EcArch
             ' ditta column.
             Me.mstrJoinedTables = "select * from " & Me.Name & ", (select codice,ditta from " & NomeDitta & ") as c where " & Me.Name & ".idmarca=c.codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
 
-            createCols(EcDitte.eArcDB.ValvanoUtente, EcDitte.eArcTable.PAGINE)
+            createCols(EcDitte.eArcDB.Vari, EcDitte.eArcTable.Gruppi)
 
             ' With a locked archive, the update date and the CalcPerdite flag are also made
             ' read-only. The other fields keep whatever createCols set.
@@ -121,7 +122,7 @@ Namespace EcArch
             ' enum's integer value. For page 12 it ends in "@=12".
             lstRis = FiltraDati("@" & EcDitte.eArcVariTg.Pagina & "@=" & intPos, String.Empty)
             ' The detail mode follows DataBase.Valvano.
-            Dim frmMyform As New frmDettagliGruppo(EcDitte.eArcDB.ValvanoUtente, mobjCaratterizzazione, lstRis.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+            Dim frmMyform As New frmDettagliGruppo(EcDitte.eArcDB.Vari, mobjCaratterizzazione, lstRis.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             ' A refresh is requested only when the dialog closes with OK and the archive is not
             ' locked. With a locked archive the result is always False. Both sides of And are
             ' evaluated.
@@ -143,7 +144,7 @@ Namespace EcArch
             Dim blnRefresh As Boolean = False
 
             ' The insert form starts from an empty table of values.
-            mfrmInsForm = New frmDettagliGruppo(EcDitte.eArcDB.ValvanoUtente, Me.mobjCaratterizzazione, mhstDatiNuovi, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+            mfrmInsForm = New frmDettagliGruppo(EcDitte.eArcDB.Vari, Me.mobjCaratterizzazione, mhstDatiNuovi, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             If mfrmInsForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The form's values are copied into a new table. The insert and the grid update
                 ' then both work on that same copy.
@@ -167,17 +168,17 @@ Namespace EcArch
             ' nothing.
             Select Case CType(vintCampo, EcDitte.eArcVariTg)
                 Case EcDitte.eArcVariTg.NomeDitta
-                    StandardViewCommands(eViewCommand.Cancella, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVariTg.UltimoAggiornamento
-                    StandardViewCommands(eViewCommand.AggiornaData, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVariTg.PathFileIMG
-                    StandardViewCommands(eViewCommand.CancellaIMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVariTg.Scheda
-                    StandardViewCommands(eViewCommand.CancellaScheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVariTg.Impiego
-                    StandardViewCommands(eViewCommand.VisualizzaImp, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVariTg.CalcPerdite
-                    StandardViewCommands(eViewCommand.DoppiClick, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NotValue, vintCampo, -1, vobjRow, "", "", Nothing, -100)
 
             End Select
         End Sub

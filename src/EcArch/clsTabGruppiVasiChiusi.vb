@@ -1,6 +1,7 @@
+Imports Valvano
 Namespace EcArch
     ''' <summary>
-    ''' Grid handler for the PAGINE table of the VasiChiusiUtente database. It has three Schema
+    ''' Grid handler for the PAGINE table of the Vasi database. It has three Schema
     ''' fields and no CalcPerdite flag.
     ''' </summary>
     Friend Class clsTabGruppiVasiChiusi
@@ -9,8 +10,8 @@ Namespace EcArch
 #Region "Inizializzazione"
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
             ' The base gets the same table name as the miscellaneous handler, but the
-            ' VasiChiusiUtente database.
-            MyBase.New(EcDitte.eArcDB.VasiChiusiUtente, EcDitte.eArcTable.PAGINE, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+            ' Vasi database.
+            MyBase.New(EcDitte.eArcDB.Vasi, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
         End Sub
         ''' <summary>
         ''' Costruisce il set dei campi caratterizzanti la tabella
@@ -22,7 +23,7 @@ Namespace EcArch
             'Nome Campo
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.Pagina, New TabHelper("Pagina", VariantType.Long))
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento", VariantType.String))
-            mobjCaratterizzazione.Add(EcDitte.eArcVari.IDMarca, New TabHelper("IDMarca", VariantType.Long))
+            mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.IDMarca, New TabHelper("IDMarca", VariantType.Long))
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.PathFileIMG, New TabHelper("PathFileIMG", VariantType.String))
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.Ditta, New TabHelper("Ditta", VariantType.String, True))
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.Scheda, New TabHelper("Scheda", VariantType.String))
@@ -33,7 +34,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.Schema02, New TabHelper("Schema02", VariantType.String))
             mobjCaratterizzazione.Add(EcDitte.eArcVasiTg.Schema03, New TabHelper("Schema03", VariantType.String))
 
-            createCols(EcDitte.eArcDB.VasiChiusiUtente, EcDitte.eArcTable.PAGINE)
+            createCols(EcDitte.eArcDB.Vasi, EcDitte.eArcTable.Gruppi)
 
             ' With a locked archive, only the update date is made read-only here. The other fields
             ' keep whatever createCols set.
@@ -96,7 +97,7 @@ Namespace EcArch
             intPos = modUtility.checkInt(vobjRow.Cells(infoTabella(EcDitte.eArcVasiTg.Pagina, eDatoTabella.PosizioneRiga)).Value)
             Dim blnRefresh As Boolean = False
             lstRis = FiltraDati("@" & EcDitte.eArcVasiTg.Pagina & "@=" & intPos, String.Empty)
-            Dim frmMyform As New frmDettagliGruppo(EcDitte.eArcDB.VasiChiusiUtente, mobjCaratterizzazione, lstRis.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+            Dim frmMyform As New frmDettagliGruppo(EcDitte.eArcDB.Vasi, mobjCaratterizzazione, lstRis.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             ' A refresh is requested only when the dialog closes with OK and the archive is not
             ' locked. Both sides of And are evaluated.
             If frmMyform.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
@@ -116,7 +117,7 @@ Namespace EcArch
             Dim mfrmInsForm As frmDettagliGruppo
             Dim blnRefresh As Boolean = False
 
-            mfrmInsForm = New frmDettagliGruppo(EcDitte.eArcDB.VasiChiusiUtente, Me.mobjCaratterizzazione, mhstDatiNuovi, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+            mfrmInsForm = New frmDettagliGruppo(EcDitte.eArcDB.Vasi, Me.mobjCaratterizzazione, mhstDatiNuovi, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             If mfrmInsForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The form's values are copied into a new table, and that copy is used for both
                 ' the insert and the grid update.
@@ -135,17 +136,17 @@ Namespace EcArch
             ' Schema02 and Schema03 have no command here, nor has any other field not listed.
             Select Case CType(vintCampo, EcDitte.eArcVasiTg)
                 Case EcDitte.eArcVasiTg.Ditta
-                    StandardViewCommands(eViewCommand.Cancella, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVasiTg.UltimoAggiornamento
-                    StandardViewCommands(eViewCommand.AggiornaData, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVasiTg.PathFileIMG
-                    StandardViewCommands(eViewCommand.CancellaIMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVasiTg.Scheda
-                    StandardViewCommands(eViewCommand.CancellaScheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVasiTg.Impiego
-                    StandardViewCommands(eViewCommand.VisualizzaImp, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
                 Case EcDitte.eArcVasiTg.Schema01
-                    StandardViewCommands(eViewCommand.VisualizzaSchema01, vintCampo, -1, vobjRow, "", "", Nothing, -100)
+                    StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             End Select
         End Sub
         Public Overrides ReadOnly Property Nodes() As System.Windows.Forms.TreeNode()

@@ -12,7 +12,7 @@ Friend Class clsTabGruppiVentilconv
     Inherits clsGenericTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.VENTILCONV, eArcTable.Pagine, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.VENTILCONV, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
     Public Overloads Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -42,7 +42,7 @@ Friend Class clsTabGruppiVentilconv
                            ", (select codice,ditta from " & modUtility.NomeDitta & ") as c " & _
                            "where " & Me.Name & ".idmarca=c.codicePLACEHOLDER_WHEREPLACEHOLDER_ORDERBY"
 
-        createCols(eArcDB.VENTILCONV, eArcTable.Pagine)
+        createCols(eArcDB.VENTILCONV, eArcTable.Gruppi)
 
         ' With a read-only archive these two fields are locked in the grid.
         If DataBase.ArcReadOnly Then
@@ -103,7 +103,7 @@ Friend Class clsTabGruppiVentilconv
 
         ' Filter by code: a code of 42 gives "@" & Codice & "@=42". Only the first match is used,
         ' so a record with this code must exist.
-        lstValori = FiltraDati("@" & eArcVentilCTg.Codice & "@=" & intCodice, String.Empty)
+        lstValori = FiltraDati("@" & eArcVentilCTg.Pagina & "@=" & intCodice, String.Empty)
         ' The dialog mode depends on DataBase.Valvano.
         Dim objDialog As New frmDettagliGruppo(eArcDB.VENTILCONV, mobjCaratterizzazione, lstValori(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
 
@@ -138,19 +138,19 @@ Friend Class clsTabGruppiVentilconv
     Public Overrides Sub ViewExecuteCommand(ByVal vintCampo As Integer, ByVal vobjRow As System.Windows.Forms.DataGridViewRow, ByVal vobjGruppiRow As System.Windows.Forms.DataGridViewRow, Optional ByVal GruppiTbl As IGenericTable = Nothing, Optional ByVal ElementsGrid As UecDataGridView = Nothing)
         Select Case CType(vintCampo, eArcVentilCTg)
             Case eArcVentilCTg.Ditta
-                StandardViewCommands(eViewCommand.ApriElemento, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow)
             Case eArcVentilCTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.ApriData, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow)
             Case eArcVentilCTg.AncheFreddo
-                StandardViewCommands(eViewCommand.ApriSiNo, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.NotValue, vintCampo, -1, vobjRow)
             Case eArcVentilCTg.PathFileIMG
-                StandardViewCommands(eViewCommand.ApriFile, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow)
             Case eArcVentilCTg.Scheda
-                StandardViewCommands(eViewCommand.ApriScheda, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow)
             Case eArcVentilCTg.Impiego
-                StandardViewCommands(eViewCommand.ApriImpiego, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow)
             Case eArcVentilCTg.Schema01
-                StandardViewCommands(eViewCommand.ApriImmagine, vintCampo, -1, vobjRow)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
 
         End Select
     End Sub

@@ -52,4 +52,13 @@ Namespace EcArch
             Return True
         End Function
     End Class
+    ''' <summary>
+    ''' Field numbers of LINK_IMPIEGHI (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabLINK_ImpieghiTubi
+        fldCodice = 0
+        fldPagina = 1
+        fldImpiego = 2
+    End Enum
+
 End Namespace

@@ -10,7 +10,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.Materiali, eArcTable.Preferiti, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "PREFERITI")
+            MyBase.New(eArcDB.Materiali, eArcTable.Coefficienti, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "PREFERITI")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -49,4 +49,12 @@ Namespace EcArch
             Return True
         End Function
     End Class
+    ''' <summary>
+    ''' Field numbers of PREFERITI2204 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcMatPref
+        fldCodice = 0
+        fldFamiglia = 1
+    End Enum
+
 End Namespace

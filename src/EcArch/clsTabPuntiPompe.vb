@@ -9,7 +9,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.TabPunti, eArcTable.Archivio, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "PUNTI")
+            MyBase.New(eArcDB.Pompe, eArcTable.Archivio, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "PUNTI")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -20,7 +20,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(CInt(eArcTabPunti.pr_W), New TabHelper("W", VariantType.Double, False, False, False))
 
             'columns
-            createCols(eArcDB.TabPunti, eArcTable.Archivio)
+            createCols(eArcDB.Pompe, eArcTable.Archivio)
         End Sub
 
         ''' <summary>
@@ -69,4 +69,15 @@ Namespace EcArch
             Return True
         End Function
     End Class
+    ''' <summary>
+    ''' Field numbers of PUNTI603 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabPunti
+        fldCodice = 0
+        fldPagina = 1
+        fldNumPunto = 2
+        pr_dP = 3
+        pr_W = 4
+    End Enum
+
 End Namespace

@@ -8,7 +8,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.TabSpessori, eArcTable.Tabella, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "SPESSORI")
+            MyBase.New(eArcDB.Isolanti, eArcTable.Dettagli, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "SPESSORI")
         End Sub
 
         ''' <summary>
@@ -49,4 +49,13 @@ Namespace EcArch
             Return True
         End Function
     End Class
+    ''' <summary>
+    ''' Field numbers of SPESSORI502 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabSpessoriIsolanti
+        fldCodice = 0
+        fldSpessore = 1
+        fldPagina = 2
+    End Enum
+
 End Namespace

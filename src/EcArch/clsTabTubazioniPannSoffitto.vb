@@ -12,7 +12,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.TabTubazioniPannelliSoffitto, eArcTable.Tabella, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "TUBAZIONI")
+            MyBase.New(eArcDB.PannSoffitto, eArcTable.Dettagli, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "TUBAZIONI")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -50,4 +50,13 @@ Namespace EcArch
             Return True
         End Function
     End Class
+    ''' <summary>
+    ''' Field numbers of TUBAZIONI3402 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabTubazioniPannSoffitto
+        fldCodice = 0
+        fldPagina = 1
+        fldIDArchTubi = 2
+    End Enum
+
 End Namespace

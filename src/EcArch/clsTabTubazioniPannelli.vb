@@ -11,7 +11,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.TabTubazioniPannelli, eArcTable.Tabella, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "TUBAZIONI")
+            MyBase.New(eArcDB.Pannelli, eArcTable.Dettagli, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "TUBAZIONI")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -48,4 +48,13 @@ Namespace EcArch
             Return True
         End Function
     End Class
+    ''' <summary>
+    ''' Field numbers of TUBAZIONI2102 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabTubazioniPannelli
+        fldCodice = 0
+        fldPagina = 1
+        fldIDArchTubi = 2
+    End Enum
+
 End Namespace

@@ -11,7 +11,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(eArcDB.Tubi, eArcTable.Tabella, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "UTILIZZI")
+            MyBase.New(eArcDB.Tubi, eArcTable.Dettagli, robjArchivio, eCodFinestra.Gestione, vblnAllReadOnly, "UTILIZZI")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -20,7 +20,7 @@ Namespace EcArch
             mobjCaratterizzazione.Add(CInt(eArcTabUsiTubi.fldDescrizione), New TabHelper("Descrizione", VariantType.String, False, False, False))
 
             ' The database and table passed here match those given to the constructor.
-            createCols(eArcDB.Tubi, eArcTable.Tabella)
+            createCols(eArcDB.Tubi, eArcTable.Dettagli)
 
         End Sub
 
@@ -69,4 +69,13 @@ Namespace EcArch
         End Function
 
     End Class
+    ''' <summary>
+    ''' Field numbers of UTILIZZI1702 (DBConfig FieldNUM): the keys that createHelper registers.
+    ''' </summary>
+    Friend Enum eArcTabUsiTubi
+        fldCodice = 0
+        fldSimbolo = 1
+        fldDescrizione = 2
+    End Enum
+
 End Namespace

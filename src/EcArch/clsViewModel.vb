@@ -86,7 +86,7 @@ Friend Class clsViewModel
         ' an empty one means no preselection.
         If vstrObjSelected.Length > 1 Then
             If ((vstrObjSelected(0).ToString.ToLower = "e") Or vstrObjSelected(0).ToString.ToLower = "u") AndAlso IsNumeric(vstrObjSelected.Substring(1)) Then
-                mobjSelectedType = IIf(vstrObjSelected(0).ToString.ToLower = "e", eArcType.ECArchive, eArcType.USArchive)
+                mobjSelectedType = IIf(vstrObjSelected(0).ToString.ToLower = "e", eArcType.EC, eArcType.US)
                 ' For the companies archive, or in SelezionePag mode, the number is a group key.
                 ' Otherwise it is an element key, and its group is looked up so both grids can be
                 ' positioned.
@@ -104,7 +104,7 @@ Friend Class clsViewModel
         If vobjArcType <> CType(-1, eArcType) Then
             mobjSelectedType = vobjArcType
         Else
-            mobjSelectedType = eArcType.ECArchive
+            mobjSelectedType = eArcType.EC
         End If
     End Sub
 
@@ -232,9 +232,9 @@ Friend Class clsViewModel
         ' Any type other than supplier or user builds both trees, and the same applies to every
         ' Case Else below.
         Select Case mobjCurrentType
-            Case eArcType.ECArchive
+            Case eArcType.EC
                 mfrmECTreeView = New frmTree(Me)
-            Case eArcType.USArchive
+            Case eArcType.US
                 mfrmUSTreeView = New frmTree(Me)
             Case Else
                 mfrmECTreeView = New frmTree(Me)
@@ -247,19 +247,19 @@ Friend Class clsViewModel
         ' empty list returns False.
         For Each currArchive As eArcDB In mobjArchivi
             Select Case mobjCurrentType
-                Case eArcType.ECArchive
-                    blnRisultato = ApriArchivio(currArchive, eArcType.ECArchive, mobjTipoFinestra, mblnAllReadOnly)
+                Case eArcType.EC
+                    blnRisultato = ApriArchivio(currArchive, eArcType.EC, mobjTipoFinestra, mblnAllReadOnly)
                     If blnRisultato = False Then Exit For
                     Me.AddECArchiveToTree(currArchive)
-                Case eArcType.USArchive
-                    blnRisultato = ApriArchivio(currArchive, eArcType.USArchive, mobjTipoFinestra, mblnAllReadOnly)
+                Case eArcType.US
+                    blnRisultato = ApriArchivio(currArchive, eArcType.US, mobjTipoFinestra, mblnAllReadOnly)
                     If blnRisultato = False Then Exit For
                     Me.AddUSArchiveToTree(currArchive)
                 Case Else
-                    blnRisultato = ApriArchivio(currArchive, eArcType.ECArchive, mobjTipoFinestra, mblnAllReadOnly)
+                    blnRisultato = ApriArchivio(currArchive, eArcType.EC, mobjTipoFinestra, mblnAllReadOnly)
                     If blnRisultato = False Then Exit For
                     Me.AddECArchiveToTree(currArchive)
-                    blnRisultato = ApriArchivio(currArchive, eArcType.USArchive, mobjTipoFinestra, mblnAllReadOnly)
+                    blnRisultato = ApriArchivio(currArchive, eArcType.US, mobjTipoFinestra, mblnAllReadOnly)
                     Me.AddUSArchiveToTree(currArchive)
             End Select
             ' blnOnlyGroups stays True only when every archive is the companies archive.
@@ -283,34 +283,34 @@ Friend Class clsViewModel
             Dim strNodeKey As String
 
             Select Case mobjCurrentType
-                Case eArcType.ECArchive
-                    mfrmECTreeView.Tag = eArcType.ECArchive
+                Case eArcType.EC
+                    mfrmECTreeView.Tag = eArcType.EC
                     If AppLayout = eAppLayout.ElsSTR Then
                         mfrmECTreeView.TabText = My.Resources.strArchiviSTR
                     Else
                         mfrmECTreeView.TabText = My.Resources.strArchiviValvano
                     End If
                     mfrmECTreeView.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.DockLeft)
-                Case eArcType.USArchive
-                    mfrmUSTreeView.Tag = eArcType.USArchive
+                Case eArcType.US
+                    mfrmUSTreeView.Tag = eArcType.US
                     mfrmUSTreeView.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchiviDitta, My.Resources.strArchiviUtente)
                     mfrmUSTreeView.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.DockLeft)
                 Case Else
-                    mfrmECTreeView.Tag = eArcType.ECArchive
+                    mfrmECTreeView.Tag = eArcType.EC
                     If AppLayout = eAppLayout.ElsSTR Then
                         mfrmECTreeView.TabText = My.Resources.strArchiviSTR
                     Else
                         mfrmECTreeView.TabText = My.Resources.strArchiviValvano
                     End If
                     mfrmECTreeView.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.DockLeft)
-                    mfrmUSTreeView.Tag = eArcType.USArchive
+                    mfrmUSTreeView.Tag = eArcType.US
                     mfrmUSTreeView.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchiviDitta, My.Resources.strArchiviUtente)
                     mfrmUSTreeView.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.DockLeft)
             End Select
 
             ' Supplier roots use the bare number, and every other type uses the 100-higher user
             ' key.
-            strNodeKey = IIf(mobjCurrentType = eArcType.ECArchive, CStr(mintSelectedArchive), CStr(100 + mintSelectedArchive))
+            strNodeKey = IIf(mobjCurrentType = eArcType.EC, CStr(mintSelectedArchive), CStr(100 + mintSelectedArchive))
 
             'Si rende visibile l'albero degli archivi all'interno del DockPanel.
             If blnOnlyGroups Then
@@ -318,21 +318,21 @@ Friend Class clsViewModel
                 mfrmContainerDitte.TabText = My.Resources.strArchivioDitte
                 mfrmContainerDitte.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.Document)
                 Select Case mobjCurrentType
-                    Case eArcType.ECArchive
+                    Case eArcType.EC
                         mfrmECDitte = New frmDitte(Me)
                         If AppLayout = eAppLayout.ElsSTR Then
                             mfrmECDitte.TabText = My.Resources.strArchivioSTR
                         Else
                             mfrmECDitte.TabText = My.Resources.strArchivioValvano
                         End If
-                        mfrmECDitte.Tag = eArcType.ECArchive
+                        mfrmECDitte.Tag = eArcType.EC
                         mfrmECDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
                         mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(strNodeKey)
 
-                    Case eArcType.USArchive
+                    Case eArcType.US
                         mfrmUSDitte = New frmDitte(Me)
                         mfrmUSDitte.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
-                        mfrmUSDitte.Tag = eArcType.USArchive
+                        mfrmUSDitte.Tag = eArcType.US
                         mfrmUSDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
                         mfrmUSTreeView.tvwAlbero.SelectedNode = mfrmUSTreeView.tvwAlbero.Nodes(strNodeKey)
 
@@ -343,19 +343,19 @@ Friend Class clsViewModel
                         Else
                             mfrmECDitte.TabText = My.Resources.strArchivioValvano
                         End If
-                        mfrmECDitte.Tag = eArcType.ECArchive
+                        mfrmECDitte.Tag = eArcType.EC
                         mfrmECDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
                         mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(strNodeKey)
 
                         mfrmUSDitte = New frmDitte(Me)
                         mfrmUSDitte.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
-                        mfrmUSDitte.Tag = eArcType.USArchive
+                        mfrmUSDitte.Tag = eArcType.US
                         mfrmUSDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
                         mfrmUSTreeView.tvwAlbero.SelectedNode = mfrmUSTreeView.tvwAlbero.Nodes(strNodeKey)
                         ' The supplier form is shown again after the user form was docked, so the
                         ' supplier tab is the one brought forward when the preselection is a
                         ' supplier record.
-                        If mobjSelectedType = eArcType.ECArchive Then
+                        If mobjSelectedType = eArcType.EC Then
                             mfrmECDitte.Show()
                         End If
                 End Select
@@ -367,7 +367,7 @@ Friend Class clsViewModel
                     mfrmContainerDitte.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.Document)
                     mfrmContainer.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.Document)
                     Select Case mobjCurrentType
-                        Case eArcType.ECArchive
+                        Case eArcType.EC
                             mfrmECDitte = New frmDitte(Me)
                             mfrmECGrids = New frmPrincipal(Me)
                             If AppLayout = eAppLayout.ElsSTR Then
@@ -377,19 +377,19 @@ Friend Class clsViewModel
                                 mfrmECGrids.TabText = My.Resources.strArchivioValvano
                                 mfrmECDitte.TabText = My.Resources.strArchivioValvano
                             End If
-                            mfrmECDitte.Tag = eArcType.ECArchive
-                            mfrmECGrids.Tag = eArcType.ECArchive
+                            mfrmECDitte.Tag = eArcType.EC
+                            mfrmECGrids.Tag = eArcType.EC
                             mfrmECGrids.dgvElementi.MultiSelect = mblnMultiSelection
                             mfrmECGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
                             mfrmECDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
                             mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(strNodeKey)
-                        Case eArcType.USArchive
+                        Case eArcType.US
                             mfrmUSDitte = New frmDitte(Me)
                             mfrmUSGrids = New frmPrincipal(Me)
                             mfrmUSGrids.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
                             mfrmUSDitte.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
-                            mfrmUSDitte.Tag = eArcType.USArchive
-                            mfrmUSGrids.Tag = eArcType.USArchive
+                            mfrmUSDitte.Tag = eArcType.US
+                            mfrmUSGrids.Tag = eArcType.US
                             mfrmUSGrids.dgvElementi.MultiSelect = mblnMultiSelection
                             mfrmUSGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
                             mfrmUSDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
@@ -404,16 +404,16 @@ Friend Class clsViewModel
                                 mfrmECGrids.TabText = My.Resources.strArchivioValvano
                                 mfrmECDitte.TabText = My.Resources.strArchivioValvano
                             End If
-                            mfrmECDitte.Tag = eArcType.ECArchive
-                            mfrmECGrids.Tag = eArcType.ECArchive
+                            mfrmECDitte.Tag = eArcType.EC
+                            mfrmECGrids.Tag = eArcType.EC
                             mfrmECGrids.dgvElementi.MultiSelect = mblnMultiSelection
 
                             mfrmUSDitte = New frmDitte(Me)
                             mfrmUSGrids = New frmPrincipal(Me)
                             mfrmUSGrids.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
                             mfrmUSDitte.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
-                            mfrmUSDitte.Tag = eArcType.USArchive
-                            mfrmUSGrids.Tag = eArcType.USArchive
+                            mfrmUSDitte.Tag = eArcType.US
+                            mfrmUSGrids.Tag = eArcType.US
                             mfrmUSGrids.dgvElementi.MultiSelect = mblnMultiSelection
 
                             mfrmECGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
@@ -422,7 +422,7 @@ Friend Class clsViewModel
                             mfrmUSDitte.Show(mfrmContainerDitte.EcDockPanel1, ECDocking.DockState.Document)
                             ' Same as above: the supplier grids are shown again to bring them
                             ' forward for a supplier preselection.
-                            If mobjSelectedType = eArcType.ECArchive Then
+                            If mobjSelectedType = eArcType.EC Then
                                 mfrmECGrids.Show()
                                 mfrmECDitte.Show()
                             End If
@@ -433,22 +433,22 @@ Friend Class clsViewModel
                     mfrmContainer = New frmContainer(Me)
                     mfrmContainer.Show(mfrmArchivi.EcDockPanel1, ECDocking.DockState.Document)
                     Select Case mobjCurrentType
-                        Case eArcType.ECArchive
+                        Case eArcType.EC
                             mfrmECGrids = New frmPrincipal(Me)
                             If AppLayout = eAppLayout.ElsSTR Then
                                 mfrmECGrids.TabText = My.Resources.strArchivioSTR
                             Else
                                 mfrmECGrids.TabText = My.Resources.strArchivioValvano
                             End If
-                            mfrmECGrids.Tag = eArcType.ECArchive
+                            mfrmECGrids.Tag = eArcType.EC
                             mfrmECGrids.dgvElementi.MultiSelect = mblnMultiSelection
                             mfrmECGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
                             mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(strNodeKey)
 
-                        Case eArcType.USArchive
+                        Case eArcType.US
                             mfrmUSGrids = New frmPrincipal(Me)
                             mfrmUSGrids.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
-                            mfrmUSGrids.Tag = eArcType.USArchive
+                            mfrmUSGrids.Tag = eArcType.US
                             mfrmUSGrids.dgvElementi.MultiSelect = mblnMultiSelection
                             mfrmUSGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
                             mfrmUSTreeView.tvwAlbero.SelectedNode = mfrmUSTreeView.tvwAlbero.Nodes(strNodeKey)
@@ -460,17 +460,17 @@ Friend Class clsViewModel
                             Else
                                 mfrmECGrids.TabText = My.Resources.strArchivioValvano
                             End If
-                            mfrmECGrids.Tag = eArcType.ECArchive
+                            mfrmECGrids.Tag = eArcType.EC
                             mfrmECGrids.dgvElementi.MultiSelect = mblnMultiSelection
 
                             mfrmUSGrids = New frmPrincipal(Me)
                             mfrmUSGrids.TabText = IIf(TipoOperazione = eCodFinestra.GestioneDitta, My.Resources.strArchivioDitta, My.Resources.strArchivioUtente)
-                            mfrmUSGrids.Tag = eArcType.USArchive
+                            mfrmUSGrids.Tag = eArcType.US
                             mfrmUSGrids.dgvElementi.MultiSelect = mblnMultiSelection
 
                             mfrmECGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
                             mfrmUSGrids.Show(mfrmContainer.EcDockPanel1, ECDocking.DockState.Document)
-                            If mobjSelectedType = eArcType.ECArchive Then
+                            If mobjSelectedType = eArcType.EC Then
                                 mfrmECGrids.Show()
                             End If
                             mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(strNodeKey)
@@ -501,14 +501,14 @@ Friend Class clsViewModel
             ' The grids are chosen by the displayed type, while the key above uses the preselected
             ' type.
             Select Case CurrentArchiveType
-                Case eArcType.ECArchive
+                Case eArcType.EC
                     If intSelectedArch = 0 Then
                         myGridGruppi = mfrmECDitte.dgvGruppi
                     Else
                         myGridGruppi = mfrmECGrids.dgvGruppi
                         myGridElementi = mfrmECGrids.dgvElementi
                     End If
-                Case eArcType.USArchive
+                Case eArcType.US
                     If intSelectedArch = 100 Then
                         myGridGruppi = mfrmUSDitte.dgvGruppi
                     Else
@@ -603,7 +603,7 @@ Friend Class clsViewModel
             End If
 
             Select Case CurrentArchiveType
-                Case eArcType.ECArchive
+                Case eArcType.EC
                     blnValvano = True
                     mfrmECTreeView.Show()
                     If Not mfrmUSTreeView Is Nothing Then
@@ -616,7 +616,7 @@ Friend Class clsViewModel
                         mfrmECDitte.Show(mfrmContainerDitte.EcDockPanel1)
                     End If
 
-                Case eArcType.USArchive
+                Case eArcType.US
                     blnValvano = False
                     mfrmUSTreeView.Show()
                     If Not mfrmECTreeView Is Nothing Then
@@ -720,12 +720,12 @@ Friend Class clsViewModel
                     Select Case CType(vintArchivio, eArcDB)
                         Case eArcDB.Ditte
 
-                            If CurrentArchiveType = eArcType.USArchive Then
-                                CurrentArchiveType = eArcType.USArchive
-                                loadDati(mfrmUSDitte, eArcType.USArchive)
+                            If CurrentArchiveType = eArcType.US Then
+                                CurrentArchiveType = eArcType.US
+                                loadDati(mfrmUSDitte, eArcType.US)
                             Else
-                                CurrentArchiveType = eArcType.ECArchive
-                                loadDati(mfrmECDitte, eArcType.ECArchive)
+                                CurrentArchiveType = eArcType.EC
+                                loadDati(mfrmECDitte, eArcType.EC)
                             End If
                             If Not mfrmContainer Is Nothing Then
                                 mfrmContainer.Hide()
@@ -736,7 +736,7 @@ Friend Class clsViewModel
                             'Disabilita gli oggetti scena di gestione.
                             mfrmArchivi.pnlGruppi.Enabled = False
 
-                            UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.ECArchive)
+                            UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.EC)
 
                             ' Switching to the support tab first makes the next assignment a real
                             ' change, so the groups and elements tab is applied again even when it
@@ -749,16 +749,16 @@ Friend Class clsViewModel
                             ' override it. On the companies archive, element create and delete are
                             ' allowed only in the user archive and outside GestioneDitta mode.
                             mfrmArchivi.btnRiordinaID.Enabled = False
-                            mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
-                            mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                            mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                            mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
 
                             mfrmArchivi.btnCopiaElemento.Enabled = Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
                         Case Else
-                            If CurrentArchiveType = eArcType.USArchive Then
-                                CurrentArchiveType = eArcType.USArchive
+                            If CurrentArchiveType = eArcType.US Then
+                                CurrentArchiveType = eArcType.US
                                 loadDati(mfrmUSGrids)
                             Else
-                                CurrentArchiveType = eArcType.ECArchive
+                                CurrentArchiveType = eArcType.EC
                                 loadDati(mfrmECGrids)
                             End If
                             If Not mfrmContainerDitte Is Nothing Then
@@ -773,7 +773,7 @@ Friend Class clsViewModel
                                 mfrmArchivi.pnlGruppi.Enabled = True
 
                                 'Controlla se va abilitato o meno in base al DB selezionato
-                                UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.ECArchive)
+                                UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.EC)
 
                                 mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabSupporto
                                 mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabGruppiElementi
@@ -782,14 +782,14 @@ Friend Class clsViewModel
                             ' These assignments override UpdatePulsantiGruppiElementi for generic
                             ' archives. Here create and delete depend only on the archive type and
                             ' the read-only flag, not on GestioneDitta mode.
-                            mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
-                            mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly
-                            mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly
+                            mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                            mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly
+                            mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly
                             mfrmArchivi.btnCopiaElemento.Enabled = Not mblnAllReadOnly
                     End Select
                     ' The supplier tree is keyed by the bare archive number and the user tree by
                     ' TabArchIndex, for example "0" and "100" for the companies archive.
-                    If CurrentArchiveType = eArcType.ECArchive Then
+                    If CurrentArchiveType = eArcType.EC Then
                         mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(CStr(CurrentArchive))
                     Else
                         mfrmUSTreeView.tvwAlbero.SelectedNode = mfrmUSTreeView.tvwAlbero.Nodes(CStr(TabArchIndex))
@@ -804,7 +804,7 @@ Friend Class clsViewModel
                             ' With the default vobjArcType of -1, neither company grid is searched
                             ' and the selection stays where it is.
                             Select Case vobjArcType
-                                Case eArcType.ECArchive
+                                Case eArcType.EC
                                     While Not blnTrovato And i < mfrmECDitte.dgvGruppi.Rows.Count
                                         If CheckInt(mfrmECDitte.dgvGruppi.Rows(i).Cells(intPosCodice).Value) = vintID Then
                                             blnTrovato = True
@@ -813,7 +813,7 @@ Friend Class clsViewModel
                                         End If
                                         i += 1
                                     End While
-                                Case eArcType.USArchive
+                                Case eArcType.US
                                     While Not blnTrovato And i < mfrmUSDitte.dgvGruppi.Rows.Count
                                         If CheckInt(mfrmUSDitte.dgvGruppi.Rows(i).Cells(intPosCodice).Value) = vintID Then
                                             blnTrovato = True
@@ -825,11 +825,11 @@ Friend Class clsViewModel
                             End Select
 
                         Case Else
-                            If CurrentArchiveType = eArcType.USArchive Then
-                                CurrentArchiveType = eArcType.USArchive
+                            If CurrentArchiveType = eArcType.US Then
+                                CurrentArchiveType = eArcType.US
                                 loadDati(mfrmUSGrids, vintID)
                             Else
-                                CurrentArchiveType = eArcType.ECArchive
+                                CurrentArchiveType = eArcType.EC
                                 loadDati(mfrmECGrids, vintID)
                             End If
                             mfrmContainer.TabText = creaNomeArchivio(CType(vintArchivio, eArcDB))
@@ -843,23 +843,23 @@ Friend Class clsViewModel
                                 mfrmArchivi.pnlGruppi.Enabled = True
 
                                 'Controlla se va abilitato o meno in base al DB selezionato
-                                UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.ECArchive)
+                                UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.EC)
 
                                 mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabSupporto
                                 mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabGruppiElementi
                             End If
 
-                            mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                            mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
                     End Select
 
                 Case eCambioArchivio.FiglioDitteDaAltroPadre
 
-                    If CurrentArchiveType = eArcType.USArchive Then
-                        CurrentArchiveType = eArcType.USArchive
-                        loadDati(mfrmUSDitte, eArcType.USArchive)
+                    If CurrentArchiveType = eArcType.US Then
+                        CurrentArchiveType = eArcType.US
+                        loadDati(mfrmUSDitte, eArcType.US)
                     Else
-                        CurrentArchiveType = eArcType.ECArchive
-                        loadDati(mfrmECDitte, eArcType.ECArchive)
+                        CurrentArchiveType = eArcType.EC
+                        loadDati(mfrmECDitte, eArcType.EC)
                     End If
                     mfrmContainer.Hide()
                     mfrmContainerDitte.Show()
@@ -867,7 +867,7 @@ Friend Class clsViewModel
                     'Disabilita gli oggetti scena di gestione.
                     mfrmArchivi.pnlGruppi.Enabled = False
 
-                    UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.ECArchive)
+                    UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.EC)
 
                     If mfrmArchivi.RibbonMain.ActiveTab Is Nothing OrElse (mfrmArchivi.RibbonMain.ActiveTab Is mfrmArchivi.RibbonTabGruppiElementi Or Not mfrmArchivi.RibbonMain.ActiveTab.Visible) Then
                         mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabSupporto
@@ -875,15 +875,15 @@ Friend Class clsViewModel
                     End If
                     mfrmArchivi.btnRiordinaID.Enabled = False
 
-                    mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
-                    mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                    mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                    mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
                     mfrmArchivi.btnCopiaElemento.Enabled = Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
 
                     intCodTab = creaCodTabella(vintArchivio)
                     intCampi = creaArrayCampi(CType(vintArchivio, eArcDB), intCodTab(0))
                     Dim intPosCodiceDitta As Integer = CType(TabArchivi(TabArchIndex).TabGruppi.infoTabella(intCampi(0), eDatoTabella.PosizioneRiga), Integer)
                     Select Case CurrentArchiveType
-                        Case eArcType.ECArchive
+                        Case eArcType.EC
                             While Not blnTrovato And i < mfrmECDitte.dgvGruppi.Rows.Count
                                 If CheckInt(mfrmECDitte.dgvGruppi.Rows(i).Cells(intPosCodiceDitta).Value) = vintID Then
                                     blnTrovato = True
@@ -892,7 +892,7 @@ Friend Class clsViewModel
                                 End If
                                 i += 1
                             End While
-                        Case eArcType.USArchive
+                        Case eArcType.US
                             While Not blnTrovato And i < mfrmUSDitte.dgvGruppi.Rows.Count
                                 If CheckInt(mfrmUSDitte.dgvGruppi.Rows(i).Cells(intPosCodiceDitta).Value) = vintID Then
                                     blnTrovato = True
@@ -916,11 +916,11 @@ Friend Class clsViewModel
                     If Not mfrmContainerDitte Is Nothing Then
                         mfrmContainerDitte.Hide()
                     End If
-                    If CurrentArchiveType = eArcType.USArchive Then
-                        CurrentArchiveType = eArcType.USArchive
+                    If CurrentArchiveType = eArcType.US Then
+                        CurrentArchiveType = eArcType.US
                         loadDati(mfrmUSGrids, vintID)
                     Else
-                        CurrentArchiveType = eArcType.ECArchive
+                        CurrentArchiveType = eArcType.EC
                         loadDati(mfrmECGrids, vintID)
                     End If
                     If mobjTipoFinestra = eCodFinestra.Gestione Or mobjTipoFinestra = eCodFinestra.GestioneDitta Then
@@ -930,32 +930,32 @@ Friend Class clsViewModel
                         mfrmArchivi.pnlGruppi.Enabled = True
 
                         'Controlla se va abilitato o meno in base al DB selezionato
-                        UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.ECArchive)
+                        UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.EC)
 
                         mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabSupporto
                         mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabGruppiElementi
                     End If
-                    mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
-                    mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (CurrentArchive = 0 And mobjTipoFinestra = eCodFinestra.GestioneDitta)
-                    mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (CurrentArchive = 0 And mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                    mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                    mfrmArchivi.btnCreaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (CurrentArchive = 0 And mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                    mfrmArchivi.btnEliminaElemento.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (CurrentArchive = 0 And mobjTipoFinestra = eCodFinestra.GestioneDitta)
                     mfrmArchivi.btnCopiaElemento.Enabled = Not mblnAllReadOnly And Not (CurrentArchive = 0 And mobjTipoFinestra = eCodFinestra.GestioneDitta)
                 Case eCambioArchivio.PadreDaFiglioCorrente
                     Select Case CType(vintArchivio, eArcDB)
                         Case eArcDB.Ditte
 
-                            If CurrentArchiveType = eArcType.USArchive Then
-                                CurrentArchiveType = eArcType.USArchive
-                                loadDati(mfrmUSDitte, eArcType.USArchive)
+                            If CurrentArchiveType = eArcType.US Then
+                                CurrentArchiveType = eArcType.US
+                                loadDati(mfrmUSDitte, eArcType.US)
                             Else
-                                CurrentArchiveType = eArcType.ECArchive
-                                loadDati(mfrmECDitte, eArcType.ECArchive)
+                                CurrentArchiveType = eArcType.EC
+                                loadDati(mfrmECDitte, eArcType.EC)
                             End If
                         Case Else
-                            If CurrentArchiveType = eArcType.ECArchive Then
-                                CurrentArchiveType = eArcType.ECArchive
+                            If CurrentArchiveType = eArcType.EC Then
+                                CurrentArchiveType = eArcType.EC
                                 loadDati(mfrmECGrids)
                             Else
-                                CurrentArchiveType = eArcType.USArchive
+                                CurrentArchiveType = eArcType.US
                                 loadDati(mfrmUSGrids)
                             End If
                             mfrmContainer.TabText = creaNomeArchivio(CType(vintArchivio, eArcDB))
@@ -972,20 +972,20 @@ Friend Class clsViewModel
                                 mfrmArchivi.pnlGruppi.Enabled = True
 
                                 'Controlla se va abilitato o meno in base al DB selezionato
-                                UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.ECArchive)
+                                UpdatePulsantiGruppiElementi(CurrentArchiveType = eArcType.EC)
 
                                 mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabSupporto
                                 mfrmArchivi.RibbonMain.ActiveTab = mfrmArchivi.RibbonTabGruppiElementi
                             End If
 
-                            mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.USArchive And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
+                            mfrmArchivi.btnRiordinaID.Enabled = CurrentArchiveType = eArcType.US And Not mblnAllReadOnly And Not (mobjTipoFinestra = eCodFinestra.GestioneDitta)
                     End Select
             End Select
 
             ' Paste is enabled only for a user archive, when the clipboard came from the archive
             ' now shown and the window is not read-only.
-            mfrmArchivi.btnIncollaGruppo.Enabled = Not IsNothing(ClipboardGruppi) AndAlso CType(ClipboardGruppi.Archive, Integer) = CurrentArchive AndAlso CurrentArchiveType <> eArcType.ECArchive AndAlso Not mblnAllReadOnly
-            mfrmArchivi.btnIncollaElemento.Enabled = Not IsNothing(ClipboardElementi) AndAlso CType(ClipboardElementi.Archive, Integer) = CurrentArchive AndAlso CurrentArchiveType <> eArcType.ECArchive AndAlso Not mblnAllReadOnly
+            mfrmArchivi.btnIncollaGruppo.Enabled = Not IsNothing(ClipboardGruppi) AndAlso CType(ClipboardGruppi.Archive, Integer) = CurrentArchive AndAlso CurrentArchiveType <> eArcType.EC AndAlso Not mblnAllReadOnly
+            mfrmArchivi.btnIncollaElemento.Enabled = Not IsNothing(ClipboardElementi) AndAlso CType(ClipboardElementi.Archive, Integer) = CurrentArchive AndAlso CurrentArchiveType <> eArcType.EC AndAlso Not mblnAllReadOnly
             SemaforoVerde = True
         End If
         mfrmArchivi.Cursor = Cursors.Default
@@ -1116,11 +1116,11 @@ Friend Class clsViewModel
         ' CambiaArchivio. It is raised again unconditionally at the end.
         SemaforoVerde = False
         Select Case vobjArcType
-            Case eArcType.ECArchive
+            Case eArcType.EC
                 If mfrmECTreeView.tvwAlbero.Nodes.ContainsKey(CStr(TabArchIndex)) AndAlso mfrmECTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes.ContainsKey(vstrName) Then
                     mfrmECTreeView.tvwAlbero.SelectedNode = mfrmECTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes(vstrName)
                 End If
-            Case eArcType.USArchive
+            Case eArcType.US
                 If mfrmUSTreeView.tvwAlbero.Nodes.ContainsKey(CStr(TabArchIndex)) AndAlso mfrmUSTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes.ContainsKey(vstrName) Then
                     mfrmUSTreeView.tvwAlbero.SelectedNode = mfrmUSTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes(vstrName)
                 End If
@@ -1409,7 +1409,7 @@ Friend Class clsViewModel
                 ' company is created.
                 mfrmUSTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes.Clear()
                 mfrmUSTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes.AddRange(CType(TabArchivi(TabArchIndex).TabGruppi, clsGenericTable).Nodes)
-                loadDati(FormDitte, eArcType.USArchive)
+                loadDati(FormDitte, eArcType.US)
                 mfrmUSTreeView.tvwAlbero.SelectedNode = mfrmUSTreeView.tvwAlbero.Nodes(CStr(TabArchIndex)).Nodes(CStr(intCurrGruppo))
             End If
         End With
@@ -1579,7 +1579,7 @@ Friend Class clsViewModel
                     UpdateImageThreadSafe(FormAlbero.objPageImmagine, "BackgroundImage", strImageName, eUpdateImagePlaceOfView.eFormTree)
                     ' User archives stop after the direct load. Only supplier archives also start
                     ' the asynchronous load.
-                    If CurrentArchiveType <> eArcType.ECArchive Then Exit Sub
+                    If CurrentArchiveType <> eArcType.EC Then Exit Sub
                     UpdateImageAsync(CType(CurrentArchive, eArcDB), vintIDDitta, vstrNomeImmagine, FormAlbero.objPageImmagine, "BackgroundImage", eUpdateImagePlaceOfView.eFormTree)
                 Else
                     UpdateImageThreadSafe(FormAlbero.objPageImmagine, "BackgroundImage", "", eUpdateImagePlaceOfView.eFormTree)
@@ -1900,7 +1900,7 @@ Friend Class clsViewModel
 
             ' Same archive and no ID, so the grids are reloaded through the PadreDaFiglioCorrente
             ' path.
-            CambiaArchivio(CurrentArchive, eArcType.USArchive)
+            CambiaArchivio(CurrentArchive, eArcType.US)
         Else
             MsgBox(My.Resources.strIncollaErr01, MsgBoxStyle.Exclamation, My.Resources.strMsgboxTitle)
         End If
@@ -1926,19 +1926,19 @@ Friend Class clsViewModel
                 blnFound = FiltraDati(5, 2, veArcTypeSource, String.Format("@{0}@={1}", 2, vintIDElementoFrom), "")
                 ' The target element's detail table is loaded before keys are drawn from it with
                 ' NuovaChiave.
-                TabArchivi(modUtility.checkArcType(eArcType.USArchive, 5)).TrovaTabella(2).ViewLoad(vintIDElementoTo)
+                TabArchivi(modUtility.checkArcType(eArcType.US, 5)).TrovaTabella(2).ViewLoad(vintIDElementoTo)
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objRow As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
                     objRow(2) = vintIDElementoTo
-                    objRow(0) = TabArchivi(modUtility.checkArcType(eArcType.USArchive, 5)).TrovaTabella(2).NuovaChiave
+                    objRow(0) = TabArchivi(modUtility.checkArcType(eArcType.US, 5)).TrovaTabella(2).NuovaChiave
                     blnResult = InsertDato(5, 2, objRow)
                     AvanzaDato()
                 End While
             Case 21
                 ' Archive 21 copies details only when the source is a user archive.
-                If veArcTypeSource = eArcType.USArchive Then
+                If veArcTypeSource = eArcType.US Then
                     blnFound = FiltraDati(21, 2, veArcTypeSource, String.Format("@{0}@={1}", 1, vintIDElementoFrom), "")
-                    TabArchivi(modUtility.checkArcType(eArcType.USArchive, 21)).TrovaTabella(2).ViewLoad(vintIDElementoTo)
+                    TabArchivi(modUtility.checkArcType(eArcType.US, 21)).TrovaTabella(2).ViewLoad(vintIDElementoTo)
                     'Copy lines inside table
                     If blnFound Then
                         ' The rows of table 2 are copied into a list first because FiltraDati on
@@ -1950,11 +1950,11 @@ Friend Class clsViewModel
                         For Each currRow As Hashtable In colData
                             Dim objRow As Hashtable = CType(currRow.Clone(), Hashtable)
                             objRow(1) = vintIDElementoTo
-                            objRow(0) = TabArchivi(modUtility.checkArcType(eArcType.USArchive, 21)).TrovaTabella(2).NuovaChiave
+                            objRow(0) = TabArchivi(modUtility.checkArcType(eArcType.US, 21)).TrovaTabella(2).NuovaChiave
                             blnResult = InsertDato(21, 2, objRow)
                             'dati largh 2 , numElem 3
                             blnFound = FiltraDati(21, 3, veArcTypeSource, String.Format("@{0}@={1}", 2, currRow.Item(0)), "")
-                            Dim objTable As clsTabElementiRotoliPannelli = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 21)).TrovaTabella(3), clsTabElementiRotoliPannelli)
+                            Dim objTable As clsTabElementiRotoliPannelli = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 21)).TrovaTabella(3), clsTabElementiRotoliPannelli)
                             If blnFound Then
                                 While Not CurrentRecord Is Nothing
                                     Dim objDati As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
@@ -1975,7 +1975,7 @@ Friend Class clsViewModel
                     ' replace the current result set, so the curves are iterated from a private
                     ' list.
                     colData.AddRange(modArchivi.Data)
-                    Dim curveTable As clsTabCurvePompe = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 6)).TrovaTabella(2), clsTabCurvePompe)
+                    Dim curveTable As clsTabCurvePompe = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 6)).TrovaTabella(2), clsTabCurvePompe)
                     For Each curr As Hashtable In colData
                         Dim objRow As Hashtable = CType(curr.Clone(), Hashtable)
                         'Get IDpadre
@@ -1988,7 +1988,7 @@ Friend Class clsViewModel
                             ' to objRow(0).
                             Dim intLastIDPadre As Integer = getLastCounterValue(USConnection, curveTable.Name, True, CStr(curveTable.infoTabella(0, eDatoTabella.NomeCampo)))
                             blnFound = FiltraDati(6, 3, veArcTypeSource, String.Format("@{0}@={1}", 1, curr.Item(0)), "")
-                            Dim objTable As clsTabPuntiPompe = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 6)).TrovaTabella(3), clsTabPuntiPompe)
+                            Dim objTable As clsTabPuntiPompe = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 6)).TrovaTabella(3), clsTabPuntiPompe)
                             If blnFound Then
                                 While Not CurrentRecord Is Nothing
                                     Dim objDati As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
@@ -2016,7 +2016,7 @@ Friend Class clsViewModel
                 End If
             Case 23
                 blnFound = FiltraDati(23, 2, veArcTypeSource, String.Format("@{0}@={1}", 0, vintIDElementoFrom), "")
-                Dim objTableDettagliStrutture As clsTabDettagliStrutture = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 23)).TrovaTabella(2), clsTabDettagliStrutture)
+                Dim objTableDettagliStrutture As clsTabDettagliStrutture = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 23)).TrovaTabella(2), clsTabDettagliStrutture)
 
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objRow As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
@@ -2029,7 +2029,7 @@ Friend Class clsViewModel
                 End While
 
                 blnFound = FiltraDati(23, 3, veArcTypeSource, String.Format("@{0}@={1}", 1, vintIDElementoFrom), "")
-                Dim objTableFrequenzeStrutture As clsTabFrequenzeStrutture = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 23)).TrovaTabella(3), clsTabFrequenzeStrutture)
+                Dim objTableFrequenzeStrutture As clsTabFrequenzeStrutture = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 23)).TrovaTabella(3), clsTabFrequenzeStrutture)
 
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objDati As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
@@ -2041,7 +2041,7 @@ Friend Class clsViewModel
 
             Case 32
                 blnFound = FiltraDati(32, 2, veArcTypeSource, String.Format("@{0}@={1}", 1, vintIDElementoFrom), "")
-                Dim objTableFrequenzeFinestre As clsTabFrequenzeFinestre = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 32)).TrovaTabella(2), clsTabFrequenzeFinestre)
+                Dim objTableFrequenzeFinestre As clsTabFrequenzeFinestre = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 32)).TrovaTabella(2), clsTabFrequenzeFinestre)
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objRow As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
                     objRow(1) = vintIDElementoTo
@@ -2051,7 +2051,7 @@ Friend Class clsViewModel
                 End While
             Case 33
                 blnFound = FiltraDati(33, 2, veArcTypeSource, String.Format("@{0}@={1}", 1, vintIDElementoFrom), "")
-                Dim objTableFrequenzePiccoliElementi As clsTabFrequenzePiccoliElementi = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 33)).TrovaTabella(2), clsTabFrequenzePiccoliElementi)
+                Dim objTableFrequenzePiccoliElementi As clsTabFrequenzePiccoliElementi = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 33)).TrovaTabella(2), clsTabFrequenzePiccoliElementi)
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objRow As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
                     objRow(1) = vintIDElementoTo
@@ -2061,7 +2061,7 @@ Friend Class clsViewModel
                 End While
             Case 15
                 blnFound = FiltraDati(15, 2, veArcTypeSource, String.Format("@{0}@={1}", 0, vintIDElementoFrom), "")
-                Dim objTable As clsTabGiriValvole = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 15)).TrovaTabella(2), clsTabGiriValvole)
+                Dim objTable As clsTabGiriValvole = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 15)).TrovaTabella(2), clsTabGiriValvole)
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objRow As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
                     objRow(0) = vintIDElementoTo
@@ -2075,7 +2075,7 @@ Friend Class clsViewModel
                 While blnFound And Not CurrentRecord Is Nothing
                     Dim objRow As Hashtable = CType(CurrentRecord.Clone(), Hashtable)
                     objRow(1) = vintIDElementoTo
-                    objRow(0) = CType(TabArchivi(modUtility.checkArcType(eArcType.USArchive, 31)).TrovaTabella(2), clsTabCondRifPompeCalore).NuovaChiave
+                    objRow(0) = CType(TabArchivi(modUtility.checkArcType(eArcType.US, 31)).TrovaTabella(2), clsTabCondRifPompeCalore).NuovaChiave
                     blnResult = InsertDato(31, 2, objRow)
                     AvanzaDato()
                 End While
@@ -2090,7 +2090,7 @@ Friend Class clsViewModel
     ''' the user archive.
     ''' </summary>
     Private Sub incollaElementoAggiusta(ByVal veArcTypeSource As eArcType, ByRef robjCurrent As Hashtable)
-        If veArcTypeSource = eArcType.ECArchive Then
+        If veArcTypeSource = eArcType.EC Then
             Dim intCodTabUS(1) As Integer
             Dim intCampiP(18) As Integer
 
@@ -2153,7 +2153,7 @@ Friend Class clsViewModel
                     MsgBox(My.Resources.strIncollaGruppiWarning01, MsgBoxStyle.Exclamation, My.Resources.strMsgboxTitle)
                     ' A return of 0 is taken as a confirmed choice, and field 0 of CurrentRecord
                     ' as the company key.
-                    If Selezione(gfrmOwner, objChangeWhere, -1, False, eArcType.USArchive, "", Nothing, Nothing, Nothing, Nothing) = 0 Then
+                    If Selezione(gfrmOwner, objChangeWhere, -1, False, eArcType.US, "", Nothing, Nothing, Nothing, Nothing) = 0 Then
                         rintDittaDestID = CheckInt(CurrentRecord(0))
                     End If
                 End If
@@ -2227,7 +2227,7 @@ Friend Class clsViewModel
                 ' LINK_IMPIEGHI ESTR
                 Dim strQuery As String = "SELECT Impiego FROM LINK_IMPIEGHI WHERE Pagina = " & SqlFormatField(vintIDGruppoFrom, VariantType.Integer)
                 rsTemp = eseguiQuery(strQuery,
-                                     IIf(veArcTypeSource = eArcType.ECArchive,
+                                     IIf(veArcTypeSource = eArcType.EC,
                                          ECConnection,
                                          USConnection), blnIsOpen)
                 If Not rsTemp Is Nothing Then
@@ -2245,7 +2245,7 @@ Friend Class clsViewModel
                 End If
                 ' The reader is closed with the same connection choice used to open it.
                 chiudiDataReader(rsTemp,
-                                 IIf(veArcTypeSource = eArcType.ECArchive,
+                                 IIf(veArcTypeSource = eArcType.EC,
                                      ECConnection,
                                      USConnection), blnIsOpen)
         End Select
@@ -2308,9 +2308,9 @@ Friend Class clsViewModel
     Friend ReadOnly Property FormPrincipale() As frmPrincipal
         Get
             Select Case CurrentArchiveType
-                Case eArcType.ECArchive
+                Case eArcType.EC
                     Return mfrmECGrids
-                Case eArcType.USArchive
+                Case eArcType.US
                     Return mfrmUSGrids
                 Case Else
                     Return Nothing
@@ -2321,9 +2321,9 @@ Friend Class clsViewModel
     Friend ReadOnly Property FormDitte() As frmDitte
         Get
             Select Case CurrentArchiveType
-                Case eArcType.ECArchive
+                Case eArcType.EC
                     Return mfrmECDitte
-                Case eArcType.USArchive
+                Case eArcType.US
                     Return mfrmUSDitte
                 Case Else
                     Return Nothing
@@ -2334,9 +2334,9 @@ Friend Class clsViewModel
     Private ReadOnly Property FormAlbero() As frmTree
         Get
             Select Case CurrentArchiveType
-                Case eArcType.ECArchive
+                Case eArcType.EC
                     Return mfrmECTreeView
-                Case eArcType.USArchive
+                Case eArcType.US
                     Return mfrmUSTreeView
                 Case Else
                     Return Nothing
@@ -2359,7 +2359,7 @@ Friend Class clsViewModel
             ' Paste is off for an empty clipboard, the supplier archive or a read-only window.
             ' Archive matching is checked by CambiaArchivio. The setter touches mfrmArchivi, so it
             ' needs the form to exist.
-            If value Is Nothing Or CurrentArchiveType = eArcType.ECArchive Or mblnAllReadOnly Then
+            If value Is Nothing Or CurrentArchiveType = eArcType.EC Or mblnAllReadOnly Then
                 mfrmArchivi.btnIncollaElemento.Enabled = False
             Else
                 mfrmArchivi.btnIncollaElemento.Enabled = True
@@ -2374,7 +2374,7 @@ Friend Class clsViewModel
         Set(ByVal value As clsClipboardObject)
             mobjClipBoard(0) = value
             ' Same rule as ClipboardElementi, for the groups paste button.
-            If value Is Nothing Or CurrentArchiveType = eArcType.ECArchive Or mblnAllReadOnly Then
+            If value Is Nothing Or CurrentArchiveType = eArcType.EC Or mblnAllReadOnly Then
                 mfrmArchivi.btnIncollaGruppo.Enabled = False
             Else
                 mfrmArchivi.btnIncollaGruppo.Enabled = True

@@ -243,7 +243,7 @@ Public Class ctlArchMater
             spcArchivi.SplitterDistance = 210
             spcArchivi.Panel1Collapsed = False
             '
-            grdTipologie.DataSource = arcMatGruppi(IIf(cmdValvano.Checked, EcDitte.eArcType.Edil, EcDitte.eArcType.Utente), Tab2Fam)
+            grdTipologie.DataSource = arcMatGruppi(IIf(cmdValvano.Checked, EcDitte.eArcType.EC, EcDitte.eArcType.US), Tab2Fam)
             ' In a single-line If, every statement after Else belongs to the Else. Hiding
             ' colArcTipol and clearing the elements happens only when grdTipologie has no current
             ' row.
@@ -267,7 +267,7 @@ Public Class ctlArchMater
             grdElementi.Columns("colArcTipol").Visible = False
             ' The group is read from the bound list at the given row, so grdTipologie.DataSource
             ' must be the EcBindingList(Of clsTipologie) set by BindTipologie.
-            grdElementi.DataSource = arcMatLista(IIf(cmdValvano.Checked, EcDitte.eArcType.Edil, EcDitte.eArcType.Utente), Tab2Fam, CType(grdTipologie.DataSource, EcBindingList(Of clsTipologie)).Item(vintRowTipo).CodGruppo)
+            grdElementi.DataSource = arcMatLista(IIf(cmdValvano.Checked, EcDitte.eArcType.EC, EcDitte.eArcType.US), Tab2Fam, CType(grdTipologie.DataSource, EcBindingList(Of clsTipologie)).Item(vintRowTipo).CodGruppo)
         End If
         ' Rows are always shown ascending by code, whichever list was loaded.
         grdElementi.Sort(colArcCodice, System.ComponentModel.ListSortDirection.Ascending)
@@ -311,31 +311,31 @@ Public Class ctlArchMater
                     ' with "e" or "u". If no prefix matches, the archive type, code and group stay
                     ' at -1.
                     If modUtility.checkBool(strCodice.StartsWith("ep")) Then
-                        vbyArcType = eArcType.Edil
+                        vbyArcType = eArcType.EC
                         vintCodice = modUtility.checkInt(strCodice.TrimStart("ep".ToCharArray))
                         vintGruppo = vintCodice \ 100
                     ElseIf modUtility.checkBool(strCodice.StartsWith("up")) Then
-                        vbyArcType = eArcType.Utente
+                        vbyArcType = eArcType.US
                         vintCodice = modUtility.checkInt(strCodice.TrimStart("up".ToCharArray))
                         vintGruppo = vintCodice \ 100
                     ElseIf modUtility.checkBool(strCodice.StartsWith("e")) Then
-                        vbyArcType = eArcType.Edil
+                        vbyArcType = eArcType.EC
                         vintCodice = modUtility.checkInt(strCodice.TrimStart("e".ToCharArray))
                         vintGruppo = vintCodice \ 100
                     ElseIf modUtility.checkBool(strCodice.StartsWith("u")) Then
-                        vbyArcType = eArcType.Utente
+                        vbyArcType = eArcType.US
                         vintCodice = modUtility.checkInt(strCodice.TrimStart("u".ToCharArray))
                         vintGruppo = vintCodice \ 100
                     End If
                     '
                     Select Case vbytFamiglia
                         Case eMatFamiglie.Pannello
-                            modArchivi.SelezionaDato(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Tabella, vbyArcType, vintGruppo)
+                            modArchivi.SelezionaDato(EcDitte.eArcDB.Pannelli, EcDitte.eArcTable.Gruppi, vbyArcType, vintGruppo)
                             If Not modArchivi.CurrentRecord Is Nothing Then
                                 Dim strGruppo As String = modUtility.checkString(modArchivi.CurrentRecord.Item(1))
                                 Dim strMarca As String = modUtility.checkString(modArchivi.CurrentRecord.Item(2))
                                 '
-                                modArchivi.SelezionaDato(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
+                                modArchivi.SelezionaDato(EcDitte.eArcDB.Pannelli, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
                                 ' getPannello reads modArchivi.CurrentRecord, so the element
                                 ' record must be selected before it is called. The group record
                                 ' read above is no longer current at this point.
@@ -346,12 +346,12 @@ Public Class ctlArchMater
                                 End If
                             End If
                         Case Else
-                            modArchivi.SelezionaDato(EcDitte.eArcDB.Elementi, EcDitte.eArcTable.Tabella, vbyArcType, vintGruppo)
+                            modArchivi.SelezionaDato(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Gruppi, vbyArcType, vintGruppo)
                             If Not modArchivi.CurrentRecord Is Nothing Then
                                 Dim strGruppo As String = modUtility.checkString(modArchivi.CurrentRecord.Item(1))
                                 Dim strMarca As String = modUtility.checkString(modArchivi.CurrentRecord.Item(3))
                                 '
-                                modArchivi.SelezionaDato(EcDitte.eArcDB.Elementi, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
+                                modArchivi.SelezionaDato(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
                                 ' getMateriale reads modArchivi.CurrentRecord, so the element must
                                 ' be selected before this call.
                                 Dim objMat As MaterialeStrato = getMateriale(vbyArcType, strCodice, vintCodice, vintGruppo, vbytFamiglia)
@@ -460,7 +460,7 @@ Public Class ctlArchMater
         '
         ' *** se la tabella temporanea e' null, la istanzia
         '
-        If Not modArchivi.TabArchivi.ContainsKey(intCatalogo) Then arcMatGruppi(EcDitte.eArcType.Utente, Tab2Fam)
+        If Not modArchivi.TabArchivi.ContainsKey(intCatalogo) Then arcMatGruppi(EcDitte.eArcType.US, Tab2Fam)
         If modArchivi.TabArchivi.ContainsKey(intCatalogo) Then
             objInfoTab = CType(CType(modArchivi.TabArchivi.Item(intCatalogo), clsGenericArchive).TrovaTabella(4), clsTabPreferitiMateriali)
         End If
@@ -524,7 +524,7 @@ Public Class ctlArchMater
         '
         ' *** verifica se e' un pannello o un elemento
         '
-        If rblnValvano Then objArcType = eArcType.Edil Else objArcType = eArcType.Utente
+        If rblnValvano Then objArcType = eArcType.EC Else objArcType = eArcType.US
         If blnIsPannello Then
             '
             ' pannello
@@ -540,7 +540,7 @@ Public Class ctlArchMater
                 '
                 rintGruppo = 0
                 Return eMatFamiglie.Intercapedini
-            ElseIf modArchivi.FiltraDati(EcDitte.eArcDB.Elementi, EcDitte.eArcTable.Tabella, objArcType, "@" & 0 & "@=" & vintGruppo, "") Then
+            ElseIf modArchivi.FiltraDati(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Gruppi, objArcType, "@" & 0 & "@=" & vintGruppo, "") Then
                 '
                 ' *** materiale
                 '
@@ -577,14 +577,14 @@ Public Class ctlArchMater
                 '
                 ' *** scan IGNORANDO IL PARAMETRO vbytFamiglia !!!!! se la famiglia e' un "pannello
                 '
-                modArchivi.FiltraDati(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Elementi, vobjArcType, "@" & 14 & "@=" & -vintGruppo, String.Empty)
+                modArchivi.FiltraDati(EcDitte.eArcDB.Pannelli, EcDitte.eArcTable.Elementi, vobjArcType, "@" & 14 & "@=" & -vintGruppo, String.Empty)
                 ' AvanzaDato is what ends the loop: it moves on until CurrentRecord is Nothing.
                 Do While Not modArchivi.CurrentRecord Is Nothing
                     '
                     Dim intCodice As Integer = modUtility.checkInt(modArchivi.CurrentRecord.Item(0))
                     ' Panels get the "ep"/"up" prefix that arcMatFind and arcMatPrefList recognise
                     ' as panels.
-                    Dim strCodice As String = IIf(vobjArcType = eArcType.Edil, "ep", "up") & intCodice
+                    Dim strCodice As String = IIf(vobjArcType = eArcType.EC, "ep", "up") & intCodice
                     Dim objMat As MaterialeStrato = getPannello(vobjArcType, strCodice, intCodice, vintGruppo)
                     If Not objMat Is Nothing Then objMatList.Add(objMat)
                     '
@@ -599,12 +599,12 @@ Public Class ctlArchMater
                                                         (1).ToString.Trim, _
                                                         vintGruppo.ToString.Trim, _
                                                         27)
-                modArchivi.FiltraDati(EcDitte.eArcDB.Elementi, EcDitte.eArcTable.Elementi, vobjArcType, strFiltro, String.Empty)
+                modArchivi.FiltraDati(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Elementi, vobjArcType, strFiltro, String.Empty)
 
                 Do While Not modArchivi.CurrentRecord Is Nothing
                     Dim intCodice As Integer = modUtility.checkInt(modArchivi.CurrentRecord.Item(0))
                     ' Elements get the plain "e"/"u" prefix, the same form arcMatFind rebuilds.
-                    Dim strCodice As String = IIf(vobjArcType = eArcType.Edil, "e", "u") & intCodice
+                    Dim strCodice As String = IIf(vobjArcType = eArcType.EC, "e", "u") & intCodice
                     Dim objMat As MaterialeStrato = getMateriale(vobjArcType, strCodice, intCodice, vintGruppo, vbytFamiglia)
                     If Not objMat Is Nothing Then objMatList.Add(objMat)
                     modArchivi.AvanzaDato()
@@ -630,7 +630,7 @@ Public Class ctlArchMater
         Me.Cursor = Cursors.WaitCursor
         '
         Select Case vbytFamiglia
-            Case eMatFamiglie.Pannello : modArchivi.FiltraDati(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Tabella, vobjArchivio, "", "@" & 1 & "@,@" & 2 & "@")
+            Case eMatFamiglie.Pannello : modArchivi.FiltraDati(EcDitte.eArcDB.Pannelli, EcDitte.eArcTable.Gruppi, vobjArchivio, "", "@" & 1 & "@,@" & 2 & "@")
                 Do While Not modArchivi.CurrentRecord Is Nothing
                     Dim codGruppo As Integer = modUtility.checkInt(modArchivi.CurrentRecord.Item(0))
                     Dim codMarca As Integer = modUtility.checkInt(modArchivi.CurrentRecord.Item(-1))
@@ -650,7 +650,7 @@ Public Class ctlArchMater
                                                         (-2).ToString.Trim, _
                                                         CInt(vbytFamiglia).ToString.Trim, _
                                                         9)
-                modArchivi.FiltraDati(EcDitte.eArcDB.Elementi, EcDitte.eArcTable.Tabella, vobjArchivio, strFiltro, "@" & 1 & "@,@" & 3 & "@")
+                modArchivi.FiltraDati(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Gruppi, vobjArchivio, strFiltro, "@" & 1 & "@,@" & 3 & "@")
                 '
                 Do While Not modArchivi.CurrentRecord Is Nothing
                     Dim codGruppo As Integer = modUtility.checkInt(modArchivi.CurrentRecord.Item(0))
@@ -714,7 +714,7 @@ Public Class ctlArchMater
             objMat.NormaRif = modUtility.checkString(modArchivi.CurrentRecord.Item(17))
             objMat.Famiglia = eMatFamiglie.Pannello
             objMat.TipoIntercapedine = 0
-            objMat.CodPannello = IIf(vobjArcType = eArcType.Edil, "ep", "up") & modUtility.checkInt(modArchivi.CurrentRecord.Item(0))
+            objMat.CodPannello = IIf(vobjArcType = eArcType.EC, "ep", "up") & modUtility.checkInt(modArchivi.CurrentRecord.Item(0))
             objMat.PassoMax = modUtility.checkInt(modArchivi.CurrentRecord.Item(9))
             objMat.PassoMin = modUtility.checkInt(modArchivi.CurrentRecord.Item(8))
             objMat.PassoStep = modUtility.checkInt(modArchivi.CurrentRecord.Item(10))
@@ -784,9 +784,9 @@ Public Class ctlArchMater
                 If IsNumeric(strCodice) Then
                     If vobjMateriale.Famiglia = eMatFamiglie.Pannello Then
                         ' Panel group codes are negative in the grid and are negated back here.
-                        modArchivi.TrackAsync(modArchivi.eTrackActions.sel, EcDitte.eArcDB.Materiali, modUtility.checkInt(objRow.Cells("colCodMarca").Value), -modUtility.checkInt(objRow.Cells("colCodGruppo").Value), modUtility.checkInt(strCodice))
+                        modArchivi.TrackAsync(modArchivi.eTrackActions.sel, EcDitte.eArcDB.Pannelli, modUtility.checkInt(objRow.Cells("colCodMarca").Value), -modUtility.checkInt(objRow.Cells("colCodGruppo").Value), modUtility.checkInt(strCodice))
                     Else
-                        modArchivi.TrackAsync(modArchivi.eTrackActions.sel, EcDitte.eArcDB.Elementi, modUtility.checkInt(objRow.Cells("colCodMarca").Value), modUtility.checkInt(objRow.Cells("colCodGruppo").Value), modUtility.checkInt(strCodice))
+                        modArchivi.TrackAsync(modArchivi.eTrackActions.sel, EcDitte.eArcDB.Materiali, modUtility.checkInt(objRow.Cells("colCodMarca").Value), modUtility.checkInt(objRow.Cells("colCodGruppo").Value), modUtility.checkInt(strCodice))
                     End If
                 End If
             End If
@@ -911,16 +911,16 @@ Public Class ctlArchMater
         Dim objMat As MaterialeStrato = Nothing
         Dim vbyArcType As eArcType
         Dim bytFamily As eMatFamiglie = arcMatFind(vstrCode, blnValvano, vintGruppo, vintCodice)
-        vbyArcType = IIf(blnValvano, eArcType.Edil, eArcType.Utente)
+        vbyArcType = IIf(blnValvano, eArcType.EC, eArcType.US)
         '
         Select Case bytFamily
             Case eMatFamiglie.Intercapedini
                 objMat = getIntercapedine(vintCodice)
             Case eMatFamiglie.Pannello
-                modArchivi.SelezionaDato(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
+                modArchivi.SelezionaDato(EcDitte.eArcDB.Pannelli, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
                 objMat = getPannello(vbyArcType, vstrCode, vintCodice, vintGruppo)
             Case Else
-                modArchivi.SelezionaDato(EcDitte.eArcDB.Elementi, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
+                modArchivi.SelezionaDato(EcDitte.eArcDB.Materiali, EcDitte.eArcTable.Elementi, vbyArcType, vintCodice)
                 objMat = getMateriale(vbyArcType, vstrCode, vintCodice, vintGruppo, bytFamily)
         End Select
         Return objMat

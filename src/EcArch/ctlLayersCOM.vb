@@ -183,7 +183,7 @@ Namespace EcArch
                 Dim strSQL As String = ""
 
                 ' The Jet 4.0 OLE DB provider opens the Access file with the given password.
-                If EcDatabase(dbConn, "Microsoft.Jet.OLEDB.4.0", DBPath, "", DBPwd, strErrore) = eDataErr.EcNOERROR Then
+                If EcDatabase(dbConn, "Microsoft.Jet.OLEDB.4.0", DBPath, "", DBPwd, strErrore) = eDataErr.NoError Then
                     If NomeTabStrati.Length > 0 Then
                         'Cerco i dati di stratigrafia
                         strSQL = String.Format("SELECT * FROM [{0}]", NomeTabStrati.Replace("]", "]]"))
@@ -194,7 +194,7 @@ Namespace EcArch
                         ' order.
                         strSQL &= " ORDER BY Strato ASC"
 
-                        If EcForwardOnly(rstLayers, strSQL, dbConn, strErrore) = eDataErr.EcNOERROR Then
+                        If EcForwardOnly(rstLayers, strSQL, dbConn, strErrore) = eDataErr.NoError Then
                             ' Existing layers are cleared only once the query has opened. If it
                             ' fails, the previous layers stay on screen.
                             uecLayers.Clear()

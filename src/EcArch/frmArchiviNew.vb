@@ -169,7 +169,7 @@ Friend Class frmArchiviNew
 
         'nascondo bottoni import
         If mclsViewModel.TipoOperazione = eCodFinestra.Selezione OrElse mclsViewModel.TipoOperazione = eCodFinestra.SelezionePag _
-            OrElse (mclsViewModel.TipoOperazione = eCodFinestra.Gestione AndAlso mclsViewModel.OperationArcType = eArcType.storici) Then
+            OrElse (mclsViewModel.TipoOperazione = eCodFinestra.Gestione AndAlso mclsViewModel.OperationArcType = eArcType.EC) Then
             ' Import and export are hidden in both selection modes and when managing storici
             ' archives.
             btnImport.Visible = False
@@ -203,71 +203,71 @@ Friend Class frmArchiviNew
         arcDB = mclsViewModel.CurrentArchive
         'imposto nome del topic dell'help da richiamare
         Select Case arcDB
-            Case eArcDB.Aria
+            Case eArcDB.None
                 strTopic = "PAR52"
             Case eArcDB.Ditte
                 strTopic = "PAR53"
-            Case eArcDB.DischiRigidi
-                strTopic = "PAR54"
-            Case eArcDB.LineeFlessibili
-                strTopic = "PAR55"
-            Case eArcDB.Mandate
-                strTopic = "PAR56"
-            Case eArcDB.Ripresate
-                strTopic = "PAR57"
-            Case eArcDB.Sigilli
-                strTopic = "PAR58"
-            Case eArcDB.Silenziatori
-                strTopic = "PAR59"
-            Case eArcDB.Antincendio
-                strTopic = "PAR5_10"
-            Case eArcDB.Raccordi
-                strTopic = "PAR5_11"
-            Case eArcDB.Ambiente
-                strTopic = "PAR5_12"
-            Case eArcDB.Scarico
-                strTopic = "PAR5_13"
-            Case eArcDB.Reti
-                strTopic = "PAR5_14"
-            Case eArcDB.Vasche
-                strTopic = "PAR5_15"
-            Case eArcDB.Idrico
-                strTopic = "PAR5_16"
-            Case eArcDB.Neve
-                strTopic = "PAR5_17"
-            Case eArcDB.Elettrico
-                strTopic = "PAR5_18"
-            Case eArcDB.Prescrizioni
-                strTopic = "PAR5_19"
-            Case eArcDB.Ugelli
-                strTopic = "PAR5_20"
-            Case eArcDB.Pozzetti
-                strTopic = "PAR5_21"
-            Case eArcDB.Canali
-                strTopic = "PAR5_22"
-            Case eArcDB.Scossa
-                strTopic = "PAR5_23"
             Case eArcDB.Collettori
+                strTopic = "PAR54"
+            Case eArcDB.Bruciatori
+                strTopic = "PAR55"
+            Case eArcDB.Generatori
+                strTopic = "PAR56"
+            Case eArcDB.CompCentrale
+                strTopic = "PAR57"
+            Case eArcDB.Isolanti
+                strTopic = "PAR58"
+            Case eArcDB.Pompe
+                strTopic = "PAR59"
+            Case eArcDB.Radiatori
+                strTopic = "PAR5_10"
+            Case eArcDB.Refrigeratori
+                strTopic = "PAR5_11"
+            Case eArcDB.Scambiatori
+                strTopic = "PAR5_12"
+            Case eArcDB.UTA
+                strTopic = "PAR5_13"
+            Case eArcDB.Vasi
+                strTopic = "PAR5_14"
+            Case eArcDB.ValvoleIntercettazione
+                strTopic = "PAR5_15"
+            Case eArcDB.ValvoleSicurezza
+                strTopic = "PAR5_16"
+            Case eArcDB.VentilConv
+                strTopic = "PAR5_17"
+            Case eArcDB.Valvole
+                strTopic = "PAR5_18"
+            Case eArcDB.Vari
+                strTopic = "PAR5_19"
+            Case eArcDB.Tubi
+                strTopic = "PAR5_20"
+            Case eArcDB.Camini
+                strTopic = "PAR5_21"
+            Case eArcDB.CompL46
+                strTopic = "PAR5_22"
+            Case eArcDB.Riduttori
+                strTopic = "PAR5_23"
+            Case eArcDB.Pannelli
                 strTopic = "PAR5_24"
-            Case eArcDB.GriglieBocchette
+            Case eArcDB.Materiali
                 strTopic = "PAR5_25"
-            Case eArcDB.Casseforti
+            Case eArcDB.Strutture
                 strTopic = "PAR5_26"
-            Case eArcDB.Torri
+            Case eArcDB.PannelliFoto
                 strTopic = "PAR5_27"
-            Case eArcDB.Supporti
+            Case eArcDB.Pannelli_Solari
                 strTopic = "PAR5_28"
-            Case eArcDB.BoxDoccia
+            Case eArcDB.Sprinkler
                 strTopic = "PAR5_29"
-            Case eArcDB.ApparecchiAerauliciFancoil
+            Case eArcDB.Idranti
                 strTopic = "PAR5_30"
-            Case eArcDB.Elevatori
+            Case eArcDB.Bocchette
                 strTopic = "PAR5_31"
-            Case eArcDB.Serrande
+            Case eArcDB.Anagrafiche
                 strTopic = "PAR5_32"
-            Case eArcDB.UnitaCentraliCena
+            Case eArcDB.Antincendio
                 strTopic = "PAR5_33"
-            Case eArcDB.Neutralizzatori
+            Case eArcDB.PompeCalore
                 strTopic = "PAR5_34"
             ' An archive with no mapping opens the manual with an empty topic.
             Case Else
@@ -404,7 +404,7 @@ Friend Class frmArchiviNew
         Me.Close()
 
         'TrackAsync
-        If CanAccessTheWeb AndAlso mclsViewModel.CurrentArchiveType = eArcType.storici Then
+        If CanAccessTheWeb AndAlso mclsViewModel.CurrentArchiveType = eArcType.EC Then
             ' Tracking runs after Close and still reads the selected rows of the group and element
             ' grids. It needs web access, a storici archive and a selected group row.
             If mclsViewModel.TipoOperazione = eCodFinestra.Selezione OrElse mclsViewModel.TipoOperazione = eCodFinestra.SelezionePag Then
@@ -599,7 +599,7 @@ Friend Class frmArchiviNew
         'recupero versione db
         If ECConnection Is Nothing OrElse ECConnection.State <> ConnectionState.Open Then
             'Imposto la connessione al DB: per non lanciare nuova finestra imposto la connessione a DB locale
-            Call ApriArchivio(eArcDB.Ditte, eArcType.storici, eCodFinestra.Selezione, False)
+            Call ApriArchivio(eArcDB.Ditte, eArcType.EC, eCodFinestra.Selezione, False)
         End If
 
         'imposto descrizione versione dati
@@ -703,7 +703,7 @@ Friend Class frmArchiviNew
         Dim strPath As String
         Dim blnRet As Boolean
 
-        Call SelezionaDato(0, 0, eArcType.utente, GestDitteID)
+        Call SelezionaDato(0, 0, eArcType.US, GestDitteID)
         ' CurrentRecord is read right after SelezionaDato. Nothing gives strSaveArchErr05, and an
         ' empty field 1 gives strSaveArchErr04.
         If Not CurrentRecord Is Nothing Then
@@ -754,7 +754,7 @@ Friend Class frmArchiviNew
         Dim blnRet As Boolean
 
         blnRet = False
-        Call SelezionaDato(0, 0, eArcType.utente, GestDitteID)
+        Call SelezionaDato(0, 0, eArcType.US, GestDitteID)
         If Not CurrentRecord Is Nothing Then
             strNome = modUtility.checkString(CurrentRecord(1))
             If strNome.Length > 0 Then

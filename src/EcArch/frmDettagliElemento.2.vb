@@ -40,10 +40,10 @@ Partial Public Class frmDettagliElemento
         maeCampiFissi = modUtility.creaArrayCampi(veArchivio, GetCodiceTabella())
         ' Only DettagliValvano selects the official archives; insertion and every other mode work
         ' on the user archives.
-        meArcType = IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EcArchivi, eArcType.UserArchivi)
+        meArcType = IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EC, eArcType.US)
         ' Official archives use the archive code as the table index, user archives the code plus
         ' 100, so archive 3 reads entry 3 or entry 103.
-        mintTabArchIndex = IIf(meArcType = eArcType.EcArchivi, meArchivio, meArchivio + 100)
+        mintTabArchIndex = IIf(meArcType = eArcType.EC, meArchivio, meArchivio + 100)
         mobjTabella = CType(TabArchivi(mintTabArchIndex), clsGenericArchive).TabElementi
         mobjGridElemento = vobjGridElemento
 
@@ -52,7 +52,7 @@ Partial Public Class frmDettagliElemento
         NoToolStripMenuItem.Text = My.Resources.strNo
 
         ' The layers tab only makes sense for the layers archive and is removed for all others.
-        If meArchivio <> eArcDB.STRATI Then
+        If meArchivio <> eArcDB.Strutture Then
             'tolgo la scheda Stratigrafia dal tabControl
             tabImmagini.TabPages.Remove(tpStrati)
         End If
@@ -90,7 +90,7 @@ Partial Public Class frmDettagliElemento
             ' Paving images always sit in "Others", whatever the company. Any other archive with
             ' company 12 uses a "12" subfolder. With no company (-1) the result is the base folder
             ' alone, without the file name.
-            If meArchivio = eArcDB.PAVIMENTAZIONI Then
+            If meArchivio = eArcDB.Anagrafiche Then
                 lstrPath = lstrPath & "Others\" & txtImage.TextS
             ElseIf mintCodiceDitta <> -1 Then
                 lstrPath = lstrPath & EcSystem.AddSlash(checkString(mintCodiceDitta)) & txtImage.TextS

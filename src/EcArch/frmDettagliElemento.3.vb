@@ -64,7 +64,7 @@ Partial Public Class frmDettagliElemento
         If txtScheda.TextS.Length > 0 Then
             ' Only generic archives with web access fetch the sheet through the download window;
             ' everything else goes through the link or disk branches.
-            If CanAccessTheWeb AndAlso meArcType = eArcType.Generic Then
+            If CanAccessTheWeb AndAlso meArcType = eArcType.EC Then
                 Dim oDown As New frmDownloadData(meArchivio, mintCodiceDitta, txtScheda.TextS)
                 oDown.ShowDialog()
                 TrackAsync(eTrackActions.sch, meArchivio, mintCodiceDitta, _

@@ -21,7 +21,7 @@ Partial Public Class frmDettagliElemento
         ' Field 25 of a thermal group opens a context menu instead of a dialog. mobjCellaTemp
         ' keeps the clicked value cell so the menu's handlers know which cell to fill. Read-only
         ' archives get no menu.
-        If (meArchivio = eArcDB.GruppiTermici) AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 25) AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
+        If (meArchivio = eArcDB.Generatori) AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 25) AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
             mobjCellaTemp = grdDati.Rows(e.RowIndex).Cells("colVal")
             ' The menu is anchored at the right edge of the cell's inner control. The point is
             ' converted to screen coordinates and then to form coordinates, because Show(Me, pt)
@@ -31,8 +31,8 @@ Partial Public Class frmDettagliElemento
             pt = DirectCast(mobjCellaTemp, UecTextDataGridViewCell).InternalControl.PointToScreen(pt)
             pt = Me.PointToClient(pt)
             objMenuGruppoTermico.Show(Me, pt)
-        ElseIf meArchivio = eArcDB.PannArcoTeso AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3 Then
-            Dim frmDim As New frmSpessoreIsolanti(checkInt(txtCodice.TextL), DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.TabSpessoriIsolanti), clsTabSpessoriIsolanti), Not mobjTabella.DataBase.ArcReadOnly, mobjTabella.DataBase.DBConnection, -1)
+        ElseIf meArchivio = eArcDB.Isolanti AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3 Then
+            Dim frmDim As New frmSpessoreIsolanti(checkInt(txtCodice.TextL), DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.Dettagli), clsTabSpessoriIsolanti), Not mobjTabella.DataBase.ArcReadOnly, mobjTabella.DataBase.DBConnection, -1)
             If frmDim.ShowDialog = DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmDim.StringaSpessori
                 ' An empty thickness string means no fixed list. The cell value stays empty, and
@@ -59,7 +59,7 @@ Partial Public Class frmDettagliElemento
                 grdDati.Rows(GetIndiceRiga(12)).Cells("colVal").Value = frmConduttivita.Spessore
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmConduttivita.Conduttivita
             End If
-        ElseIf (meArchivio = eArcDB.PannelloSolare AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 20) OrElse (meArchivio = eArcDB.PannSoffitto AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7) Then
+        ElseIf (meArchivio = eArcDB.Pannelli AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 20) OrElse (meArchivio = eArcDB.PannSoffitto AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7) Then
             Dim frmPann As New frmTubazioniPannelli(CInt(txtCodice.TextL), mobjTabella.DataBase)
             If frmPann.ShowDialog = DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmPann.creaStringa(1)
@@ -68,7 +68,7 @@ Partial Public Class frmDettagliElemento
             If meArchivio = eArcDB.PannSoffitto Then
                 AbilitaCelleElementoPannSoffitto(DirectCast(mobjTabella, clsTabElementiPannSoffitto), grdDati)
             End If
-        ElseIf meArchivio = eArcDB.Caldaie AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 1 Then
+        ElseIf meArchivio = eArcDB.Pompe AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 1 Then
             ' The pump dialog is for viewing only; nothing is written back. The manufacturer name
             ' comes from DITTE0, joined to the group table on IDMarca, for the group stored in
             ' field maeCampiFissi(1).
@@ -83,7 +83,7 @@ Partial Public Class frmDettagliElemento
             Dim frmResaPannSoffitto As New frmResaPannSoffitto(mobjTabella.DataBase.ArcReadOnly)
             frmResaPannSoffitto.Dati = mobjDatiValori
             frmResaPannSoffitto.ShowDialog()
-        ElseIf meArchivio = eArcDB.Stratigrafie AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 Then
+        ElseIf meArchivio = eArcDB.Strutture AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 Then
             ' The layer dialog needs the heat-flow field (code 20). When that cell is Nothing the
             ' user is warned and the whole handler exits. An empty or zero value passes this
             ' check.
@@ -116,7 +116,7 @@ Partial Public Class frmDettagliElemento
             ' Dicuscente, 3 horizontal. Any other value leaves TpTrasm as the dialog set it.
             ' Floors ignore field 20 and always use OrizzDOWNveloceHF.
             Select Case CType(mintFamiglia, eFamStrutture)
-                Case eFamStrutture.Pareti, eFamStrutture.Finestre, eFamStrutture.Portoncini
+                Case eFamStrutture.Pareti, eFamStrutture.Infissi, eFamStrutture.Elementi
                     Select Case intTraspOrizDip
                         Case 1
                             frmStrati.TpTrasm = CalcoliStratigrafia.eTipoTrasm.Ascendente
@@ -140,10 +140,10 @@ Partial Public Class frmDettagliElemento
 
             ' Saving and write-back happen only for DitteMaster archives. For other archive types
             ' the dialog result is discarded. The drawing refresh at 135 still runs either way.
-            If frmStrati.ShowDialog = DialogResult.OK And meArcType = eArcType.DitteMaster Then
+            If frmStrati.ShowDialog = DialogResult.OK And meArcType = eArcType.US Then
                 ' The layers are saved with the dialog's thickness before the grid rows are
                 ' updated from the same dialog. This keeps stored data and grid in step.
-                salvaListaStrati(checkInt(mobjDatiValori(0)), frmStrati.Spessore, meArcType, frmStrati.Strati, DirectCast(DirectCast(TabArchivi(mintTabArchIndex), clsGenericArchive).TrovaTabella(eArcTable.TabellaStrutture), clsTabDettagliStrutture), CType(mintFamiglia, eFamStrutture))
+                salvaListaStrati(checkInt(mobjDatiValori(0)), frmStrati.Spessore, meArcType, frmStrati.Strati, DirectCast(DirectCast(TabArchivi(mintTabArchIndex), clsGenericArchive).TrovaTabella(eArcTable.Dettagli), clsTabDettagliStrutture), CType(mintFamiglia, eFamStrutture))
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = checkDouble(frmStrati.Spessore)
                 grdDati.Rows(GetIndiceRiga(5)).Cells("colVal").Value = checkDouble(frmStrati.MassaSuperficiale)
                 If mintFamiglia = eFamStrutture.Solette Then
@@ -173,12 +173,12 @@ Partial Public Class frmDettagliElemento
             End If
             frmStrati = Nothing
             If checkInt(mobjDatiValori(21)) > 0 Then
-                patternSetUp(uecLayers, checkInt(mobjDatiValori(0)), CType(mintFamiglia, eFamStrutture), CType(IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.Valvano, eArcType.DitteMaster), eArcType))
+                patternSetUp(uecLayers, checkInt(mobjDatiValori(0)), CType(mintFamiglia, eFamStrutture), CType(IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EC, eArcType.US), eArcType))
             Else
                 uecLayers.Clear()
             End If
 
-        ElseIf meArchivio = eArcDB.Stratigrafie AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 10) Then 'Ulteriore controllo sulla chiave di ricerca dell'elemento da aprire
+        ElseIf meArchivio = eArcDB.Strutture AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 10) Then 'Ulteriore controllo sulla chiave di ricerca dell'elemento da aprire
             ' Code 7 edits the Rw set (grid rows 7 to 9) and code 10 edits the Lw set (rows 10 and
             ' 11).
             Dim Freq As eStruttureFreqCalc = CType(IIf(checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7, eStruttureFreqCalc.eRw, eStruttureFreqCalc.eLw), eStruttureFreqCalc)
@@ -227,7 +227,7 @@ Partial Public Class frmDettagliElemento
                         grdDati.Rows(GetIndiceRiga(11)).Cells("colVal").Value = frmPotFon.CI
                         grdDati.Rows(GetIndiceRiga(23)).Cells("colVal").Value = IIf(frmPotFon.IndiceUnico, 1, 0)
                     End If
-                    Dim tb As clsTabFrequenzeStrutture = DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.TabellaFrequenzeStrutture), clsTabFrequenzeStrutture)
+                    Dim tb As clsTabFrequenzeStrutture = DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.Archivio), clsTabFrequenzeStrutture)
                     tb.FiltraDati(strFiltroFreqStrut, "")
                     ' With a single index, every band row matching the filter is removed and no
                     ' new one is added. The single value then lives only in the grid row.
@@ -320,7 +320,7 @@ Partial Public Class frmDettagliElemento
                 grdDati.Rows(GetIndiceRiga(13)).Cells("colVal").Value = frmPotFon.C
                 grdDati.Rows(GetIndiceRiga(14)).Cells("colVal").Value = frmPotFon.Ctr
                 grdDati.Rows(GetIndiceRiga(12)).Cells("colVal").Value = IIf(frmPotFon.IndiceUnico, 1, 0)
-                Dim tb As clsTabFrequenzeFinestre = DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.TabellaFrequenzeFinestre), clsTabFrequenzeFinestre)
+                Dim tb As clsTabFrequenzeFinestre = DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.Dettagli), clsTabFrequenzeFinestre)
                 tb.FiltraDati(strFiltroFreqFine, "")
                 If frmPotFon.IndiceUnico Then
                     While CurrentRecord IsNot Nothing
@@ -358,7 +358,7 @@ Partial Public Class frmDettagliElemento
                     End If
                 End If
             End If
-        ElseIf meArchivio = eArcDB.PotenzeFonoisolante AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7 Then
+        ElseIf meArchivio = eArcDB.Piccoli_Elementi AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7 Then
             Dim Freq As eStruttureFreqCalc = eStruttureFreqCalc.eRw
             Dim strFiltroFreqFine As String = String.Format("@{0}@={1}", 1, checkInt(txtCodice.TextL))
             Dim blnEserUW As Boolean = False 'mobjDatiValori(81) è sempre a zero pari al valore iniziale fisso nel .ini
@@ -375,7 +375,7 @@ Partial Public Class frmDettagliElemento
                 grdDati.Rows(GetIndiceRiga(7)).Cells("colVal").Value = frmPotFon.Rw
                 mobjDatiValori(6) = frmPotFon.EditRw
                 grdDati.Rows(GetIndiceRiga(8)).Cells("colVal").Value = IIf(frmPotFon.IndiceUnico, 1, 0)
-                Dim tb As clsTabFrequenzePiccoliElementi = DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.TabellaFrequenzePiccoliElementi), clsTabFrequenzePiccoliElementi)
+                Dim tb As clsTabFrequenzePiccoliElementi = DirectCast(mobjTabella.DataBase.TrovaTabella(eArcTable.Dettagli), clsTabFrequenzePiccoliElementi)
                 tb.FiltraDati(strFiltroFreqFine, "")
                 If frmPotFon.IndiceUnico Then
                     While CurrentRecord IsNot Nothing
@@ -413,7 +413,7 @@ Partial Public Class frmDettagliElemento
                     End If
                 End If
             End If
-        ElseIf (meArchivio = eArcDB.PosizioneSerie) AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9) AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
+        ElseIf (meArchivio = eArcDB.Tubi) AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9) AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
             Dim nSerie As Integer = 0
             ' numTipoTubaz is 0 for Valvano details and 100 otherwise. The thickness archive is
             ' therefore looked up under key 5 or key 105, and the connection chosen at 369 follows
@@ -428,9 +428,9 @@ Partial Public Class frmDettagliElemento
             End If
             If nSerie > 0 Then
                 ' TabArchivi(5 + numTipoTubaz) is read at 369. If that key is not present, the
-                ' PannArcoTeso archive of the matching catalogue is opened first.
+                ' Isolanti archive of the matching catalogue is opened first.
                 If Not TabArchivi.ContainsKey(5 + numTipoTubaz) Then
-                    ApriArchivio(eArcDB.PannArcoTeso, CType(IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.Valvano, eArcType.DitteMaster), eArcType), eCodFinestra.Gestione, False)
+                    ApriArchivio(eArcDB.Isolanti, CType(IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EC, eArcType.US), eArcType), eCodFinestra.Gestione, False)
                 End If
                 ' A free-thickness series opens a plain numeric editor. Any other series opens the
                 ' series' thickness list. Both dialogs receive the current cell value, and the
@@ -441,14 +441,14 @@ Partial Public Class frmDettagliElemento
                         grdDati.Rows(e.RowIndex).Cells("colVal").Value = checkString(frmSpessLib.Spessore)
                     End If
                 Else
-                    Dim frmDim As New frmSpessoreIsolanti(nSerie, DirectCast(DirectCast(TabArchivi(5 + numTipoTubaz), clsGenericArchive).TrovaTabella(eArcTable.TabSpessoriIsolanti), clsTabSpessoriIsolanti), False, IIf(numTipoTubaz = 0, ECConnection, USConnection), checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value))
+                    Dim frmDim As New frmSpessoreIsolanti(nSerie, DirectCast(DirectCast(TabArchivi(5 + numTipoTubaz), clsGenericArchive).TrovaTabella(eArcTable.Dettagli), clsTabSpessoriIsolanti), False, IIf(numTipoTubaz = 0, ECConnection, USConnection), checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value))
 
                     If frmDim.ShowDialog = DialogResult.OK Then
                         grdDati.Rows(e.RowIndex).Cells("colVal").Value = checkString(frmDim.SpessoreSelezionato)
                     End If
                 End If
             End If
-        ElseIf meArchivio = eArcDB.Regolazioni AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 13 Then
+        ElseIf meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 13 Then
             ' The count is written back whatever the dialog result. The display shows the yes text
             ' when there is at least one regulation and the no text otherwise.
             Dim frmRegolaz As New frmRegolazioni(checkInt(txtCodice.TextL), meArcType, mobjTabella.DataBase.ArcReadOnly)
@@ -460,7 +460,7 @@ Partial Public Class frmDettagliElemento
             If frmArea.ShowDialog = DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmArea.Sezione
             End If
-        ElseIf meArchivio = eArcDB.Scambiatori AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 15 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 16 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17) Then
+        ElseIf meArchivio = eArcDB.PompeCalore AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 15 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 16 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17) Then
             'scambiatori: frattori correzione pompe di calore
             If meTipoPompa = eTipoPompaCalore11300.ePompaCaloreEndotermica Then
                 Dim frmFatt As frmPompaCalFattCorrEndotermico
@@ -575,9 +575,9 @@ Partial Public Class frmDettagliElemento
 
                 If frmFatt.ShowDialog = DialogResult.OK AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
                     grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmFatt.FattCorr
-                    ' The label shows which method field 94 now holds. EN_15316 is shown as
+                    ' The label shows which method field 94 now holds. eFattoriCorr is shown as
                     ' "UNI/TS 11300-4" and anything else as "UNI EN 14825".
-                    If frmFatt.TipoCalcolo = ePompeCaloreTipoCalcoloCoeffCorr.EN_15316 Then
+                    If frmFatt.TipoCalcolo = ePompeCaloreTipoCalcoloCoeffCorr.eFattoriCorr Then
                         DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = "UNI/TS 11300-4"
                     Else
                         DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = "UNI EN 14825"
@@ -621,7 +621,7 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori(93) = frmFatt.fCOP_d
                 End If
             End If
-        ElseIf meArchivio = eArcDB.Scambiatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 10 Then
+        ElseIf meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 10 Then
             'scambiatori: potenza attiva e (COP-1)/COP (EER e EER/(EER+1))
             Dim frmEER As New frmPompaCaloreEER(mobjTabella.DataBase.ArcReadOnly)
             ' Fields 42 to 51 hold the ten EER values. The first four are always editable, and the
@@ -670,7 +670,7 @@ Partial Public Class frmDettagliElemento
                 mobjDatiValori(56) = frmEER.EditPrestEER(8)
                 mobjDatiValori(57) = frmEER.EditPrestEER(9)
             End If
-        ElseIf meArchivio = eArcDB.Scambiatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9 Then
+        ElseIf meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9 Then
             'scambiatori: COP/GUE
             Dim SorgentiCalda11300 As eTipoSorgenteCalda11300
             Dim frmCOP As New frmPompaCalCOP_GUE(mobjTabella.DataBase.ArcReadOnly)
@@ -710,7 +710,7 @@ Partial Public Class frmDettagliElemento
             Call GetTempFreddeCaldeCalcoloAnaliticoCOP_GUE(meTipoSorgFredda, SorgentiCalda11300, frmCOP.Servizi, frmCOP.Valoriθf, frmCOP.Valoriθc)
 
             Dim Codice As Integer = CInt(txtCodice.TextL)
-            Dim ArcType As eArcType = CType(IIf(mobjTabella.DataBase.Valvano, eArcType.Valvano, eArcType.DitteMaster), eArcType)
+            Dim ArcType As eArcType = CType(IIf(mobjTabella.DataBase.Valvano, eArcType.EC, eArcType.US), eArcType)
 
             ' The stored grid is loaded only for the analytic method: up to 4 cold rows and 3 hot
             ' columns, limited by the lengths of the temperature arrays. Where no stored row
@@ -724,7 +724,7 @@ Partial Public Class frmDettagliElemento
                                 ' (field 4) and hot temperature (field 5). The temperatures go
                                 ' through SqlFormatField as doubles, so a stored value must equal
                                 ' the reference temperature exactly to be found.
-                                FiltraDati(eArcDB.PompeDiCalore, eArcTable.CondizioniRifPompeCalore, ArcType, String.Format("@{0}@={1} AND @{2}@={3} AND @{4}@={5}", 1, Codice, 4, SqlFormatField(frmCOP.Valoriθf(K1), VariantType.Double), 5, SqlFormatField(frmCOP.Valoriθc(K2), VariantType.Double)), "")
+                                FiltraDati(eArcDB.PompeCalore, eArcTable.Dettagli, ArcType, String.Format("@{0}@={1} AND @{2}@={3} AND @{4}@={5}", 1, Codice, 4, SqlFormatField(frmCOP.Valoriθf(K1), VariantType.Double), 5, SqlFormatField(frmCOP.Valoriθc(K2), VariantType.Double)), "")
                                 If currentRecord IsNot Nothing Then
                                     frmCOP.Valori(K1, K2) = checkDouble(currentRecord(3))
                                     frmCOP.ValoriPu(K1, K2) = checkDouble(currentRecord(2))
@@ -743,7 +743,7 @@ Partial Public Class frmDettagliElemento
                 ' Then one row is inserted for each cold × hot temperature pair, so 4 cold and 3
                 ' hot temperatures give 12 rows. The delete comes before the array-length check,
                 ' so if either array is empty the code is left with no rows at all.
-                If ArcType = eArcType.DitteMaster AndAlso frmCOP.optCalcAnalit.Checked = True Then
+                If ArcType = eArcType.US AndAlso frmCOP.optCalcAnalit.Checked = True Then
                     eseguiComandoSQL(String.Format("DELETE FROM [CONDRIF3102] WHERE Pagina={0}", Codice), USConnection)
                     If frmCOP.Valoriθf.GetLength(0) > 0 AndAlso frmCOP.Valoriθc.GetLength(0) > 0 Then
                         ' The insert covers every element of both arrays. Loading at 623 reads at
@@ -757,14 +757,14 @@ Partial Public Class frmDettagliElemento
                                 ' code, fields 4 and 5 are the two temperatures, field 3 is the
                                 ' COP/GUE value and field 2 is Pu. This matches the fields read
                                 ' back at 629 and 630.
-                                mcrElemArch(0) = DirectCast(DirectCast(TabArchivi(checkArcType(eArcType.DitteMaster, eArcDB.PompeDiCalore)), clsGenericArchive).TrovaTabella(eArcTable.CondizioniRifPompeCalore), clsTabCondRifPompeCalore).NuovaChiave
+                                mcrElemArch(0) = DirectCast(DirectCast(TabArchivi(checkArcType(eArcType.US, eArcDB.PompeCalore)), clsGenericArchive).TrovaTabella(eArcTable.Dettagli), clsTabCondRifPompeCalore).NuovaChiave
                                 mcrElemArch(1) = Codice
                                 mcrElemArch(4) = frmCOP.Valoriθf(i1)
                                 mcrElemArch(5) = frmCOP.Valoriθc(i2)
                                 mcrElemArch(3) = frmCOP.Valori(i1, i2)
                                 mcrElemArch(2) = frmCOP.ValoriPu(i1, i2)
 
-                                InsertDato(eArcDB.PompeDiCalore, eArcTable.CondizioniRifPompeCalore, mcrElemArch)
+                                InsertDato(eArcDB.PompeCalore, eArcTable.Dettagli, mcrElemArch)
                             Next
                         Next
                     End If
@@ -805,7 +805,7 @@ Partial Public Class frmDettagliElemento
                 mobjDatiValori(59) = frmCOP.TempSorgFredda
                 mobjDatiValori(60) = frmCOP.TempSorgCalda
             End If
-        ElseIf (meArchivio = eArcDB.Ventilconvettori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4) OrElse (meArchivio = eArcDB.Regolazioni AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse (meArchivio = eArcDB.Generatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8) OrElse (meArchivio = eArcDB.PompeCircolatoriCal AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3) OrElse (meArchivio = eArcDB.Accumuli AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) Then
+        ElseIf (meArchivio = eArcDB.Vari AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4) OrElse (meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse (meArchivio = eArcDB.VentilConv AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8) OrElse (meArchivio = eArcDB.Collettori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3) OrElse (meArchivio = eArcDB.ValvoleSicurezza AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) Then
             'ventilconvettori, UTA, generatori, pompe: coefficienti k
             'ks: kp1*Δp1 = kp*Δp
             'kt: kt1 = kt*(Δp/Δp1)^(1/2)
@@ -819,23 +819,23 @@ Partial Public Class frmDettagliElemento
             Dim DP1 As Double
             Dim Portata1 As Double
             Select Case meArchivio
-                Case eArcDB.Ventilconvettori
+                Case eArcDB.Vari
                     iRiga1 = GetIndiceRiga(5)   'Exponent
                     CampoDP1 = 22   'PressureDrop
                     CampoPortata1 = 23  'NominalFlowRate
-                Case eArcDB.Regolazioni
+                Case eArcDB.Valvole
                     iRiga1 = GetIndiceRiga(6)   'Exponent2
                     CampoDP1 = 37   'PressureDrop2
                     CampoPortata1 = 38  'NominalFlowRate2
-                Case eArcDB.Generatori
+                Case eArcDB.VentilConv
                     iRiga1 = GetIndiceRiga(9)   'Exponent2
                     CampoDP1 = 37   'PressureDrop2
                     CampoPortata1 = 38  'NominalFlowRate2
-                Case eArcDB.PompeCircolatoriCal
+                Case eArcDB.Collettori
                     iRiga1 = GetIndiceRiga(4)   'Exponent
                     CampoDP1 = 22   'PressureDrop
                     CampoPortata1 = 23  'NominalFlowRate
-                Case eArcDB.Accumuli
+                Case eArcDB.ValvoleSicurezza
                     iRiga1 = GetIndiceRiga(26)   'Exponent
                     CampoDP1 = 27   'PressureDrop
                     CampoPortata1 = 28  'NominalFlowRate
@@ -865,15 +865,15 @@ Partial Public Class frmDettagliElemento
             End If
 
 
-        ElseIf (meArchivio = eArcDB.GruppiTermici AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
-            (meArchivio = eArcDB.Uta AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7) OrElse _
-            (meArchivio = eArcDB.RubinettiThermo AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse _
-            (meArchivio = eArcDB.Scambiatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 66) OrElse _
-            (meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
-            (meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3) OrElse _
-            (meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4) OrElse _
+        ElseIf (meArchivio = eArcDB.Generatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
+            (meArchivio = eArcDB.Refrigeratori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7) OrElse _
+            (meArchivio = eArcDB.Scambiatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse _
+            (meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 66) OrElse _
+            (meArchivio = eArcDB.UTA AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
+            (meArchivio = eArcDB.UTA AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3) OrElse _
+            (meArchivio = eArcDB.UTA AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4) OrElse _
             (meArchivio = eArcDB.PannSoffitto AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 14) OrElse _
-            (meArchivio = eArcDB.Regolazioni AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 44) Then
+            (meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 44) Then
             'coefficienti k e kt: k
             Dim ktori As Double = checkDouble(grdDati.Rows(e.RowIndex).Cells("colVal").Value)
             ' kt mode (True) uses a fixed exponent of 2.0, following the square-root relation in
@@ -883,19 +883,19 @@ Partial Public Class frmDettagliElemento
             Dim CampoDP1 As Integer
             Dim CampoPortata1 As Integer
             Select Case meArchivio
-                Case eArcDB.GruppiTermici
+                Case eArcDB.Generatori
                     CampoDP1 = 45
                     CampoPortata1 = 46
-                Case eArcDB.Uta
+                Case eArcDB.Refrigeratori
                     CampoDP1 = 24
                     CampoPortata1 = 25
-                Case eArcDB.RubinettiThermo
+                Case eArcDB.Scambiatori
                     CampoDP1 = 27
                     CampoPortata1 = 28
-                Case eArcDB.Scambiatori
+                Case eArcDB.PompeCalore
                     CampoDP1 = 67
                     CampoPortata1 = 68
-                Case eArcDB.Valvole
+                Case eArcDB.UTA
                     ' For valves, the clicked field decides which pair of DP and flow fields is
                     ' edited: 2 uses 24/25, 3 uses 26/27 and 4 uses 28/29.
                     If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 Then  'valvole a miscela
@@ -911,7 +911,7 @@ Partial Public Class frmDettagliElemento
                 Case eArcDB.PannSoffitto
                     CampoDP1 = 15
                     CampoPortata1 = 16
-                Case eArcDB.Regolazioni
+                Case eArcDB.Valvole
                     CampoDP1 = 46
                     CampoPortata1 = 47
             End Select
@@ -931,11 +931,11 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori.Add(CampoPortata1, fraKt.Portata)
                 End If
             End If
-        ElseIf ((meArchivio = eArcDB.GruppiTermici AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 30) OrElse _
-            (meArchivio = eArcDB.Uta AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17) OrElse _
-            (meArchivio = eArcDB.Scambiatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 65) OrElse _
-            (meArchivio = eArcDB.PannelloSolare AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
-            (meArchivio = eArcDB.PosizioneSerie AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8)) AndAlso _
+        ElseIf ((meArchivio = eArcDB.Generatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 30) OrElse _
+            (meArchivio = eArcDB.Refrigeratori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17) OrElse _
+            (meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 65) OrElse _
+            (meArchivio = eArcDB.Pannelli AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
+            (meArchivio = eArcDB.Tubi AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8)) AndAlso _
             Not mobjTabella.DataBase.ArcReadOnly Then
             'kv: tasto Calcolo Kv
             mobjCellaTemp = grdDati.Rows(e.RowIndex).Cells("colVal")
@@ -945,9 +945,9 @@ Partial Public Class frmDettagliElemento
             posizione = Me.PointToClient(posizione)
             objContMenuScelta.Show(Me, posizione)
 
-        ElseIf ((meArchivio = eArcDB.GruppiTermici AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 32) OrElse _
-        (meArchivio = eArcDB.PannelloSolare AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse _
-            (meArchivio = eArcDB.ScaldaAcqueraSanitaria AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7)) AndAlso _
+        ElseIf ((meArchivio = eArcDB.Generatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 32) OrElse _
+        (meArchivio = eArcDB.Pannelli AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse _
+            (meArchivio = eArcDB.Vasi AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7)) AndAlso _
             Not mobjTabella.DataBase.ArcReadOnly Then
             ' A simple toggle: the boolean in the cell is flipped and the yes/no text is shown.
             ' For solar panels, rows 6 and 7 can be edited only while it is on.
@@ -958,16 +958,16 @@ Partial Public Class frmDettagliElemento
                 DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = My.Resources.strNo
             End If
             grdDati.Rows(e.RowIndex).Cells("colVal").Value = sceltaS
-            If meArchivio = eArcDB.PannelloSolare Then
+            If meArchivio = eArcDB.Pannelli Then
                 DirectCast(grdDati.Rows(GetIndiceRiga(6)).Cells("colVal"), UecTextDataGridViewCell).UecReadOnly = Not sceltaS
                 DirectCast(grdDati.Rows(GetIndiceRiga(7)).Cells("colVal"), UecTextDataGridViewCell).UecReadOnly = Not sceltaS
             End If
-        ElseIf meArchivio = eArcDB.Cantieri AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = maeCampiFissi(8) Then
+        ElseIf meArchivio = eArcDB.Anagrafiche AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = maeCampiFissi(8) Then
             Dim frmNote As New frmNote(checkString(grdDati.Rows(e.RowIndex).Cells("colVal").Value), mobjTabella.DataBase.ArcReadOnly)
             If frmNote.ShowDialog = DialogResult.OK And Not mobjTabella.DataBase.ArcReadOnly Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmNote.rtbNote.Text
             End If
-        ElseIf meArchivio = eArcDB.Cantieri AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 25 Then
+        ElseIf meArchivio = eArcDB.Anagrafiche AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 25 Then
             Dim frmD As New frmData(CDate(grdDati.Rows(e.RowIndex).Cells("colVal").Value))
             If frmD.ShowDialog = DialogResult.OK And Not mobjTabella.DataBase.ArcReadOnly Then
                 DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = frmD.Valore.ToShortDateString
@@ -981,10 +981,10 @@ Partial Public Class frmDettagliElemento
             ' Otherwise it stays 0.
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = maeCampiFissi(9) Then
                 ImpiegoCantiere = checkInt(SqlFieldEx(mobjTabella.DataBase.DBConnection, "SELECT Impiego FROM " & mobjTabella.DataBase.TabGruppi.Name & " WHERE Pagina = " & SqlFormatField(mobjDatiValori(maeCampiFissi(1)), VariantType.Integer)))
-            ElseIf meArchivio = eArcDB.Cantieri AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 18 Then
+            ElseIf meArchivio = eArcDB.Anagrafiche AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 18 Then
                 ' The filter matches the site key in field 0. For a site stored under 123 it
                 ' becomes "@0@=123".
-                If FiltraDati(eArcDB.Cantieri, eArcTable.TabellaCantieri, meArcType, String.Format("@{0}@={1}", 0.ToString.Trim, SqlFormatField(mobjDatiValori(maeCampiFissi(1)), VariantType.Integer)), "") Then
+                If FiltraDati(eArcDB.Anagrafiche, eArcTable.Gruppi, meArcType, String.Format("@{0}@={1}", 0.ToString.Trim, SqlFormatField(mobjDatiValori(maeCampiFissi(1)), VariantType.Integer)), "") Then
                     If currentRecord IsNot Nothing Then
                         ImpiegoCantiere = checkInt(currentRecord(16))
                     End If 'se ImpiegoCantiere è definito allora il dialog iniziato su ragione sociale cantiere 
@@ -1002,7 +1002,7 @@ Partial Public Class frmDettagliElemento
 
                 ' On a site, field 18 decides which other cells are enabled, so the cells are
                 ' re-enabled after it changes.
-                If meArchivio = eArcDB.Cantieri AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 18 Then
+                If meArchivio = eArcDB.Anagrafiche AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 18 Then
                     AbilitaCelleElementoAnagrafiche(DirectCast(mobjTabella, clsTabElementiAnagraf), grdDati)
                 End If
             End If

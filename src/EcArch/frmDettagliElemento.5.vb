@@ -23,14 +23,14 @@ Partial Public Class frmDettagliElemento
     ''' </summary>
     Private Sub grdDati_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
        Handles grdDati.CurrentCellDirtyStateChanged
-        If meArchivio = eArcDB.ValoreAcustica Then
+        If meArchivio = eArcDB.Strutture Then
             If grdDati.CurrentCell.RowIndex = GetIndiceRiga(20) AndAlso grdDati.CurrentCell.ColumnIndex = _
                grdDati.Columns("colVal").Index Then
                 If grdDati.IsCurrentCellDirty Then grdDati.CommitEdit(DataGridViewDataErrorContexts.Commit)
 
             End If
         End If
-        If meArchivio = eArcDB.ValvoleGenerico Then
+        If meArchivio = eArcDB.Valvole Then
             If grdDati.CurrentCell.RowIndex = GetIndiceRiga(42) AndAlso grdDati.CurrentCell.ColumnIndex = _
                grdDati.Columns("colVal").Index Then
                 If grdDati.IsCurrentCellDirty Then grdDati.CommitEdit(DataGridViewDataErrorContexts.Commit)
@@ -46,7 +46,7 @@ Partial Public Class frmDettagliElemento
     Private Sub grdDati_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
         Handles grdDati.CellValueChanged
 
-        If meArchivio = eArcDB.ValoreAcustica Then
+        If meArchivio = eArcDB.Strutture Then
             If e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
                 checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 20 Then
                 ' Transmittance is recomputed only when field 21 holds a positive code and the new
@@ -56,7 +56,7 @@ Partial Public Class frmDettagliElemento
                     Dim strFamiglia As CalcoliStratigrafia.eTipoTrasm
                     ' Partitions always use the partition mode, whatever the value is. Values
                     ' other than 1, 2 or 3 leave strFamiglia at its default (0).
-                    If mintFamiglia = eFamStrutture.ST_Divisoria Then
+                    If mintFamiglia = eFamStrutture.Solette Then
                         strFamiglia = CalcoliStratigrafia.eTipoTrasm.Divisorio
                     Else
                         Select Case CInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value)
@@ -78,7 +78,7 @@ Partial Public Class frmDettagliElemento
                     Call Trasmittanza(lstStrati, mintFamiglia, strFamiglia, Trasm, dblUDC, dblUP)
                     ' Partitions get two results, written to rows 18 and 19. All other families
                     ' get a single transmittance in row 3.
-                    If mintFamiglia = eFamStrutture.ST_Divisoria Then
+                    If mintFamiglia = eFamStrutture.Solette Then
                         grdDati.Rows(GetIndiceRiga(18)).Cells("colVal").Value = checkDouble(dblUDC)
                         grdDati.Rows(GetIndiceRiga(19)).Cells("colVal").Value = checkDouble(dblUP)
                     Else
@@ -89,7 +89,7 @@ Partial Public Class frmDettagliElemento
 
             End If
         End If
-        If meArchivio = eArcDB.ValoreAcustica AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
+        If meArchivio = eArcDB.Strutture AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 22 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 23 Then
                 If checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value) = 1 Then
                     ' A value of 1 shows the single-index text. Any other value, including empty,
@@ -101,7 +101,7 @@ Partial Public Class frmDettagliElemento
             End If
         End If
 
-        If meArchivio = eArcDB.TipoTubazione AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
+        If meArchivio = eArcDB.Tubi AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3 Then
 
                 ' Rows 10, 11 and 12 are all derived from the values in rows 2 and 3, so editing
@@ -122,7 +122,7 @@ Partial Public Class frmDettagliElemento
             End If
         End If
 
-        If meArchivio = eArcDB.VetroFinestre AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
+        If meArchivio = eArcDB.Finestre AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
 
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3 Then
                 If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5 Then
@@ -145,7 +145,7 @@ Partial Public Class frmDettagliElemento
             End If
         End If
 
-        If meArchivio = eArcDB.VetroFinestre AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
+        If meArchivio = eArcDB.Finestre AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
                checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12 Then
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value) = 1 Then
                 CType(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = My.Resources.strAcusticaIndiceUnico
@@ -154,7 +154,7 @@ Partial Public Class frmDettagliElemento
             End If
         End If
 
-        If meArchivio = eArcDB.TipoUTerminale AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
+        If meArchivio = eArcDB.Piccoli_Elementi AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
               checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8 Then
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value) = 1 Then
                 CType(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = My.Resources.strAcusticaIndiceUnico
@@ -162,7 +162,7 @@ Partial Public Class frmDettagliElemento
                 CType(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = My.Resources.strAcusticaInFrequenza
             End If
         End If
-        If meArchivio = eArcDB.ParetiTrasparenti AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
+        If meArchivio = eArcDB.PannSoffitto AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index Then
             If checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 10 Then
                 ' Row 11 = row 9 × row 10 × 0.000001. For example, 2000 and 1500 give 3000000 ×
                 ' 0.000001 = 3.
@@ -173,7 +173,7 @@ Partial Public Class frmDettagliElemento
         End If
 
         ' Changing row 42 switches which valve cells are editable.
-        If meArchivio = eArcDB.ValvoleGenerico AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
+        If meArchivio = eArcDB.Valvole AndAlso e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
            checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 42 Then
             AbilitaCelleElementoValvGen(CType(mobjTabella, clsTabElementiValvole), grdDati)
         End If
@@ -185,9 +185,9 @@ Partial Public Class frmDettagliElemento
     ''' </summary>
     Private Sub EliminaIsolanteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaIsolanteToolStripMenuItem.Click
         mobjCellaTemp.Value = Nothing
-        If meArchivio = eArcDB.Tubazioni Then
+        If meArchivio = eArcDB.Pannelli Then
             CType(grdDati.Rows(GetIndiceRiga(3)).Cells("colVal"), UecTextDataGridViewCell).UecReadOnly = True
-        ElseIf meArchivio = eArcDB.TipoTubazione Then
+        ElseIf meArchivio = eArcDB.Tubi Then
             grdDati.Rows(GetIndiceRiga(9)).Cells("colVal").Value = 0
         End If
     End Sub
@@ -198,19 +198,19 @@ Partial Public Class frmDettagliElemento
 
 
         Select Case meArchivio
-            Case eArcDB.Radiatori, eArcDB.Serbatoi
-                tabsel(0) = eArcDB.TipoIsolanti
-            Case eArcDB.Tubazioni
+            Case eArcDB.Generatori, eArcDB.Refrigeratori
+                tabsel(0) = eArcDB.Pompe
+            Case eArcDB.Pannelli
 
-                tabsel(0) = eArcDB.IsolamentoTubi
+                tabsel(0) = eArcDB.Materiali
                 Dim strFiltro As String = ""
                 Dim strCodice As String = checkString(mobjCellaTemp.Value)
                 Dim hshFiltro As New Hashtable
-                hshFiltro.Add(CInt(eArcDB.IsolamentoTubi), "@" & (-2).ToString.Trim & "@=1")
+                hshFiltro.Add(CInt(eArcDB.Materiali), "@" & (-2).ToString.Trim & "@=1")
                 If IsNumeric(strCodice) Then strFiltro = "u" & strCodice
                 ' Only a result of 0 is handled. Even then CurrentRecord can be Nothing and is
                 ' checked.
-                If Selezione(gfrmOwner, tabsel, -1, False, eArcType.Standard, strFiltro, hshFiltro, Nothing, Nothing, Nothing) = 0 Then
+                If Selezione(gfrmOwner, tabsel, -1, False, eArcType.US, strFiltro, hshFiltro, Nothing, Nothing, Nothing) = 0 Then
                     If CurrentRecord Is Nothing Then Exit Sub
 
                     ' Field 12 of the chosen record is the insulation thickness that gets copied
@@ -251,18 +251,18 @@ Partial Public Class frmDettagliElemento
                     Exit Sub
                 End If
                 Exit Sub
-            Case eArcDB.TipoTubazione
-                tabsel(0) = eArcDB.TipoFluido
+            Case eArcDB.Tubi
+                tabsel(0) = eArcDB.Isolanti
                 Dim strFiltroTubo As String = ""
                 If IsNumeric(checkString(mobjCellaTemp.Value)) Then strFiltroTubo = "u" & checkString(mobjCellaTemp.Value)
-                If Selezione(Me, tabsel, -1, False, eArcType.Standard, strFiltroTubo, Nothing, Nothing, Nothing, Nothing) = 0 Then
+                If Selezione(Me, tabsel, -1, False, eArcType.US, strFiltroTubo, Nothing, Nothing, Nothing, Nothing) = 0 Then
                     If CurrentRecord Is Nothing Then Exit Sub
                     mobjCellaTemp.Value = checkString(CurrentRecord(0))
                 End If
                 ' Pipe types store the fluid code as a string and skip the shared selection code.
                 Exit Sub
-            Case eArcDB.CanaliAria 'Zoom isolante
-                tabsel(0) = eArcDB.TipoIsolanti
+            Case eArcDB.PompeCalore 'Zoom isolante
+                tabsel(0) = eArcDB.Pompe
             Case Else
                 Exit Sub
         End Select
@@ -271,7 +271,7 @@ Partial Public Class frmDettagliElemento
         Dim strFilter As String = ""
         Dim strCod As String = checkString(mobjCellaTemp.Value)
         If IsNumeric(strCod) Then strFilter = "u" & strCod
-        If Selezione(gfrmOwner, tabsel, -1, False, eArcType.Standard, strFilter, Nothing, Nothing, Nothing, Nothing) = 0 Then
+        If Selezione(gfrmOwner, tabsel, -1, False, eArcType.US, strFilter, Nothing, Nothing, Nothing, Nothing) = 0 Then
             If CurrentRecord Is Nothing Then Exit Sub
             mobjCellaTemp.Value = CurrentRecord(0)
         End If
@@ -288,7 +288,7 @@ Partial Public Class frmDettagliElemento
     Private Sub ScegliElementoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScegliElementoToolStripMenuItem.Click
 
         Dim tabsel(0) As eArcDB
-        tabsel(0) = eArcDB.Elementi
+        tabsel(0) = eArcDB.Bruciatori
         Dim strFiltro As String = ""
 
         ' The cell holds "code-group-description". Only the part before the first "-" is used to
@@ -299,7 +299,7 @@ Partial Public Class frmDettagliElemento
             strCodice = strValores(0)
         End If
         If IsNumeric(strCodice) Then strFiltro = "u" & strCodice
-        If Selezione(gfrmOwner, tabsel, -1, False, eArcType.Standard, strFiltro, Nothing, Nothing, Nothing, Nothing) = 0 Then
+        If Selezione(gfrmOwner, tabsel, -1, False, eArcType.US, strFiltro, Nothing, Nothing, Nothing, Nothing) = 0 Then
             If CurrentRecord Is Nothing Then Exit Sub
 
             ' Stored as record code, group field 1 and record field 1, joined by "-". This keeps

@@ -45,7 +45,7 @@ Partial Public Class frmDettagliElemento
         txtNote.Text = String.Empty
         txtScheda.TextS = String.Empty
 
-        ' The layers control is refilled only for MontAcus items whose field 21 is greater than
+        ' The layers control is refilled only for Strutture items whose field 21 is greater than
         ' zero; every other item leaves it empty.
         uecLayers.Clear()
 
@@ -93,7 +93,7 @@ Partial Public Class frmDettagliElemento
                 ' asynchronous update of the same picture box.
                 UpdateImageThreadSafe(picImage, "Image", PathImmagine,
                                           eUpdateImagePlaceOfView.eFormDetails)
-                If meArcType = eArcType.eArchivioValvano Then
+                If meArcType = eArcType.EC Then
                     UpdateImageAsync(meArchivio, mintCodiceDitta, txtImage.TextS, picImage, "Image", eUpdateImagePlaceOfView.eFormDetails)
                 End If
             End If
@@ -339,7 +339,7 @@ layout_Imp:
 
                             If mobjDatiValori.ContainsKey(lngKeyID) Then
                                 'Aggiungere ottimizzazioni specifiche per i vari archivi
-                                If meArchivio = eArcDB.CaldAria AndAlso lngKeyID = 3 Then
+                                If meArchivio = eArcDB.Pannelli AndAlso lngKeyID = 3 Then
                                     ' Gestione specifica per diametro aggiuntivo con spessore
 
                                     Dim sngDiam As Single = checkSingle(mobjDatiValori(3))
@@ -362,7 +362,7 @@ layout_Imp:
                                         objCell.UecReadOnly = False
                                     End If
 
-                                ElseIf meArchivio = eArcDB.CaldAria AndAlso (lngKeyID >= 6 AndAlso lngKeyID <= 7) Then
+                                ElseIf meArchivio = eArcDB.Pannelli AndAlso (lngKeyID >= 6 AndAlso lngKeyID <= 7) Then
                                     'Per abilitazione colonna spessore emersione
                                     'Disabilito la cella in base al valore del campo IntEmers dei Valori
                                     objCell.UecReadOnly = mobjTabella.DataBase.ArcReadOnly Or Not checkBool(mobjDatiValori(5))
@@ -380,7 +380,7 @@ layout_Imp:
 
                                     End If
                                     objCell.Value = checkInt(mobjDatiValori(lngKeyID))
-                                ElseIf meArchivio = eArcDB.CaldTermTub AndAlso lngKeyID = 3 Then
+                                ElseIf meArchivio = eArcDB.Isolanti AndAlso lngKeyID = 3 Then
                                     ' An empty value is displayed as the free-thickness text,
                                     ' while the stored value stays empty.
                                     If checkString(mobjDatiValori(lngKeyID)).Length > 0 Then
@@ -389,7 +389,7 @@ layout_Imp:
                                         objCell.DisplayValue = My.Resources.strSpessLibero
                                     End If
                                     objCell.Value = checkString(mobjDatiValori(lngKeyID))
-                                ElseIf meArchivio = eArcDB.MontAcus AndAlso (lngKeyID = 22 OrElse lngKeyID = 23) Then
+                                ElseIf meArchivio = eArcDB.Strutture AndAlso (lngKeyID = 22 OrElse lngKeyID = 23) Then
                                     ' Gestione specifica per Tipo Impianto Acustico
                                     Dim shtTypeImp As Integer = 0
                                     If mobjDatiValori.ContainsKey(lngKeyID) Then _
@@ -436,7 +436,7 @@ layout_Imp:
                                         ' otherwise the display value is cleared. The archive type
                                         ' here follows DataBase.Valvano, not meArcType.
                                         strValueCOP = modUtility.GetPompaCaloreCOP_GUERange(checkInt(mobjDatiValori(maeCampiFissi(0))), _
-                                                  IIf(mobjTabella.DataBase.Valvano, eArcType.eArchivioValvano, eArcType.eDitteDB))
+                                                  IIf(mobjTabella.DataBase.Valvano, eArcType.EC, eArcType.US))
                                     Else
                                         strValueCOP = Nothing
                                     End If
@@ -448,7 +448,7 @@ layout_Imp:
                                     ' Verifico che sia una pompa di calore
                                     If checkInt(mobjDatiValori(58)) = 1 Then
                                         strValuePU = GetPompaCalorePuRange(checkInt(mobjDatiValori(maeCampiFissi(0))), _
-                                                  IIf(mobjTabella.DataBase.Valvano, eArcType.eArchivioValvano, eArcType.eDitteDB))
+                                                  IIf(mobjTabella.DataBase.Valvano, eArcType.EC, eArcType.US))
                                     Else
                                         strValuePU = Nothing
                                     End If
@@ -456,9 +456,9 @@ layout_Imp:
                                     objCell.Value = CVarType(mobjDatiValori(lngKeyID), DirectCast(mobjDatiDesc(lngKeyID), TabHelper).TipoCampo)
 
                                     ' Gestione del bitone per switch immediato e circuito speciale
-                                ElseIf (meArchivio = eArcDB.CaldTermAl AndAlso lngKeyID = 32) OrElse _
-                                        (meArchivio = eArcDB.CaldAria AndAlso lngKeyID = 5) OrElse _
-                                        (meArchivio = eArcDB.Solare AndAlso lngKeyID = 7) Then
+                                ElseIf (meArchivio = eArcDB.Generatori AndAlso lngKeyID = 32) OrElse _
+                                        (meArchivio = eArcDB.Pannelli AndAlso lngKeyID = 5) OrElse _
+                                        (meArchivio = eArcDB.Vasi AndAlso lngKeyID = 7) Then
                                     ' These flag fields show Yes or No, and the cell value holds
                                     ' the Boolean.
                                     Dim blnBitone As Boolean = False
@@ -481,7 +481,7 @@ layout_Imp:
                                                                                        checkInt(mobjDatiValori(lngKeyID)))
                                         objCell.Value = checkInt(mobjDatiValori(lngKeyID))
                                     End If
-                                ElseIf meArchivio = eArcDB.TermoziniElem AndAlso lngKeyID = 12 Then
+                                ElseIf meArchivio = eArcDB.Finestre AndAlso lngKeyID = 12 Then
                                     ' Gestione specifica per Tipo Impianto Acustico
                                     Dim typeImpAcust As Integer = 0
                                     If mobjDatiValori.ContainsKey(lngKeyID) Then _
@@ -494,7 +494,7 @@ layout_Imp:
                                     End If
                                     objCell.Value = typeImpAcust
 
-                                ElseIf meArchivio = eArcDB.VentilConv AndAlso lngKeyID = 8 Then
+                                ElseIf meArchivio = eArcDB.Piccoli_Elementi AndAlso lngKeyID = 8 Then
                                     ' Gestione specifica per Tipo Impianto Acustico
                                     Dim typeImpAcust As Integer = 0
                                     If mobjDatiValori.ContainsKey(lngKeyID) Then _
@@ -541,7 +541,7 @@ layout_Imp:
             ' Per-archive enabling runs only after every row exists, so it must stay after the
             ' loop.
             AbilitaCelleElementoAnagrafiche(DirectCast(mobjTabella, clsTabElementiAnagraf), grdDati)
-        ElseIf meArchivio = eArcDB.PannSoff Then
+        ElseIf meArchivio = eArcDB.PannSoffitto Then
             AbilitaCelleElementoPannSoffitto(DirectCast(mobjTabella, clsTabElementiPannSoffitto), grdDati)
         ElseIf meArchivio = eArcDB.Valvole Then
             AbilitaCelleElementoValvGen(DirectCast(mobjTabella, clsTabElementiValvole), grdDati)
@@ -559,14 +559,14 @@ layout_Imp:
             lblFuoriProd.Visible = False
         End If
 
-        If meArchivio = eArcDB.MontAcus Then
+        If meArchivio = eArcDB.Strutture Then
             ' The family type is read from the group table row whose page equals fixed slot 1. The
             ' archive type for the layers follows meTipoDettaglio.
             Dim strSql As String = "SELECT Tipo FROM " & mobjTabella.DataBase.TabGruppi.Name & " WHERE Pagina = " & EcDataObj.SqlFormatField(mobjDatiValori(maeCampiFissi(1)), VariantType.Integer)
             mintFamiglia = checkInt(SqlFieldEx(mobjTabella.DataBase.DBConnection, strSql))
             If checkInt(mobjDatiValori(21)) > 0 Then
                 patternSetUp(uecLayers, checkInt(mobjDatiValori(0)), mintFamiglia, _
-                             IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.eArchivioValvano, eArcType.eDitteDB))
+                             IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EC, eArcType.US))
             End If
         End If
 
@@ -587,7 +587,7 @@ layout_Imp:
             End If
             chiudiDataReader(_rsFolder, mobjTabella.DataBase.DBConnection, _blnSetException)
         End If
-        If meArcType = eArcType.eArchivioValvano Then
+        If meArcType = eArcType.EC Then
             ' Tracking runs only for the Valvano archive, after the form has been filled.
             TrackAsync(eTrackActions.det, meArchivio, mintCodiceDitta, checkInt(mobjDatiValori(maeCampiFissi(1))),
                    checkInt(mobjDatiValori(maeCampiFissi(0))))

@@ -8,9 +8,9 @@ Partial Public Class frmDettagliElemento
 
     Private Sub SalvaDati(Optional ByVal vintSelRow As Integer = -1)
 
-        ' The CAR_PESI archive skips the picture, the data sheet and the fixed fields, so only
+        ' The Anagrafiche archive skips the picture, the data sheet and the fixed fields, so only
         ' grid values are gathered.
-        If meArchivio <> eArcDB.CAR_PESI Then
+        If meArchivio <> eArcDB.Anagrafiche Then
             If (mblnNewImage AndAlso txtImage.TextS.Length > 0) AndAlso picImage.Image IsNot Nothing Then
                 ' Width is capped first, then height, each keeping the aspect ratio: 1600×1500
                 ' becomes 800×750, then 640×600.
@@ -93,8 +93,8 @@ Partial Public Class frmDettagliElemento
         ' replaces the fixed value.
         For Each dgrRow As DataGridViewRow In grdDati.Rows
             Dim valore As Object = CVarType(dgrRow.Cells("colVal").Value, CType(dgrRow.Cells("colTipo").Value, VariantType))
-            ' For VEICOLI, an empty value in field 25 is stored as the "No" text.
-            If meArchivio = eArcDB.VEICOLI AndAlso checkInt(dgrRow.Cells("colCodice").Value) = 25 AndAlso checkString(valore).Length = 0 Then
+            ' For Generatori, an empty value in field 25 is stored as the "No" text.
+            If meArchivio = eArcDB.Generatori AndAlso checkInt(dgrRow.Cells("colCodice").Value) = 25 AndAlso checkString(valore).Length = 0 Then
                 valore = My.Resources.strNo
             End If
             If mobjDatiValori.ContainsKey(checkInt(dgrRow.Cells("colCodice").Value)) Then
@@ -104,7 +104,7 @@ Partial Public Class frmDettagliElemento
             End If
         Next
         ' New items are only gathered into the hashtable here, not stored.
-        If meTipoDettaglio <> modConstants.eTipoDettaglio.NewItem Then
+        If meTipoDettaglio <> modConstants.eTipoDettaglio.Inserimento Then
             ' The record is found by field maeCampiFissi(0) through the "@code@=value" filter.
             mobjTabella.UpdateDato(mobjDatiValori, String.Format("@{0}@={1}", maeCampiFissi(0), mobjDatiValori(maeCampiFissi(0))))
             ' vintSelRow must be a real row index here, since the default -1 is not a valid row.

@@ -79,7 +79,7 @@ Friend Class frmDitte
 
     End Sub
     Private Sub dgvGruppi_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles dgvGruppi.UserDeletingRow
-        If mclsViewModel.CurrentArchiveType = eArcType.Ditta Then
+        If mclsViewModel.CurrentArchiveType = eArcType.US Then
             mclsViewModel.eliminaDitta()
         End If
         ' The grid never removes the row itself. Deletion goes through the view model, and only

@@ -43,7 +43,7 @@ Public Class frmDownloadData
         mintIDDitta = vintIDDitta
         mstrNomeFile = vstrNomeFile
 
-        mstrLocalPath = Valvano.EcSystem.AddSlash(GetImagePath(eArcType.eDoc, meIDArchivio, mintIDDitta)) & mstrNomeFile
+        mstrLocalPath = Valvano.EcSystem.AddSlash(GetImagePath(eArcType.EC, meIDArchivio, mintIDDitta)) & mstrNomeFile
 
         mobjWebClient = New WebClientEx
         mobjWebClient.Timeout = 10000

@@ -93,7 +93,7 @@ Public Class frmSchemi
 
         Me.meArcType = veArcType
         ' User archives sit 100 positions after their standard counterpart in TabArchivi.
-        mintTabArchIndex = IIf(Me.meArcType = eArcType.Standard, Me.meArchivio, Me.meArchivio + 100)
+        mintTabArchIndex = IIf(Me.meArcType = eArcType.EC, Me.meArchivio, Me.meArchivio + 100)
 
         Me.mobjTabella = CType(TabArchivi(mintTabArchIndex), clsGenericArchive).TrovaTabella(veTabella)
 
@@ -121,14 +121,14 @@ Public Class frmSchemi
             intIDPadre = checkInt(lista(0)(Me.maeCampiFissi(1)))
         End If
 
-        If veTabella = eArcTable.Esterna Then
+        If veTabella = eArcTable.Gruppi Then
             mintIDDitta = intIDPadre
-        ElseIf veTabella = eArcTable.Gruppi Then
+        ElseIf veTabella = eArcTable.Elementi Then
             Dim objTabGruppi As IGenericTable = CType(TabArchivi(mintTabArchIndex), clsGenericArchive).TabGruppi
             If objTabGruppi IsNot Nothing Then
                 lista = objTabGruppi.SelectDato(intIDPadre)
                 If lista IsNot Nothing AndAlso lista.Count > 0 Then
-                    Dim aeCampiEsterna() As Integer = creaArrayCampi(veArchivio, eArcTable.Esterna)
+                    Dim aeCampiEsterna() As Integer = creaArrayCampi(veArchivio, eArcTable.Gruppi)
                     mintIDDitta = checkInt(lista(0)(aeCampiEsterna(1)))
                 End If
             End If
@@ -187,7 +187,7 @@ Public Class frmSchemi
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         ' Each manufacturer ID gets its own folder under the standard or user image root, so every
         ' record of the same manufacturer shares one folder and one namespace of file names.
-        Dim strPath As String = AddSlash(checkString(IIf(meArcType = eArcType.Standard, PathECImages, PathUSImages))) & mintIDDitta.ToString
+        Dim strPath As String = AddSlash(checkString(IIf(meArcType = eArcType.EC, PathECImages, PathUSImages))) & mintIDDitta.ToString
 
         'Aggiunta nuovi schemi (soprascrivo eventuali già esistenti)
         For Each oRow As DataGridViewRow In grdSchemi.Rows

@@ -129,7 +129,7 @@ Public Class frmStrati611
                                 Me.DBPath, _
                                 "", _
                                 Me.DBPwd, _
-                                StrConn) = Valvano.EcDataObj.eDataErr.ecDataNoErr Then
+                                StrConn) = Valvano.EcDataObj.eDataErr.NoError Then
 
             ' The code and description fields are shown only when requested and when a specific
             ' structure is being edited.
@@ -144,7 +144,7 @@ Public Class frmStrati611
                If Valvano.EcDataObj.EcForwardOnly(Rs, _
                                        Sql, _
                                        Cn, _
-                                       StrConn) = Valvano.EcDataObj.eDataErr.ecDataNoErr Then
+                                       StrConn) = Valvano.EcDataObj.eDataErr.NoError Then
 
                   ' If no row matches the code, both text fields keep their current values.
                   If Rs.Read() Then
@@ -176,7 +176,7 @@ Public Class frmStrati611
                If Valvano.EcDataObj.EcForwardOnly(Rs, _
                                        Sql, _
                                        Cn, _
-                                       StrConn) = Valvano.EcDataObj.eDataErr.ecDataNoErr Then
+                                       StrConn) = Valvano.EcDataObj.eDataErr.NoError Then
 
                   ' Acquisizione della lista degli strati
                   Me.uecStrati.Strati = modStratigrafia.creaListaStrati(Rs)
@@ -216,7 +216,7 @@ Public Class frmStrati611
                                               Me.DBPath, _
                                               "", _
                                               Me.DBPwd, _
-                                           StrConn) = Valvano.EcDataObj.eDataErr.ecDataNoErr Then
+                                           StrConn) = Valvano.EcDataObj.eDataErr.NoError Then
 
                ' Se è presente una struttura nella tabella 
                ' passata nelle proprietà imposta i valori della struttura

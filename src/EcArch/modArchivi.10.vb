@@ -16,13 +16,13 @@ Partial Public Module modArchivi
                                         ByVal logLabel As ToolStripStatusLabel)
 
         'creo arr con x db corrispondente
-        Dim myEnumDB As eArcDB = eArcDB.ArcColl
-        Dim myEnumGrp As eArcTable = eArcTable.ArcHead
-        Dim myEnumTab As eArcTable = eArcTable.Arc
+        Dim myEnumDB As eArcDB = eArcDB.Collettori
+        Dim myEnumGrp As eArcTable = eArcTable.Gruppi
+        Dim myEnumTab As eArcTable = eArcTable.Elementi
 
         ' imposto gruppi di elementi da controllare
-        Dim arrCheckEmpty As eArcCollTi() = {eArcCollTi.Qty, eArcCollTi.Marca}
-        Dim arrCheckNull As eArcCollTi() = {eArcCollTi.Area, eArcCollTi.NumTubXCoppie}
+        Dim arrCheckEmpty As eArcCollTi() = {eArcCollTi.Tipo, eArcCollTi.Marca}
+        Dim arrCheckNull As eArcCollTi() = {eArcCollTi.K, eArcCollTi.EspN}
 
         Dim vFile As String = creaNomeArchivio(myEnumDB)
         'creo arrays dati
@@ -33,7 +33,7 @@ Partial Public Module modArchivi
         ' the same column used below as the group key.
         Dim aFLTab As Integer() = creaArrayCampi(myEnumDB, myEnumTab)
         'imposto filtri dei dati
-        FiltraDati(myEnumDB, myEnumGrp, eArcType.ID, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 6))
+        FiltraDati(myEnumDB, myEnumGrp, eArcType.US, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 6))
         ' faccio check native nei gruppi
         For Each mRowH As Hashtable In CheckGruppi(vDataMin, aFL)
             Dim mID As Integer = CType(mRowH(aFL(0)), Integer)
@@ -47,7 +47,7 @@ Partial Public Module modArchivi
                 LogCheck(vFile, mKey, 0, My.Resources.strDBConfig_01_00_02_Text, "vuoto", "")
             End If
             ' faccio check native nella tb dett
-            FiltraDati(myEnumDB, myEnumTab, eArcType.ID, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
+            FiltraDati(myEnumDB, myEnumTab, eArcType.US, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
             ' inizio ck dati
             While Not CurrentRecord Is Nothing
                 Dim mRecID As Integer = CType(CurrentRecord(aFLTab(0)), Integer)
@@ -62,7 +62,7 @@ Partial Public Module modArchivi
                 For i = 0 To arrCheckNull.Length - 1
                     If checkDouble(CurrentRecord(CInt(arrCheckNull(i)))) <= 0.0 Then
                         ' The hint is attached only to NumTubXCoppie. Area gets no note.
-                        Dim mNote As String = If(arrCheckNull(i) = eArcCollTi.NumTubXCoppie, "Tipicamente pari a 2", "")
+                        Dim mNote As String = If(arrCheckNull(i) = eArcCollTi.EspN, "Tipicamente pari a 2", "")
                         LogCheck(vFile, mKey, mRecID, GetNomeCampo(myEnumDB, myEnumTab, arrCheckNull(i)), "<=0", mNote)
                     End If
                 Next
@@ -84,20 +84,20 @@ Partial Public Module modArchivi
                                         ByVal logLabel As ToolStripStatusLabel)
 
         'creo arr con x db corrispondente
-        Dim myEnumDB As eArcDB = eArcDB.ArcBruc
-        Dim myEnumGrp As eArcTable = eArcTable.ArcHead
-        Dim myEnumTab As eArcTable = eArcTable.Arc
+        Dim myEnumDB As eArcDB = eArcDB.Bruciatori
+        Dim myEnumGrp As eArcTable = eArcTable.Gruppi
+        Dim myEnumTab As eArcTable = eArcTable.Elementi
 
         ' imposto gruppi di elementi da controllare
-        Dim arrCheckEmpty As eArcBrucTi() = {eArcBrucTi.Qty, eArcBrucTi.Marca, eArcBrucTi.Modello}
-        Dim arrCheckNull As eArcBrucTi() = {eArcBrucTi.PortMinFC, eArcBrucTi.PortMaxFC}
+        Dim arrCheckEmpty As eArcBrucTi() = {eArcBrucTi.arcbrucModello, eArcBrucTi.arcbrucSerie, eArcBrucTi.arcbrucAccessori}
+        Dim arrCheckNull As eArcBrucTi() = {eArcBrucTi.arcbrucPotMin, eArcBrucTi.arcbrucPotMax}
 
         Dim vFile As String = creaNomeArchivio(myEnumDB)
         'creo arrays dati
         Dim aFL As Integer() = creaArrayCampi(myEnumDB, myEnumGrp)
         Dim aFLTab As Integer() = creaArrayCampi(myEnumDB, myEnumTab)
         'imposto filtri dei dati
-        FiltraDati(myEnumDB, myEnumGrp, eArcType.ID, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 5))
+        FiltraDati(myEnumDB, myEnumGrp, eArcType.US, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 5))
         ' faccio check native nei gruppi
         For Each mRowH As Hashtable In CheckGruppi(vDataMin, aFL)
             Dim mID As Integer = CType(mRowH(aFL(0)), Integer)
@@ -108,7 +108,7 @@ Partial Public Module modArchivi
                 LogCheck(vFile, mKey, 0, My.Resources.strDBConfig_02_00_08_Text, "vuoto", "")
             End If
             ' faccio check native nella tb dett
-            FiltraDati(myEnumDB, myEnumTab, eArcType.ID, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
+            FiltraDati(myEnumDB, myEnumTab, eArcType.US, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
             ' inizio ck dati
             While Not CurrentRecord Is Nothing
                 Dim mRecID As Integer = CType(CurrentRecord(aFLTab(0)), Integer)
@@ -140,24 +140,24 @@ Partial Public Module modArchivi
                                         ByVal logLabel As ToolStripStatusLabel)
 
         'creo arr con x db corrispondente
-        Dim myEnumDB As eArcDB = eArcDB.ArcGen
-        Dim myEnumGrp As eArcTable = eArcTable.ArcHead
-        Dim myEnumTab As eArcTable = eArcTable.Arc
+        Dim myEnumDB As eArcDB = eArcDB.Generatori
+        Dim myEnumGrp As eArcTable = eArcTable.Gruppi
+        Dim myEnumTab As eArcTable = eArcTable.Elementi
 
         ' imposto gruppi di elementi da controllare
-        Dim arrCheckEmpty As eArcGenTi() = {eArcGenTi.Qty}
-        Dim arrCheckNully As eArcGenTi() = {eArcGenTi.PotHeatMax, eArcGenTi.PotHeatMin, eArcGenTi.PotHeatMaxPerHour,
-                                      eArcGenTi.PotHeatMinPerHour, eArcGenTi.PotUsefulMinExpected1, eArcGenTi.PotUsefulMaxExpected1,
-                                      eArcGenTi.PotUsefulMinExpected2, eArcGenTi.PotUsefulMaxExpected2, eArcGenTi.PotUsefulMinAt, eArcGenTi.PotUsefulMaxAt,
-                                      eArcGenTi.TCamExpectedMin, eArcGenTi.TRitExpectedMin, eArcGenTi.PEComb, eArcGenTi.PEAuxMax1, eArcGenTi.PEAuxMax2,
-                                      eArcGenTi.PotThermMax, eArcGenTi.PotThermMin, eArcGenTi.LarghX, eArcGenTi.ProfY, eArcGenTi.AltezzZ, eArcGenTi.Weight}
+        Dim arrCheckEmpty As eArcGenTi() = {eArcGenTi.eGene_modello}
+        Dim arrCheckNully As eArcGenTi() = {eArcGenTi.eGene_PotNomFocRis, eArcGenTi.eGene_PotRidFocRis, eArcGenTi.eGene_PortFumiPnom,
+                                      eArcGenTi.eGene_PortFumiPrid, eArcGenTi.eGene_PotUtRid, eArcGenTi.eGene_PotUtNom,
+                                      eArcGenTi.eGene_RendUt30, eArcGenTi.eGene_RendUt100, eArcGenTi.eGene_CO2aPrid, eArcGenTi.eGene_CO2aPnom,
+                                      eArcGenTi.eGene_TFumiPrid, eArcGenTi.eGene_TFumiPnom, eArcGenTi.eGene_PelBruc, eArcGenTi.eGene_Pd, eArcGenTi.eGene_Pf,
+                                      eArcGenTi.eGene_PmaxEsercizio, eArcGenTi.eGene_ContH2O, eArcGenTi.eGene_diamscaricoFumi, eArcGenTi.eGene_Dp_circuito_comb_Pnom, eArcGenTi.eGene_Dp_circuito_comb_Prid, eArcGenTi.eGene_PcambioBruciatore_sp}
 
         Dim vFile As String = creaNomeArchivio(myEnumDB)
         'creo arrays dati
         Dim aFL As Integer() = creaArrayCampi(myEnumDB, myEnumGrp)
         Dim aFLTab As Integer() = creaArrayCampi(myEnumDB, myEnumTab)
         'imposto filtri dei dati
-        FiltraDati(myEnumDB, myEnumGrp, eArcType.ID, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 2))
+        FiltraDati(myEnumDB, myEnumGrp, eArcType.US, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 2))
         ' faccio check native nei gruppi
         For Each mRowH As Hashtable In CheckGruppi(vDataMin, aFL)
             Dim mID As Integer = CType(mRowH(aFL(0)), Integer)
@@ -177,7 +177,7 @@ Partial Public Module modArchivi
             Dim myFuel As Integer = modUtility.checkInt(mRowH(8))
 
             ' faccio check native nella tb dett
-            FiltraDati(myEnumDB, myEnumTab, eArcType.ID, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
+            FiltraDati(myEnumDB, myEnumTab, eArcType.US, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
             ' inizio ck dati
             While Not CurrentRecord Is Nothing
                 Dim mRecID As Integer = CType(CurrentRecord(aFLTab(0)), Integer)
@@ -205,16 +205,16 @@ Partial Public Module modArchivi
                 Next
 
                 ' ck kv oppure circolatore integrato
-                If clsTabElementiGeneratori.IsElemColumnVisible(eArcGenTi.VarKv, myElem, myType, myFuel) Then
+                If clsTabElementiGeneratori.IsElemColumnVisible(eArcGenTi.eGene_kv, myElem, myType, myFuel) Then
                     ' Either Kv or an integrated pump code is enough, so a missing Kv is reported
                     ' only when the pump column is also visible and <= 0. If the pump column is
                     ' hidden for this element, type and fuel, a missing Kv goes unreported.
-                    If checkSingle(CurrentRecord(CInt(eArcGenTi.VarKv))) <= 0.0 Then
-                        If clsTabElementiGeneratori.IsElemColumnVisible(eArcGenTi.CircPumpIntegr, myElem, myType, myFuel) Then
-                            If checkLong(CurrentRecord(CInt(eArcGenTi.CircPumpIntegr))) <= 0.0 Then
+                    If checkSingle(CurrentRecord(CInt(eArcGenTi.eGene_kv))) <= 0.0 Then
+                        If clsTabElementiGeneratori.IsElemColumnVisible(eArcGenTi.eGene_CodPompa, myElem, myType, myFuel) Then
+                            If checkLong(CurrentRecord(CInt(eArcGenTi.eGene_CodPompa))) <= 0.0 Then
                                 Dim mNote As String = "Compilare coeff. Kv oppure codice pompa (circolatore integrato)"
-                                LogCheck(vFile, mKey, mRecID, GetNomeCampo(myEnumDB, myEnumTab, eArcGenTi.VarKv) _
-                                       & " + " & GetNomeCampo(myEnumDB, myEnumTab, eArcGenTi.CircPumpIntegr), "<=0 + vuoto", mNote)
+                                LogCheck(vFile, mKey, mRecID, GetNomeCampo(myEnumDB, myEnumTab, eArcGenTi.eGene_kv) _
+                                       & " + " & GetNomeCampo(myEnumDB, myEnumTab, eArcGenTi.eGene_CodPompa), "<=0 + vuoto", mNote)
                             End If
                         End If
                     End If
@@ -235,12 +235,12 @@ Partial Public Module modArchivi
                                         ByVal logLabel As ToolStripStatusLabel)
 
         'creo arr con x db corrispondente
-        Dim myEnumDB As eArcDB = eArcDB.ArcCompCentr
-        Dim myEnumGrp As eArcTable = eArcTable.ArcHead
-        Dim myEnumTab As eArcTable = eArcTable.Arc
+        Dim myEnumDB As eArcDB = eArcDB.CompCentrale
+        Dim myEnumGrp As eArcTable = eArcTable.Gruppi
+        Dim myEnumTab As eArcTable = eArcTable.Elementi
 
         ' imposto gruppi di elementi da controllare
-        Dim arrCheckEmpty As eArcCompCentrTi() = {eArcCompCentrTi.Qty}
+        Dim arrCheckEmpty As eArcCompCentrTi() = {eArcCompCentrTi.Descrizione}
         Dim arrCheckNully As eArcCompCentrTi() = {}
 
         ' The two arrays are read by the same index in the loop below, so they must stay aligned
@@ -258,7 +258,7 @@ Partial Public Module modArchivi
         Dim cbFL As List(Of modUtility.clsGenericComboItem) = GetComboListValues(myEnumDB, myEnumGrp, 26)
 
         'imposto filtri dei dati
-        FiltraDati(myEnumDB, myEnumGrp, eArcType.ID, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 26))
+        FiltraDati(myEnumDB, myEnumGrp, eArcType.US, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 26))
         ' faccio check native nei gruppi
         For Each mRowH As Hashtable In CheckGruppi(vDataMin, aFL)
             Dim mID As Integer = CType(mRowH(aFL(0)), Integer)
@@ -267,7 +267,7 @@ Partial Public Module modArchivi
             Dim mKey As String = ""
             ' The group key is the description of the type in header column 26. With no matching
             ' combo item the lookup yields Nothing, giving "" and the ID fallback below.
-            mKey = If((From r In cbFL Where r.ID = mIDTipo).FirstOrDefault?.Field01, "").ToString
+            mKey = If((From r In cbFL Where r.Field02 = mIDTipo).FirstOrDefault?.Field01, "").ToString
             If mKey.Length = 0 Then mKey = "ID gruppo: " & mID.ToString
             If modUtility.checkString(mRowH(23)).Length = 0 Then
                 LogCheck(vFile, mKey, 0, My.Resources.strDBConfig_04_00_23_Text, "vuoto", "")
@@ -277,7 +277,7 @@ Partial Public Module modArchivi
             Dim mAtt As String = ""
             Dim mVal As String = ""
             ' faccio check native nella tb dett
-            FiltraDati(myEnumDB, myEnumTab, eArcType.ID, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
+            FiltraDati(myEnumDB, myEnumTab, eArcType.US, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
             ' inizio ck dati
             While Not CurrentRecord Is Nothing
                 Dim mRecID As Integer = CType(CurrentRecord(aFLTab(0)), Integer)
@@ -342,20 +342,20 @@ Partial Public Module modArchivi
                                         ByVal logLabel As ToolStripStatusLabel)
 
         'creo arr con x db corrispondente
-        Dim myEnumDB As eArcDB = eArcDB.ArcIsolTubi
-        Dim myEnumGrp As eArcTable = eArcTable.ArcHead
-        Dim myEnumTab As eArcTable = eArcTable.Arc
+        Dim myEnumDB As eArcDB = eArcDB.Isolanti
+        Dim myEnumGrp As eArcTable = eArcTable.Gruppi
+        Dim myEnumTab As eArcTable = eArcTable.Elementi
 
         ' imposto gruppi di elementi da controllare
-        Dim arrCheckEmpty As eArcIsolTi() = {eArcIsolTi.Qty}
-        Dim arrCheckNully As eArcIsolTi() = {eArcIsolTi.Spess}
+        Dim arrCheckEmpty As eArcIsolTi() = {eArcIsolTi.Materiale}
+        Dim arrCheckNully As eArcIsolTi() = {eArcIsolTi.Spessori}
 
         Dim vFile As String = creaNomeArchivio(myEnumDB)
         'creo arrays dati
         Dim aFL As Integer() = creaArrayCampi(myEnumDB, myEnumGrp)
         Dim aFLTab As Integer() = creaArrayCampi(myEnumDB, myEnumTab)
         'imposto filtri dei dati
-        FiltraDati(myEnumDB, myEnumGrp, eArcType.ID, String.Format("@{0}@=" & intGestDitteID, aFL(1)), "")
+        FiltraDati(myEnumDB, myEnumGrp, eArcType.US, String.Format("@{0}@=" & intGestDitteID, aFL(1)), "")
         ' faccio check native nei gruppi
         For Each mRowH As Hashtable In CheckGruppi(vDataMin, aFL)
             Dim mID As Integer = CType(mRowH(aFL(0)), Integer)
@@ -367,7 +367,7 @@ Partial Public Module modArchivi
                 LogCheck(vFile, mKey, 0, My.Resources.strDBConfig_05_00_02_Text, "vuoto", "")
             End If
             ' faccio check native nella tb dett
-            FiltraDati(myEnumDB, myEnumTab, eArcType.ID, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
+            FiltraDati(myEnumDB, myEnumTab, eArcType.US, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
             ' inizio ck dati
             While Not CurrentRecord Is Nothing
                 Dim mRecID As Integer = CType(CurrentRecord(aFLTab(0)), Integer)
@@ -399,13 +399,13 @@ Partial Public Module modArchivi
                                         ByVal logLabel As ToolStripStatusLabel)
 
         'creo arr con x db corrispondente
-        Dim myEnumDB As eArcDB = eArcDB.ArcPompe
-        Dim myEnumGrp As eArcTable = eArcTable.ArcHead
-        Dim myEnumTab As eArcTable = eArcTable.Arc
+        Dim myEnumDB As eArcDB = eArcDB.Pompe
+        Dim myEnumGrp As eArcTable = eArcTable.Gruppi
+        Dim myEnumTab As eArcTable = eArcTable.Elementi
 
         ' imposto gruppi di elementi da controllare
-        Dim arrCheckEmpty As eArcPompeTi() = {eArcPompeTi.Qty}
-        Dim arrCheckNully As eArcPompeTi() = {eArcPompeTi.Prev}
+        Dim arrCheckEmpty As eArcPompeTi() = {eArcPompeTi.Modello}
+        Dim arrCheckNully As eArcPompeTi() = {eArcPompeTi.PotenzaMax}
 
 
         Dim vFile As String = creaNomeArchivio(myEnumDB)
@@ -413,7 +413,7 @@ Partial Public Module modArchivi
         Dim aFL As Integer() = creaArrayCampi(myEnumDB, myEnumGrp)
         Dim aFLTab As Integer() = creaArrayCampi(myEnumDB, myEnumTab)
         'imposto filtri dei dati
-        FiltraDati(myEnumDB, myEnumGrp, eArcType.ID, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 3))
+        FiltraDati(myEnumDB, myEnumGrp, eArcType.US, String.Format("@{0}@=" & intGestDitteID, aFL(1)), String.Format("@{0}@", 3))
         ' faccio check native nei gruppi
         For Each mRowH As Hashtable In CheckGruppi(vDataMin, aFL)
             Dim mID As Integer = CType(mRowH(aFL(0)), Integer)
@@ -428,7 +428,7 @@ Partial Public Module modArchivi
             Dim mFamily As Integer = modUtility.checkInt(mRowH(9))
 
             ' faccio check native nella tb dett
-            FiltraDati(myEnumDB, myEnumTab, eArcType.ID, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
+            FiltraDati(myEnumDB, myEnumTab, eArcType.US, String.Format("@{0}@=" & mID, aFLTab(1)), String.Format("@{0}@", aFLTab(0)))
             ' inizio ck dati
             While Not CurrentRecord Is Nothing
                 Dim mRecID As Integer = CType(CurrentRecord(aFLTab(0)), Integer)

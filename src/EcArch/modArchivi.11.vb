@@ -10,14 +10,14 @@ Partial Public Module modArchivi
     Private Sub CheckDati07Radiatori(vDataMin As String, intGestDitteID As Integer, logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.Radiatori
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
         ' RadiatTi=1
-        Dim lstCampiObbligatori() As eArcRadiatTi = {eArcRadiatTi.Marca}
+        Dim lstCampiObbligatori() As eArcRadiatTi = {eArcRadiatTi.Tipo}
         ' Riscal=2, DCoeff3=3, DCoeff2=4, DCoeff1=5, PtNomRif=7, TempMed=8, QMaxGas=23, Na=9
-        Dim lstCampiCheck_0() As eArcRadiatTi = {eArcRadiatTi.Riscaldamento, eArcRadiatTi.Coeff3D,
-                                              eArcRadiatTi.Coeff2D, eArcRadiatTi.Coeff1D,
-                                              eArcRadiatTi.PotenzaNominaleRif, eArcRadiatTi.TemperaturaMedia,
-                                              eArcRadiatTi.QMaxGas, eArcRadiatTi.Na}
+        Dim lstCampiCheck_0() As eArcRadiatTi = {eArcRadiatTi.Qn_UNI, eArcRadiatTi.Altezza,
+                                              eArcRadiatTi.Larghezza, eArcRadiatTi.Profondita,
+                                              eArcRadiatTi.Esp_N, eArcRadiatTi.Interasse,
+                                              eArcRadiatTi.DT, eArcRadiatTi.Contenuto}
         Dim nomeArchivio As String = creaNomeArchivio(dbID)
         ' As used below, index 0 of this array is the group ID field and index 1 is the field
         ' matched against intGestDitteID.
@@ -26,7 +26,7 @@ Partial Public Module modArchivi
         ' group ID.
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
                    String.Format("@{0}@", 2))
         ' The principal-table filter is set again inside this loop for each group. CurrentRecord
         ' therefore always refers to the items of the group being processed.
@@ -48,7 +48,7 @@ Partial Public Module modArchivi
             ' threat as warning
             If (checkString(rowGruppo(10)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_07_00_10_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati
@@ -76,7 +76,7 @@ Partial Public Module modArchivi
                         Dim note As String = ""
                         ' Only a non-positive QMaxGas carries an explanatory note. The other
                         ' fields are logged with an empty note.
-                        If lstCampiCheck_0(i) = eArcRadiatTi.QMaxGas Then note = "differenza fra temp. media radiatore e temp. ambiente nelle condizioni di prova; tipicamente pari a 50"
+                        If lstCampiCheck_0(i) = eArcRadiatTi.DT Then note = "differenza fra temp. media radiatore e temp. ambiente nelle condizioni di prova; tipicamente pari a 50"
                         LogCheck(nomeArchivio, nomeGruppo, articoloID, GetNomeCampo(dbID, tbPrincipale, lstCampiCheck_0(i)), "<=0", note)
                     End If
                 Next
@@ -96,18 +96,18 @@ Partial Public Module modArchivi
                                           logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.Refrigeratori
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
         ' RiscalRaffr=1
-        Dim lstCampiObbligatori() As eArcRefrigTi = {eArcRefrigTi.Marca}
+        Dim lstCampiObbligatori() As eArcRefrigTi = {eArcRefrigTi.Modello}
         ' RaffredRaffr=2, DCoeff3=3, DCoeff2=4, DCoeff1=5, Bollitore=16
-        Dim lstCampiCheck_0() As eArcRefrigTi = {eArcRefrigTi.Raffrescamento, eArcRefrigTi.Coeff3D,
-                                              eArcRefrigTi.Coeff2D, eArcRefrigTi.Coeff1D,
-                                              eArcRefrigTi.Bollitore}
+        Dim lstCampiCheck_0() As eArcRefrigTi = {eArcRefrigTi.PotNominale, eArcRefrigTi.COP,
+                                              eArcRefrigTi.PotElettrica, eArcRefrigTi.PotAusiliari,
+                                              eArcRefrigTi.TRiferimento}
         Dim nomeArchivio As String = creaNomeArchivio(dbID)
         Dim arrGruppID() As Integer = creaArrayCampi(dbID, tbGruppi)
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
                    String.Format("@{0}@", 2))
         For Each rowGruppo In CheckGruppi(vDataMin, arrGruppID)
             ' nome del gruppo (caricamento per il messaggio di log)
@@ -125,7 +125,7 @@ Partial Public Module modArchivi
             ' threat as warning
             If (checkString(rowGruppo(4)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_08_00_04_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati
@@ -173,15 +173,15 @@ Partial Public Module modArchivi
                                           logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.Scambiatori
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
-        Dim lstCampiObbligatori() As eArcScambTi = {eArcScambTi.Marca}
-        Dim lstCampiCheck_0() As eArcScambTi = {eArcScambTi.Potenza, eArcScambTi.ScambTermico,
-                                              eArcScambTi.Trefr_out, eArcScambTi.Trefr_in}
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
+        Dim lstCampiObbligatori() As eArcScambTi = {eArcScambTi.Modello}
+        Dim lstCampiCheck_0() As eArcScambTi = {eArcScambTi.PNom, eArcScambTi.K,
+                                              eArcScambTi.TuPrimario, eArcScambTi.TiPrimario}
         Dim nomeArchivio As String = creaNomeArchivio(dbID)
         Dim arrGruppID() As Integer = creaArrayCampi(dbID, tbGruppi)
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
                    String.Format("@{0}@", 2))
         For Each rowGruppo In CheckGruppi(vDataMin, arrGruppID)
             ' nome del gruppo (caricamento per il messaggio di log)
@@ -201,7 +201,7 @@ Partial Public Module modArchivi
             ' threat as warning
             If (checkString(rowGruppo(4)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_09_00_04_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati
@@ -239,18 +239,18 @@ Partial Public Module modArchivi
                                           logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.UTA
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
         ' tipo=1
-        Dim lstCampiObbligatori() As eArcUTATi = {eArcUTATi.Marca}
+        Dim lstCampiObbligatori() As eArcUTATi = {eArcUTATi.modello}
         ' modello=2, anno_immis=3, kW_fred=4, portata=5, Pfco2=10
-        Dim lstCampiCheck_0() As eArcUTATi = {eArcUTATi.Modello, eArcUTATi.AnnoImmis,
-                                              eArcUTATi.KWFredda, eArcUTATi.Portata,
-                                              eArcUTATi.Venc}
+        Dim lstCampiCheck_0() As eArcUTATi = {eArcUTATi.Modello, eArcUTATi.QArMandata,
+                                              eArcUTATi.KFreddo, eArcUTATi.QArRipresa,
+                                              eArcUTATi.potelMandata}
         Dim nomeArchivio As String = creaNomeArchivio(dbID)
         Dim arrGruppID() As Integer = creaArrayCampi(dbID, tbGruppi)
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID),
                    String.Format("@{0}@", 2))
         For Each rowGruppo In CheckGruppi(vDataMin, arrGruppID)
             ' nome del gruppo (caricamento per il messaggio di log)
@@ -266,7 +266,7 @@ Partial Public Module modArchivi
             ' threat as warning
             If (checkString(rowGruppo(4)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_10_00_04_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati
@@ -304,16 +304,16 @@ Partial Public Module modArchivi
                                           logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.Vasi
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
         ' Two mandatory text fields; each empty one gives its own log entry.
-        Dim lstCampiObbligatori() As eArcVasiTi = {eArcVasiTi.Tipo, eArcVasiTi.Categoria}
-        Dim lstCampiCheck_0() As eArcVasiTi = {eArcVasiTi.Capacita, eArcVasiTi.Peso,
-                                              eArcVasiTi.Altezza, eArcVasiTi.Larghezza}
+        Dim lstCampiObbligatori() As eArcVasiTi = {eArcVasiTi.Modello, eArcVasiTi.Uso}
+        Dim lstCampiCheck_0() As eArcVasiTi = {eArcVasiTi.Capacita, eArcVasiTi.Pressione,
+                                              eArcVasiTi.Temperatura, eArcVasiTi.DiamIntAttacco}
         Dim nomeArchivio As String = creaNomeArchivio(dbID)
         Dim arrGruppID() As Integer = creaArrayCampi(dbID, tbGruppi)
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID), "")
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID), "")
         For Each rowGruppo In CheckGruppi(vDataMin, arrGruppID)
             ' nome del gruppo (caricamento per il messaggio di log)
             Dim nomeGruppo As String = ""
@@ -327,7 +327,7 @@ Partial Public Module modArchivi
             ' controlli numero 1, sul campo "Marca" della tabella gruppi
             If (checkString(rowGruppo(2)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_11_00_02_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati
@@ -365,10 +365,10 @@ Partial Public Module modArchivi
     Private Sub CheckDati12ValvInt(vDataMin As String, intGestDitteID As Integer, logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.ValvoleIntercettazione
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
         ' Both fields are checked as text; a value that checkString turns into an empty string is
         ' logged as "vuoto".
-        Dim lstCampiObbligatori() As eArcValvIntTi = {eArcValvIntTi.Marca, eArcValvIntTi.Modello}
+        Dim lstCampiObbligatori() As eArcValvIntTi = {eArcValvIntTi.Descrizione, eArcValvIntTi.Modello}
         ' The list is empty, so the non-positive loop below does nothing for these valves. The
         ' fuel checks take its place.
         Dim lstCampiCheck_0() As eArcValvIntTi = {}
@@ -376,7 +376,7 @@ Partial Public Module modArchivi
         Dim arrGruppID() As Integer = creaArrayCampi(dbID, tbGruppi)
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID), "")
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID), "")
         For Each rowGruppo In CheckGruppi(vDataMin, arrGruppID)
             ' nome del gruppo (caricamento per il messaggio di log)
             Dim nomeGruppo As String = ""
@@ -390,7 +390,7 @@ Partial Public Module modArchivi
             ' controlli numero 1, sul campo "Articolo" della tabella gruppi
             If (checkString(rowGruppo(2)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_12_00_02_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati
@@ -457,15 +457,15 @@ Partial Public Module modArchivi
     Private Sub CheckDati13ValvSic(vDataMin As String, intGestDitteID As Integer, logLabel As ToolStripStatusLabel)
         Dim dbID As eArcDB = eArcDB.ValvoleSicurezza
         Dim tbGruppi As eArcTable = eArcTable.Gruppi
-        Dim tbPrincipale As eArcTable = eArcTable.Principale
-        Dim lstCampiObbligatori() As eArcValvSicTi = {eArcValvSicTi.Marca, eArcValvSicTi.Modello}
-        Dim lstCampiCheck_0() As eArcValvSicTi = {eArcValvSicTi.Costruttore, eArcValvSicTi.Scarico,
-                                              eArcValvSicTi.PressioneTaratura, eArcValvSicTi.DiametroIngresso}
+        Dim tbPrincipale As eArcTable = eArcTable.Elementi
+        Dim lstCampiObbligatori() As eArcValvSicTi = {eArcValvSicTi.descrizione, eArcValvSicTi.Modello}
+        Dim lstCampiCheck_0() As eArcValvSicTi = {eArcValvSicTi.PotenzaSC, eArcValvSicTi.DiamScar,
+                                              eArcValvSicTi.p_tarat, eArcValvSicTi.diametro}
         Dim nomeArchivio As String = creaNomeArchivio(dbID)
         Dim arrGruppID() As Integer = creaArrayCampi(dbID, tbGruppi)
         Dim arrPrincID() As Integer = creaArrayCampi(dbID, tbPrincipale)
         ' filtro sui dati del database/gruppo/tabella
-        FiltraDati(dbID, tbGruppi, eArcType.Validi, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID), "")
+        FiltraDati(dbID, tbGruppi, eArcType.US, String.Format("@{0}@={1}", arrGruppID(1), intGestDitteID), "")
         For Each rowGruppo In CheckGruppi(vDataMin, arrGruppID)
             ' nome del gruppo (caricamento per il messaggio di log)
             Dim nomeGruppo As String = ""
@@ -479,7 +479,7 @@ Partial Public Module modArchivi
             ' controlli numero 1, sul campo "Articolo" della tabella gruppi
             If (checkString(rowGruppo(2)).Length = 0) Then LogCheck(nomeArchivio, nomeGruppo, 0, My.Resources.strDBConfig_13_00_02_Text, "vuoto", "")
             ' filtro sui dati del database/gruppo/tabella
-            FiltraDati(dbID, tbPrincipale, eArcType.Validi, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
+            FiltraDati(dbID, tbPrincipale, eArcType.US, String.Format("@{0}@={1}", arrPrincID(1), gruppoID),
                        String.Format("@{0}@", arrPrincID(0)))
 
             ' controlli dati

@@ -18,34 +18,34 @@ Partial Module modArchivi
     ''' </summary>
     Private Sub CheckDati14VentilC(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                    ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
-        Dim eDB As eArcDB = eArcDB.eVentilC
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.eVentilCTable
+        Dim eDB As eArcDB = eArcDB.VentilConv
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         ' Fields listed in the ...TiMi array must not be empty. Fields in ...TiMaggZ must be
         ' greater than zero.
         Dim eVentilCGenTiMi() As eArcVentilCTi = _
-            {eArcVentilCTi.vn_Descrizione, eArcVentilCTi.vn_Rif_Clima}
+            {eArcVentilCTi.Descrizione, eArcVentilCTi.Tipo}
         Dim eVentilCGenTiMaggZ() As eArcVentilCTi = _
-            {eArcVentilCTi.vn_Portata_Nominale, eArcVentilCTi.vn_Portata_Max, eArcVentilCTi.vn_Portata_Med, _
-             eArcVentilCTi.vn_Ric_Vent_Soglia, eArcVentilCTi.vn_Ric_Vent_Delta_P, eArcVentilCTi.vn_Ric_Vent_Delta_P_Max, _
-             eArcVentilCTi.vn_Ric_Vent_Max, eArcVentilCTi.vn_Ric_Clima_Fatt, eArcVentilCTi.vn_Ric_Clima_Temp_Min, _
-             eArcVentilCTi.vn_Ric_Clima_Temp_Max, eArcVentilCTi.vn_Ric_Clima_Temp_Cost, eArcVentilCTi.vn_Scarto_nominale, _
-             eArcVentilCTi.vn_RR, eArcVentilCTi.vn_Rep_Scarto_nominale, eArcVentilCTi.vn_Aria1_Pot_Nominale, eArcVentilCTi.vn_Eff_Aria1_Nominale, _
-             eArcVentilCTi.vn_Rip_Utenza_Rc}
+            {eArcVentilCTi.QnomRisc, eArcVentilCTi.PmaxRisc, eArcVentilCTi.PmedRisc, _
+             eArcVentilCTi.Contenuto, eArcVentilCTi.DpK, eArcVentilCTi.PortK, _
+             eArcVentilCTi.Pmed_raffr_sens, eArcVentilCTi.K, eArcVentilCTi.Pmin_raffr_sens, _
+             eArcVentilCTi.Pmax_raffr_sens, eArcVentilCTi.Esp_n, eArcVentilCTi.Pmin_raffr_tot, _
+             eArcVentilCTi.PminRisc, eArcVentilCTi.Pmed_raffr_tot, eArcVentilCTi.QNom_raffr, eArcVentilCTi.Pmax_raffr_tot, _
+             eArcVentilCTi.Massa}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
         ' Limits the group table to the chosen company. The second string names field 2, the same
         ' field later read as the group code.
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    String.Format("@{0}@", 2))
         ' vDataMin is used only here, passed to CheckGruppi with the parent field map. Each
         ' returned group is a Hashtable indexed by field position.
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             ' An empty code is replaced by "ID gruppo: " plus the ID, so group 42 becomes "ID
             ' gruppo: 42". Log lines and the status label still identify the group.
             Code = checkString(gruppoRecord(2))
@@ -65,14 +65,14 @@ Partial Module modArchivi
             ' On the element table the same parent-link field holds the group ID rather than the
             ' company ID. This keeps only the elements of the current group, with the ID field
             ' named as the second string.
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             ' The FiltraDati call above made CurrentRecord the first element of this group. For a
             ' group with no elements it is Nothing and no element check runs.
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 ' Progress text, rewritten for every element. A group code "ABC" and element 7
                 ' give the file name followed by " - ABC > 7".
@@ -109,24 +109,24 @@ Partial Module modArchivi
     Private Sub CheckDati15ValvoleGen(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                     ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
 
-        Dim eDB As eArcDB = eArcDB.eValvGen
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.eValvGenTable
+        Dim eDB As eArcDB = eArcDB.Valvole
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         Dim eValvGenTiMi() As eArcValvGenTi = _
-            {eArcValvGenTi.Cod, eArcValvGenTi.vy_Tipo1, eArcValvGenTi.vy_Tipo2}
+            {eArcValvGenTi.Modello, eArcValvGenTi.Diametro, eArcValvGenTi.Tipo}
         Dim eValvGenTiMaggZ() As eArcValvGenTi = _
-            {eArcValvGenTi.vy_Rp, eArcValvGenTi.vy_Pn, eArcValvGenTi.vy_Valore_delta_p_rif}
+            {eArcValvGenTi.K, eArcValvGenTi.Esp_n, eArcValvGenTi.Portata_eq}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
         ' Field 1 named here is also the field read below as the group code.
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    String.Format("@{0}@", 1))
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             Code = checkString(gruppoRecord(1))
             If Code.Length = 0 Then
                 Code = "ID gruppo: " & IDGruppo.ToString
@@ -145,12 +145,12 @@ Partial Module modArchivi
             ' regulation type, which is checked after the field loops.
             Dim exludeData As Boolean = checkBool(gruppoRecord(2))
 
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 logLabel.Text = strFileName & " - " & Code & " > " & ID.ToString()
 
@@ -169,7 +169,7 @@ Partial Module modArchivi
                     If clsTabElementiValvole.IsElemColumnVisible(eValvGenTiMaggZ(i), tipologia) Then
                         If checkDouble(CurrentRecord(CInt(eValvGenTiMaggZ(i)))) <= 0 Then
                             ' Only vy_Pn gets a note, a hint that its usual value is 2.
-                            Dim nota As String = If(eValvGenTiMaggZ(i) = eArcValvGenTi.vy_Pn, "Tipicamente pari a 2", "")
+                            Dim nota As String = If(eValvGenTiMaggZ(i) = eArcValvGenTi.Esp_n, "Tipicamente pari a 2", "")
                             LogCheck(strFileName, Code, ID, GetNomeCampo(eDB, eTab, eValvGenTiMaggZ(i)), "<=0", nota)
                         End If
                     End If
@@ -180,10 +180,10 @@ Partial Module modArchivi
                 ' or less is logged with the explanatory note and "vedi Nota" in place of a bare
                 ' "<=0".
                 If exludeData AndAlso _
-                    clsTabElementiValvole.IsElemColumnVisible(eArcValvGenTi.vy_Tipo_di_regolazione, tipologia) AndAlso _
-                    checkLong(CurrentRecord(CInt(eArcValvGenTi.vy_Tipo_di_regolazione))) <= 0 Then
+                    clsTabElementiValvole.IsElemColumnVisible(eArcValvGenTi.NumRegolazioni, tipologia) AndAlso _
+                    checkLong(CurrentRecord(CInt(eArcValvGenTi.NumRegolazioni))) <= 0 Then
                     Dim nota As String = "Gruppo Regolabile ma elemento senza regolazioni"
-                    LogCheck(strFileName, Code, ID, GetNomeCampo(eDB, eTab, eArcValvGenTi.vy_Tipo_di_regolazione), "vedi Nota", nota)
+                    LogCheck(strFileName, Code, ID, GetNomeCampo(eDB, eTab, eArcValvGenTi.NumRegolazioni), "vedi Nota", nota)
                 End If
 
                 AvanzaDato()
@@ -199,25 +199,25 @@ Partial Module modArchivi
     Private Sub CheckDati16Vari(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                     ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
 
-        Dim eDB As eArcDB = eArcDB.eVari
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.eVariTable
+        Dim eDB As eArcDB = eArcDB.Vari
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         Dim eVariTiMi() As eArcVariTi = _
-            {eArcVariTi.Categoria, eArcVariTi.Descrizione, eArcVariTi.vv_TipoFisico}
+            {eArcVariTi.Tipo, eArcVariTi.Modello, eArcVariTi.Misura}
         Dim eVariTiMaggZ() As eArcVariTi = _
-            {eArcVariTi.vv_InCaricoA, eArcVariTi.vv_Field6}
+            {eArcVariTi.K, eArcVariTi.Esponente}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
         ' No second string is passed here. The archives that pass one name the field they read as
         ' the group code.
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    "")
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             ' No code field is read for this archive, so Code is always "ID gruppo: " plus the
             ' group ID and this branch is always taken.
             If Code.Length = 0 Then
@@ -232,12 +232,12 @@ Partial Module modArchivi
             ' required fields for every element in the group depends on it.
             Dim strInCaricoA As Boolean = checkBool(gruppoRecord(7))
 
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 logLabel.Text = strFileName & " - " & Code & " > " & ID.ToString()
 
@@ -253,7 +253,7 @@ Partial Module modArchivi
                     If clsTabElementiVari.IsElemColumnVisible(eVariTiMaggZ(i), strInCaricoA) Then
                         If checkDouble(CurrentRecord(CInt(eVariTiMaggZ(i)))) <= 0 Then
                             ' Only vv_Field6 gets a note, a hint that its usual value is 2.
-                            Dim nota As String = If(eVariTiMaggZ(i) = eArcVariTi.vv_Field6, "Tipicamente pari a 2", "")
+                            Dim nota As String = If(eVariTiMaggZ(i) = eArcVariTi.Esponente, "Tipicamente pari a 2", "")
                             LogCheck(strFileName, Code, ID, GetNomeCampo(eDB, eTab, eVariTiMaggZ(i)), "<=0", nota)
                         End If
                     End If
@@ -273,24 +273,24 @@ Partial Module modArchivi
     Private Sub CheckDati17Tubi(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                     ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
 
-        Dim eDB As eArcDB = eArcDB.eTubi
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.eTubiTable
+        Dim eDB As eArcDB = eArcDB.Tubi
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         Dim eTubiTiMi() As eArcTubiTi = _
-            {eArcTubiTi.Categoria}
+            {eArcTubiTi.DiamNom}
         Dim eTubiTiMaggZ() As eArcTubiTi = _
-            {eArcTubiTi.Lambda, eArcTubiTi.Spessore}
+            {eArcTubiTi.DiamInt, eArcTubiTi.Spessore}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
         ' Field 1 named here is also the field read below as the group code.
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    String.Format("@{0}@", 1))
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             Code = checkString(gruppoRecord(1))
             If Code.Length = 0 Then
                 Code = "ID gruppo: " & IDGruppo.ToString
@@ -327,12 +327,12 @@ Partial Module modArchivi
                 LogCheck(strFileName, Code, 0, My.Resources.strDBConfig_17_00_08_Text, "<=0", "")
             End If
 
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 logLabel.Text = strFileName & " - " & Code & " > " & ID.ToString()
 
@@ -362,23 +362,23 @@ Partial Module modArchivi
     Private Sub CheckDati20Riduttori(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                     ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
 
-        Dim eDB As eArcDB = eArcDB.eRiduttori
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.eRiduttoriTable
+        Dim eDB As eArcDB = eArcDB.Riduttori
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         Dim eRiduttTiMi() As eArcRiduttTi = _
-            {eArcRiduttTi.Codice, eArcRiduttTi.Descrizione, eArcRiduttTi.tipologia}
+            {eArcRiduttTi.Codice, eArcRiduttTi.Modello, eArcRiduttTi.Tipo}
         Dim eRiduttTiMaggZ() As eArcRiduttTi = _
-            {eArcRiduttTi.vr_Portata_nominale, eArcRiduttTi.vr_Portata_min, eArcRiduttTi.vr_Portata_max, eArcRiduttTi.vr_Prevalenza}
+            {eArcRiduttTi.PMaxMonte, eArcRiduttTi.PMinValle, eArcRiduttTi.PMaxValle, eArcRiduttTi.TMaxEsercizio}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    "")
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             ' No code field is read for this archive, so Code is always "ID gruppo: " plus the
             ' group ID and this branch is always taken.
             If Code.Length = 0 Then
@@ -389,12 +389,12 @@ Partial Module modArchivi
                 LogCheck(strFileName, Code, 0, My.Resources.strDBConfig_20_00_04_Text, "vuoto", "")
             End If
 
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 logLabel.Text = strFileName & " - " & Code & " > " & ID.ToString()
 
@@ -424,24 +424,24 @@ Partial Module modArchivi
     Private Sub CheckDati21PannPavimento(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                     ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
 
-        Dim eDB As eArcDB = eArcDB.ePannPavimento
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.ePannPavimentoTable
+        Dim eDB As eArcDB = eArcDB.Pannelli
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         Dim ePannPavimentoTiMi() As eArcPannTi = _
-            {eArcPannTi.Categoria, eArcPannTi.Descrizione, eArcPannTi.vx_Lambda_Isol}
+            {eArcPannTi.Modello, eArcPannTi.Serie, eArcPannTi.CodIsol}
         Dim ePannPavimentoTiMaggZ() As eArcPannTi = _
-            {eArcPannTi.vx_Spessore_1s_Rest, eArcPannTi.vx_Pas_R_s, eArcPannTi.vx_C3, eArcPannTi.vx_M2}
+            {eArcPannTi.Spessore, eArcPannTi.PassoStep, eArcPannTi.PassoMin, eArcPannTi.PassoMax}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
         ' Field 2 named here is also the field read below as the group code.
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    String.Format("@{0}@", 2))
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             Code = checkString(gruppoRecord(2))
             If Code.Length = 0 Then
                 Code = "ID gruppo: " & IDGruppo.ToString
@@ -452,12 +452,12 @@ Partial Module modArchivi
                 LogCheck(strFileName, Code, 0, My.Resources.strDBConfig_21_00_03_Text, "vuoto", "")
             End If
 
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 logLabel.Text = strFileName & " - " & Code & " > " & ID.ToString()
 
@@ -474,9 +474,9 @@ Partial Module modArchivi
                 Next
                 ' The anchor thickness is required only when the element is marked with
                 ' vx_IsolamAncora. Otherwise a zero thickness is accepted.
-                If checkBool(CurrentRecord(CInt(eArcPannTi.vx_IsolamAncora))) AndAlso _
-                     checkDouble(CurrentRecord(CInt(eArcPannTi.vx_Spessore_s_ancora))) <= 0 Then
-                    LogCheck(strFileName, Code, ID, GetNomeCampo(eDB, eTab, eArcPannTi.vx_Spessore_s_ancora), "<=0", "")
+                If checkBool(CurrentRecord(CInt(eArcPannTi.ConBugne))) AndAlso _
+                     checkDouble(CurrentRecord(CInt(eArcPannTi.HBugna))) <= 0 Then
+                    LogCheck(strFileName, Code, ID, GetNomeCampo(eDB, eTab, eArcPannTi.HBugna), "<=0", "")
                 End If
                 AvanzaDato()
 
@@ -492,24 +492,24 @@ Partial Module modArchivi
     Private Sub CheckDati22Materiali(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                    ByVal logLabel As System.Windows.Forms.ToolStripStatusLabel)
 
-        Dim eDB As eArcDB = eArcDB.eMateriali
-        Dim eTabG As eArcTable = eArcTable.eTable
-        Dim eTab As eArcTable = eArcTable.eMaterialiTable
+        Dim eDB As eArcDB = eArcDB.Materiali
+        Dim eTabG As eArcTable = eArcTable.Gruppi
+        Dim eTab As eArcTable = eArcTable.Elementi
         Dim eMaterialiTiMi() As eArcMatTi = _
-            {eArcMatTi.TipoMateriale}
+            {eArcMatTi.enuDescr}
         Dim eMaterialiTiMaggZ() As eArcMatTi = _
-            {eArcMatTi.Lambda, eArcMatTi.Conduttanza, eArcMatTi.Capacita, eArcMatTi.Densita}
+            {eArcMatTi.enuConduttivita, eArcMatTi.enuTrasmittanza, eArcMatTi.enuCapacitaTerm, eArcMatTi.enuMassaVol}
 
         Dim strFileName As String = creaNomeArchivio(eDB)
         Dim intParentField() As Integer = creaArrayCampi(eDB, eTabG)
         Dim intMyField() As Integer = creaArrayCampi(eDB, eTab)
         ' Field 3 named here is also the field read below as the group code.
-        FiltraDati(eDB, eTabG, eArcType.eGrezzo, _
-                   String.Format("@{0}@={1}", intParentField(eArcParentFields.D_ID_Child_Gest_Ditte), intGestDitteID), _
+        FiltraDati(eDB, eTabG, eArcType.US, _
+                   String.Format("@{0}@={1}", intParentField(modConstants.eCampiFissi.IDPadre), intGestDitteID), _
                    String.Format("@{0}@", 3))
         For Each gruppoRecord As Hashtable In CheckGruppi(vDataMin, intParentField)
             Dim Code As String = ""
-            Dim IDGruppo As Integer = gruppoRecord(intParentField(eArcParentFields.ID))
+            Dim IDGruppo As Integer = gruppoRecord(intParentField(modConstants.eCampiFissi.ID))
             Code = checkString(gruppoRecord(3))
             If Code.Length = 0 Then
                 Code = "ID gruppo: " & IDGruppo.ToString
@@ -520,12 +520,12 @@ Partial Module modArchivi
                 LogCheck(strFileName, Code, 0, My.Resources.strDBConfig_22_00_06_Text, "vuoto", "")
             End If
 
-            FiltraDati(eDB, eTab, eArcType.eGrezzo, _
-                       String.Format("@{0}@={1}", intMyField(eArcParentFields.D_ID_Child_Gest_Ditte), IDGruppo), _
-                       String.Format("@{0}@", intMyField(eArcParentFields.ID)))
+            FiltraDati(eDB, eTab, eArcType.US, _
+                       String.Format("@{0}@={1}", intMyField(modConstants.eCampiFissi.IDPadre), IDGruppo), _
+                       String.Format("@{0}@", intMyField(modConstants.eCampiFissi.ID)))
 
             While CurrentRecord IsNot Nothing
-                Dim ID As Integer = CurrentRecord(intMyField(eArcParentFields.ID))
+                Dim ID As Integer = CurrentRecord(intMyField(modConstants.eCampiFissi.ID))
 
                 logLabel.Text = strFileName & " - " & Code & " > " & ID.ToString()
 

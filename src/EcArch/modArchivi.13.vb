@@ -12,21 +12,21 @@ Partial Public Module modArchivi
                                      ByVal logLabel As ToolStripStatusLabel)
         Dim intDB As eArcDB = eArcDB.Strutture
         Dim intGruppo As Integer = eArcTable.Gruppi
-        Dim intTabella As Integer = eArcTable.Tabella
+        Dim intTabella As Integer = eArcTable.Elementi
         Dim tabTestoTi As eArcStrutTi() = New eArcStrutTi() {eArcStrutTi.Descrizione}
-        Dim tabNumericTi As eArcStrutTi() = New eArcStrutTi() {eArcStrutTi.Ulist}
+        Dim tabNumericTi As eArcStrutTi() = New eArcStrutTi() {eArcStrutTi.Spessore}
         Dim dbName As String = creaNomeArchivio(intDB)
         Dim tabCampiGruppo As Integer() = creaArrayCampi(intDB, intGruppo)
         Dim tabCampiTabella As Integer() = creaArrayCampi(intDB, intTabella)
         ' Loads the groups of one company. With field 1 and company 8 the filter reads "@1@=8".
         ' The last argument is the literal "@1@", not a value taken from tabCampiGruppo.
-        FiltraDati(intDB, intGruppo, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 1))
+        FiltraDati(intDB, intGruppo, eArcType.US, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 1))
         For Each dtRow As Hashtable In CheckGruppi(vDataMin, tabCampiGruppo)
             Dim strGruppoDes As String = ""
             Dim intStruttID As Integer = dtRow(tabCampiGruppo(0))
             ' The enum's numeric value is used directly as the column index in the group row, so
             ' it must match that field's position.
-            strGruppoDes = checkString(dtRow(CInt(eArcStrutTi.Descrizione)))
+            strGruppoDes = checkString(dtRow(CInt(eArcStrutTg.Descrizione)))
             ' An empty description is replaced by "ID gruppo: <id>", for example "ID gruppo: 42".
             ' This keeps every later log entry and the status label pointing at the group.
             If strGruppoDes.Length = 0 Then
@@ -34,16 +34,16 @@ Partial Public Module modArchivi
                 LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_23_00_02_Text, "vuoto", "")
             End If
             ' Ulist is checked on the group as empty text, not as a numeric value.
-            If checkString(dtRow(CInt(eArcStrutTi.Ulist))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_23_00_04_Text, "vuoto", "")
+            If checkString(dtRow(CInt(eArcStrutTg.UltimoAggiornamento))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_23_00_04_Text, "vuoto", "")
 
             Dim codice_strutture As Integer = checkInt(dtRow(6))
             ' Code and family are read once per group and then applied to every element in it.
-            Dim fam_struttura As modConstants.eFamStrutture = checkInt(dtRow(CInt(eArcStrutTi.Famiglia)))
+            Dim fam_struttura As modConstants.eFamStrutture = checkInt(dtRow(CInt(eArcStrutTg.Tipo)))
 
             ' This reloads only the elements whose field tabCampiTabella(1) equals this group's
             ' ID. With field 2 and group 15 the filter reads "@2@=15". A group with no elements
             ' leaves CurrentRecord Nothing, so nothing is logged for its elements.
-            FiltraDati(intDB, intTabella, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
+            FiltraDati(intDB, intTabella, eArcType.US, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
             ' CurrentRecord moves only through AvanzaDato at the end of each pass. If that call is
             ' removed or skipped, the record never changes and this loop never ends.
             Do Until CurrentRecord Is Nothing
@@ -84,32 +84,32 @@ Partial Public Module modArchivi
     ''' </summary>
     Private Sub CheckDati24PannFotovolt(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                         ByVal logLabel As ToolStripStatusLabel)
-        Dim intDB As eArcDB = eArcDB.PannFotovolt
+        Dim intDB As eArcDB = eArcDB.PannelliFoto
         Dim intGruppo As Integer = eArcTable.Gruppi
-        Dim intTabella As Integer = eArcTable.Tabella
+        Dim intTabella As Integer = eArcTable.Elementi
         Dim tabTestoTi As eArcPannFotTi() = New eArcPannFotTi() {eArcPannFotTi.Descrizione}
         Dim tabNumericTi As eArcPannFotTi() = New eArcPannFotTi() { _
-            eArcPannFotTi.AreaTot, _
-            eArcPannFotTi.Rendimento, _
-            eArcPannFotTi.Orientazione, _
-            eArcPannFotTi.Inclinazione, _
-            eArcPannFotTi.PotenzaNom}
+            eArcPannFotTi.SupLorda, _
+            eArcPannFotTi.SUPUTILE, _
+            eArcPannFotTi.Base, _
+            eArcPannFotTi.Altezza, _
+            eArcPannFotTi.PotNom}
         Dim dbName As String = creaNomeArchivio(intDB)
         Dim tabCampiGruppo As Integer() = creaArrayCampi(intDB, intGruppo)
         Dim tabCampiTabella As Integer() = creaArrayCampi(intDB, intTabella)
         ' The last argument here is "@2@", where structures pass "@1@".
-        FiltraDati(intDB, intGruppo, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 2))
+        FiltraDati(intDB, intGruppo, eArcType.US, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 2))
         For Each dtRow As Hashtable In CheckGruppi(vDataMin, tabCampiGruppo)
             Dim strGruppoDes As String = ""
             Dim intStruttID As Integer = dtRow(tabCampiGruppo(0))
-            strGruppoDes = checkString(dtRow(CInt(eArcPannFotTi.Descrizione)))
+            strGruppoDes = checkString(dtRow(CInt(eArcPannFotTg.Descrizione)))
             If strGruppoDes.Length = 0 Then
                 strGruppoDes = "ID gruppo: " & intStruttID.ToString
                 LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_24_00_02_Text, "vuoto", "")
             End If
-            If checkString(dtRow(CInt(eArcPannFotTi.Ulist))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_24_00_05_Text, "vuoto", "")
+            If checkString(dtRow(CInt(eArcPannFotTg.UltimoAggiornamento))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_24_00_05_Text, "vuoto", "")
 
-            FiltraDati(intDB, intTabella, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
+            FiltraDati(intDB, intTabella, eArcType.US, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
             Do Until CurrentRecord Is Nothing
                 Dim intElemID As Integer = CurrentRecord(tabCampiTabella(0))
                 logLabel.Text = dbName & " - " & strGruppoDes & " > " & intElemID
@@ -135,34 +135,34 @@ Partial Public Module modArchivi
     ''' </summary>
     Private Sub CheckDati25PannSolari(ByVal vDataMin As String, ByVal intGestDitteID As Integer, _
                                       ByVal logLabel As ToolStripStatusLabel)
-        Dim intDB As eArcDB = eArcDB.PannSolari
+        Dim intDB As eArcDB = eArcDB.Pannelli_Solari
         Dim intGruppo As Integer = eArcTable.Gruppi
-        Dim intTabella As Integer = eArcTable.Tabella
+        Dim intTabella As Integer = eArcTable.Elementi
         Dim tabTestoTi As eArcPannSolTi() = New eArcPannSolTi() {eArcPannSolTi.Descrizione}
         Dim tabNumericTi As eArcPannSolTi() = New eArcPannSolTi() { _
-            eArcPannSolTi.AreaTot, _
-            eArcPannSolTi.Rendimento, _
-            eArcPannSolTi.Rendimento_a, _
-            eArcPannSolTi.Rendimento_b, _
-            eArcPannSolTi.Rendimento_c, _
-            eArcPannSolTi.Rendimento_Capacitivo, _
-            eArcPannSolTi.Orientazione, _
-            eArcPannSolTi.Inclinazione}
+            eArcPannSolTi.SupLorda, _
+            eArcPannSolTi.EtaColl, _
+            eArcPannSolTi.CoeffA1, _
+            eArcPannSolTi.CoeffA2, _
+            eArcPannSolTi.FattIAM, _
+            eArcPannSolTi.PerdCap, _
+            eArcPannSolTi.Larghezza, _
+            eArcPannSolTi.Altezza}
         Dim dbName As String = creaNomeArchivio(intDB)
         Dim tabCampiGruppo As Integer() = creaArrayCampi(intDB, intGruppo)
         Dim tabCampiTabella As Integer() = creaArrayCampi(intDB, intTabella)
-        FiltraDati(intDB, intGruppo, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 2))
+        FiltraDati(intDB, intGruppo, eArcType.US, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 2))
         For Each dtRow As Hashtable In CheckGruppi(vDataMin, tabCampiGruppo)
             Dim strGruppoDes As String = ""
             Dim intStruttID As Integer = dtRow(tabCampiGruppo(0))
-            strGruppoDes = checkString(dtRow(CInt(eArcPannSolTi.Descrizione)))
+            strGruppoDes = checkString(dtRow(CInt(eArcPannSolTg.PaginePannSolTg_Descrizione)))
             If strGruppoDes.Length = 0 Then
                 strGruppoDes = "ID gruppo: " & intStruttID.ToString
                 LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_25_00_02_Text, "vuoto", "")
             End If
-            If checkString(dtRow(CInt(eArcPannSolTi.Ulist))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_25_00_05_Text, "vuoto", "")
+            If checkString(dtRow(CInt(eArcPannSolTg.PaginePannSolTg_UpdTime))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_25_00_05_Text, "vuoto", "")
 
-            FiltraDati(intDB, intTabella, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
+            FiltraDati(intDB, intTabella, eArcType.US, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
             Do Until CurrentRecord Is Nothing
                 Dim intElemID As Integer = CurrentRecord(tabCampiTabella(0))
                 logLabel.Text = dbName & " - " & strGruppoDes & " > " & intElemID
@@ -190,22 +190,22 @@ Partial Public Module modArchivi
                                      ByVal logLabel As ToolStripStatusLabel)
         Dim intDB As eArcDB = eArcDB.Sprinkler
         Dim intGruppo As Integer = eArcTable.Gruppi
-        Dim intTabella As Integer = eArcTable.Tabella
-        Dim tabTestoTi As eArcSprinkTi() = New eArcSprinkTi() {eArcSprinkTi.Costruttore, eArcSprinkTi.Descrizione}
-        Dim tabNumericTi As eArcSprinkTi() = New eArcSprinkTi() {eArcSprinkTi.Diametro, eArcSprinkTi.Area, eArcSprinkTi.Portata_Acqua, eArcSprinkTi.K_fattore}
+        Dim intTabella As Integer = eArcTable.Elementi
+        Dim tabTestoTi As eArcSprinkTi() = New eArcSprinkTi() {eArcSprinkTi.Modello, eArcSprinkTi.Descrizione}
+        Dim tabNumericTi As eArcSprinkTi() = New eArcSprinkTi() {eArcSprinkTi.DiamOrif, eArcSprinkTi.PressMin, eArcSprinkTi.PortNom, eArcSprinkTi.FattK}
         Dim dbName As String = creaNomeArchivio(intDB)
         Dim tabCampiGruppo As Integer() = creaArrayCampi(intDB, intGruppo)
         Dim tabCampiTabella As Integer() = creaArrayCampi(intDB, intTabella)
         ' No last argument is passed for the group filter, unlike the archives that pass "@1@" or
         ' "@2@".
-        FiltraDati(intDB, intGruppo, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), "")
+        FiltraDati(intDB, intGruppo, eArcType.US, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), "")
         For Each dtRow As Hashtable In CheckGruppi(vDataMin, tabCampiGruppo)
             Dim strGruppoDes As String = ""
             Dim intStruttID As Integer = dtRow(tabCampiGruppo(0))
             If strGruppoDes.Length = 0 Then strGruppoDes = "ID gruppo: " & intStruttID.ToString
-            If checkString(dtRow(CInt(eArcSprinkTi.DBVersion))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_26_00_03_Text, "vuoto", "")
+            If checkString(dtRow(CInt(eArcSprinkTg.UltimoAggiornamento))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_26_00_03_Text, "vuoto", "")
 
-            FiltraDati(intDB, intTabella, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
+            FiltraDati(intDB, intTabella, eArcType.US, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
             Do Until CurrentRecord Is Nothing
                 Dim intElemID As Integer = CurrentRecord(tabCampiTabella(0))
                 logLabel.Text = dbName & " - " & strGruppoDes & " > " & intElemID
@@ -233,21 +233,21 @@ Partial Public Module modArchivi
                                    ByVal logLabel As ToolStripStatusLabel)
         Dim intDB As eArcDB = eArcDB.Idranti
         Dim intGruppo As Integer = eArcTable.Gruppi
-        Dim intTabella As Integer = eArcTable.Tabella
-        Dim tabTestoTi As eArcIdrantiTi() = New eArcIdrantiTi() {eArcIdrantiTi.Costruttore, eArcIdrantiTi.Codice_str, eArcIdrantiTi.Versione}
-        Dim tabNumericTi As eArcIdrantiTi() = New eArcIdrantiTi() {eArcIdrantiTi.Diametro_ingresso, eArcIdrantiTi.Diametro_uscita, _
-                                                                  eArcIdrantiTi.Altezza, eArcIdrantiTi.Interdistanza, eArcIdrantiTi.Dimensione}
+        Dim intTabella As Integer = eArcTable.Elementi
+        Dim tabTestoTi As eArcIdrantiTi() = New eArcIdrantiTi() {eArcIdrantiTi.Modello, eArcIdrantiTi.DN, eArcIdrantiTi.DNLancia}
+        Dim tabNumericTi As eArcIdrantiTi() = New eArcIdrantiTi() {eArcIdrantiTi.DiamBocc, eArcIdrantiTi.DiamManic, _
+                                                                  eArcIdrantiTi.LunghManic, eArcIdrantiTi.PortNom, eArcIdrantiTi.PressBocc}
         Dim dbName As String = creaNomeArchivio(intDB)
         Dim tabCampiGruppo As Integer() = creaArrayCampi(intDB, intGruppo)
         Dim tabCampiTabella As Integer() = creaArrayCampi(intDB, intTabella)
-        FiltraDati(intDB, intGruppo, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), "")
+        FiltraDati(intDB, intGruppo, eArcType.US, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), "")
         For Each dtRow As Hashtable In CheckGruppi(vDataMin, tabCampiGruppo)
             Dim strGruppoDes As String = ""
             Dim intStruttID As Integer = dtRow(tabCampiGruppo(0))
             If strGruppoDes.Length = 0 Then strGruppoDes = "ID gruppo: " & intStruttID.ToString
-            If checkString(dtRow(CInt(eArcIdrantiTi.Dettaglio))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_27_00_04_Text, "vuoto", "")
+            If checkString(dtRow(CInt(eArcIdrantiTg.UltimoAggiornamento))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_27_00_04_Text, "vuoto", "")
 
-            FiltraDati(intDB, intTabella, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
+            FiltraDati(intDB, intTabella, eArcType.US, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
             Do Until CurrentRecord Is Nothing
                 Dim intElemID As Integer = CurrentRecord(tabCampiTabella(0))
                 logLabel.Text = dbName & " - " & strGruppoDes & " > " & intElemID
@@ -275,27 +275,27 @@ Partial Public Module modArchivi
                            ByVal logLabel As ToolStripStatusLabel)
         Dim intDB As eArcDB = eArcDB.Bocchette
         Dim intGruppo As Integer = eArcTable.Gruppi
-        Dim intTabella As Integer = eArcTable.Tabella
-        Dim tabTestoTi As eArcBocchetteTi() = New eArcBocchetteTi() {eArcBocchetteTi.Descrizione}
-        Dim tabNumericTi As eArcBocchetteTi() = New eArcBocchetteTi() {eArcBocchetteTi.Lato_A, eArcBocchetteTi.Lato_B, eArcBocchetteTi.Diametro, eArcBocchetteTi.ParamA, eArcBocchetteTi.ParamB}
+        Dim intTabella As Integer = eArcTable.Elementi
+        Dim tabTestoTi As eArcBocchetteTi() = New eArcBocchetteTi() {eArcBocchetteTi.arcBocchDescrizione}
+        Dim tabNumericTi As eArcBocchetteTi() = New eArcBocchetteTi() {eArcBocchetteTi.arcBocchLato1, eArcBocchetteTi.arcBocchLato2, eArcBocchetteTi.arcBocchDiametro, eArcBocchetteTi.arcBocchPortNom, eArcBocchetteTi.arcBocchDpNom}
         Dim dbName As String = creaNomeArchivio(intDB)
         Dim tabCampiGruppo As Integer() = creaArrayCampi(intDB, intGruppo)
         Dim tabCampiTabella As Integer() = creaArrayCampi(intDB, intTabella)
-        FiltraDati(intDB, intGruppo, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 2))
+        FiltraDati(intDB, intGruppo, eArcType.US, String.Format("@{0}@={1}", tabCampiGruppo(1), intGestDitteID), String.Format("@{0}@", 2))
         For Each dtRow As Hashtable In CheckGruppi(vDataMin, tabCampiGruppo)
             Dim strGruppoDes As String = ""
             Dim intStruttID As Integer = dtRow(tabCampiGruppo(0))
-            strGruppoDes = checkString(dtRow(CInt(eArcBocchetteTi.Descrizione)))
+            strGruppoDes = checkString(dtRow(CInt(eArcBocchetteTg.Modello)))
             If strGruppoDes.Length = 0 Then
                 strGruppoDes = "ID gruppo: " & intStruttID.ToString
                 LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_28_00_02_Text, "vuoto", "")
             End If
-            If checkString(dtRow(CInt(eArcBocchetteTi.Ulist))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_28_00_04_Text, "vuoto", "")
+            If checkString(dtRow(CInt(eArcBocchetteTg.UltimoAggiornamento))).Length = 0 Then LogCheck(dbName, strGruppoDes, 0, My.Resources.strDBConfig_28_00_04_Text, "vuoto", "")
             ' Tipo is read before the element loop because every element of the group is checked
             ' against the same type.
-            Dim fam_elem As Integer = checkInt(dtRow(CInt(eArcBocchetteTi.Tipo)))
+            Dim fam_elem As Integer = checkInt(dtRow(CInt(eArcBocchetteTg.Attacco)))
 
-            FiltraDati(intDB, intTabella, eArcType.Numerico, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
+            FiltraDati(intDB, intTabella, eArcType.US, String.Format("@{0}@={1}", tabCampiTabella(1), intStruttID), String.Format("@{0}@", tabCampiTabella(0)))
             Do Until CurrentRecord Is Nothing
                 Dim intElemID As Integer = CurrentRecord(tabCampiTabella(0))
                 logLabel.Text = dbName & " - " & strGruppoDes & " > " & intElemID

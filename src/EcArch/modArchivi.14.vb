@@ -89,8 +89,8 @@ Partial Public Module modArchivi
         Dim idArch As eArcDB = eArcDB.PompeCalore
         Dim tabGruppi As eArcTable = eArcTable.Gruppi
         Dim tabElementi As eArcTable = eArcTable.Elementi
-        Dim campiStringa As eArcPompeCaloreTi() = {eArcPompeCaloreTi.Modello}
-        Dim campiNumerici As eArcPompeCaloreTi() = {eArcPompeCaloreTi.PotenzaTermica, eArcPompeCaloreTi.PotenzaElettrica, eArcPompeCaloreTi.COP, eArcPompeCaloreTi.TempSorgenteFredda, eArcPompeCaloreTi.TempSorgenteCalda, eArcPompeCaloreTi.PotenzaTermicaRaff, eArcPompeCaloreTi.PotenzaElettricaRaff, eArcPompeCaloreTi.EER, eArcPompeCaloreTi.PortataAcqua}
+        Dim campiStringa As eArcPompeCaloreTi() = {eArcPompeCaloreTi.pcModello}
+        Dim campiNumerici As eArcPompeCaloreTi() = {eArcPompeCaloreTi.pcPU, eArcPompeCaloreTi.pcPotElettrAuxRisc, eArcPompeCaloreTi.pcCOP, eArcPompeCaloreTi.pcTempSorgFredda, eArcPompeCaloreTi.pcTempSorgCalda, eArcPompeCaloreTi.pcPotFrig, eArcPompeCaloreTi.pcPotElettrAuxRaffr, eArcPompeCaloreTi.pcEER, eArcPompeCaloreTi.pcGUE}
         Dim nomeArchivio As String = modUtility.creaNomeArchivio(idArch)
         Dim campiGruppi As Integer() = modUtility.creaArrayCampi(idArch, tabGruppi)
         Dim campiElementi As Integer() = modUtility.creaArrayCampi(idArch, tabElementi)
@@ -98,7 +98,7 @@ Partial Public Module modArchivi
         ' Filter and order use "@n@" field placeholders. For example, if campiGruppi(1) is 4 and
         ' intGestDitteID is 7, the filter reads "@4@=7". Groups are ordered by field 2, the
         ' description read below.
-        FiltraDati(idArch, tabGruppi, eArcType.user, String.Format("@{0}@={1}", campiGruppi(1), intGestDitteID), String.Format("@{0}@", 2))
+        FiltraDati(idArch, tabGruppi, eArcType.US, String.Format("@{0}@={1}", campiGruppi(1), intGestDitteID), String.Format("@{0}@", 2))
 
         ' Groups are gathered into a list before any element is read, because the element filter
         ' below reuses the same CurrentRecord cursor and would lose the group position.
@@ -124,7 +124,7 @@ Partial Public Module modArchivi
             Dim tipoSorgente As Valvano.modCalcoliPompeCaloreUNITS_11300.eTipoSorgenteEsternaInterna = CType(modUtility.checkInt(gruppo(8)), Valvano.modCalcoliPompeCaloreUNITS_11300.eTipoSorgenteEsternaInterna)
 
             ' The elements of the current group are ordered by element code.
-            FiltraDati(idArch, tabElementi, eArcType.user, String.Format("@{0}@={1}", campiElementi(1), idGruppo), String.Format("@{0}@", campiElementi(0)))
+            FiltraDati(idArch, tabElementi, eArcType.US, String.Format("@{0}@={1}", campiElementi(1), idGruppo), String.Format("@{0}@", campiElementi(0)))
             While CurrentRecord IsNot Nothing
                 Dim codElemento As Integer = CInt(CurrentRecord(campiElementi(0)))
                 ' The label is updated on every element to show progress.
@@ -148,26 +148,26 @@ Partial Public Module modArchivi
                 ' A missing correction-factor code is reported only when a partial-load or
                 ' temperature factor column is visible and the UNI EN 14825 flag is not set
                 ' either; a set flag satisfies the requirement on its own.
-                If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.CodiceFattoreCorr, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.CodiceFattoreCorr))) <= 0 Then
-                    If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.FattoreCorrCarichiParziali, intTipo, tipoPompa, modFunz, tipoSorgente) OrElse clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.FattoreCorrTemperatura, intTipo, tipoPompa, modFunz, tipoSorgente) Then
-                        If modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.FattoreCorrUNIEN14825))) <= 0 Then
+                If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.pcMetodoCalcolo, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.pcMetodoCalcolo))) <= 0 Then
+                    If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.pcEditFattCorr, intTipo, tipoPompa, modFunz, tipoSorgente) OrElse clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.pcEditFattCrMin, intTipo, tipoPompa, modFunz, tipoSorgente) Then
+                        If modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.pcTipoCalcCC))) <= 0 Then
                             Dim nota As String = "Oppure Fattore corr. diverso da 'UNI EN 14825'"
-                            LogCheck(nomeArchivio, descrGruppo, codElemento, GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.CodiceFattoreCorr)), "<=0", nota)
+                            LogCheck(nomeArchivio, descrGruppo, codElemento, GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.pcMetodoCalcolo)), "<=0", nota)
                         End If
                     End If
                 End If
 
                 ' Only -1, which is True as a VB number, passes this check, so a visible
                 ' Reversibile field holding 0 is reported as empty.
-                If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.Reversibile, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.Reversibile))) <> -1.0 Then
-                    LogCheck(nomeArchivio, descrGruppo, codElemento, GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.Reversibile)), "vuoto", "")
+                If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.pcEditPdes, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.pcEditPdes))) <> -1.0 Then
+                    LogCheck(nomeArchivio, descrGruppo, codElemento, GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.pcEditPdes)), "vuoto", "")
                 End If
 
                 ' Kv and the integrated pump code are alternatives: one entry is logged only when
                 ' both are visible and neither is filled in.
-                If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.CoeffKv, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkSingle(CurrentRecord(CInt(eArcPompeCaloreTi.CoeffKv))) <= 0.0F AndAlso clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.CodicePompaIntegrata, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.CodicePompaIntegrata))) <= 0 Then
+                If clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.pcKv, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkSingle(CurrentRecord(CInt(eArcPompeCaloreTi.pcKv))) <= 0.0F AndAlso clsTabElementiPompeCalore.IsElemColumnVisible(eArcPompeCaloreTi.pcCodPompa, intTipo, tipoPompa, modFunz, tipoSorgente) AndAlso modUtility.checkLong(CurrentRecord(CInt(eArcPompeCaloreTi.pcCodPompa))) <= 0 Then
                     Dim nota As String = "Compilare coeff. Kv oppure codice pompa (circolatore integrato)"
-                    LogCheck(nomeArchivio, descrGruppo, codElemento, GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.CoeffKv)) & " + " & GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.CodicePompaIntegrata)), "<=0 + vuoto", nota)
+                    LogCheck(nomeArchivio, descrGruppo, codElemento, GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.pcKv)) & " + " & GetNomeCampo(CInt(idArch), CInt(tabElementi), CInt(eArcPompeCaloreTi.pcCodPompa)), "<=0 + vuoto", nota)
                 End If
 
                 ' Moves to the next element. Leaving this out would loop forever on the same
@@ -185,13 +185,13 @@ Partial Public Module modArchivi
         Dim idArch As eArcDB = eArcDB.Finestre
         Dim tabGruppi As eArcTable = eArcTable.Gruppi
         Dim tabElementi As eArcTable = eArcTable.Elementi
-        Dim campiStringa As eArcFinestreTi() = {eArcFinestreTi.Codice}
-        Dim campiNumerici As eArcFinestreTi() = {eArcFinestreTi.Altezza, eArcFinestreTi.Larghezza, eArcFinestreTi.TrasmittanzaVetro, eArcFinestreTi.TrasmittanzaTelaio}
+        Dim campiStringa As eArcFinestreTi() = {eArcFinestreTi.strDesc}
+        Dim campiNumerici As eArcFinestreTi() = {eArcFinestreTi.dblAltezza, eArcFinestreTi.dblLarghezza, eArcFinestreTi.dblUg, eArcFinestreTi.dblUw}
         Dim nomeArchivio As String = modUtility.creaNomeArchivio(idArch)
         Dim campiGruppi As Integer() = modUtility.creaArrayCampi(idArch, tabGruppi)
         Dim campiElementi As Integer() = modUtility.creaArrayCampi(idArch, tabElementi)
 
-        FiltraDati(idArch, tabGruppi, eArcType.user, String.Format("@{0}@={1}", campiGruppi(1), intGestDitteID), String.Format("@{0}@", 2))
+        FiltraDati(idArch, tabGruppi, eArcType.US, String.Format("@{0}@={1}", campiGruppi(1), intGestDitteID), String.Format("@{0}@", 2))
 
         For Each gruppo As Hashtable In CheckGruppi(vDataMin, campiGruppi)
             Dim descrGruppo As String = ""
@@ -209,7 +209,7 @@ Partial Public Module modArchivi
             ' The window type from group field 6 decides which element columns are checked.
             Dim intTipo As Integer = modUtility.checkInt(gruppo(6))
 
-            FiltraDati(idArch, tabElementi, eArcType.user, String.Format("@{0}@={1}", campiElementi(1), idGruppo), String.Format("@{0}@", campiElementi(0)))
+            FiltraDati(idArch, tabElementi, eArcType.US, String.Format("@{0}@={1}", campiElementi(1), idGruppo), String.Format("@{0}@", campiElementi(0)))
             While CurrentRecord IsNot Nothing
                 Dim codElemento As Integer = CInt(CurrentRecord(campiElementi(0)))
                 logLabel.Text = nomeArchivio & " - " & descrGruppo & " > " & CStr(codElemento)
@@ -328,7 +328,7 @@ Partial Public Module modArchivi
         Get
             Dim strVersion As String = ""
 
-            Dim flagUsaDitta As Boolean = (veArcType <> eArcType.user)
+            Dim flagUsaDitta As Boolean = (veArcType <> eArcType.US)
             If ARCHIVIOInit(flagUsaDitta, False) AndAlso ApriConnessioneECoUS(flagUsaDitta) Then
                 Dim objConnection As DbConnection = Nothing
                 If flagUsaDitta Then

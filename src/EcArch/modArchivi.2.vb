@@ -14,214 +14,214 @@ Partial Public Module modArchivi
         Dim blnAppartenenzaDitta As Boolean
 
         Select Case vobjTipoArc
-            Case EcDitte.eArcType.eArchCentral
+            Case EcDitte.eArcType.EC
                 lngIndex = vobjArchivio
                 blnAppartenenzaDitta = True
-            Case EcDitte.eArcType.eArchLocal
+            Case EcDitte.eArcType.US
                 lngIndex = vobjArchivio + 100
                 blnAppartenenzaDitta = False
         End Select
 
         Select Case vobjArchivio
-            Case EcDitte.eArcDB.eAnagraf
+            Case EcDitte.eArcDB.Anagrafiche
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioAnagraf(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioAnagraf).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eBocchette
+            Case EcDitte.eArcDB.Bocchette
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioBocchette(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioBocchette).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eBrucia
+            Case EcDitte.eArcDB.Bruciatori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioBruciatori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioBruciatori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eCollet
+            Case EcDitte.eArcDB.Collettori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioCollettori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioCollettori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eCompAntinc
+            Case EcDitte.eArcDB.Antincendio
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioCompAntinc(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioCompAntinc).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eComponent
+            Case EcDitte.eArcDB.CompCentrale
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioCompCentr(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioCompCentr).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eComponL46
+            Case EcDitte.eArcDB.CompL46
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioCompL46(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioCompL46).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eDitte
+            Case EcDitte.eArcDB.Ditte
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioDitte(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioDitte).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eFinestre
+            Case EcDitte.eArcDB.Finestre
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioFinestre(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioFinestre).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eGenerato
+            Case EcDitte.eArcDB.Generatori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioGeneratori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioGeneratori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eIdranti
+            Case EcDitte.eArcDB.Idranti
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioIdranti(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioIdranti).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eIsolant
+            Case EcDitte.eArcDB.Isolanti
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioIsolanti(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioIsolanti).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eMateriali
+            Case EcDitte.eArcDB.Materiali
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioMateriali(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioMateriali).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.ePannelli
+            Case EcDitte.eArcDB.Pannelli
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPannelli(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPannelli).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eFotoVoltaic
+            Case EcDitte.eArcDB.PannelliFoto
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPannFotoVol(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPannFotoVol).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.ePannSoff
+            Case EcDitte.eArcDB.PannSoffitto
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPannSoffitto(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPannSoffitto).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.ePannSolar
+            Case EcDitte.eArcDB.Pannelli_Solari
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPannSol(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPannSol).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.ePiccoliElem
+            Case EcDitte.eArcDB.Piccoli_Elementi
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPiccoliElementi(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPiccoliElementi).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.ePompe
+            Case EcDitte.eArcDB.Pompe
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPompe(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPompe).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.ePompeCalore
+            Case EcDitte.eArcDB.PompeCalore
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioPompeCalore(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioPompeCalore).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eRadiator
+            Case EcDitte.eArcDB.Radiatori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioRadiatori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioRadiatori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eRefriger
+            Case EcDitte.eArcDB.Refrigeratori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioRefrigeratori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioRefrigeratori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eRiduttori
+            Case EcDitte.eArcDB.Riduttori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioRiduttori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioRiduttori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eScambiatori
+            Case EcDitte.eArcDB.Scambiatori
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioScambiatori(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioScambiatori).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eSprinkler
+            Case EcDitte.eArcDB.Sprinkler
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioSprinkler(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioSprinkler).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eStrutCanali
+            Case EcDitte.eArcDB.Strutture
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioStrutture(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioStrutture).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eTubazioni
+            Case EcDitte.eArcDB.Tubi
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioTubazioni(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioTubazioni).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eUta
+            Case EcDitte.eArcDB.UTA
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioUTA(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioUTA).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eValvole
+            Case EcDitte.eArcDB.Valvole
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioValvole(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioValvole).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eValvInt
+            Case EcDitte.eArcDB.ValvoleIntercettazione
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioValvInt(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioValvInt).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eValvSle
+            Case EcDitte.eArcDB.ValvoleSicurezza
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioValvSicurezza(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioValvSicurezza).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eVari
+            Case EcDitte.eArcDB.Vari
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioVari(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioVari).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eVasi
+            Case EcDitte.eArcDB.Vasi
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioVasiChiusi(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
                     CType(mtabArchivi(lngIndex), clsArchivioVasiChiusi).Initialize(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly)
                 End If
-            Case EcDitte.eArcDB.eVentilca
+            Case EcDitte.eArcDB.VentilConv
                 If mtabArchivi(lngIndex) Is Nothing Then
                     mtabArchivi.Add(lngIndex, New clsArchivioVentilconv(blnAppartenenzaDitta, vobjTipoArc, vobjTipoFinestra, vblnAllReadOnly))
                 Else
@@ -423,7 +423,7 @@ Partial Public Module modArchivi
             datNewFileChange = New DateTime(1990, 1, 1)
             lngNewFileSize = 0
 
-            strLocalFilePath = EcSystem.AddSlash(GetImagePath(EcDitte.eArcType.eArchCentral, argument.IDArchivio, argument.IDDitta)) & argument.NomeImmagine
+            strLocalFilePath = EcSystem.AddSlash(GetImagePath(EcDitte.eArcType.EC, argument.IDArchivio, argument.IDDitta)) & argument.NomeImmagine
             If IO.File.Exists(strLocalFilePath) Then
                 datLocalFileChange = IO.File.GetLastWriteTime(strLocalFilePath)
             End If

@@ -29,26 +29,26 @@ Partial Public Module modArchivi
         ARCHIVIOInit(False, True)
         ' ArcNull opens both the personal and the branch archives. Any other value opens only its
         ' own archive.
-        If vobjECArch = Valvano.EcDitte.eArcType.ArcNull Or vobjECArch = Valvano.EcDitte.eArcType.ArcPers Then
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Pompe)
+        If vobjECArch = Valvano.EcDitte.eArcType.None Or vobjECArch = Valvano.EcDitte.eArcType.EC Then
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.EC, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intErrnum) Then
                 ' VB "And" does not short-circuit, so every missing archive is still opened after
                 ' an earlier failure. Any single failure leaves blnRet False and skips the dialog.
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         End If
-        If vobjECArch = Valvano.EcDitte.eArcType.ArcNull Or vobjECArch = Valvano.EcDitte.eArcType.ArcFiliale Then
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Pompe)
+        If vobjECArch = Valvano.EcDitte.eArcType.None Or vobjECArch = Valvano.EcDitte.eArcType.US Then
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.US, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 #End Region
@@ -63,7 +63,7 @@ Partial Public Module modArchivi
                 If .ShowDialog(frmOwner) = Windows.Forms.DialogResult.OK Then
                     ' CInt throws OverflowException if the chosen code is outside the Integer
                     ' range.
-                    lngRetVal = SelezionaDato(EcDitte.eArcDB.Pompe, EcDitte.eArcTable.prg_DB_Commento, .intArchiveType, CInt(.lngCodicePompaScelta))
+                    lngRetVal = SelezionaDato(EcDitte.eArcDB.Pompe, EcDitte.eArcTable.Elementi, .intArchiveType, CInt(.lngCodicePompaScelta))
                     ' The group is selected only after the pump record itself was selected;
                     ' otherwise SelezionaDato's error code is returned.
                     If lngRetVal = 0 Then
@@ -94,24 +94,24 @@ Partial Public Module modArchivi
         Dim blnRet As Boolean = True
 
         ARCHIVIOInit(False, True)
-        If robjECArch = Valvano.EcDitte.eArcType.ArcNull Or robjECArch = Valvano.EcDitte.eArcType.ArcPers Then
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcPers, EcDitte.eArcDB.PompeCalore)
+        If robjECArch = Valvano.EcDitte.eArcType.None Or robjECArch = Valvano.EcDitte.eArcType.EC Then
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.EC, EcDitte.eArcDB.PompeCalore)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         End If
-        If robjECArch = Valvano.EcDitte.eArcType.ArcNull Or robjECArch = Valvano.EcDitte.eArcType.ArcFiliale Then
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.PompeCalore)
+        If robjECArch = Valvano.EcDitte.eArcType.None Or robjECArch = Valvano.EcDitte.eArcType.US Then
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.US, EcDitte.eArcDB.PompeCalore)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(Valvano.EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(Valvano.EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 #End Region
@@ -161,24 +161,24 @@ Partial Public Module modArchivi
         Dim blnRet As Boolean = True
 
         ARCHIVIOInit(False, True)
-        If vobjECArch = eArcType.ArcNull Or vobjECArch = eArcType.ArcPers Then
-            intErrnum = checkArcType(eArcType.ArcPers, EcDitte.eArcDB.PompeCalore)
+        If vobjECArch = eArcType.None Or vobjECArch = eArcType.EC Then
+            intErrnum = checkArcType(eArcType.EC, EcDitte.eArcDB.PompeCalore)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(eArcType.ArcPers, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         End If
-        If vobjECArch = eArcType.ArcNull Or vobjECArch = eArcType.ArcFiliale Then
-            intErrnum = checkArcType(eArcType.ArcFiliale, EcDitte.eArcDB.PompeCalore)
+        If vobjECArch = eArcType.None Or vobjECArch = eArcType.US Then
+            intErrnum = checkArcType(eArcType.US, EcDitte.eArcDB.PompeCalore)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(eArcType.ArcFiliale, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(eArcType.US, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 #End Region
@@ -196,7 +196,7 @@ Partial Public Module modArchivi
             ' The return value is ignored. If the generator code is not found, CurrentRecord is
             ' Nothing and the defaults above are kept: type code 0, analytic method, zero test
             ' values.
-            SelezionaDato(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.prg_DB_Commento, vobjECArch, vobjGenCode)
+            SelezionaDato(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.Elementi, vobjECArch, vobjGenCode)
             If Not CurrentRecord Is Nothing Then
                 ' Every field of the selected record must be read here, because each later
                 ' FiltraDati call replaces CurrentRecord.
@@ -211,7 +211,7 @@ Partial Public Module modArchivi
             End If
 
             'Caricamento dati 
-            FiltraDati(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.prg_DB_Campi, vobjECArch, _
+            FiltraDati(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.Gruppi, vobjECArch, _
                                   String.Format("@{0}@={1}", 0, intCodTipo), "")
             ' The heat pump type comes from column 4 of the first field row whose field 0 equals
             ' the type code. If no row matches, objTipoPompa keeps its default enum value.
@@ -225,7 +225,7 @@ Partial Public Module modArchivi
             ' code becomes one reference condition (columns 2 to 5). With no rows the list stays
             ' empty.
             If objMetodoCalcolo = ePompeCaloreMetodoCalcolo.eAnalitico Then
-                FiltraDati(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.prg_DB_Altri, vobjECArch, _
+                FiltraDati(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.Dettagli, vobjECArch, _
                                       String.Format("@{0}@={1}", 1, vobjGenCode), "")
                 ' AvanzaDato moves CurrentRecord to the next filtered row and leaves it Nothing
                 ' after the last one, which ends the loop.
@@ -317,24 +317,24 @@ Partial Public Module modArchivi
         Dim blnRet As Boolean = True
 
         ARCHIVIOInit(False, True)
-        If vobjECArch = eArcType.ArcNull Or vobjECArch = eArcType.ArcPers Then
-            intErrnum = checkArcType(eArcType.ArcPers, EcDitte.eArcDB.PompeCalore)
+        If vobjECArch = eArcType.None Or vobjECArch = eArcType.EC Then
+            intErrnum = checkArcType(eArcType.EC, EcDitte.eArcDB.PompeCalore)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(eArcType.ArcPers, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         End If
-        If vobjECArch = eArcType.ArcNull Or vobjECArch = eArcType.ArcFiliale Then
-            intErrnum = checkArcType(eArcType.ArcFiliale, EcDitte.eArcDB.PompeCalore)
+        If vobjECArch = eArcType.None Or vobjECArch = eArcType.US Then
+            intErrnum = checkArcType(eArcType.US, EcDitte.eArcDB.PompeCalore)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.PompeCalore, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(eArcType.ArcFiliale, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(eArcType.US, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 #End Region
@@ -347,7 +347,7 @@ Partial Public Module modArchivi
             Dim dblGue As Double = 0
             Dim objTipoPompaCalore As eTipoPompaCalore11300 = eTipoPompaCalore11300.ariaFredda
             'Caricamento dati 
-            SelezionaDato(eArcDB.PompeCalore, EcDitte.eArcTable.prg_DB_Commento, vobjECArch, vobjGenCode)
+            SelezionaDato(eArcDB.PompeCalore, EcDitte.eArcTable.Elementi, vobjECArch, vobjGenCode)
             If Not CurrentRecord Is Nothing Then
                 intCodTipo = CurrentRecord.Item(1)
                 ' The same column 58 is read as the calculation method in GetPompaCaloreCopGuePu.
@@ -358,7 +358,7 @@ Partial Public Module modArchivi
                 dblGue = CurrentRecord.Item(8)
                 ' This filter replaces CurrentRecord, so the main-record fields above must be read
                 ' first.
-                FiltraDati(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.prg_DB_Campi, vobjECArch, _
+                FiltraDati(EcDitte.eArcDB.PompeCalore, EcDitte.eArcTable.Gruppi, vobjECArch, _
                            String.Format("@{0}@={1}", 0, intCodTipo), "")
                 If Not CurrentRecord Is Nothing Then
                     objTipoPompaCalore = CurrentRecord.Item(4)
@@ -403,32 +403,32 @@ Partial Public Module modArchivi
         Dim blnRet As Boolean = True
 
         ARCHIVIOInit(False, True)
-        If vobjECArch = EcDitte.eArcType.ArcNull Or vobjECArch = EcDitte.eArcType.ArcPers Then
-            intErrnum = checkArcType(EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Pompe)
+        If vobjECArch = EcDitte.eArcType.None Or vobjECArch = EcDitte.eArcType.EC Then
+            intErrnum = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Caldaie)
+            intErrnum = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Generatori)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Caldaie, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Generatori, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         End If
-        If vobjECArch = EcDitte.eArcType.ArcNull Or vobjECArch = EcDitte.eArcType.ArcFiliale Then
-            intErrnum = checkArcType(EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Pompe)
+        If vobjECArch = EcDitte.eArcType.None Or vobjECArch = EcDitte.eArcType.US Then
+            intErrnum = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Caldaie)
+            intErrnum = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Generatori)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Caldaie, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Generatori, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 #End Region
@@ -468,32 +468,32 @@ Partial Public Module modArchivi
         Dim blnRet As Boolean = True
 
         ARCHIVIOInit(False, True)
-        If vobjECArch = EcDitte.eArcType.ArcNull Or vobjECArch = EcDitte.eArcType.ArcPers Then
-            intErrnum = checkArcType(EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Pompe)
+        If vobjECArch = EcDitte.eArcType.None Or vobjECArch = EcDitte.eArcType.EC Then
+            intErrnum = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Refrigeratori)
+            intErrnum = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Refrigeratori)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Refrigeratori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Refrigeratori, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcPers, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcPers, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         End If
-        If vobjECArch = EcDitte.eArcType.ArcNull Or vobjECArch = EcDitte.eArcType.ArcFiliale Then
-            intErrnum = checkArcType(EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Pompe)
+        If vobjECArch = EcDitte.eArcType.None Or vobjECArch = EcDitte.eArcType.US Then
+            intErrnum = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Refrigeratori)
+            intErrnum = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Refrigeratori)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Refrigeratori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Refrigeratori, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
-            intErrnum = checkArcType(EcDitte.eArcType.ArcFiliale, EcDitte.eArcDB.Convettori)
+            intErrnum = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(intErrnum) Then
-                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Convettori, EcDitte.eArcType.ArcFiliale, eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 #End Region

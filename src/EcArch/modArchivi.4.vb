@@ -44,21 +44,21 @@ Partial Public Module modArchivi
         ARCHIVIOInit(False, True)
 
         ' Only 0 and 1 open an archive here. Any other value skips opening but still indexes
-        ' TabArchivi as vobjECArch * 100 + eArcDB.Prodotti below.
+        ' TabArchivi as vobjECArch * 100 + eArcDB.Pompe below.
         If vobjECArch = 0 Then
 
             'Archivio PRODOTTI da database prodotti standard
-            i = checkArcType(eArcType.Standard, eArcDB.Prodotti)
+            i = checkArcType(eArcType.EC, eArcDB.Pompe)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = blnReturn And ApriArchivio(eArcDB.Prodotti, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnReturn = blnReturn And ApriArchivio(eArcDB.Pompe, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
         ElseIf vobjECArch = 1 Then
 
             'Archivio PRODOTTI da database prodotti progetto
-            i = checkArcType(eArcType.Progetto, eArcDB.Prodotti)
+            i = checkArcType(eArcType.US, eArcDB.Pompe)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = blnReturn And ApriArchivio(eArcDB.Prodotti, eArcType.Progetto, eCodFinestra.Selezione, True)
+                blnReturn = blnReturn And ApriArchivio(eArcDB.Pompe, eArcType.US, eCodFinestra.Selezione, True)
             End If
 
         End If
@@ -66,13 +66,13 @@ Partial Public Module modArchivi
         If blnReturn Then
 
             'Ciclo fino a quando non ho trovato una curva giusta
-            Dim tabPomp As clsGenericTable = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Prodotti), clsGenericArchive).TrovaTabella(0), clsGenericTable)
+            Dim tabPomp As clsGenericTable = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(0), clsGenericTable)
             ' TrovaTabella indices 0, 1, 2 and 4 must be the pump, kit, curve and coefficient
             ' tables of the product archive. A different layout makes the CType casts throw
             ' InvalidCastException.
-            Dim tabKitPomp As clsGenericElementsTable = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Prodotti), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
-            Dim tabCurvePomp As clsTabCurvePompe = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Prodotti), clsGenericArchive).TrovaTabella(2), clsTabCurvePompe)
-            Dim tabCoefficientiPompe As clsTabCoefficientiPompe = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Prodotti), clsGenericArchive).TrovaTabella(4), clsTabCoefficientiPompe)
+            Dim tabKitPomp As clsGenericElementsTable = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
+            Dim tabCurvePomp As clsTabCurvePompe = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(2), clsTabCurvePompe)
+            Dim tabCoefficientiPompe As clsTabCoefficientiPompe = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(4), clsTabCoefficientiPompe)
 
             'Individuo i riferimenti dei dati a cui attingo
             Dim sPompaCodeCol As String = tabPomp.infoTabella(0, eDatoTabella.NomeCampo).ToString
@@ -386,26 +386,26 @@ Partial Public Module modArchivi
 
         If vobjECArch = 0 Then
             ' Archivio PRODOTTI da database prodotti standard
-            If Not TabArchivi.ContainsKey(checkArcType(eArcType.Standard, eArcDB.Prodotti)) Then
+            If Not TabArchivi.ContainsKey(checkArcType(eArcType.EC, eArcDB.Pompe)) Then
                 ' The first open assigns blnReturn directly and the second ANDs onto it, so either
                 ' failure keeps the dialog from opening.
-                blnReturn = ApriArchivio(eArcDB.Prodotti, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Pompe, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
             ' Archivio PARAMETRI da database di lavoro standard
-            If Not TabArchivi.ContainsKey(checkArcType(eArcType.Standard, eArcDB.Standard)) Then
-                blnReturn = blnReturn And ApriArchivio(eArcDB.Standard, eArcType.Standard, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(checkArcType(eArcType.EC, eArcDB.Ditte)) Then
+                blnReturn = blnReturn And ApriArchivio(eArcDB.Ditte, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
-        ElseIf vobjECArch = eArcType.Progetto Then
+        ElseIf vobjECArch = eArcType.US Then
             ' Archivio prodotto di progetto (non so se i prodotti si modificherano in corso d'opra)
-            If Not TabArchivi.ContainsKey(checkArcType(eArcType.Progetto, eArcDB.Prodotti)) Then
-                blnReturn = ApriArchivio(eArcDB.Prodotti, eArcType.Progetto, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(checkArcType(eArcType.US, eArcDB.Pompe)) Then
+                blnReturn = ApriArchivio(eArcDB.Pompe, eArcType.US, eCodFinestra.Selezione, True)
             End If
 
             ' Archivio PARAMETRI (non so se le norme gestite potranno cambiare o se cmbierà il tasso di inflazione di default)
-            If Not TabArchivi.ContainsKey(checkArcType(eArcType.Standard, eArcDB.Standard)) Then
-                blnReturn = blnReturn And ApriArchivio(eArcDB.Standard, eArcType.Progetto, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(checkArcType(eArcType.EC, eArcDB.Ditte)) Then
+                blnReturn = blnReturn And ApriArchivio(eArcDB.Ditte, eArcType.US, eCodFinestra.Selezione, True)
             End If
 
         End If
@@ -449,28 +449,28 @@ Partial Public Module modArchivi
 
         If vobjECArch = 0 Then
             ' Archivio STANDARD: se non è aperto lo apre
-            i = checkArcType(eArcType.Standard, eArcDB.Accessori)
+            i = checkArcType(eArcType.EC, eArcDB.Valvole)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = ApriArchivio(eArcDB.Accessori, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Valvole, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
             ' Archivio PARAMETRI: se non è aperto lo apre
-            i = checkArcType(eArcType.Standard, eArcDB.Standard)
+            i = checkArcType(eArcType.EC, eArcDB.Ditte)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = blnReturn And ApriArchivio(eArcDB.Standard, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnReturn = blnReturn And ApriArchivio(eArcDB.Ditte, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
-        ElseIf vobjECArch = eArcType.Progetto Then
+        ElseIf vobjECArch = eArcType.US Then
             ' Archivio PROGETTO: se non è aperto lo apre
-            i = checkArcType(eArcType.Progetto, eArcDB.Accessori)
+            i = checkArcType(eArcType.US, eArcDB.Valvole)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = ApriArchivio(eArcDB.Accessori, eArcType.Progetto, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Valvole, eArcType.US, eCodFinestra.Selezione, True)
             End If
 
             ' Archivio PARAMETRI: se non è aperto lo apre
-            i = checkArcType(eArcType.Standard, eArcDB.Standard)
+            i = checkArcType(eArcType.EC, eArcDB.Ditte)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = blnReturn And ApriArchivio(eArcDB.Standard, eArcType.Progetto, eCodFinestra.Selezione, True)
+                blnReturn = blnReturn And ApriArchivio(eArcDB.Ditte, eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 
@@ -520,17 +520,17 @@ Partial Public Module modArchivi
         If vobjECArch = 0 Then
 
             'Archivio ACCESSORI da database standard
-            i = checkArcType(eArcType.Standard, eArcDB.Accessori)
+            i = checkArcType(eArcType.EC, eArcDB.Valvole)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = ApriArchivio(eArcDB.Accessori, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Valvole, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
-        ElseIf vobjECArch = eArcType.Progetto Then
+        ElseIf vobjECArch = eArcType.US Then
 
             'Archivio ACCESSORI da database progetto
-            i = checkArcType(eArcType.Progetto, eArcDB.Accessori)
+            i = checkArcType(eArcType.US, eArcDB.Valvole)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = ApriArchivio(eArcDB.Accessori, eArcType.Progetto, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Valvole, eArcType.US, eCodFinestra.Selezione, True)
             End If
 
         End If
@@ -540,8 +540,8 @@ Partial Public Module modArchivi
             Dim ValvGiriTabElements As clsGenericElementsTable
             Dim TabGiriValvole As clsTabGiriValvole
 
-            ValvGiriTabElements = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Accessori), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
-            TabGiriValvole = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Accessori), clsGenericArchive).TrovaTabella(2), clsTabGiriValvole)
+            ValvGiriTabElements = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Valvole), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
+            TabGiriValvole = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Valvole), clsGenericArchive).TrovaTabella(2), clsTabGiriValvole)
 
             'individuo le colonne dell'ID e del codice pagina dalla tabella delle valvole
             Dim ValvColID As String = ValvGiriTabElements.infoTabella(0, eDatoTabella.NomeCampo).ToString
@@ -628,17 +628,17 @@ Partial Public Module modArchivi
 
         If vobjECArch = 0 Then
             'Archivio ACCESSORI da database standard
-            i = checkArcType(eArcType.Standard, eArcDB.Accessori)
+            i = checkArcType(eArcType.EC, eArcDB.Valvole)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = ApriArchivio(eArcDB.Accessori, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Valvole, eArcType.EC, eCodFinestra.Selezione, True)
             End If
 
-        ElseIf vobjECArch = eArcType.Progetto Then
+        ElseIf vobjECArch = eArcType.US Then
 
             'Archivio ACCESSORI da database progetto
-            i = checkArcType(eArcType.Progetto, eArcDB.Accessori)
+            i = checkArcType(eArcType.US, eArcDB.Valvole)
             If TabArchivi.ContainsKey(i) = False Then
-                blnReturn = ApriArchivio(eArcDB.Accessori, eArcType.Progetto, eCodFinestra.Selezione, True)
+                blnReturn = ApriArchivio(eArcDB.Valvole, eArcType.US, eCodFinestra.Selezione, True)
             End If
 
         End If
@@ -648,8 +648,8 @@ Partial Public Module modArchivi
             Dim ValvGiriTabElements As clsGenericElementsTable
             Dim TabGiriValvole As clsTabGiriValvole
 
-            ValvGiriTabElements = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Accessori), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
-            TabGiriValvole = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Accessori), clsGenericArchive).TrovaTabella(2), clsTabGiriValvole)
+            ValvGiriTabElements = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Valvole), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
+            TabGiriValvole = CType(CType(TabArchivi(vobjECArch * 100 + eArcDB.Valvole), clsGenericArchive).TrovaTabella(2), clsTabGiriValvole)
 
             'individuo la colonna dell'ID dalla tabella delle valvole
             Dim ValvColID As String = ValvGiriTabElements.infoTabella(0, eDatoTabella.NomeCampo).ToString

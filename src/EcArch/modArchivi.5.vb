@@ -80,25 +80,25 @@ Partial Public Module modArchivi
 
         Call ARCHIVIOInit(False, True)
 
-        If vobjECArch = eArcType.Standard Then
-            If TabArchivi.ContainsKey(checkArcType(eArcType.Standard, eArcDB.ArchPompe)) = False Then
+        If vobjECArch = eArcType.EC Then
+            If TabArchivi.ContainsKey(checkArcType(eArcType.EC, eArcDB.Pompe)) = False Then
                 ' A failed open leaves blnStatus False. Nothing is computed and the zeroed outputs
                 ' are returned with 1.
-                blnStatus = blnStatus And ApriArchivio(eArcDB.ArchPompe, eArcType.Standard, eCodFinestra.Selezione, True)
+                blnStatus = blnStatus And ApriArchivio(eArcDB.Pompe, eArcType.EC, eCodFinestra.Selezione, True)
             End If
         Else
-            If TabArchivi.ContainsKey(checkArcType(eArcType.Local, eArcDB.ArchPompe)) = False Then
-                blnStatus = blnStatus And ApriArchivio(eArcDB.ArchPompe, eArcType.Local, eCodFinestra.Selezione, True)
+            If TabArchivi.ContainsKey(checkArcType(eArcType.US, eArcDB.Pompe)) = False Then
+                blnStatus = blnStatus And ApriArchivio(eArcDB.Pompe, eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 
         If blnStatus = True Then
             ' Tables 0, 1, 2 and 4 of the pump archive are used. The archive key is vobjECArch *
-            ' 100 + eArcDB.ArchPompe.
-            tabGP = CType(TabArchivi(vobjECArch * 100 + eArcDB.ArchPompe), clsGenericArchive).TrovaTabella(0)
-            tabEP = CType(TabArchivi(vobjECArch * 100 + eArcDB.ArchPompe), clsGenericArchive).TrovaTabella(1)
-            tabCVP = CType(TabArchivi(vobjECArch * 100 + eArcDB.ArchPompe), clsGenericArchive).TrovaTabella(2)
-            tabCoeffPompe = CType(TabArchivi(vobjECArch * 100 + eArcDB.ArchPompe), clsGenericArchive).TrovaTabella(4)
+            ' 100 + eArcDB.Pompe.
+            tabGP = CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(0)
+            tabEP = CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(1)
+            tabCVP = CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(2)
+            tabCoeffPompe = CType(TabArchivi(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(4)
 
             ' DatiCurve needs at least two rows (one per operating point) and six columns. This
             ' runs outside the Try, so a smaller array throws to the caller.

@@ -43,25 +43,25 @@ Partial Public Module modArchivi
         'Verifica la presenza degli archivi per il calcolo delle pompe
         ARCHIVIOInit(False, True)
         Dim intTipoTabella As Integer
-        If vobjECArch = eArcType.Managed Then
-            intTipoTabella = modUtility.checkArcType(eArcType.Managed, eArcDB.PompeCalcolo)
+        If vobjECArch = eArcType.US Then
+            intTipoTabella = modUtility.checkArcType(eArcType.US, eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intTipoTabella) Then
-                blnRet = blnRet And ApriArchivio(eArcDB.PompeCalcolo, eArcType.Managed, modConstants.eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(eArcDB.Pompe, eArcType.US, modConstants.eCodFinestra.Selezione, True)
             End If
         Else
-            intTipoTabella = modUtility.checkArcType(eArcType.Generic, eArcDB.PompeCalcolo)
+            intTipoTabella = modUtility.checkArcType(eArcType.EC, eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(intTipoTabella) Then
-                blnRet = blnRet And ApriArchivio(eArcDB.PompeCalcolo, eArcType.Generic, modConstants.eCodFinestra.Selezione, True)
+                blnRet = blnRet And ApriArchivio(eArcDB.Pompe, eArcType.EC, modConstants.eCodFinestra.Selezione, True)
             End If
         End If
 
         If blnRet Then
-            ' TabArchivi is keyed by vobjECArch * 100 + eArcDB.PompeCalcolo. These lookups sit
+            ' TabArchivi is keyed by vobjECArch * 100 + eArcDB.Pompe. These lookups sit
             ' outside the Try below, so any exception they raise reaches the caller.
-            mobjTabPropPompa = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.PompeCalcolo), clsGenericArchive).TrovaTabella(eTabPompe.Propriet), clsGenericTable)
-            mobjTabAngCoeffPompa = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.PompeCalcolo), clsGenericArchive).TrovaTabella(eTabPompe.AngoloCoeff), clsGenericElementsTable)
-            mobjTabCurvePompe = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.PompeCalcolo), clsGenericArchive).TrovaTabella(eTabPompe.CoeffCurve), clsTabCurvePompe)
-            mobjTabCoeffPompe = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.PompeCalcolo), clsGenericArchive).TrovaTabella(eTabPompe.DatiCoeff), clsTabCoefficientiPompe)
+            mobjTabPropPompa = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Gruppi), clsGenericTable)
+            mobjTabAngCoeffPompa = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Elementi), clsGenericElementsTable)
+            mobjTabCurvePompe = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Dettagli), clsTabCurvePompe)
+            mobjTabCoeffPompe = CType(DirectCast(TabArchivi.Item(vobjECArch * 100 + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Coefficienti), clsTabCoefficientiPompe)
 
             ' Columns 0 to 5 of each row feed mdblLimW1, mdblLimW2, mdblLimDp1, mdblLimDp2,
             ' mdblAmbCoeff and mdblPortataMedia. DatiCurve therefore needs at least 2 rows and 6
@@ -73,11 +73,11 @@ Partial Public Module modArchivi
             Dim mdblAmbCoeff() As Double = {DatiCurve(0, 4), DatiCurve(1, 4)}
             Dim mdblPortataMedia() As Double = {DatiCurve(0, 5), DatiCurve(1, 5)}
 
-            Dim strCampoAngCoeff As String = mobjTabAngCoeffPompa.infoTabella(eTabAngCoeffPompe.numCampoAngoloCoeff, eDatoTabella.NomeCampo).ToString
-            Dim strCampoModelloPompa As String = mobjTabPropPompa.infoTabella(eCampiModelloPompa.Modello, eDatoTabella.NomeCampo).ToString
-            Dim strCampoCodice As String = mobjTabPropPompa.infoTabella(eCampiModelloPompa.Codice, eDatoTabella.NomeCampo).ToString
-            Dim strCampoAngolo As String = mobjTabAngCoeffPompa.infoTabella(eTabAngCoeffPompe.NumAngCoeff, eDatoTabella.NomeCampo).ToString
-            Dim strCampoFK_CodicePompa As String = mobjTabAngCoeffPompa.infoTabella(eTabAngCoeffPompe.Codice, eDatoTabella.NomeCampo).ToString
+            Dim strCampoAngCoeff As String = mobjTabAngCoeffPompa.infoTabella(eArcPompeTi.Motore, eDatoTabella.NomeCampo).ToString
+            Dim strCampoModelloPompa As String = mobjTabPropPompa.infoTabella(eArcPompeTg.Elettronica, eDatoTabella.NomeCampo).ToString
+            Dim strCampoCodice As String = mobjTabPropPompa.infoTabella(eArcPompeTg.Pagina, eDatoTabella.NomeCampo).ToString
+            Dim strCampoAngolo As String = mobjTabAngCoeffPompa.infoTabella(eArcPompeTi.Pagina, eDatoTabella.NomeCampo).ToString
+            Dim strCampoFK_CodicePompa As String = mobjTabAngCoeffPompa.infoTabella(eArcPompeTi.Chiave, eDatoTabella.NomeCampo).ToString
 
             Dim mstrSQL As String = "SELECT " & mobjTabPropPompa.Name & ".[" & strCampoModelloPompa & "]" & ", " & mobjTabAngCoeffPompa.Name & ".[" & strCampoAngCoeff & "]" & _
                                     " FROM " & mobjTabPropPompa.Name & " INNER JOIN " & mobjTabAngCoeffPompa.Name & " ON " & mobjTabPropPompa.Name & ".[" & strCampoCodice & "]" & "=" & mobjTabAngCoeffPompa.Name & ".[" & strCampoAngolo & "]" & _
@@ -111,11 +111,11 @@ Partial Public Module modArchivi
                             Dim mdblUCWMN(1, 1) As Double
                             Dim mdblUCDeltaP(1, 1) As Double
 
-                            Dim strCampoNumCurva1 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.Codice, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoAngoloCoeff1 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.numCampoAngoloCoeff, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoNumCoeff As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.NumCampoNumCoeff, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoLimiteW1 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.LimiteW1, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoLimiteW2 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.LimiteW2, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumCurva1 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.CodCurva, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoAngoloCoeff1 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Pagina, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumCoeff As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Velocita, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoLimiteW1 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW1, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoLimiteW2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW2, eDatoTabella.NomeCampo).ToString
 
                             ' Both passes run the same queries, and only the design point passed
                             ' to ControllaPunto (mdblLimW2(j), mdblLimDp1(j)) changes with j. A
@@ -162,9 +162,9 @@ Partial Public Module modArchivi
                                         chiudiDataReader(DBReader2, mobjTabCurvePompe.DataBase.DBConnection, blnDBErr1)
                                         DBReader2 = Nothing
 
-                                        Dim strCampoAmbCoeff As String = mobjTabCoeffPompe.infoTabella(eTabCoefficientiPompe.AngoloCoeffA, eDatoTabella.NomeCampo).ToString
-                                        Dim strCampoCoeffNumCurva As String = mobjTabCoeffPompe.infoTabella(eTabCoefficientiPompe.numCampoCoeffCurva, eDatoTabella.NomeCampo).ToString
-                                        Dim strCampoCoeffore As String = mobjTabCoeffPompe.infoTabella(eTabCoefficientiPompe.ValoreCoeff, eDatoTabella.NomeCampo).ToString
+                                        Dim strCampoAmbCoeff As String = mobjTabCoeffPompe.infoTabella(eArcCoeffPompeColl.Id, eDatoTabella.NomeCampo).ToString
+                                        Dim strCampoCoeffNumCurva As String = mobjTabCoeffPompe.infoTabella(eArcCoeffPompeColl.Pagina, eDatoTabella.NomeCampo).ToString
+                                        Dim strCampoCoeffore As String = mobjTabCoeffPompe.infoTabella(eArcCoeffPompeColl.Valore, eDatoTabella.NomeCampo).ToString
 
                                         strSQL2 = "SELECT " & mobjTabCoeffPompe.Name & ".[" & strCampoAmbCoeff & "]" & ", " & mobjTabCoeffPompe.Name & ".[" & strCampoCoeffNumCurva & "]" & ", " & mobjTabCoeffPompe.Name & ".[" & strCampoCoeffore & "]" & " "
                                         strJoin2 = " FROM (" & mobjTabAngCoeffPompa.Name & " INNER JOIN " & mobjTabCurvePompe.Name & " ON " & mobjTabAngCoeffPompa.Name & ".[" & strCampoFK_CodicePompa & "]" & "=" & mobjTabCurvePompe.Name & ".[" & strCampoAngoloCoeff1 & "]" & ") INNER JOIN " & mobjTabCoeffPompe.Name & " ON " & mobjTabCurvePompe.Name & ".[" & strCampoNumCurva1 & "]" & "=" & mobjTabCoeffPompe.Name & ".[" & strCampoCoeffNumCurva & "]"
@@ -250,12 +250,12 @@ Partial Public Module modArchivi
                             Dim mblnOK(1) As Boolean
 
                             Dim NumCurve As Integer = 0
-                            Dim strCampoNumCurva2 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.Codice, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoNumDiPunti As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.NumCampoNumPunti, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoAngCurva2 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.numCampoAngoloCoeff, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoNumCoeff2 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.NumCampoNumCoeff, eDatoTabella.NomeCampo).ToString
-                            Dim strw1Curva2 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.LimiteW1, eDatoTabella.NomeCampo).ToString
-                            Dim strw2Curva2 As String = mobjTabCurvePompe.infoTabella(eTabCurvePompe.LimiteW2, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumCurva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.CodCurva, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumDiPunti As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Punti, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoAngCurva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Pagina, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumCoeff2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Velocita, eDatoTabella.NomeCampo).ToString
+                            Dim strw1Curva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW1, eDatoTabella.NomeCampo).ToString
+                            Dim strw2Curva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW2, eDatoTabella.NomeCampo).ToString
 
                             Dim DBReader2a As DbDataReader = Nothing
 
@@ -369,9 +369,9 @@ Partial Public Module modArchivi
                                                     mlngWPw(a - 1) = DBReader2a.Item(strCampoNumDiPunti).ToString
 
                                                     Dim intNumCoeff As Integer = Convert.ToInt32(DBReader2a.Item(strCampoNumCoeff2))
-                                                    Dim strCampoAngoloCoeff As String = mobjTabCoeffPompe.infoTabella(eTabCoefficientiPompe.AngoloCoeffA, eDatoTabella.NomeCampo).ToString
-                                                    Dim strCampoNumCoeff1 As String = mobjTabCoeffPompe.infoTabella(eTabCoefficientiPompe.numCampoCoeffCurva, eDatoTabella.NomeCampo).ToString
-                                                    Dim strCampoValCoeff As String = mobjTabCoeffPompe.infoTabella(eTabCoefficientiPompe.ValoreCoeff, eDatoTabella.NomeCampo).ToString
+                                                    Dim strCampoAngoloCoeff As String = mobjTabCoeffPompe.infoTabella(eArcCoeffPompeColl.Id, eDatoTabella.NomeCampo).ToString
+                                                    Dim strCampoNumCoeff1 As String = mobjTabCoeffPompe.infoTabella(eArcCoeffPompeColl.Pagina, eDatoTabella.NomeCampo).ToString
+                                                    Dim strCampoValCoeff As String = mobjTabCoeffPompe.infoTabella(eArcCoeffPompeColl.Valore, eDatoTabella.NomeCampo).ToString
 
                                                     strSQL2c = "SELECT " & mobjTabCoeffPompe.Name & ".[" & strCampoValCoeff & "]"
                                                     strJoin2b = " FROM " & mobjTabAngCoeffPompa.Name & " INNER JOIN (" & mobjTabCurvePompe.Name & " INNER JOIN " & mobjTabCoeffPompe.Name & " ON " & mobjTabCurvePompe.Name & ".[" & strCampoNumCurva2 & "] = " & mobjTabCoeffPompe.Name & ".[" & strCampoNumCoeff1 & "]" & ") ON " & mobjTabAngCoeffPompa.Name & ".[" & strCampoFK_CodicePompa & "]" & "=" & mobjTabCurvePompe.Name & ".[" & strCampoAngCurva2 & "]"

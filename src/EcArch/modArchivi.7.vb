@@ -78,12 +78,12 @@ Partial Public Module modArchivi
         If vobjECArch = 0 Then
             ' The catalogue archive is opened only when TabArchivi lacks it. Done starts True and
             ' is combined with And, so a failed open stops all further work.
-            If Not TabArchivi.ContainsKey(modUtility.checkArcType(EcDitte.eArcType.Cliente, EcDitte.eArcDB.ClimaNordCatalogo)) Then
-                Done = Done And ApriArchivio(EcDitte.eArcDB.ClimaNordCatalogo, EcDitte.eArcType.Cliente, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(modUtility.checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Pompe)) Then
+                Done = Done And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
         Else
-            If Not TabArchivi.ContainsKey(modUtility.checkArcType(EcDitte.eArcType.Azienda, EcDitte.eArcDB.ClimaNordCatalogo)) Then
-                Done = Done And ApriArchivio(EcDitte.eArcDB.ClimaNordCatalogo, EcDitte.eArcType.Azienda, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(modUtility.checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Pompe)) Then
+                Done = Done And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
         End If
 
@@ -92,10 +92,10 @@ Partial Public Module modArchivi
             ' All four tables come from the entry keyed vobjECArch * 100 + the catalogue DB value;
             ' for example, type 1 with DB value 5 gives 105. Table positions 0, 1, 2 and 4 must
             ' hold pumps, elements, curves and coefficients, in line with the casts.
-            TabPompe = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.ClimaNordCatalogo), clsGenericArchive).TrovaTabella(0), clsGenericTable)
-            TabElem = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.ClimaNordCatalogo), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
-            TabCurve = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.ClimaNordCatalogo), clsGenericArchive).TrovaTabella(2), clsTabCurvePompe)
-            TabCoeff = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.ClimaNordCatalogo), clsGenericArchive).TrovaTabella(4), clsTabCoefficientiPompe)
+            TabPompe = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.Pompe), clsGenericArchive).TrovaTabella(0), clsGenericTable)
+            TabElem = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.Pompe), clsGenericArchive).TrovaTabella(1), clsGenericElementsTable)
+            TabCurve = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.Pompe), clsGenericArchive).TrovaTabella(2), clsTabCurvePompe)
+            TabCoeff = CType(CType(TabArchivi(vobjECArch * 100 + EcDitte.eArcDB.Pompe), clsGenericArchive).TrovaTabella(4), clsTabCoefficientiPompe)
 
             ' DatiCurve needs at least two rows, one per flow case, and six columns: W, Dp, WMaxP,
             ' DpMaxP, WMinNonAss and DpMinNonAss, in that order.
@@ -145,7 +145,7 @@ Partial Public Module modArchivi
 
                         ' Only pumps whose archive ID equals Cliente are computed. Any other pump
                         ' leaves the result at 1 and the outputs at 0.
-                        If ArchivID = EcDitte.eArcType.Cliente Then
+                        If ArchivID = EcDitte.eArcType.EC Then
 
                             Dim dblIntersez() As Integer = {-1, -1}, dblNewWApp(1) As Double, dblNewDpApp(1) As Double
                             Dim Valid(1) As Boolean

@@ -70,13 +70,13 @@ Partial Public Module modArchivi
 
     ' The archive is opened only when not already present, so blnOk stays True for one that is
     ' already open.
-    If vobjECArch = eArcType.Generico Then
-      If Not (TabArchivi.ContainsKey(checkArcType(eArcType.Generico, eArcDB.Pompe))) Then
-        blnOk = blnOk And ApriArchivio(eArcDB.Pompe, eArcType.Generico, eCodFinestra.Selezione, True)
+    If vobjECArch = eArcType.EC Then
+      If Not (TabArchivi.ContainsKey(checkArcType(eArcType.EC, eArcDB.Pompe))) Then
+        blnOk = blnOk And ApriArchivio(eArcDB.Pompe, eArcType.EC, eCodFinestra.Selezione, True)
       End If
     Else
-      If Not (TabArchivi.ContainsKey(checkArcType(eArcType.Utente, eArcDB.Pompe))) Then
-        blnOk = blnOk And ApriArchivio(eArcDB.Pompe, eArcType.Utente, eCodFinestra.Selezione, True)
+      If Not (TabArchivi.ContainsKey(checkArcType(eArcType.US, eArcDB.Pompe))) Then
+        blnOk = blnOk And ApriArchivio(eArcDB.Pompe, eArcType.US, eCodFinestra.Selezione, True)
       End If
     End If
 
@@ -84,10 +84,10 @@ Partial Public Module modArchivi
 
       ' The archive key is type times 100 plus database code; for example, type 1 with code 5
       ' gives 105.
-      Tabella = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Generica)
-      rsPompeE = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.PompeE)
-      rsPompe = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.CurvePompe)
-      rsCoeff = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.CoefficientiPompe)
+      Tabella = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Gruppi)
+      rsPompeE = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Elementi)
+      rsPompe = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Dettagli)
+      rsCoeff = CType(TabArchivi((vobjECArch * 100) + eArcDB.Pompe), clsGenericArchive).TrovaTabella(eArcTable.Coefficienti)
 
       '***** intercetto i campi x comporre le stringhe SQL *****
       Dim w() As Double = {DatiCurve(0, 0), DatiCurve(1, 0)}
@@ -556,7 +556,7 @@ Partial Public Module modArchivi
       '***** Ora viene prelevata una lista generica e successivmente convertita in stratilist *****
 
       'Apre connessione
-      If EcDatabase(cnDB, "Microsoft.Jet.OLEDB.4.0", vstrDBPath, "", vstrDBPwd, strConn) = eDataErr.No_error Then
+      If EcDatabase(cnDB, "Microsoft.Jet.OLEDB.4.0", vstrDBPath, "", vstrDBPwd, strConn) = eDataErr.NoError Then
 
         If vstrNomeTabStrati.Length > 0 Then
           'crea SQL per stratigrafia
@@ -569,7 +569,7 @@ Partial Public Module modArchivi
           strSQL &= " ORDER BY Strato ASC"
 
           'apre datareader forward only
-          If EcForwardOnly(rcDB, strSQL, cnDB, strConn) = eDataErr.No_error Then
+          If EcForwardOnly(rcDB, strSQL, cnDB, strConn) = eDataErr.NoError Then
             StratiList = modStratigrafia.creaListaStrati(rcDB)
           End If
 
@@ -595,12 +595,12 @@ Partial Public Module modArchivi
           ' by a number below 100, such as "e45", is tagged Materassino; "e150" is not.
           If Not StratiList(i).Materiale Is Nothing AndAlso _
             StratiList(i).Materiale.Codice.Length > 1 AndAlso _
-            StratiList(i).Materiale.Codice.Item(1) = "p" Then
+            StratiList(i).Materiale.Codice.Chars(1) = "p" Then
             ixStrPann = i
             StratiList(i).Materiale.Famiglia = eMatFamiglie.TipoP
           ElseIf Not StratiList(i).Materiale Is Nothing AndAlso _
             StratiList(i).Materiale.Codice.Length > 1 AndAlso _
-            StratiList(i).Materiale.Codice.Item(0) = "e" AndAlso _
+            StratiList(i).Materiale.Codice.Chars(0) = "e" AndAlso _
             IsNumeric(StratiList(i).Materiale.Codice.Substring(1)) AndAlso _
             Integer.Parse(StratiList(i).Materiale.Codice.Substring(1)) < 100 Then
             StratiList(i).Materiale.Famiglia = eMatFamiglie.Materassino
@@ -762,11 +762,11 @@ Partial Public Module modArchivi
     Dim intArch As Integer = 0
 
     'Verifica che l?archivio sia gi? stato aperto
-    intArch = checkArcType(eArcType.Utente, vshtArchivio)
+    intArch = checkArcType(eArcType.US, vshtArchivio)
 
     If Not TabArchivi.ContainsKey(intArch) Then
       'Se l'archivio non risulta fra quelli aperti, lo apre (altrimenti l'accesso al database dar? errore!!)
-      If Not ApriArchivio(vshtArchivio, eArcType.Utente, eCodFinestra.Selezione, False) Then Return False
+      If Not ApriArchivio(vshtArchivio, eArcType.US, eCodFinestra.Selezione, False) Then Return False
     End If
 
     Return CType(mtabArchivi(intArch), clsGenericArchive).TrovaTabella(vobjTabella).InsertDato(vobjValueTable, vshtArchivio, vobjTabella)

@@ -84,9 +84,9 @@ Partial Public Module modArchivi
         If blnResult Then
             lstDati = CType(mtabArchivi(intKey), IGenericArchive).TrovaTabella(vobjTabella).FiltraDati(vstrWhere, vstrOrder)
             If lstDati IsNot Nothing AndAlso lstDati.Count > 0 Then
-                ' Rows of the Strutture Elementi table that contain key 2 are passed to
+                ' Rows of the Strutture Dettagli table that contain key 2 are passed to
                 ' UpdateIntercapedineREAD before they are stored.
-                If vobjArchivio = eArcDB.Strutture And vobjTabella = eArcTable.Elementi Then
+                If vobjArchivio = eArcDB.Strutture And vobjTabella = eArcTable.Dettagli Then
                     For Each objRiga As Hashtable In lstDati
                         If objRiga.ContainsKey(2) Then
                             modStratigrafia.UpdateIntercapedineREAD(objRiga)
@@ -541,11 +541,11 @@ Partial Public Module modArchivi
         Get
             Dim eResult As eArcMatTImg
             If Threading.Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName.ToLower() = "sk" Then
-                eResult = eArcMatTImg.Descrizione02
+                eResult = eArcMatTImg.pr_Descrizione02
             ElseIf Threading.Thread.CurrentThread.CurrentUICulture.TwoLetterISOLanguageName.ToLower() = "en" Then
-                eResult = eArcMatTImg.Descrizione01
+                eResult = eArcMatTImg.pr_Descrizione01
             Else
-                eResult = eArcMatTImg.Descrizione
+                eResult = eArcMatTImg.fldDescr
             End If
             Return eResult
         End Get
@@ -774,7 +774,7 @@ Partial Public Module modArchivi
                         CheckDati03Generatori(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.CompCentrale
                         CheckDati04CompCentrale(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.IsolTubi
+                    Case eArcDB.Isolanti
                         CheckDati05IsolTubi(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Pompe
                         CheckDati06Pompe(vDataMin, intIDDitta, logLabel)
@@ -786,13 +786,13 @@ Partial Public Module modArchivi
                         CheckDati10UTA(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Vasi
                         CheckDati11Vasi(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.ValvInt
+                    Case eArcDB.ValvoleIntercettazione
                         CheckDati12ValvInt(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.ValvSic
+                    Case eArcDB.ValvoleSicurezza
                         CheckDati13ValvSic(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.VentilC
+                    Case eArcDB.VentilConv
                         CheckDati14VentilC(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.ValvoleGen
+                    Case eArcDB.Valvole
                         CheckDati15ValvoleGen(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Vari
                         CheckDati16Vari(vDataMin, intIDDitta, logLabel)
@@ -800,15 +800,15 @@ Partial Public Module modArchivi
                         CheckDati17Tubi(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Riduttori
                         CheckDati20Riduttori(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.PannPavimento
+                    Case eArcDB.Pannelli
                         CheckDati21PannPavimento(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Materiali
                         CheckDati22Materiali(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Strutture
                         CheckDati23Strutture(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.PannFotovolt
+                    Case eArcDB.PannelliFoto
                         CheckDati24PannFotovolt(vDataMin, intIDDitta, logLabel)
-                    Case eArcDB.PannSolari
+                    Case eArcDB.Pannelli_Solari
                         CheckDati25PannSolari(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Sprinkler
                         CheckDati26Sprinkler(vDataMin, intIDDitta, logLabel)

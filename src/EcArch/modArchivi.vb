@@ -136,7 +136,7 @@ Partial Public Module modArchivi
 
             ' controlla che le maschere installate siano abilitate da chiave
             If vblnOnlyEc Then
-                blnRet = modDBManagement.CheckVersioni(eArcType.eEc, vblnShowError)
+                blnRet = modDBManagement.CheckVersioni(eArcType.EC, vblnShowError)
             Else
                 ' -1 is passed instead of eEc, so the version check is not restricted to EC masks.
                 blnRet = modDBManagement.CheckVersioni(CType(-1, eArcType), vblnShowError)
@@ -257,26 +257,26 @@ Partial Public Module modArchivi
         For Each elem As EcDitte.eArcDB In vaeArchList
             ' carica gli stack in base al tipo di archivio richiesto
             Select Case veArcType
-                Case EcDitte.eArcType.eEc
+                Case EcDitte.eArcType.EC
                     If maStackArchiviEC(elem).Count > 0 Then
                         objElem = maStackArchiviEC(elem).Pop()
-                        ret = InitArchivio(elem, eArcType.eEc, objElem.CodFinestra, objElem.AllReadOnly)
+                        ret = InitArchivio(elem, eArcType.EC, objElem.CodFinestra, objElem.AllReadOnly)
                     End If
-                Case EcDitte.eArcType.eUt
+                Case EcDitte.eArcType.US
                     If maStackArchiviUS(elem).Count > 0 Then
                         objElem = maStackArchiviUS(elem).Pop()
-                        ret = InitArchivio(elem, eArcType.eUt, objElem.CodFinestra, objElem.AllReadOnly)
+                        ret = InitArchivio(elem, eArcType.US, objElem.CodFinestra, objElem.AllReadOnly)
                     End If
                 ' Any type other than eEc or eUt restores EC first, then US, only if the EC step
                 ' succeeded.
                 Case Else
                     If maStackArchiviEC(elem).Count > 0 Then
                         objElem = maStackArchiviEC(elem).Pop()
-                        ret = InitArchivio(elem, eArcType.eEc, objElem.CodFinestra, objElem.AllReadOnly)
+                        ret = InitArchivio(elem, eArcType.EC, objElem.CodFinestra, objElem.AllReadOnly)
                     End If
                     If ret AndAlso maStackArchiviUS(elem).Count > 0 Then
                         objElem = maStackArchiviUS(elem).Pop()
-                        ret = InitArchivio(elem, eArcType.eUt, objElem.CodFinestra, objElem.AllReadOnly)
+                        ret = InitArchivio(elem, eArcType.US, objElem.CodFinestra, objElem.AllReadOnly)
                     End If
             End Select
 
@@ -303,10 +303,10 @@ Partial Public Module modArchivi
         Dim objNewElem As clsStackArchivioElem
 
         Select Case veArcType
-            Case EcDitte.eArcType.eEc
+            Case EcDitte.eArcType.EC
                 objNewElem = New clsStackArchivioElem(veCodFinestra, vblnAllReadOnly)
                 maStackArchiviEC(veArcDB).Push(objNewElem)
-            Case EcDitte.eArcType.eUt
+            Case EcDitte.eArcType.US
                 objNewElem = New clsStackArchivioElem(veCodFinestra, vblnAllReadOnly)
                 maStackArchiviUS(veArcDB).Push(objNewElem)
             ' Any type other than eEc or eUt saves to both stacks. Each stack gets its own element
@@ -341,10 +341,10 @@ Partial Public Module modArchivi
         Select Case vobjTipoArc
             ' Only the connection for the requested type is opened. Any other type opens no data
             ' connection and uses key 0.
-            Case EcDitte.eArcType.eEc
+            Case EcDitte.eArcType.EC
                 vintCont = CType(vobjArchivio, Integer)
                 ApriConnessioneEC()
-            Case EcDitte.eArcType.eUt
+            Case EcDitte.eArcType.US
                 ' US entries are keyed at value + 100 so they never collide with the EC entry of
                 ' the same archive in mtabArchivi. For example, archive 3 is key 3 for EC and key
                 ' 103 for US.

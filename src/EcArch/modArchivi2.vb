@@ -34,17 +34,17 @@ Partial Public Module modArchivi
         Dim mvarRet As String = ""
         ' The Others archive needs no company ID. Any other archive needs an ID above 0, otherwise
         ' "".
-        If vintIDDitta > 0 OrElse (veIDArchivio = EcDitte.eArcDB.Others) Then
+        If vintIDDitta > 0 OrElse (veIDArchivio = EcDitte.eArcDB.Anagrafiche) Then
             ' A type of -1 yields "".
             If veArcType <> -1 Then
-                If veArcType = EcDitte.eArcType.EcTipoArchivoEC Then
+                If veArcType = EcDitte.eArcType.EC Then
                     mvarRet = PathECImages
                 Else
                     mvarRet = PathUSImages
                 End If
                 ' Others images live in the "Others\" subfolder. Otherwise the folder is the
                 ' company ID, e.g. "7", with no trailing separator.
-                If veIDArchivio = EcDitte.eArcDB.Others Then
+                If veIDArchivio = EcDitte.eArcDB.Anagrafiche Then
                     mvarRet = AddSlash(mvarRet) & "Others\"
                 Else
                     mvarRet = AddSlash(mvarRet) & vintIDDitta.ToString.Trim
@@ -301,13 +301,13 @@ Partial Public Module modArchivi
             OrdinamentoGruppi = Nothing
 
             ' Company management always works on the US archive type.
-            Dim fViewModel As New clsViewModel(EcDitte.eArcType.EcTipoArchivoUS, maeGestDitteArch, modConstants.eCodFinestra.GestioneDitta, -1, "", False, False)
+            Dim fViewModel As New clsViewModel(EcDitte.eArcType.US, maeGestDitteArch, modConstants.eCodFinestra.GestioneDitta, -1, "", False, False)
             Dim fArchivi As frmArchiviNew = fViewModel.FormArchivi
             If fArchivi IsNot Nothing Then
                 fArchivi.ShowDialog(frmOwner)
                 'Libero gli arrieri
 
-                ResumeArchState(maeGestDitteArch, EcDitte.eArcType.EcTipoArchivoUS)
+                ResumeArchState(maeGestDitteArch, EcDitte.eArcType.US)
             End If
 
             'Ripristino le condizioni di filtro cor
@@ -477,17 +477,17 @@ Partial Public Module modArchivi
         'Vedo se sono in edicola
         If vobjECArch = 0 Then
             'Se procedo in edicola, devo aprire anche gli archivi dell'utente
-            mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoEC, EcDitte.eArcDB.Isolanti)
+            mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Isolanti)
             ' Archives are opened only when missing from TabArchivi, and mblnOk records whether
             ' every open succeeded. For any type other than 0 nothing is opened here, so
             ' TabArchivi must already hold the entry.
-            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Isolanti, EcDitte.eArcType.EcTipoArchivoEC, eCodFinestra.Selezione, True)
-            mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoEC, EcDitte.eArcDB.Ditte)
-            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EcTipoArchivoEC, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Isolanti, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
+            mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
+            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
         End If
         If mblnOk Then
             ' Key is type * 100 + archive number, e.g. type 1 and archive 5 give 105.
-            Dim mobjSpessIso As clsTabSpessoriIsolanti = DirectCast(TabArchivi(CInt(vobjECArch) * 100 + EcDitte.eArcDB.Isolanti), clsGenericArchive).TrovaTabella(EcDitte.eArcTable.Righe)
+            Dim mobjSpessIso As clsTabSpessoriIsolanti = DirectCast(TabArchivi(CInt(vobjECArch) * 100 + EcDitte.eArcDB.Isolanti), clsGenericArchive).TrovaTabella(EcDitte.eArcTable.Dettagli)
             With New frmSpessoreIsolanti(CodIsol, mobjSpessIso, False, mobjSpessIso.DataBase.DBConnection, ValSpessIsol)
                 .Selectable = True
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -521,28 +521,28 @@ Partial Public Module modArchivi
         ARCHIVIOInit(False, True)
 
         'Vedo se sono in edicola
-        If vobjECArch = EcDitte.eArcType.EcTipoArchivoEC Then
+        If vobjECArch = EcDitte.eArcType.EC Then
             mstrPathImmagini = AddSlash(PathECImages)
-            Dim mintLngKey As Integer = checkArcType(EcDitte.eArcType.EcTipoArchivoEC, vobjArchNum)
+            Dim mintLngKey As Integer = checkArcType(EcDitte.eArcType.EC, vobjArchNum)
             If Not TabArchivi.ContainsKey(mintLngKey) Then
-                mblnOk = mblnOk And ApriArchivio(vobjArchNum, EcDitte.eArcType.EcTipoArchivoEC, eCodFinestra.Selezione, True)
+                mblnOk = mblnOk And ApriArchivio(vobjArchNum, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
             End If
             If mblnOk Then
-                mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoEC, EcDitte.eArcDB.Ditte)
+                mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
                 If Not TabArchivi.ContainsKey(mintLngKey) Then
-                    mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EcTipoArchivoEC, eCodFinestra.Selezione, True)
+                    mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
                 End If
             End If
-        ElseIf vobjECArch = EcDitte.eArcType.EcTipoArchivoUS Then
+        ElseIf vobjECArch = EcDitte.eArcType.US Then
             mstrPathImmagini = AddSlash(PathUSImages)
-            Dim mintLngKey As Integer = checkArcType(EcDitte.eArcType.EcTipoArchivoUS, vobjArchNum)
+            Dim mintLngKey As Integer = checkArcType(EcDitte.eArcType.US, vobjArchNum)
             If Not TabArchivi.ContainsKey(mintLngKey) Then
-                mblnOk = mblnOk And ApriArchivio(vobjArchNum, EcDitte.eArcType.EcTipoArchivoUS, eCodFinestra.Selezione, True)
+                mblnOk = mblnOk And ApriArchivio(vobjArchNum, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             End If
             If mblnOk Then
-                mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoUS, EcDitte.eArcDB.Ditte)
+                mintLngKey = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)
                 If Not TabArchivi.ContainsKey(mintLngKey) Then
-                    mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EcTipoArchivoUS, eCodFinestra.Selezione, True)
+                    mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
                 End If
             End If
         End If
@@ -621,20 +621,20 @@ Partial Public Module modArchivi
         'Inizializzo la struttura degli archivi
         ARCHIVIOInit(False, True)
         'Vedo se sono in edicola
-        If vobjECArch = CType(-1, EcDitte.eArcType) Or vobjECArch = EcDitte.eArcType.EcTipoArchivoEC Then
+        If vobjECArch = CType(-1, EcDitte.eArcType) Or vobjECArch = EcDitte.eArcType.EC Then
             'Se procedo in edicola, devo aprire anche gli archivi dell'utente
-            mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoEC, EcDitte.eArcDB.Pompe)
+            mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Pompe)
             ' Type -1 opens both EC and US archives. Each open is skipped if already in
             ' TabArchivi.
-            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EcTipoArchivoEC, eCodFinestra.Selezione, True)
-            mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoEC, EcDitte.eArcDB.Ditte)
-            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EcTipoArchivoEC, eCodFinestra.Selezione, True)
+            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
+            mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
+            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
         End If
-        If vobjECArch = CType(-1, EcDitte.eArcType) Or vobjECArch = EcDitte.eArcType.EcTipoArchivoUS Then 'Apro l'archivio della ditta per prendere eventuali copie personalizzate
-            mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoUS, EcDitte.eArcDB.Pompe)
-            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.EcTipoArchivoUS, eCodFinestra.Selezione, True)
-            mintLngKey = checkArcType(EcDitte.eArcType.EcTipoArchivoUS, EcDitte.eArcDB.Ditte)
-            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EcTipoArchivoUS, eCodFinestra.Selezione, True)
+        If vobjECArch = CType(-1, EcDitte.eArcType) Or vobjECArch = EcDitte.eArcType.US Then 'Apro l'archivio della ditta per prendere eventuali copie personalizzate
+            mintLngKey = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Pompe)
+            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
+            mintLngKey = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)
+            If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
         End If
         If mblnOk Then
             With New frmSceltaPompaBase(vobjECArch, vintImpieghi, vblnImpieghiTutti)
@@ -643,7 +643,7 @@ Partial Public Module modArchivi
                 If .ShowDialog(frmOwner) = Windows.Forms.DialogResult.OK Then
                     ' The record is looked up with the archive type chosen in the form, not
                     ' vobjECArch.
-                    ScegliPompa = SelezionaDato(EcDitte.eArcDB.Pompe, EcDitte.eArcTable.Dettagli, .intArchiveType, .lngCodicePompaScelta)
+                    ScegliPompa = SelezionaDato(EcDitte.eArcDB.Pompe, EcDitte.eArcTable.Elementi, .intArchiveType, .lngCodicePompaScelta)
                     If ScegliPompa = 0 Then
                         ' CodPompa is set only when both the detail and the group selections
                         ' return 0. Otherwise it keeps its value.

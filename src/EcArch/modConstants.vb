@@ -89,7 +89,13 @@ Public Module modConstants
         PosizioneRiga
         NomeCampo
         TipoCampo
+        NoVal
     End Enum
+
+    ''' <summary>
+    ''' "No value" for the optional integer arguments, as IGenericTable has it.
+    ''' </summary>
+    Public Const NO_VALUE As Integer = -100
 #End Region
 
     ''' <summary>
@@ -220,6 +226,13 @@ Public Module modConstants
     Friend Const TIPOAPP_A_CONDENSAZIONE As Integer = 1
     Friend Const TIPOAPP_MURALE As Integer = 2
     Friend Const TIPOAPP_ARIA_CALDA As Integer = 3
+
+    ''' <summary>
+    ''' TipoApp of a generator group whose type is not defined (GetGenTipoAppFromComboVal gives -1).
+    ''' </summary>
+    Friend Enum eTipoApp
+        eTppApp_NonDefinito = -1
+    End Enum
 #End Region
 
 #Region " Definizioni per selezionatrice "
@@ -523,23 +536,23 @@ Public Module modConstants
 #End Region
 
     Friend aeArchiviConSchemi() As EcDitte.eArcDB = New EcDitte.eArcDB() _
-     {EcDitte.eArcDB.eArcDBldr, _
-      EcDitte.eArcDB.eArcDBbruc, _
-      EcDitte.eArcDB.eArcDBcald, _
-       EcDitte.eArcDB.eArcDBcadi, _
-       EcDitte.eArcDB.eArcDBinfi, _
-       EcDitte.eArcDB.eArcDBpcal, _
-       EcDitte.eArcDB.eArcDBpomp, _
-       EcDitte.eArcDB.eArcDBsola, _
-       EcDitte.eArcDB.eArcDBval1, _
-       EcDitte.eArcDB.eArcDBval2, _
-       EcDitte.eArcDB.eArcDBvalq, _
-       EcDitte.eArcDB.eArcDBvent, _
-       EcDitte.eArcDB.eArcDBterm, _
-       EcDitte.eArcDB.eArcDBgift, _
-       EcDitte.eArcDB.eArcDBqbox, _
-       EcDitte.eArcDB.eArcDBrd066, _
-       EcDitte.eArcDB.eArcDBcosc _
+     {EcDitte.eArcDB.Collettori, _
+      EcDitte.eArcDB.Bruciatori, _
+      EcDitte.eArcDB.Generatori, _
+       EcDitte.eArcDB.CompCentrale, _
+       EcDitte.eArcDB.Pompe, _
+       EcDitte.eArcDB.Radiatori, _
+       EcDitte.eArcDB.Scambiatori, _
+       EcDitte.eArcDB.Vasi, _
+       EcDitte.eArcDB.ValvoleIntercettazione, _
+       EcDitte.eArcDB.ValvoleSicurezza, _
+       EcDitte.eArcDB.VentilConv, _
+       EcDitte.eArcDB.Valvole, _
+       EcDitte.eArcDB.Riduttori, _
+       EcDitte.eArcDB.PannelliFoto, _
+       EcDitte.eArcDB.Pannelli_Solari, _
+       EcDitte.eArcDB.Bocchette, _
+       EcDitte.eArcDB.PompeCalore _
      }
 
 

@@ -44,7 +44,7 @@ Module modDBManagement
         ' The maximum is floored at 1 before one is added, so the result is never below 2. MAX 57
         ' gives 58. A MAX of 0 or -1, such as the -1 row CheckDittaFittizia keeps in DITTE0, gives
         ' 2. The query always runs on USConnection, whatever database the table belongs to.
-        Dim nextCounter As Integer = Max(checkInt(SqlFieldEx(USConnection, strSQL, 0, VariantType.Integer)), 1)
+        Dim nextCounter As Integer = Math.Max(checkInt(SqlFieldEx(USConnection, strSQL, 0, VariantType.Integer)), 1)
         Return nextCounter + 1
     End Function
 
@@ -1986,7 +1986,7 @@ Module modDBManagement
     ''' <summary>
     ''' Fills the Combustibile bit mask and the main fuel CombustMain in PAGINE200 and PAGINE300
     ''' from the free text in strTipoCombustibile. The flags are combined with Or, so the
-    ''' eCombustibili members must be distinct bits. Exceptions from a failed update reach the
+    ''' COMBUSTIBILE_*_BIT flags must be distinct bits. Exceptions from a failed update reach the
     ''' caller's Catch.
     ''' </summary>
     Private Sub UpdateCombustibili2_11to2_12(ByVal vobjCnn As DbConnection)
@@ -2012,81 +2012,81 @@ Module modDBManagement
                 combCod = 0
                 ' Matching is by substring on lower-case text, so "Metano / GPL" sets both flags.
                 ' "gas" counts as methane only as the whole text or when followed by a space or
-                ' hyphen, so "gasolio" sets only eCmb_Gasolio.
+                ' hyphen, so "gasolio" sets only COMBUSTIBILE_GASOLIO_BIT.
                 If (combText.ToLower.Contains("metano") OrElse combText.ToLower = "gas" OrElse combText.ToLower.Contains("gas ") OrElse combText.ToLower.Contains("gas-")) Then
-                    combCod = combCod Or eCombustibili.eCmb_GasNaturaleMetano
+                    combCod = combCod Or COMBUSTIBILE_METANO_BIT
                 End If
                 '
                 If (combText.ToLower.Contains("propano") OrElse combText.ToLower.Contains("aria propanata")) Then
-                    combCod = combCod Or eCombustibili.eCmb_GasPropano
+                    combCod = combCod Or COMBUSTIBILE_PROPANO_BIT
                 End If
 
                 If combText.ToLower.Contains("butano") Then
-                    combCod = combCod Or eCombustibili.eCmb_GasButano
+                    combCod = combCod Or COMBUSTIBILE_BUTANO_BIT
                 End If
 
                 If combText.ToLower.Contains("gasolio") Then
-                    combCod = combCod Or eCombustibili.eCmb_Gasolio
+                    combCod = combCod Or COMBUSTIBILE_GASOLIO_BIT
                 End If
                 If (combText.ToLower.Contains("gpl") OrElse combText.ToLower.Contains("g.p.l")) Then
-                    combCod = combCod Or eCombustibili.eCmb_Gpl
+                    combCod = combCod Or COMBUSTIBILE_GPL_BIT
                 End If
 
                 If combText.ToLower.Contains("legna") Then
-                    combCod = combCod Or eCombustibili.eCmb_Legna
+                    combCod = combCod Or COMBUSTIBILE_LEGNAME_BIT
                 End If
 
                 If (combText.ToLower.Contains("olio combustibile") _
                     OrElse combText.ToLower.Contains("nafta") _
                     OrElse combText.ToLower.Contains("emulsione")) Then
-                    combCod = combCod Or eCombustibili.eCmb_OlioCombustibile
+                    combCod = combCod Or COMBUSTIBILE_OLIO_BIT
                 End If
 
                 If combText.ToLower.Contains("pellet") Then
-                    combCod = combCod Or eCombustibili.eCmb_Pellet
+                    combCod = combCod Or COMBUSTIBILE_PELLET_BIT
                 End If
 
                 If combText.ToLower.Contains("carbone") Then
-                    combCod = combCod Or eCombustibili.eCmb_Carbone
+                    combCod = combCod Or COMBUSTIBILE_CARBONE_BIT
                 End If
 
                 If combText.ToLower.Contains("biodiesel") Then
-                    combCod = combCod Or eCombustibili.eCmb_Biodiesel
+                    combCod = combCod Or COMBUSTIBILE_BIODIESEL_BIT
                 End If
 
-                ' Any text containing "vari", such as "varie", adds eCmb_Vari.
+                ' Any text containing "vari", such as "varie", adds COMBUSTIBILE_ALTRO_BIT.
                 If combText.ToLower.Contains("vari") Then
-                    combCod = combCod Or eCombustibili.eCmb_Vari
+                    combCod = combCod Or COMBUSTIBILE_ALTRO_BIT
                 End If
 
-                ' Text naming no recognised fuel, including empty text, is stored as eCmb_Vari.
+                ' Text naming no recognised fuel, including empty text, is stored as COMBUSTIBILE_ALTRO_BIT.
                 If combCod = 0 Then
-                    combCod = eCombustibili.eCmb_Vari
+                    combCod = COMBUSTIBILE_ALTRO_BIT
                 End If
 
                 'partendo dal codice combustibile determino il codice combustibile principale 
-                If (combCod And eCombustibili.eCmb_GasNaturaleMetano) <> 0 Then
-                    combustCod = eCombustibili.eCmb_GasNaturaleMetano
-                ElseIf (combCod And eCombustibili.eCmb_Gasolio) <> 0 Then
-                    combustCod = eCombustibili.eCmb_Gasolio
-                ElseIf (combCod And eCombustibili.eCmb_Gpl) <> 0 Then
-                    combustCod = eCombustibili.eCmb_Gpl
-                ElseIf (combCod And eCombustibili.eCmb_OlioCombustibile) <> 0 Then
-                    combustCod = eCombustibili.eCmb_OlioCombustibile
-                ElseIf (combCod And eCombustibili.eCmb_Biodiesel) <> 0 Then
-                    combustCod = eCombustibili.eCmb_Biodiesel
-                ElseIf (combCod And eCombustibili.eCmb_Pellet) <> 0 Then
-                    combustCod = eCombustibili.eCmb_Pellet
-                ElseIf (combCod And eCombustibili.eCmb_Legna) <> 0 Then
-                    combustCod = eCombustibili.eCmb_Legna
-                ElseIf (combCod And eCombustibili.eCmb_Carbone) <> 0 Then
-                    combustCod = eCombustibili.eCmb_Carbone
-                ElseIf (combCod And eCombustibili.eCmb_GasPropano) <> 0 Then
-                    combustCod = eCombustibili.eCmb_GasPropano
-                ElseIf (combCod And eCombustibili.eCmb_GasButano) <> 0 Then
-                    combustCod = eCombustibili.eCmb_GasButano
+                If (combCod And COMBUSTIBILE_METANO_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_METANO_BIT
+                ElseIf (combCod And COMBUSTIBILE_GASOLIO_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_GASOLIO_BIT
+                ElseIf (combCod And COMBUSTIBILE_GPL_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_GPL_BIT
+                ElseIf (combCod And COMBUSTIBILE_OLIO_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_OLIO_BIT
+                ElseIf (combCod And COMBUSTIBILE_BIODIESEL_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_BIODIESEL_BIT
+                ElseIf (combCod And COMBUSTIBILE_PELLET_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_PELLET_BIT
+                ElseIf (combCod And COMBUSTIBILE_LEGNAME_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_LEGNAME_BIT
+                ElseIf (combCod And COMBUSTIBILE_CARBONE_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_CARBONE_BIT
+                ElseIf (combCod And COMBUSTIBILE_PROPANO_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_PROPANO_BIT
+                ElseIf (combCod And COMBUSTIBILE_BUTANO_BIT) <> 0 Then
+                    combustCod = COMBUSTIBILE_BUTANO_BIT
                 Else
-                    combustCod = eCombustibili.eCmb_Vari
+                    combustCod = COMBUSTIBILE_ALTRO_BIT
                 End If
 
                 strErr = eseguiComandoSQL( _
@@ -2118,63 +2118,63 @@ Module modDBManagement
                 combCod = 0
                 ' For PAGINE300 the main fuel comes from the numeric TipoCombRif, not from the
                 ' text, which only adds flags to the mask. Codes 0 to 5 set both values. Code 6
-                ' sets only the main fuel, to eCmb_Vari. Any other TipoCombRif is written to
+                ' sets only the main fuel, to COMBUSTIBILE_ALTRO_BIT. Any other TipoCombRif is written to
                 ' CombustMain unchanged.
                 Select Case combustCod
                     Case 0
-                        combCod = eCombustibili.eCmb_Carbone
-                        combustCod = eCombustibili.eCmb_Carbone
-                    Case 1 : combCod = eCombustibili.eCmb_Gasolio : combustCod = eCombustibili.eCmb_Gasolio
-                    Case 2 : combCod = eCombustibili.eCmb_Gpl : combustCod = eCombustibili.eCmb_Gpl
-                    Case 3 : combCod = eCombustibili.eCmb_Legna : combustCod = eCombustibili.eCmb_Legna
-                    Case 4 : combCod = eCombustibili.eCmb_GasNaturaleMetano : combustCod = eCombustibili.eCmb_GasNaturaleMetano
-                    Case 5 : combCod = eCombustibili.eCmb_OlioCombustibile : combustCod = eCombustibili.eCmb_OlioCombustibile
-                    Case 6 : combustCod = eCombustibili.eCmb_Vari
+                        combCod = COMBUSTIBILE_CARBONE_BIT
+                        combustCod = COMBUSTIBILE_CARBONE_BIT
+                    Case 1 : combCod = COMBUSTIBILE_GASOLIO_BIT : combustCod = COMBUSTIBILE_GASOLIO_BIT
+                    Case 2 : combCod = COMBUSTIBILE_GPL_BIT : combustCod = COMBUSTIBILE_GPL_BIT
+                    Case 3 : combCod = COMBUSTIBILE_LEGNAME_BIT : combustCod = COMBUSTIBILE_LEGNAME_BIT
+                    Case 4 : combCod = COMBUSTIBILE_METANO_BIT : combustCod = COMBUSTIBILE_METANO_BIT
+                    Case 5 : combCod = COMBUSTIBILE_OLIO_BIT : combustCod = COMBUSTIBILE_OLIO_BIT
+                    Case 6 : combustCod = COMBUSTIBILE_ALTRO_BIT
                 End Select
                 If (combText.ToLower.Contains("metano") OrElse combText.ToLower = "gas" OrElse combText.ToLower.Contains("gas ") OrElse combText.ToLower.Contains("gas-")) Then
-                    combCod = combCod Or eCombustibili.eCmb_GasNaturaleMetano
+                    combCod = combCod Or COMBUSTIBILE_METANO_BIT
                 End If
                 '
                 If (combText.ToLower.Contains("propano") OrElse combText.ToLower.Contains("aria propanata")) Then
-                    combCod = combCod Or eCombustibili.eCmb_GasPropano
+                    combCod = combCod Or COMBUSTIBILE_PROPANO_BIT
                 End If
 
                 If combText.ToLower.Contains("butano") Then
-                    combCod = combCod Or eCombustibili.eCmb_GasButano
+                    combCod = combCod Or COMBUSTIBILE_BUTANO_BIT
                 End If
 
                 If combText.ToLower.Contains("gasolio") Then
-                    combCod = combCod Or eCombustibili.eCmb_Gasolio
+                    combCod = combCod Or COMBUSTIBILE_GASOLIO_BIT
                 End If
                 If (combText.ToLower.Contains("gpl") OrElse combText.ToLower.Contains("g.p.l")) Then
-                    combCod = combCod Or eCombustibili.eCmb_Gpl
+                    combCod = combCod Or COMBUSTIBILE_GPL_BIT
                 End If
 
                 If combText.ToLower.Contains("legna") Then
-                    combCod = combCod Or eCombustibili.eCmb_Legna
+                    combCod = combCod Or COMBUSTIBILE_LEGNAME_BIT
                 End If
 
                 If (combText.ToLower.Contains("olio combustibile") _
                     OrElse combText.ToLower.Contains("nafta") _
                     OrElse combText.ToLower.Contains("emulsione")) Then
-                    combCod = combCod Or eCombustibili.eCmb_OlioCombustibile
+                    combCod = combCod Or COMBUSTIBILE_OLIO_BIT
                 End If
 
                 If combText.ToLower.Contains("pellet") Then
-                    combCod = combCod Or eCombustibili.eCmb_Pellet
+                    combCod = combCod Or COMBUSTIBILE_PELLET_BIT
                 End If
 
                 If combText.ToLower.Contains("carbone") Then
-                    combCod = combCod Or eCombustibili.eCmb_Carbone
+                    combCod = combCod Or COMBUSTIBILE_CARBONE_BIT
                 End If
 
                 If combText.ToLower.Contains("biodiesel") Then
-                    combCod = combCod Or eCombustibili.eCmb_Biodiesel
+                    combCod = combCod Or COMBUSTIBILE_BIODIESEL_BIT
                 End If
 
                 ' Reached only by code 6 or an unknown code whose text names no fuel.
                 If combCod = 0 Then
-                    combCod = eCombustibili.eCmb_Vari
+                    combCod = COMBUSTIBILE_ALTRO_BIT
                 End If
 
                 strErr = eseguiComandoSQL( _

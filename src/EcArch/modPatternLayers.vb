@@ -37,7 +37,7 @@ Public Module modPatternLayers
 
         ' Codes starting with lowercase "u" are read from the US archive, all others from
         ' Standard. Only exactly one matching record counts; zero or several give the placeholder.
-        If FiltraDati(eArcDB.ModelliArchitettonici, modModelliArchitettonici.eTables.ImmaginiMateriali, CType(IIf(vstrCodice.StartsWith("u"), eArcType.US, eArcType.Standard), eArcType), "@" & modModelliArchitettonici.eColPatterns.Pattern & "@=" & SqlFormatField(vstrCodice), "") AndAlso DataCount = 1 Then
+        If FiltraDati(eArcDB.Materiali, modModelliArchitettonici.eTables.ImmaginiMateriali, CType(IIf(vstrCodice.StartsWith("u"), eArcType.US, eArcType.EC), eArcType), "@" & modModelliArchitettonici.eColPatterns.Pattern & "@=" & SqlFormatField(vstrCodice), "") AndAlso DataCount = 1 Then
             strDesc = checkString(CurrentRecord(modModelliArchitettonici.ePatterns.Description))
             objBmp = GetPatternImage(vstrCodice, checkString(CurrentRecord(modModelliArchitettonici.ePatterns.Image)))
             intWrapMode = checkInt(CurrentRecord(modModelliArchitettonici.ePatterns.WrapMode))
@@ -70,17 +70,17 @@ Public Module modPatternLayers
 
         ' The new key is returned through rstrClass before the insert runs, so it is set even when
         ' the insert fails.
-        rstrClass = CType(TabArchivi(eArcDB.ModelliArchitettonici), clsGenericArchive).TrovaTabella(modModelliArchitettonici.eTables.ImmaginiMateriali).NuovaChiave
+        rstrClass = DirectCast(CType(TabArchivi(eArcDB.Materiali), clsGenericArchive).TrovaTabella(modModelliArchitettonici.eTables.ImmaginiMateriali), clsTabImmaginiMateriali).NuovaChiave
         objHashDati.Add(modModelliArchitettonici.eColPatterns.Description, vstrDescription)
         objHashDati.Add(modModelliArchitettonici.eColPatterns.WrapMode, vobjWrapMode)
         objHashDati.Add(modModelliArchitettonici.eColPatterns.Image, vstrIMGPath)
         objHashDati.Add(modModelliArchitettonici.eColPatterns.Pattern, rstrClass)
 
         ' The ID counter always comes from the US table, whatever archive the key came from.
-        objTabImmaginiMateriali = CType(CType(TabArchivi(modUtility.checkArcType(eArcType.US, eArcDB.ModelliArchitettonici)), clsGenericArchive).TrovaTabella(modModelliArchitettonici.eTables.ImmaginiMateriali), clsTabImmaginiMateriali)
+        objTabImmaginiMateriali = CType(CType(TabArchivi(modUtility.checkArcType(eArcType.US, eArcDB.Materiali)), clsGenericArchive).TrovaTabella(modModelliArchitettonici.eTables.ImmaginiMateriali), clsTabImmaginiMateriali)
         objHashDati.Add(modModelliArchitettonici.ePatterns.ID, GetNextCounter(objTabImmaginiMateriali, 0))
 
-        Return InsertDato(eArcDB.ModelliArchitettonici, modModelliArchitettonici.eTables.ImmaginiMateriali, objHashDati)
+        Return InsertDato(eArcDB.Materiali, modModelliArchitettonici.eTables.ImmaginiMateriali, objHashDati)
     End Function
 
 
@@ -115,7 +115,7 @@ Public Module modPatternLayers
             objHashDati.Add(modModelliArchitettonici.eColPatterns.Image, vstrIMGPath)
         End If
 
-        Return UpdateDato(eArcDB.ModelliArchitettonici, modModelliArchitettonici.eTables.ImmaginiMateriali, objHashDati, "@" & modModelliArchitettonici.eColPatterns.Pattern & "@=" & SqlFormatField(vstrClass))
+        Return UpdateDato(eArcDB.Materiali, modModelliArchitettonici.eTables.ImmaginiMateriali, objHashDati, "@" & modModelliArchitettonici.eColPatterns.Pattern & "@=" & SqlFormatField(vstrClass))
     End Function
 
 End Module

@@ -64,7 +64,7 @@ Public Module modStampe
 
         mintCampiGruppi = creaArrayCampi(ArchivioCorrente, TabellaGruppi)
         ' The Selezione archive exports only the groups file.
-        If vintArchivio <> EcDitte.eArcDB.Selezione Then
+        If vintArchivio <> EcDitte.eArcDB.Ditte Then
             mintCampiElementi = creaArrayCampi(ArchivioCorrente, TabellaElementi)
         End If
         'Creo i riferimenti ai campi indicati nella tabella DBConfig
@@ -148,9 +148,9 @@ Public Module modStampe
             End If
 
             For Each objCurrent In lstDati
-                ' Only PRD groups carry the density read from column 3. substValore uses it for
+                ' Only Tubi groups carry the density read from column 3. substValore uses it for
                 ' item field 12.
-                If ArchivioCorrente = EcDitte.eArcDB.PRD Then
+                If ArchivioCorrente = EcDitte.eArcDB.Tubi Then
                     msngMassaVolGruppo = checkSingle(objCurrent(3))
                 End If
 
@@ -203,7 +203,7 @@ Public Module modStampe
             writer.WriteEndElement()
         End Using
 
-        If vintArchivio <> EcDitte.eArcDB.Selezione Then
+        If vintArchivio <> EcDitte.eArcDB.Ditte Then
             If vintIDDitta > 0 Then
                 If strXMLGruppi.Length > 0 Then
                     ' With mintCampiElementi(INDICE_UM) = 4 and codes "12,15" the filter is "@4@
@@ -363,7 +363,7 @@ Public Module modStampe
 
         'Ciclo gli elementi da stampare
         Select Case ArchivioCorrente
-            Case EcDitte.eArcDB.Selezione
+            Case EcDitte.eArcDB.Ditte
                 Select Case vobjTipoStampa
                     Case TipoStampa.Archivio
                         'Filtro i dati da leggere
@@ -456,7 +456,7 @@ Public Module modStampe
                 Next
             Next
 
-            If ArchivioCorrente = EcDitte.eArcDB.Selezione Then
+            If ArchivioCorrente = EcDitte.eArcDB.Ditte Then
                 ' Passing -1 prints every item of each group in the range.
                 stampaDitte(rstrRPT, lstFiltrati, -1, vfncbCallback)
             Else
@@ -464,7 +464,7 @@ Public Module modStampe
                 stampaComponenti(rstrRPT, lstFiltrati, -1, vfncbCallback, vblnSoloGruppi)
             End If
         Else
-            If ArchivioCorrente = EcDitte.eArcDB.Selezione Then
+            If ArchivioCorrente = EcDitte.eArcDB.Ditte Then
                 ' Without a grid range, vintPrimoParametro goes on as the item code, and -1 prints
                 ' all items.
                 stampaDitte(rstrRPT, lstDati, vintPrimoParametro, vfncbCallback)
@@ -546,7 +546,7 @@ Public Module modStampe
             'MOD 2.18.0.0
             'Potrebbe essere necessaria la densità del gruppo corrente
             'per calcolcarne il peso
-            If ArchivioCorrente = EcDitte.eArcDB.PRD Then
+            If ArchivioCorrente = EcDitte.eArcDB.Tubi Then
                 ' This is set per group before its items are printed, so item field 12 uses the
                 ' density of its own group.
                 msngMassaVolGruppo = checkSingle(objCurrent(3))
@@ -699,10 +699,10 @@ Public Module modStampe
                 If checkString(mobjCurrentRecord.Value).Length > 3 Then
                     ' The same 3-character rule applies to the file name. An empty image path
                     ' tells substIMG and the print loops to skip the picture.
-                    mstrIMGPath = IIf(TipoArchivio = EcDitte.eArcType.ecValvano, PathECImages, PathUSImages)
-                    ' OTH images sit in an Others folder and the rest in a folder per company id.
+                    mstrIMGPath = IIf(TipoArchivio = EcDitte.eArcType.EC, PathECImages, PathUSImages)
+                    ' Anagrafiche images sit in an Others folder and the rest in a folder per company id.
                     ' For example company 7 and "a.png" give the root followed by "7\a.png".
-                    If ArchivioCorrente = EcDitte.eArcDB.OTH Then
+                    If ArchivioCorrente = EcDitte.eArcDB.Anagrafiche Then
                         mstrIMGPath &= "Others\" & checkString(mobjCurrentRecord.Value)
                     Else
                         mstrIMGPath &= mintIDDitta & "\" & checkString(mobjCurrentRecord.Value)
@@ -730,7 +730,7 @@ Public Module modStampe
             Case Else
                 ' IIf evaluates both branches, so both collections are looked up and mblnTabGruppi
                 ' picks the result. Combo entries are tested first, so they take precedence over
-                ' the PRD special cases on the same key.
+                ' the Tubi special cases on the same key.
                 Dim arrCampoTab As String() = IIf(mblnTabGruppi, mobjDatiTabGruppi(mobjCurrentRecord.Key), mobjDatiTabElementi(mobjCurrentRecord.Key))
 
                 'Verifico se il campo corrente deve essere considerato un campo speciale
@@ -743,9 +743,9 @@ Public Module modStampe
                         'Identifico la combo
                         Dim ObjFieldValue As Object = mobjCurrentRecord.Value
 
-                        ' For APP group field 3, the value to match comes from column 10 through
+                        ' For Generatori group field 3, the value to match comes from column 10 through
                         ' GetGenTipoAppComboValFromStr instead of from the field itself.
-                        If ArchivioCorrente = EcDitte.eArcDB.APP AndAlso mblnTabGruppi Then
+                        If ArchivioCorrente = EcDitte.eArcDB.Generatori AndAlso mblnTabGruppi Then
                             'MOD_2018_02_07
                             If checkInt(mobjCurrentRecord.Key) = 3 AndAlso Not objCurrent Is Nothing Then
                                 ObjFieldValue = GetGenTipoAppComboValFromStr(checkString(objCurrent(10)))
@@ -774,21 +774,21 @@ Public Module modStampe
                         ' A null combo value prints as an empty string.
                         strCaption = String.Empty
                     End If
-                ElseIf ArchivioCorrente = EcDitte.eArcDB.PRD AndAlso mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 2 Then
+                ElseIf ArchivioCorrente = EcDitte.eArcDB.Tubi AndAlso mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 2 Then
                     'Impieghi tubi
                     If Not objCurrent Is Nothing Then
-                        strCaption = creaStrImpieghiTubi(checkInt(objCurrent(0)), TipoArchivio = EcDitte.eArcType.ecValvano)
+                        strCaption = creaStrImpieghiTubi(checkInt(objCurrent(0)), TipoArchivio = EcDitte.eArcType.EC)
                     End If
                 ElseIf IsCampoTipoImpiego(ArchivioCorrente, IIf(mblnTabGruppi, TabellaGruppi, TabellaElementi), CInt(mobjCurrentRecord.Key)) AndAlso Not mobjCurrentRecord.Value Is DBNull.Value Then
                     strCaption = creaStrImpieghi(ArchivioCorrente, IIf(mblnTabGruppi, TabellaGruppi, TabellaElementi), checkInt(mobjCurrentRecord.Key), checkInt(mobjCurrentRecord.Value))
-                ElseIf ArchivioCorrente = EcDitte.eArcDB.PRD AndAlso Not mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 10 AndAlso Not objCurrent Is Nothing Then 'Spessore tubo
+                ElseIf ArchivioCorrente = EcDitte.eArcDB.Tubi AndAlso Not mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 10 AndAlso Not objCurrent Is Nothing Then 'Spessore tubo
                     ' The value is derived from columns 2 and 3 of the item row and rounded to one
                     ' decimal. The stored value is not used.
                     strCaption = checkString(Math.Round(calcSpessTubo(checkSingle(objCurrent(2)), checkSingle(objCurrent(3))), 1))
-                ElseIf ArchivioCorrente = EcDitte.eArcDB.PRD AndAlso Not mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 11 AndAlso Not objCurrent Is Nothing Then 'Volume lineare
+                ElseIf ArchivioCorrente = EcDitte.eArcDB.Tubi AndAlso Not mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 11 AndAlso Not objCurrent Is Nothing Then 'Volume lineare
                     ' The value is derived from column 3 and rounded to two decimals.
                     strCaption = checkString(Math.Round(calcVolLinTubo(checkSingle(objCurrent(3))), 2))
-                ElseIf ArchivioCorrente = EcDitte.eArcDB.PRD AndAlso Not mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 12 AndAlso Not objCurrent Is Nothing Then
+                ElseIf ArchivioCorrente = EcDitte.eArcDB.Tubi AndAlso Not mblnTabGruppi AndAlso CInt(mobjCurrentRecord.Key) = 12 AndAlso Not objCurrent Is Nothing Then
                     'MOD 2.18.0.0
                     'Ho bisogno della massa volumica del gruppo corrente utilizzato per calcolarne
                     'il peso effettivo di spedizione del tubo
@@ -826,7 +826,7 @@ Public Module modStampe
         Dim strRet As String = String.Empty
 
         Select Case ArchivioCorrente
-            Case EcDitte.eArcDB.Selezione
+            Case EcDitte.eArcDB.Ditte
                 strRet = My.Resources.Resources.strDITTA
             Case Else
                 If mblnTabGruppi Then
@@ -852,9 +852,9 @@ Public Module modStampe
                 ' In the STR layout, the standard archive type shows the STR caption instead of
                 ' the Valvano one.
                 If AppLayout = eAppLayout.STR Then
-                    strRet = IIf(TipoArchivio = EcDitte.eArcType.ecValvano, My.Resources.Resources.strSTR, My.Resources.Resources.strUtente)
+                    strRet = IIf(TipoArchivio = EcDitte.eArcType.EC, My.Resources.Resources.strSTR, My.Resources.Resources.strUtente)
                 Else
-                    strRet = IIf(TipoArchivio = EcDitte.eArcType.ecValvano, My.Resources.Resources.strValvano, My.Resources.Resources.strUtente)
+                    strRet = IIf(TipoArchivio = EcDitte.eArcType.EC, My.Resources.Resources.strValvano, My.Resources.Resources.strUtente)
                 End If
             Case "CMP.Ditta"
                 strRet = mstrNomeDitta
@@ -992,7 +992,7 @@ Public Module modStampe
         ''' <summary>
         ''' A missing key gives Nothing rather than an error.
         ''' </summary>
-        Default Public ReadOnly Property Values(ByVal vobjKey As Object) As Object
+        Default Public ReadOnly Property Item(ByVal vobjKey As Object) As Object
             Get
                 Dim objRet As Object
                 Dim objTemp As MyCollectionElem = Nothing

@@ -152,18 +152,18 @@ Public Module modStratigrafia
         Dim eObjArchType As EcDitte.eArcType
         vintCodPan = -1
         If vobjMateriale.Codice.StartsWith("ep") Then
-            eObjArchType = EcDitte.eArcType.ECArcPredef
+            eObjArchType = EcDitte.eArcType.EC
             ' The rest of the code after the two-letter prefix must be an integer, otherwise CInt
             ' throws.
             vintCodPan = CInt(vobjMateriale.Codice.Substring(2))
         ElseIf vobjMateriale.Codice.StartsWith("up") Then
-            eObjArchType = EcDitte.eArcType.USArcPredef
+            eObjArchType = EcDitte.eArcType.US
             vintCodPan = CInt(vobjMateriale.Codice.Substring(2))
 
         End If
         If vintCodPan <> -1 Then
             '*** trovo il pannello
-            FiltraDati(EcDitte.eArcDB.PannelliIsolanti, EcDitte.eArcTable.Elementi, eObjArchType, "@" & clsTabElementiStrutture.iKeyP & "@=" & vintCodPan, "")
+            FiltraDati(EcDitte.eArcDB.Pannelli, EcDitte.eArcTable.Elementi, eObjArchType, "@" & clsTabElementiStrutture.iKeyP & "@=" & vintCodPan, "")
             ' The panel row is copied into a hashtable here, so its values stay usable after the
             ' material lookup below moves the current record.
             objCurrentRec = LeggiDati()(0)
@@ -217,7 +217,7 @@ Public Module modStratigrafia
                         .CodDisegno = checkString(CurrentRecord(17))
                         ' The code is "e" or "u" according to the archive, followed by the
                         ' material key. CodPannello links the layer back to the panel code.
-                        .Codice = IIf(eObjArchType = EcDitte.eArcType.ECArcPredef, "e", "u") & checkInt(CurrentRecord(0))
+                        .Codice = IIf(eObjArchType = EcDitte.eArcType.EC, "e", "u") & checkInt(CurrentRecord(0))
                         .CodPannello = vobjMateriale.Codice
                         .Descrizione = checkString(CurrentRecord(2))
                         .NormaRif = checkString(CurrentRecord(20))
@@ -259,7 +259,7 @@ Public Module modStratigrafia
         UpdateDato(EcDitte.eArcDB.Strutture, EcDitte.eArcTable.Elementi, objCurrentRec, "@" & clsTabElementiStrutture.iKeyP & "@=" & vintStruttura)
         If Not vlstStrati Is Nothing AndAlso vlstStrati.Count > 0 AndAlso Not robjTabella Is Nothing Then
             '* elimino tutti il dettaglio
-            objConnection = IIf(vobjArcType = EcDitte.eArcType.ECArcPredef, ECConnection, USConnection)
+            objConnection = IIf(vobjArcType = EcDitte.eArcType.EC, ECConnection, USConnection)
             ' Every existing detail row of the structure is deleted and rewritten. With an empty
             ' list or no table this block is skipped, so the old rows stay while the thickness
             ' above is still updated.
@@ -599,9 +599,9 @@ Public Module modStratigrafia
         Dim objRet As Boolean = False
         Dim intArcIndex As Integer = 0
         '*** apro gli archivi 
-        intArcIndex = checkArcType(EcDitte.eArcType.USArcPredef, EcDitte.eArcDB.Strutture)
+        intArcIndex = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Strutture)
         If Not TabArchivi.ContainsKey(intArcIndex) Then
-            ApriArchivio(EcDitte.eArcDB.Strutture, EcDitte.eArcType.USArcPredef, eCodFinestra.Selezione, False)
+            ApriArchivio(EcDitte.eArcDB.Strutture, EcDitte.eArcType.US, eCodFinestra.Selezione, False)
         End If
         Dim objArcStrutture As clsArchivioStrutture = TabArchivi(intArcIndex)
         Dim objTabElementi As clsTabElementiStrutture = objArcStrutture.TabElementi
@@ -629,16 +629,16 @@ Public Module modStratigrafia
                 objTabEl = objArcStrutture.TrovaTabella(2)
                 ' The return value reflects the layer save only; the frequency inserts below do
                 ' not affect it. It stays False when the structure insert fails.
-                objRet = salvaListaStrati(intKeyElem, vdSpessore, EcDitte.eArcType.USArcPredef, vlstStrati, objTabEl, intElementCode)
+                objRet = salvaListaStrati(intKeyElem, vdSpessore, EcDitte.eArcType.US, vlstStrati, objTabEl, intElementCode)
                 '*** salvo Rw
                 If Not vhstFrequenzeRw Is Nothing AndAlso vhstFrequenzeRw.Count > 0 Then
                     vhstFrequenzeRw.Add(1, intKeyElem)
-                    InsertDato(EcDitte.eArcDB.Strutture, EcDitte.eArcTable.Frequenze, vhstFrequenzeRw)
+                    InsertDato(EcDitte.eArcDB.Strutture, EcDitte.eArcTable.Archivio, vhstFrequenzeRw)
                 End If
                 '*** salvo Lw
                 If Not vhstFrequenzeLw Is Nothing AndAlso vhstFrequenzeLw.Count > 0 Then
                     vhstFrequenzeLw.Add(1, intKeyElem)
-                    InsertDato(EcDitte.eArcDB.Strutture, EcDitte.eArcTable.Frequenze, vhstFrequenzeLw)
+                    InsertDato(EcDitte.eArcDB.Strutture, EcDitte.eArcTable.Archivio, vhstFrequenzeLw)
                 End If
             End If
         Else

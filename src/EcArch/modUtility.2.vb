@@ -39,7 +39,7 @@ Partial Public Module modUtility
     Dim objCol As Valvano.EcCtl.tCols
 
     ' Code 75 plus description 150 gives the same 225 visible width as the single-column layouts.
-    If vobjIdentifier.Archivio = Valvano.EcDitte.eArcDB.Clienti AndAlso vobjIdentifier.Tabella = Valvano.EcDitte.eArcTable.Anagrafica AndAlso (vobjIdentifier.Campo = 8 OrElse vobjIdentifier.Campo = 9) Then
+    If vobjIdentifier.Archivio = Valvano.EcDitte.eArcDB.Generatori AndAlso vobjIdentifier.Tabella = Valvano.EcDitte.eArcTable.Gruppi AndAlso (vobjIdentifier.Campo = 8 OrElse vobjIdentifier.Campo = 9) Then
       objCol = New Valvano.EcCtl.tCols
       objCol.Visible = 1
       objCol.Caption = My.Resources.strComboCodice
@@ -69,7 +69,7 @@ Partial Public Module modUtility
       objCol.Field = "Field03"
       vlstColonneCombo.Add(objCol)
 
-    ElseIf vobjIdentifier.Archivio = Valvano.EcDitte.eArcDB.Fornitori AndAlso vobjIdentifier.Tabella = Valvano.EcDitte.eArcTable.Anagrafica AndAlso vobjIdentifier.Campo = 26 Then
+    ElseIf vobjIdentifier.Archivio = Valvano.EcDitte.eArcDB.CompCentrale AndAlso vobjIdentifier.Tabella = Valvano.EcDitte.eArcTable.Gruppi AndAlso vobjIdentifier.Campo = 26 Then
       objCol = New Valvano.EcCtl.tCols
       objCol.Visible = 1
       objCol.Caption = ""

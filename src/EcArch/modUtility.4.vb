@@ -52,11 +52,11 @@ Partial Public Module modUtility
     ' its own Case under the right table; otherwise it silently gets the empty list.
     Select Case vintIDArch
 #Region "Hydra"
-      Case Valvano.EcDitte.eArcDB.Raccordi
+      Case Valvano.EcDitte.eArcDB.Collettori
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcCollTg.MateriaPrima
+              Case Valvano.EcDitte.eArcCollTg.Impiego
                 ' Within a field each value is a distinct power of two, so the options can be ORed
                 ' into one Integer and tested bit by bit.
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_01_0_05_00000001, My.Resources.strImpieghiDesc_01_0_05_00000001))
@@ -67,13 +67,13 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Bruciatori
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcBrucTg.Tipo
+              Case Valvano.EcDitte.eArcBrucTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_02_0_11_00000001, My.Resources.strImpieghiDesc_02_0_11_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_02_0_11_00000002, My.Resources.strImpieghiDesc_02_0_11_00000002))
               ' Combustibile lists the ten lowest bits plus 2^29, eleven options in all.
-              Case Valvano.EcDitte.eArcBrucTg.Combustibile
+              Case Valvano.EcDitte.eArcBrucTg.NomeCombustibile
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_02_0_12_00000001, My.Resources.strImpieghiDesc_02_0_12_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_02_0_12_00000002, My.Resources.strImpieghiDesc_02_0_12_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_02_0_12_00000004, My.Resources.strImpieghiDesc_02_0_12_00000004))
@@ -94,11 +94,11 @@ Partial Public Module modUtility
             End Select
         End Select
 
-      Case Valvano.EcDitte.eArcDB.ComponentiGenerici
+      Case Valvano.EcDitte.eArcDB.Generatori
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcGenTg.Costanti
+              Case Valvano.EcDitte.eArcGenTg.Combustibile
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_03_0_23_00000001, My.Resources.strImpieghiDesc_03_0_23_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_03_0_23_00000002, My.Resources.strImpieghiDesc_03_0_23_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_03_0_23_00000004, My.Resources.strImpieghiDesc_03_0_23_00000004))
@@ -115,9 +115,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Pompe
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcPompeTg.MNat
+              Case Valvano.EcDitte.eArcPompeTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_06_0_09_00000001, My.Resources.strImpieghiDesc_06_0_09_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_06_0_09_00000002, My.Resources.strImpieghiDesc_06_0_09_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_06_0_09_00000004, My.Resources.strImpieghiDesc_06_0_09_00000004))
@@ -127,9 +127,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Vasi
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcVasiTg.MateriaPrima
+              Case Valvano.EcDitte.eArcVasiTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_11_0_05_00000001, My.Resources.strImpieghiDesc_11_0_05_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_11_0_05_00000002, My.Resources.strImpieghiDesc_11_0_05_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_11_0_05_00000004, My.Resources.strImpieghiDesc_11_0_05_00000004))
@@ -138,9 +138,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.ValvoleIntercettazione
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcValvIntTg.Dimensione
+              Case Valvano.EcDitte.eArcValvIntTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_12_0_05_00000001, My.Resources.strImpieghiDesc_12_0_05_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_12_0_05_00000002, My.Resources.strImpieghiDesc_12_0_05_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_12_0_05_00000004, My.Resources.strImpieghiDesc_12_0_05_00000004))
@@ -149,21 +149,21 @@ Partial Public Module modUtility
             End Select
         End Select
 
-      Case Valvano.EcDitte.eArcDB.VentilConvettori
+      Case Valvano.EcDitte.eArcDB.VentilConv
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcVentilCTg.Carrozzeria
+              Case Valvano.EcDitte.eArcVentilCTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_14_0_13_00000001, My.Resources.strImpieghiDesc_14_0_13_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_14_0_13_00000002, My.Resources.strImpieghiDesc_14_0_13_00000002))
             End Select
         End Select
 
-      Case Valvano.EcDitte.eArcDB.ValvoleGenerici
+      Case Valvano.EcDitte.eArcDB.Valvole
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcValvGenTg.Rubinetto
+              Case Valvano.EcDitte.eArcValvGenTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_15_0_06_00000001, My.Resources.strImpieghiDesc_15_0_06_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_15_0_06_00000002, My.Resources.strImpieghiDesc_15_0_06_00000002))
             End Select
@@ -171,9 +171,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Riduttori
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcRiduttTg.Raccordo
+              Case Valvano.EcDitte.eArcRiduttTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_20_0_08_00000001, My.Resources.strImpieghiDesc_20_0_08_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_20_0_08_00000002, My.Resources.strImpieghiDesc_20_0_08_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_20_0_08_00000004, My.Resources.strImpieghiDesc_20_0_08_00000004))
@@ -182,17 +182,17 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Materiali
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcMatTg.Densita
+              Case Valvano.EcDitte.eArcMatGruppoTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_22_0_09_00000001, My.Resources.strImpieghiDesc_22_0_09_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_22_0_09_00000002, My.Resources.strImpieghiDesc_22_0_09_00000002))
             End Select
           ' Materiali has entries on a second table, Tc. Its resource names carry 1 in the second
           ' position, where the Tabella entries carry 0.
-          Case Valvano.EcDitte.eArcTable.Tc
+          Case Valvano.EcDitte.eArcTable.Elementi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcMatTi.Emissivita
+              Case Valvano.EcDitte.eArcMatTi.enuImpiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_22_1_27_00000001, My.Resources.strImpieghiDesc_22_1_27_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_22_1_27_00000002, My.Resources.strImpieghiDesc_22_1_27_00000002))
             End Select
@@ -200,9 +200,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Strutture
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcStrutTg.SpessVetroEnergivoro
+              Case Valvano.EcDitte.eArcStrutTg.Cat
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_23_0_06_00000001, My.Resources.strImpieghiDesc_23_0_06_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_23_0_06_00000002, My.Resources.strImpieghiDesc_23_0_06_00000002))
             End Select
@@ -210,9 +210,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Sprinkler
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcSprinkTg.Modello
+              Case Valvano.EcDitte.eArcSprinkTg.Impiego
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_26_0_06_00000001, My.Resources.strImpieghiDesc_26_0_06_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_26_0_06_00000002, My.Resources.strImpieghiDesc_26_0_06_00000002))
             End Select
@@ -220,23 +220,23 @@ Partial Public Module modUtility
 
       ' Each of the three Tabella fields here mixes low bits with 2^30. They are separate fields,
       ' so equal values in different fields do not clash.
-      Case Valvano.EcDitte.eArcDB.Anagrafica
+      Case Valvano.EcDitte.eArcDB.Anagrafiche
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcAnagrafTg.c_Edificio
+              Case Valvano.EcDitte.eArcAnagrafTg.TipoDitta
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_29_0_02_00000001, My.Resources.strImpieghiDesc_29_0_02_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_29_0_02_00000002, My.Resources.strImpieghiDesc_29_0_02_00000002))
                 ' 1073741824 is 2^30, hex 40000000, the highest flag used anywhere here. It still
                 ' fits a positive Integer. 2^31 would not, because Integer tops out at 2147483647.
                 GetImpieghiListValues.Add(New clsImpiegoItem(1073741824, My.Resources.strImpieghiVal_29_0_02_40000000, My.Resources.strImpieghiDesc_29_0_02_40000000))
-              Case Valvano.EcDitte.eArcAnagrafTg.c_Giacenza
+              Case Valvano.EcDitte.eArcAnagrafTg.Settore
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_29_0_16_00000001, My.Resources.strImpieghiDesc_29_0_16_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_29_0_16_00000002, My.Resources.strImpieghiDesc_29_0_16_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_29_0_16_00000004, My.Resources.strImpieghiDesc_29_0_16_00000004))
                 GetImpieghiListValues.Add(New clsImpiegoItem(8, My.Resources.strImpieghiVal_29_0_16_00000008, My.Resources.strImpieghiDesc_29_0_16_00000008))
                 GetImpieghiListValues.Add(New clsImpiegoItem(1073741824, My.Resources.strImpieghiVal_29_0_16_40000000, My.Resources.strImpieghiDesc_29_0_16_40000000))
-              Case Valvano.EcDitte.eArcAnagrafTg.Riscaldamento
+              Case Valvano.EcDitte.eArcAnagrafTg.AbilImpiantiLettere
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_29_0_23_00000001, My.Resources.strImpieghiDesc_29_0_23_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_29_0_23_00000002, My.Resources.strImpieghiDesc_29_0_23_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_29_0_23_00000004, My.Resources.strImpieghiDesc_29_0_23_00000004))
@@ -245,11 +245,11 @@ Partial Public Module modUtility
                 GetImpieghiListValues.Add(New clsImpiegoItem(32, My.Resources.strImpieghiVal_29_0_23_00000020, My.Resources.strImpieghiDesc_29_0_23_00000020))
                 GetImpieghiListValues.Add(New clsImpiegoItem(64, My.Resources.strImpieghiVal_29_0_23_00000040, My.Resources.strImpieghiDesc_29_0_23_00000040))
             End Select
-          ' Like Materiali, Anagrafica has a second table, Ti, and its resource names likewise
+          ' Like Materiali, Anagrafiche has a second table, Ti, and its resource names likewise
           ' carry 1 in the second position.
-          Case Valvano.EcDitte.eArcTable.Ti
+          Case Valvano.EcDitte.eArcTable.Elementi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcAnagrafTi.c_Zona
+              Case Valvano.EcDitte.eArcAnagrafTi.Settore
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_29_1_18_00000001, My.Resources.strImpieghiDesc_29_1_18_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_29_1_18_00000002, My.Resources.strImpieghiDesc_29_1_18_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_29_1_18_00000004, My.Resources.strImpieghiDesc_29_1_18_00000004))
@@ -258,17 +258,17 @@ Partial Public Module modUtility
             End Select
         End Select
 
-      ' Costanti here uses the same flag values as Costanti in ComponentiGenerici. The resource
+      ' Costanti here uses the same flag values as Costanti in Generatori. The resource
       ' strings are its own, so the labels may differ between the two archives.
       Case Valvano.EcDitte.eArcDB.PompeCalore
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcPompeCaloreTg.Compressore
+              Case Valvano.EcDitte.eArcPompeCaloreTg.Servizio
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_31_0_03_00000001, My.Resources.strImpieghiDesc_31_0_03_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_31_0_03_00000002, My.Resources.strImpieghiDesc_31_0_03_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_31_0_03_00000004, My.Resources.strImpieghiDesc_31_0_03_00000004))
-              Case Valvano.EcDitte.eArcPompeCaloreTg.Costanti
+              Case Valvano.EcDitte.eArcPompeCaloreTg.Combustibile
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_31_0_06_00000001, My.Resources.strImpieghiDesc_31_0_06_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_31_0_06_00000002, My.Resources.strImpieghiDesc_31_0_06_00000002))
                 GetImpieghiListValues.Add(New clsImpiegoItem(4, My.Resources.strImpieghiVal_31_0_06_00000004, My.Resources.strImpieghiDesc_31_0_06_00000004))
@@ -285,9 +285,9 @@ Partial Public Module modUtility
 
       Case Valvano.EcDitte.eArcDB.Finestre
         Select Case vintIDTable
-          Case Valvano.EcDitte.eArcTable.Tabella
+          Case Valvano.EcDitte.eArcTable.Gruppi
             Select Case vintIDCombo
-              Case Valvano.EcDitte.eArcFinestreTg.SpessVetroTipico
+              Case Valvano.EcDitte.eArcFinestreTg.Impieghi
                 GetImpieghiListValues.Add(New clsImpiegoItem(1, My.Resources.strImpieghiVal_32_0_06_00000001, My.Resources.strImpieghiDesc_32_0_06_00000001))
                 GetImpieghiListValues.Add(New clsImpiegoItem(2, My.Resources.strImpieghiVal_32_0_06_00000002, My.Resources.strImpieghiDesc_32_0_06_00000002))
             End Select

@@ -278,15 +278,15 @@ Partial Public Module modUtility
     ''' archive first if it is not in TabArchivi, and leaves the filter in place afterwards.
     ''' </summary>
     Friend Function IsSpessoreIsolanteLibero(ByVal vintCodIsol As Integer) As Boolean
-        Dim lintKey As Integer = checkArcType(eArcType.Valvano, eArcDB.DB_Spessori)
+        Dim lintKey As Integer = checkArcType(eArcType.EC, eArcDB.Isolanti)
         Dim lobjSpess As clsArchivioIsolanti
         Dim lblnLibero As Boolean
         If TabArchivi.ContainsKey(lintKey) = False Then
-            ApriArchivio(eArcDB.DB_Spessori, eArcType.Valvano, eCodFinestra.Selezione, False)
+            ApriArchivio(eArcDB.Isolanti, eArcType.EC, eCodFinestra.Selezione, False)
         End If
         lobjSpess = CType(TabArchivi(lintKey), clsArchivioIsolanti)
 
-        FiltraDati(eArcDB.DB_Spessori, 2, eArcType.Valvano, "Pagina=" & Valvano.EcDataObj.SqlFormatField(vintCodIsol, VariantType.Integer), "")
+        FiltraDati(eArcDB.Isolanti, 2, eArcType.EC, "Pagina=" & Valvano.EcDataObj.SqlFormatField(vintCodIsol, VariantType.Integer), "")
 
         ' CurrentRecord is read right after FiltraDati, so the filter call must stay before this
         ' line.

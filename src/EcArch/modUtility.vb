@@ -9,7 +9,7 @@ Partial Public Module modUtility
 
         ' Returns a 19-slot map for one archive and one table view. Each slot index is a standard
         ' data field, and each value is the column position of that field, or -10 when the archive
-        ' has no such field. For example, for coloreMuro in the FORM view slot 3 holds 10 and slot
+        ' has no such field. For example, for Bocchette in the FORM view slot 3 holds 10 and slot
         ' 4 holds -10: the slot 3 field is read from column 10 and the slot 4 field is skipped.
         ' Upper bound 18 gives 19 elements, indices 0 to 18, all starting at 0. A new array is
         ' built on every call, so a caller can change the result without affecting later calls.
@@ -20,21 +20,21 @@ Partial Public Module modUtility
         ' The starting value is 0, not -10, so a slot a branch leaves unassigned points at column
         ' 0 instead of reading as absent. That is why each branch writes all 19 slots. An archive
         ' with no Case here returns 19 zeros. So does a listed archive asked for any view other
-        ' than ANAG or FORM, and so does copertura asked for FORM, since it has only an ANAG
+        ' than ANAG or FORM, and so does Ditte asked for FORM, since it has only an ANAG
         ' branch.
         Select Case vobjArchivio
 
             ' Each archive uses different column layouts for its two views, so one slot usually
             ' maps to two different columns. Here slot 8 is 17 in ANAG and 20 in FORM.
-            Case Valvano.EcDitte.eArcDB.vetroCamera
+            Case Valvano.EcDitte.eArcDB.Anagrafiche
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         ' Slot 0 is 0 in every branch of both views. Slot 4 is -10 in every
                         ' branch, so any archive listed here reports that field as absent.
                         intArray(0) = 0
                         ' -10 is the absence marker used throughout. In ANAG, slot 1 holds -10
-                        ' only for vetroCamera. The other ANAG branches put -1, -2 or -3 there,
-                        ' except copertura, which leaves it at 0. These values are not the marker,
+                        ' only for Anagrafiche. The other ANAG branches put -1, -2 or -3 there,
+                        ' except Ditte, which leaves it at 0. These values are not the marker,
                         ' so testing slot 1 for exactly -10 and testing it for any negative value
                         ' give different answers.
                         intArray(1) = -10
@@ -62,12 +62,12 @@ Partial Public Module modUtility
                         intArray(17) = -10
                         intArray(18) = -10
                     ' In FORM, slots 2 and 13 are -10 for every archive. In ANAG, slot 2 is set in
-                    ' every branch, and slot 13 in every branch except copertura. The fields in
+                    ' every branch, and slot 13 in every branch except Ditte. The fields in
                     ' those two slots can only be reached through the ANAG view.
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
-                        ' vetroCamera in FORM maps only slots 0, 1 and 8, so every other field is
+                        ' Anagrafiche in FORM maps only slots 0, 1 and 8, so every other field is
                         ' absent in this view.
                         intArray(8) = 20
                         intArray(3) = -10
@@ -88,10 +88,10 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' coloreMuro uses columns 0 to 10 in ANAG and 0 to 20 in FORM.
-            Case Valvano.EcDitte.eArcDB.coloreMuro
+            ' Bocchette uses columns 0 to 10 in ANAG and 0 to 20 in FORM.
+            Case Valvano.EcDitte.eArcDB.Bocchette
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -101,7 +101,7 @@ Partial Public Module modUtility
                         intArray(6) = -10
                         intArray(7) = -10
                         intArray(9) = 7
-                        ' Slot 11 is set in ANAG only for coloreMuro. Every other ANAG branch
+                        ' Slot 11 is set in ANAG only for Bocchette. Every other ANAG branch
                         ' marks it -10.
                         intArray(11) = 2
                         intArray(10) = -10
@@ -117,7 +117,7 @@ Partial Public Module modUtility
                         intArray(16) = 8
                         intArray(17) = 9
                         intArray(18) = 10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 8
@@ -141,12 +141,12 @@ Partial Public Module modUtility
                         intArray(18) = 20
                 End Select
 
-            Case Valvano.EcDitte.eArcDB.serraCopertura
+            Case Valvano.EcDitte.eArcDB.Bruciatori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
-                        ' -2 in ANAG slot 1 is used by serraCopertura, tipoMuro, solaio, curvatura
-                        ' and scarichi. It is distinct both from the -1 used by most archives and
+                        ' -2 in ANAG slot 1 is used by Bruciatori, CompCentrale, Generatori, Tubi
+                        ' and Vari. It is distinct both from the -1 used by most archives and
                         ' from the -10 marker.
                         intArray(1) = -2
                         intArray(2) = 1
@@ -166,11 +166,11 @@ Partial Public Module modUtility
                         intArray(16) = 14
                         intArray(17) = 15
                         intArray(18) = 16
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         ' In this FORM layout slot 1 is column 9, and column 1 belongs to slot 11.
-                        ' Many FORM layouts do the same (tipoMuro, solaio, doppioVetro,
-                        ' tendaEsterna and others), so column 1 is not always the slot 1 field.
+                        ' Many FORM layouts do the same (CompCentrale, Generatori, Pannelli,
+                        ' Pompe and others), so column 1 is not always the slot 1 field.
                         intArray(1) = 9
                         intArray(8) = 6
                         intArray(3) = 8
@@ -191,9 +191,9 @@ Partial Public Module modUtility
                         intArray(18) = 20
                 End Select
 
-            Case Valvano.EcDitte.eArcDB.fattoreCorrezioneSerra
+            Case Valvano.EcDitte.eArcDB.Collettori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -204,8 +204,8 @@ Partial Public Module modUtility
                         intArray(7) = -10
                         intArray(9) = 5
                         intArray(11) = -10
-                        ' ANAG slot 10 is set only here (column 6), in coloreVetro and in
-                        ' interposta.
+                        ' ANAG slot 10 is set only here (column 6), in PannSoffitto and in
+                        ' PompeCalore.
                         intArray(10) = 6
                         intArray(8) = -10
                         intArray(12) = -10
@@ -215,9 +215,9 @@ Partial Public Module modUtility
                         intArray(16) = 7
                         intArray(17) = 8
                         intArray(18) = 9
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
-                        ' No slot in this FORM layout maps to column 1, and finestra's FORM layout
+                        ' No slot in this FORM layout maps to column 1, and Isolanti's FORM layout
                         ' is the same. A column can therefore be skipped entirely by the map.
                         intArray(1) = 12
                         intArray(8) = 9
@@ -239,10 +239,10 @@ Partial Public Module modUtility
                         intArray(18) = 26
                 End Select
 
-            ' strato has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.strato
+            ' Antincendio has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.Antincendio
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -262,7 +262,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 8
@@ -272,7 +272,7 @@ Partial Public Module modUtility
                         intArray(6) = 14
                         intArray(7) = 15
                         intArray(9) = -10
-                        ' strato in FORM gives columns 2 and 3 to slots 10 and 11 and starts slot
+                        ' Antincendio in FORM gives columns 2 and 3 to slots 10 and 11 and starts slot
                         ' 8 at column 8.
                         intArray(11) = 3
                         intArray(10) = 2
@@ -286,11 +286,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' tipoMuro is the only archive whose ANAG columns reach higher (up to 32) than its
+            ' CompCentrale is the only archive whose ANAG columns reach higher (up to 32) than its
             ' FORM columns (up to 26).
-            Case Valvano.EcDitte.eArcDB.tipoMuro
+            Case Valvano.EcDitte.eArcDB.CompCentrale
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -2
                         intArray(2) = 1
@@ -312,7 +312,7 @@ Partial Public Module modUtility
                         intArray(16) = 30
                         intArray(17) = 31
                         intArray(18) = 32
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 13
                         intArray(8) = 15
@@ -328,7 +328,7 @@ Partial Public Module modUtility
                         intArray(12) = 16
                         intArray(13) = -10
                         ' In FORM, slots 14 and 15 are not paired. Here slot 14 is absent while
-                        ' slot 15 is column 17, and lucernario and vetroCamera also leave slot 14
+                        ' slot 15 is column 17, and Materiali and Anagrafiche also leave slot 14
                         ' absent.
                         intArray(14) = -10
                         intArray(15) = 17
@@ -337,10 +337,10 @@ Partial Public Module modUtility
                         intArray(18) = 26
                 End Select
 
-            ' campoParticolare has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.campoParticolare
+            ' CompL46 has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.CompL46
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -360,7 +360,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 5
@@ -382,12 +382,12 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' copertura has only an ANAG branch. A FORM request for this archive returns 19 zeros.
-            Case Valvano.EcDitte.eArcDB.copertura
+            ' Ditte has only an ANAG branch. A FORM request for this archive returns 19 zeros.
+            Case Valvano.EcDitte.eArcDB.Ditte
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         ' Slot 1 is not assigned in this branch and keeps its starting value 0,
-                        ' not -10. Like vetroCamera, this layout sets slot 8 and leaves slot 5 at
+                        ' not -10. Like Anagrafiche, this layout sets slot 8 and leaves slot 5 at
                         ' -10. It is the only ANAG layout that also leaves slot 13 at -10.
                         intArray(0) = 0
                         intArray(2) = 1
@@ -409,10 +409,10 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' formazioneSolaio uses columns 0 to 6 in ANAG and 0 to 24 in FORM.
-            Case Valvano.EcDitte.eArcDB.formazioneSolaio
+            ' Finestre uses columns 0 to 6 in ANAG and 0 to 24 in FORM.
+            Case Valvano.EcDitte.eArcDB.Finestre
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -432,10 +432,10 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
-                        ' formazioneSolaio in FORM leaves slots 6, 7, 10 and 11 absent.
+                        ' Finestre in FORM leaves slots 6, 7, 10 and 11 absent.
                         intArray(8) = 16
                         intArray(3) = 18
                         intArray(4) = -10
@@ -455,11 +455,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' solaio spans columns 0 to 27 in ANAG and 0 to 49 in FORM. Apart from interposta, it
+            ' Generatori spans columns 0 to 27 in ANAG and 0 to 49 in FORM. Apart from PompeCalore, it
             ' has the widest layout here.
-            Case Valvano.EcDitte.eArcDB.solaio
+            Case Valvano.EcDitte.eArcDB.Generatori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -2
                         intArray(2) = 1
@@ -479,7 +479,7 @@ Partial Public Module modUtility
                         intArray(16) = 25
                         intArray(17) = 26
                         intArray(18) = 27
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         ' Column 1 belongs to slot 11 in this FORM layout, and slot 1 sits at
                         ' column 31.
@@ -503,10 +503,10 @@ Partial Public Module modUtility
                         intArray(18) = 49
                 End Select
 
-            ' telaio has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.telaio
+            ' Idranti has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.Idranti
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -526,7 +526,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 13
@@ -548,10 +548,10 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' finestra uses columns 0 to 5 in ANAG and 0 to 19 in FORM.
-            Case Valvano.EcDitte.eArcDB.finestra
+            ' Isolanti uses columns 0 to 5 in ANAG and 0 to 19 in FORM.
+            Case Valvano.EcDitte.eArcDB.Isolanti
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -571,7 +571,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         ' Slot 3 (column 5) comes before slot 1 (column 6) in this FORM layout.
                         intArray(1) = 6
@@ -594,10 +594,10 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' lucernario has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.lucernario
+            ' Materiali has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.Materiali
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -617,7 +617,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 21
@@ -641,10 +641,10 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' doppioVetro uses columns 0 to 6 in ANAG and 0 to 23 in FORM.
-            Case Valvano.EcDitte.eArcDB.doppioVetro
+            ' Pannelli uses columns 0 to 6 in ANAG and 0 to 23 in FORM.
+            Case Valvano.EcDitte.eArcDB.Pannelli
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -664,7 +664,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 14
                         intArray(8) = 11
@@ -686,11 +686,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' deltaT carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 20 to 22 in
+            ' PannelliFoto carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 20 to 22 in
             ' FORM.
-            Case Valvano.EcDitte.eArcDB.deltaT
+            Case Valvano.EcDitte.eArcDB.PannelliFoto
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -710,7 +710,7 @@ Partial Public Module modUtility
                         intArray(16) = 9
                         intArray(17) = 10
                         intArray(18) = 11
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 6
@@ -732,11 +732,11 @@ Partial Public Module modUtility
                         intArray(18) = 22
                 End Select
 
-            ' PHPP carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 25 to 27 in
+            ' Pannelli_Solari carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 25 to 27 in
             ' FORM.
-            Case Valvano.EcDitte.eArcDB.PHPP
+            Case Valvano.EcDitte.eArcDB.Pannelli_Solari
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -756,7 +756,7 @@ Partial Public Module modUtility
                         intArray(16) = 9
                         intArray(17) = 10
                         intArray(18) = 11
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 11
@@ -778,10 +778,10 @@ Partial Public Module modUtility
                         intArray(18) = 27
                 End Select
 
-            ' coloreVetro uses columns 0 to 7 in ANAG and 0 to 37 in FORM.
-            Case Valvano.EcDitte.eArcDB.coloreVetro
+            ' PannSoffitto uses columns 0 to 7 in ANAG and 0 to 37 in FORM.
+            Case Valvano.EcDitte.eArcDB.PannSoffitto
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -803,7 +803,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         ' In this FORM layout only columns 0, 1, 2, 29 and 31 to 37 are
@@ -827,11 +827,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' vettoCameraIns has no slots 16 to 18, and in FORM it also leaves slots 6, 7, 10 and
+            ' Piccoli_Elementi has no slots 16 to 18, and in FORM it also leaves slots 6, 7, 10 and
             ' 11 absent.
-            Case Valvano.EcDitte.eArcDB.vettoCameraIns
+            Case Valvano.EcDitte.eArcDB.Piccoli_Elementi
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -851,7 +851,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 10
@@ -873,11 +873,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' tendaEsterna carries slots 16 to 18 in both views: columns 10 to 12 in ANAG and 20
+            ' Pompe carries slots 16 to 18 in both views: columns 10 to 12 in ANAG and 20
             ' to 22 in FORM.
-            Case Valvano.EcDitte.eArcDB.tendaEsterna
+            Case Valvano.EcDitte.eArcDB.Pompe
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -897,7 +897,7 @@ Partial Public Module modUtility
                         intArray(16) = 10
                         intArray(17) = 11
                         intArray(18) = 12
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 8
                         intArray(8) = 5
@@ -919,10 +919,10 @@ Partial Public Module modUtility
                         intArray(18) = 22
                 End Select
 
-            ' interposta uses columns up to 17 in ANAG but up to 97 in FORM.
-            Case Valvano.EcDitte.eArcDB.interposta
+            ' PompeCalore uses columns up to 17 in ANAG but up to 97 in FORM.
+            Case Valvano.EcDitte.eArcDB.PompeCalore
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -933,7 +933,7 @@ Partial Public Module modUtility
                         intArray(7) = -10
                         intArray(9) = 12
                         intArray(11) = -10
-                        ' ANAG slot 10 is column 2 here, as in coloreVetro.
+                        ' ANAG slot 10 is column 2 here, as in PannSoffitto.
                         intArray(10) = 2
                         intArray(8) = -10
                         intArray(12) = -10
@@ -943,7 +943,7 @@ Partial Public Module modUtility
                         intArray(16) = 15
                         intArray(17) = 16
                         intArray(18) = 17
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 18
@@ -968,11 +968,11 @@ Partial Public Module modUtility
                         intArray(18) = 97
                 End Select
 
-            ' superficieRaccordo carries slots 16 to 18 in both views: columns 14 to 16 in ANAG
+            ' Radiatori carries slots 16 to 18 in both views: columns 14 to 16 in ANAG
             ' and 27 to 29 in FORM.
-            Case Valvano.EcDitte.eArcDB.superficieRaccordo
+            Case Valvano.EcDitte.eArcDB.Radiatori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -992,7 +992,7 @@ Partial Public Module modUtility
                         intArray(16) = 14
                         intArray(17) = 15
                         intArray(18) = 16
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 17
                         intArray(8) = 14
@@ -1014,10 +1014,10 @@ Partial Public Module modUtility
                         intArray(18) = 29
                 End Select
 
-            ' isolanteOpaco has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.isolanteOpaco
+            ' Refrigeratori has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.Refrigeratori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1037,7 +1037,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 13
                         intArray(8) = 10
@@ -1061,11 +1061,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' campionamento carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 22
+            ' Riduttori carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 22
             ' to 24 in FORM.
-            Case Valvano.EcDitte.eArcDB.campionamento
+            Case Valvano.EcDitte.eArcDB.Riduttori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1085,7 +1085,7 @@ Partial Public Module modUtility
                         intArray(16) = 9
                         intArray(17) = 10
                         intArray(18) = 11
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 11
@@ -1109,11 +1109,11 @@ Partial Public Module modUtility
                         intArray(18) = 24
                 End Select
 
-            ' staffe carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 29 to 31 in
+            ' Scambiatori carries slots 16 to 18 in both views: columns 9 to 11 in ANAG and 29 to 31 in
             ' FORM.
-            Case Valvano.EcDitte.eArcDB.staffe
+            Case Valvano.EcDitte.eArcDB.Scambiatori
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1133,7 +1133,7 @@ Partial Public Module modUtility
                         intArray(16) = 9
                         intArray(17) = 10
                         intArray(18) = 11
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 14
                         intArray(8) = 11
@@ -1155,10 +1155,10 @@ Partial Public Module modUtility
                         intArray(18) = 31
                 End Select
 
-            ' KrKr has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.KrKr
+            ' Sprinkler has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.Sprinkler
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1178,7 +1178,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 12
@@ -1201,9 +1201,9 @@ Partial Public Module modUtility
                 End Select
 
             ' tubi has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.tubi
+            Case Valvano.EcDitte.eArcDB.Strutture
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1212,7 +1212,7 @@ Partial Public Module modUtility
                         intArray(5) = 8
                         intArray(6) = -10
                         intArray(7) = -10
-                        ' Apart from vetroCamera and copertura, this is the only ANAG layout that
+                        ' Apart from Anagrafiche and Ditte, this is the only ANAG layout that
                         ' leaves slot 9 absent.
                         intArray(9) = -10
                         intArray(11) = -10
@@ -1225,7 +1225,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 1
                         intArray(8) = 13
@@ -1249,11 +1249,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' curvatura breaks the usual ANAG pattern: slot 2 is 14 rather than 1, slot 9 is 2,
+            ' Tubi breaks the usual ANAG pattern: slot 2 is 14 rather than 1, slot 9 is 2,
             ' and slot 8 is set.
-            Case Valvano.EcDitte.eArcDB.curvatura
+            Case Valvano.EcDitte.eArcDB.Tubi
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -2
                         intArray(2) = 14
@@ -1265,7 +1265,7 @@ Partial Public Module modUtility
                         intArray(9) = 2
                         intArray(11) = -10
                         intArray(10) = -10
-                        ' ANAG slot 8 is set only here, in vetroCamera and in copertura. All other
+                        ' ANAG slot 8 is set only here, in Anagrafiche and in Ditte. All other
                         ' ANAG layouts mark it -10.
                         intArray(8) = 12
                         intArray(12) = -10
@@ -1275,7 +1275,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 15
                         intArray(8) = 7
@@ -1297,10 +1297,10 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' riduzione has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.riduzione
+            ' UTA has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.UTA
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1320,7 +1320,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 15
                         intArray(8) = 12
@@ -1342,11 +1342,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' rubinetti carries slots 16 to 18 in both views: columns 8 to 10 in ANAG and 39 to 41
+            ' Valvole carries slots 16 to 18 in both views: columns 8 to 10 in ANAG and 39 to 41
             ' in FORM.
-            Case Valvano.EcDitte.eArcDB.rubinetti
+            Case Valvano.EcDitte.eArcDB.Valvole
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         ' -3 in ANAG slot 1 appears only here, and slot 2 is column 3 rather than
                         ' 1.
@@ -1368,7 +1368,7 @@ Partial Public Module modUtility
                         intArray(16) = 8
                         intArray(17) = 9
                         intArray(18) = 10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 17
                         intArray(8) = 14
@@ -1392,11 +1392,11 @@ Partial Public Module modUtility
                         intArray(18) = 41
                 End Select
 
-            ' equivalenzeTubi carries slots 16 to 18 in both views: columns 6 to 8 in ANAG and 28
+            ' ValvoleIntercettazione carries slots 16 to 18 in both views: columns 6 to 8 in ANAG and 28
             ' to 30 in FORM.
-            Case Valvano.EcDitte.eArcDB.equivalenzeTubi
+            Case Valvano.EcDitte.eArcDB.ValvoleIntercettazione
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1416,7 +1416,7 @@ Partial Public Module modUtility
                         intArray(16) = 6
                         intArray(17) = 7
                         intArray(18) = 8
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 18
                         intArray(8) = 15
@@ -1438,11 +1438,11 @@ Partial Public Module modUtility
                         intArray(18) = 30
                 End Select
 
-            ' acqua carries slots 16 to 18 in both views: columns 6 to 8 in ANAG and 29 to 31 in
+            ' ValvoleSicurezza carries slots 16 to 18 in both views: columns 6 to 8 in ANAG and 29 to 31 in
             ' FORM.
-            Case Valvano.EcDitte.eArcDB.acqua
+            Case Valvano.EcDitte.eArcDB.ValvoleSicurezza
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1462,7 +1462,7 @@ Partial Public Module modUtility
                         intArray(16) = 6
                         intArray(17) = 7
                         intArray(18) = 8
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 16
                         intArray(8) = 13
@@ -1484,10 +1484,10 @@ Partial Public Module modUtility
                         intArray(18) = 31
                 End Select
 
-            ' scarichi has no slots 16 to 18 in either view.
-            Case Valvano.EcDitte.eArcDB.scarichi
+            ' Vari has no slots 16 to 18 in either view.
+            Case Valvano.EcDitte.eArcDB.Vari
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         ' Slot 2 is column 2 here rather than 1, and column 1 maps to no slot in
                         ' this ANAG layout.
@@ -1509,7 +1509,7 @@ Partial Public Module modUtility
                         intArray(16) = -10
                         intArray(17) = -10
                         intArray(18) = -10
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 13
                         intArray(8) = 10
@@ -1531,11 +1531,11 @@ Partial Public Module modUtility
                         intArray(18) = -10
                 End Select
 
-            ' terreno carries slots 16 to 18 in both views: columns 6 to 8 in ANAG and 23 to 25 in
+            ' Vasi carries slots 16 to 18 in both views: columns 6 to 8 in ANAG and 23 to 25 in
             ' FORM.
-            Case Valvano.EcDitte.eArcDB.terreno
+            Case Valvano.EcDitte.eArcDB.Vasi
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1555,7 +1555,7 @@ Partial Public Module modUtility
                         intArray(16) = 6
                         intArray(17) = 7
                         intArray(18) = 8
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         intArray(1) = 14
                         intArray(8) = 11
@@ -1577,11 +1577,11 @@ Partial Public Module modUtility
                         intArray(18) = 25
                 End Select
 
-            ' pittura carries slots 16 to 18 in both views: columns 15 to 17 in ANAG and 39 to 41
+            ' VentilConv carries slots 16 to 18 in both views: columns 15 to 17 in ANAG and 39 to 41
             ' in FORM.
-            Case Valvano.EcDitte.eArcDB.pittura
+            Case Valvano.EcDitte.eArcDB.VentilConv
                 Select Case vobjTable
-                    Case Valvano.EcDitte.eArcTable.ANAG
+                    Case Valvano.EcDitte.eArcTable.Gruppi
                         intArray(0) = 0
                         intArray(1) = -1
                         intArray(2) = 1
@@ -1601,7 +1601,7 @@ Partial Public Module modUtility
                         intArray(16) = 15
                         intArray(17) = 16
                         intArray(18) = 17
-                    Case Valvano.EcDitte.eArcTable.FORM
+                    Case Valvano.EcDitte.eArcTable.Elementi
                         intArray(0) = 0
                         ' In this FORM layout slot 1 is column 28 and column 1 belongs to slot 11.
                         ' Columns 2 to 24 map to no slot.

@@ -129,7 +129,7 @@ Friend MustInherit Class clsGenericArchive
             ' writable.
             Dim bRet As Boolean = True
 
-            If Not Me.meTipoArc = Global.Valvano.EcDitte.eArcType.Temporaneo Then
+            If Not Me.meTipoArc = Global.Valvano.EcDitte.eArcType.EC Then
                 If mobjTipoFinestra = eCodFinestra.Gestione OrElse mobjTipoFinestra = eCodFinestra.GestioneDitta Then
                     bRet = Me.mblnAllReadOnly
                 End If

@@ -8,7 +8,7 @@ Friend Class clsTabElementiPannFotoVol
     Inherits clsGenericElementsTable
 
     Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Valvano, eArcTable.PannelliFotovoltaici, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.PannelliFoto, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
 #Region "OVERLOADS"
@@ -42,7 +42,7 @@ Friend Class clsTabElementiPannFotoVol
         mobjCaratterizzazione.Add(CInt(eArcPannFotTi.Schema03), New TabHelper("Schema03", VariantType.String, False, False, False))
         ' Columns are built from the entries registered above, so every entry must be added before
         ' this call.
-        createCols(eArcDB.Valvano, eArcTable.PannelliFotovoltaici)
+        createCols(eArcDB.PannelliFoto, eArcTable.Elementi)
     End Sub
 
     Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
@@ -109,7 +109,7 @@ Friend Class clsTabElementiPannFotoVol
         Dati = SelectDato(Chiave)(0)
         ' The detail mode follows DataBase.Valvano, so the same form opens as built-in or user
         ' data.
-        objDettagliForm = New frmDettagliElemento(eArcDB.Valvano, mobjCaratterizzazione, Dati, IIf(DataBase.Valvano = True, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        objDettagliForm = New frmDettagliElemento(eArcDB.PannelliFoto, mobjCaratterizzazione, Dati, IIf(DataBase.Valvano = True, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
         ' True only when the dialog returns OK and the archive is writable. A read-only archive
         ' never reports a change, even after OK.
         If objDettagliForm.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then result = True
@@ -129,8 +129,8 @@ Friend Class clsTabElementiPannFotoVol
             ' Code and group are set before the dialog opens, so the form shows them and the
             ' insert carries them even if the user never edits them.
             Dati.Item(CInt(eArcPannFotTi.Codice)) = Chiave
-            Dati.Item(CInt(eArcPannFotTi.IDGruppo)) = vintIDGruppo
-            objDettagliForm = New frmDettagliElemento(eArcDB.Valvano, mobjCaratterizzazione, Dati, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            Dati.Item(CInt(eArcPannFotTi.Pagina)) = vintIDGruppo
+            objDettagliForm = New frmDettagliElemento(eArcDB.PannelliFoto, mobjCaratterizzazione, Dati, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If objDettagliForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The form values are copied into a new table before the insert and the view
                 ' update use them.
@@ -153,13 +153,13 @@ Friend Class clsTabElementiPannFotoVol
                 Dim strCodice As String = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & " where codice=" & checkInt(vobjROw.Cells(CType(mobjCaratterizzazione(CInt(eArcPannFotTi.Codice)), TabHelper).Position).Value).ToString, 0, VariantType.String))
                 StandardViewCommands(modConstants.eViewCommand.Ambienti, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, strCodice, "", Nothing, -100)
             Case eArcPannFotTi.PathFileIMG 'Immagini
-                StandardViewCommands(modConstants.eViewCommand.Immagini, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name, "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name, "", Nothing, -100)
             Case eArcPannFotTi.Note 'Pulsante per MultiLine
-                StandardViewCommands(modConstants.eViewCommand.MultiLine, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Note, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, "", "", Nothing, -100)
             Case eArcPannFotTi.Scheda
-                StandardViewCommands(modConstants.eViewCommand.LoadDocument, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Scheda, vintCampo, eArcPannFotTi.AltroAmbiente, vobjROw, "", "", Nothing, -100)
             Case eArcPannFotTi.Schema01 'Immagine
-                StandardViewCommands(modConstants.eViewCommand.LoadSchema, vintCampo, -1, vobjROw, "", "", Nothing, -100)
+                StandardViewCommands(modConstants.eViewCommand.Schemi, vintCampo, -1, vobjROw, "", "", Nothing, -100)
         End Select
     End Sub
 

@@ -9,7 +9,7 @@ Namespace EcArch
         Inherits clsGenericElementsTable
 
         Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-            MyBase.New(Valvano.EcDitte.eArcDB.PannelliSolari, Valvano.EcDitte.eArcTable.Pannelli, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+            MyBase.New(Valvano.EcDitte.eArcDB.Pannelli_Solari, Valvano.EcDitte.eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
         End Sub
 
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
@@ -51,7 +51,7 @@ Namespace EcArch
 
             ' Runs after every entry above has been added, so the columns are built from the
             ' complete map.
-            createCols(Valvano.EcDitte.eArcDB.PannelliSolari, 1)
+            createCols(Valvano.EcDitte.eArcDB.Pannelli_Solari, 1)
 
         End Sub
 
@@ -123,7 +123,7 @@ Namespace EcArch
             valori = Me.SelectDato(intKey)(0)
 
             ' The form opens in a different detail mode depending on DataBase.Valvano.
-            Dim objForm As New frmDettagliElemento(Valvano.EcDitte.eArcDB.PannelliSolari, mobjCaratterizzazione, valori, IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+            Dim objForm As New frmDettagliElemento(Valvano.EcDitte.eArcDB.Pannelli_Solari, mobjCaratterizzazione, valori, IIf(DataBase.Valvano, modConstants.eTipoDettaglio.DettagliValvano, modConstants.eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
             intButton = objForm.ShowDialog()
             ' True only when the user confirms and the archive is writable. Otherwise the caller
@@ -150,8 +150,8 @@ Namespace EcArch
                 ' The code and the group are preset, so the form starts with the new key and the
                 ' group the product belongs to.
                 valori.Item(Valvano.EcDitte.eArcPannSolTi.Codice) = intKey
-                valori.Item(Valvano.EcDitte.eArcPannSolTi.IDGruppo) = vintIDGruppo
-                objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.PannelliSolari, mobjCaratterizzazione, valori, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                valori.Item(Valvano.EcDitte.eArcPannSolTi.Pagina) = vintIDGruppo
+                objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Pannelli_Solari, mobjCaratterizzazione, valori, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
                 intButton = objForm.ShowDialog()
                 If intButton = Windows.Forms.DialogResult.OK Then
@@ -181,17 +181,17 @@ Namespace EcArch
                 Case Valvano.EcDitte.eArcPannSolTi.ImgCost
                     ' The caption passed for the image command is the name of the first table.
                     strCaption = DataBase.TrovaTabella(0).Name
-                    StandardViewCommands(modConstants.eViewCommand.PathImmagine, vintCampo, Valvano.EcDitte.eArcPannSolTi.AltroAmbiente, vobjROw, strCaption)
+                    StandardViewCommands(modConstants.eViewCommand.IMG, vintCampo, Valvano.EcDitte.eArcPannSolTi.AltroAmbiente, vobjROw, strCaption)
                 Case Valvano.EcDitte.eArcPannSolTi.Note
                     strCaption = ""
-                    StandardViewCommands(modConstants.eViewCommand.Notes, vintCampo, Valvano.EcDitte.eArcPannSolTi.AltroAmbiente, vobjROw, strCaption)
+                    StandardViewCommands(modConstants.eViewCommand.Note, vintCampo, Valvano.EcDitte.eArcPannSolTi.AltroAmbiente, vobjROw, strCaption)
                 Case Valvano.EcDitte.eArcPannSolTi.Schedatecnica
                     strCaption = ""
-                    StandardViewCommands(modConstants.eViewCommand.FCoeffA, vintCampo, Valvano.EcDitte.eArcPannSolTi.ImgCost, vobjROw, strCaption)
+                    StandardViewCommands(modConstants.eViewCommand.Scheda, vintCampo, Valvano.EcDitte.eArcPannSolTi.ImgCost, vobjROw, strCaption)
                 Case Valvano.EcDitte.eArcPannSolTi.SchemaSceltaSoluzione01
                     strCaption = ""
                     ' -1 passes no secondary field for this command.
-                    StandardViewCommands(modConstants.eViewCommand.FunzioneCallbackImage, vintCampo, -1, vobjROw, strCaption)
+                    StandardViewCommands(modConstants.eViewCommand.Schemi, vintCampo, -1, vobjROw, strCaption)
             End Select
         End Sub
 

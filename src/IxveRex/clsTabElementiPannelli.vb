@@ -11,7 +11,7 @@ Friend Class clsTabElementiPannelli
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, _
                    ByVal vblnAllReadOnly As Boolean)
 
-        MyBase.New(eArcDB.PannelliTab, eArcTable.PannelliData, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Pannelli, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
 
     End Sub
 
@@ -53,7 +53,7 @@ Friend Class clsTabElementiPannelli
         mobjCaratterizzazione.Add(eArcPannTi.Costo, New TabHelper("Costo", VariantType.String))
         mobjCaratterizzazione.Add(eArcPannTi.Serie, New TabHelper("Serie", VariantType.String))
 
-        createCols(eArcDB.PannelliTab, 1)
+        createCols(eArcDB.Pannelli, 1)
 
         ' In a read-only archive, CodIsol and ConBugne are locked too, even though they are edited
         ' through commands rather than typing.
@@ -119,7 +119,7 @@ Friend Class clsTabElementiPannelli
                             Dim blnConnessioneAperta As Boolean = False
                             ' This runs one extra query per panel, while the outer reader is still
                             ' open, to collect its pipe IDs.
-                            objDBReader = eseguiQuery("select IDArchTubi from " & DataBase.TrovaTabella(eArcTable.PannelliTub).Name & " where pagina=" & checkInt(robjDBReader(CType(mobjCaratterizzazione.Item(eArcPannTi.Codice), TabHelper).NomeCampo)), DataBase.DBConnection, blnConnessioneAperta)
+                            objDBReader = eseguiQuery("select IDArchTubi from " & DataBase.TrovaTabella(eArcTable.Dettagli).Name & " where pagina=" & checkInt(robjDBReader(CType(mobjCaratterizzazione.Item(eArcPannTi.Codice), TabHelper).NomeCampo)), DataBase.DBConnection, blnConnessioneAperta)
 
                             While objDBReader.Read
                                 strTubIDs &= checkString(objDBReader("IDArchTubi")) & ","
@@ -195,7 +195,7 @@ Friend Class clsTabElementiPannelli
         ' Only the first record returned for the key is used.
         objRowDettagli = SelectDato(intChiave)(0)
 
-        frmDettagli = New frmDettagliElemento(eArcDB.PannelliTab, mobjCaratterizzazione, objRowDettagli, _
+        frmDettagli = New frmDettagliElemento(eArcDB.Pannelli, mobjCaratterizzazione, objRowDettagli, _
                                               CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
 
         ' Changes are reported only for OK on a writable archive. Otherwise the function returns
@@ -241,7 +241,7 @@ Friend Class clsTabElementiPannelli
                 'Inserisce il nuovo dato in datatable
                 Call InsertDato(objRigaDati)
 
-                frmDett = New frmDettagliElemento(eArcDB.PannelliTab, mobjCaratterizzazione, objRigaDati, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                frmDett = New frmDettagliElemento(eArcDB.Pannelli, mobjCaratterizzazione, objRigaDati, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If frmDett.ShowDialog = DialogResult.OK Then
                     objRigaDati = New Hashtable(frmDett.Valori)
                     ' The filter has the form "@<Codice field number>@=<code>".
@@ -282,13 +282,13 @@ Friend Class clsTabElementiPannelli
                 strFiltro = checkString(SqlFieldEx(DataBase.DBConnection, "select AltroAmbiente from " & Name & " where codice=" & checkInt(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Codice), TabHelper).Position).Value), 0, VariantType.String))
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcPannTi.AltroAmbiente, vobjROw, strFiltro, "")
             Case eArcPannTi.PathFileIMG
-                StandardViewCommands(eViewCommand.OpenFile, vintCampo, eArcPannTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcTable.PannelliGruppi).Name, "")
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcPannTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name, "")
 
             Case eArcPannTi.Note
-                StandardViewCommands(eViewCommand.OpenRichText, vintCampo, eArcPannTi.AltroAmbiente, vobjROw, "", "")
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcPannTi.AltroAmbiente, vobjROw, "", "")
 
             Case eArcPannTi.Scheda
-                StandardViewCommands(eViewCommand.OpenScheda, vintCampo, -1, vobjROw, "", "")
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "", "")
 
             Case eArcPannTi.Tubazioni
                 Dim frmTubPann As frmTubazioniPannelli = New frmTubazioniPannelli(checkInt(vobjROw.Cells(0).Value), DataBase)
@@ -300,12 +300,12 @@ Friend Class clsTabElementiPannelli
                 End If
 
             Case eArcPannTi.CodIsol
-                objDitte(0) = eArcDB.Isolanti
+                objDitte(0) = eArcDB.Materiali
                 Dim CodIsolanteInserito As String = ""
                 Dim strFiltro1 As String = checkString(vobjROw.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value)
 
                 Dim objHashtable As Hashtable = New Hashtable
-                objHashtable.Add(eArcIsol.FuoriProduzione, "@" & (-2).ToString.Trim & "@=1")
+                objHashtable.Add(eArcIsolTi.FuoriProduzione, "@" & (-2).ToString.Trim & "@=1")
 
                 ' A numeric current code is passed to the selection with a "u" prefix. Otherwise
                 ' an empty string is passed.
@@ -315,9 +315,9 @@ Friend Class clsTabElementiPannelli
 
                 ' The cells are updated only when the selection returns 0 and a record was
                 ' actually chosen.
-                If Selezione(gfrmOwner, objDitte, -1, False, eArcType.Generico1, CodIsolanteInserito, objHashtable, Nothing, Nothing, Nothing) = 0 AndAlso Not CurrentRecord Is Nothing Then
+                If Selezione(gfrmOwner, objDitte, -1, False, eArcType.US, CodIsolanteInserito, objHashtable, Nothing, Nothing, Nothing) = 0 AndAlso Not CurrentRecord Is Nothing Then
                     Dim sngOldSpessoreStd As Single = checkSingle(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value)
-                    Dim sngNewSpessoreStd As Single = checkSingle(CurrentRecord.Item(eArcIsol.Spessore))
+                    Dim sngNewSpessoreStd As Single = checkSingle(CurrentRecord.Item(eArcIsolTi.Spessori))
 
                     Dim blnCheck As Boolean = True
 
@@ -335,13 +335,13 @@ Friend Class clsTabElementiPannelli
 
                     ' Both Spessore and SpessoreStd take the insulation thickness, so the standard
                     ' value then governs the display and the lock.
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(eArcIsol.Codice)
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value = CurrentRecord.Item(eArcIsol.Spessore)
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.SpessoreStd), TabHelper).Position).Value = CurrentRecord.Item(eArcIsol.Spessore)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Codice)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Spessori)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.SpessoreStd), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Spessori)
 
                     ' This mirrors the loadData rule: a positive insulation thickness locks the
                     ' cell, and zero leaves it editable.
-                    If CDbl(CurrentRecord.Item(eArcIsol.Spessore)) > 0 Then
+                    If CDbl(CurrentRecord.Item(eArcIsolTi.Spessori)) > 0 Then
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position), UecTextDataGridViewCell).UecReadOnly = True
                     Else
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position), UecTextDataGridViewCell).UecReadOnly = False
@@ -351,7 +351,7 @@ Friend Class clsTabElementiPannelli
 
 
             Case eArcPannTi.ConBugne
-                StandardViewCommands(eViewCommand.SiNo, vintCampo, eArcPannTi.ConBugne, vobjROw, "", "")
+                StandardViewCommands(eViewCommand.NotValue, vintCampo, eArcPannTi.ConBugne, vobjROw, "", "")
 
         End Select
 
@@ -383,7 +383,7 @@ Friend Class clsTabElementiPannelli
                 ' Tubazioni in one format.
                 If checkInt(objCurrent.Key) = eArcPannTi.Tubazioni Then
                     strTubIDs = String.Empty
-                    objDBReader = eseguiQuery("select IDArchTubi from " & DataBase.TrovaTabella(eArcTable.PannelliTub).Name & " where pagina=" & checkInt(vobjDataReader(CType(mobjCaratterizzazione.Item(eArcPannTi.Codice), TabHelper).NomeCampo)), DataBase.DBConnection, blnConnessioneAperta)
+                    objDBReader = eseguiQuery("select IDArchTubi from " & DataBase.TrovaTabella(eArcTable.Dettagli).Name & " where pagina=" & checkInt(vobjDataReader(CType(mobjCaratterizzazione.Item(eArcPannTi.Codice), TabHelper).NomeCampo)), DataBase.DBConnection, blnConnessioneAperta)
 
                     While objDBReader.Read
                         strTubIDs &= checkString(objDBReader("IDArchTubi")) & ","

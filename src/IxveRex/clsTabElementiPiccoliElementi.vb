@@ -8,7 +8,7 @@ Friend Class clsTabElementiPiccoliElementi
     Public Sub New(ByRef robjArchivio As clsGenericArchive,
                    ByVal vobjTipoFinestra As eCodFinestra,
                    ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.ArcPiccoliElementi, eArcTable.PiccoliElementiTi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
+        MyBase.New(eArcDB.Piccoli_Elementi, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "")
 
     End Sub
 
@@ -42,7 +42,7 @@ Friend Class clsTabElementiPiccoliElementi
 
         ' Columns are built from mobjCaratterizzazione, so every field must be added above before
         ' this call.
-        createCols(eArcDB.ArcPiccoliElementi, eArcTable.PiccoliElementiTi)
+        createCols(eArcDB.Piccoli_Elementi, eArcTable.Elementi)
     End Sub
 
     Public Overrides Sub loadData(ByRef robjDBReader As Common.DbDataReader)
@@ -114,7 +114,7 @@ Friend Class clsTabElementiPiccoliElementi
         Dim blnValoreCambiato As Boolean = False
         Dim objValori As Hashtable = SelectDato(IDDato)(0)
 
-        Dim objDlg As New frmDettagliElemento(eArcDB.ArcPiccoliElementi, mobjCaratterizzazione, objValori, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        Dim objDlg As New frmDettagliElemento(eArcDB.Piccoli_Elementi, mobjCaratterizzazione, objValori, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
 
         ' Returns True only when the user confirms and the archive is writable. A confirmed dialog
         ' on a read-only archive reports no change.
@@ -141,7 +141,7 @@ Friend Class clsTabElementiPiccoliElementi
             objHT.Item(eArcPiccoliElementiTi.ProvenienzaDati) = eProvenienzaDati.Altro
             InsertDato(objHT)
 
-            objNewDlg = New frmDettagliElemento(eArcDB.ArcPiccoliElementi, mobjCaratterizzazione, objHT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            objNewDlg = New frmDettagliElemento(eArcDB.Piccoli_Elementi, mobjCaratterizzazione, objHT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             If objNewDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' Works on a copy of the dialog's values, so later changes to objHT do not touch
@@ -177,7 +177,7 @@ Friend Class clsTabElementiPiccoliElementi
                 Dim DesiredFilter As String = String.Format("@{0}@={1}", 1, intIDDato)
                 ' A Valvano database opens the dialog with the ECEdilizia archive type. Any other
                 ' database opens it with Valvano.
-                Dim objDlgFonoisolante As New frmPotFonoisolante(intIDDato, eArcDB.ArcPiccoliElementi, IIf(DataBase.Valvano, eArcType.ECEdilizia, eArcType.Valvano), eStruttureFreqCalc.eRw, False)
+                Dim objDlgFonoisolante As New frmPotFonoisolante(intIDDato, eArcDB.Piccoli_Elementi, IIf(DataBase.Valvano, eArcType.EC, eArcType.US), eStruttureFreqCalc.eRw, False)
                 ' Only a stored value of 1 means a single index. Any other value means
                 ' per-frequency data.
                 objDlgFonoisolante.IndiceUnico = checkBool(IIf(checkInt(vobjROw.Cells(CInt(infoTabella(eArcPiccoliElementiTi.IndiceUnico, eDatoTabella.PosizioneRiga))).Value) = 1, True, False))
@@ -192,7 +192,7 @@ Friend Class clsTabElementiPiccoliElementi
                     ' Stored as 1/0 because loadData and UpdateFieldDisplayValue treat exactly 1
                     ' as a single index.
                     vobjROw.Cells(CInt(infoTabella(eArcPiccoliElementiTi.IndiceUnico, eDatoTabella.PosizioneRiga))).Value = IIf(objDlgFonoisolante.IndiceUnico, 1, 0)
-                    Dim TableFrequenzeEl As clsTabFrequenzePiccoliElementi = CType(DataBase.TrovaTabella(eArcTable.FrequenzePiccoliElementi), clsTabFrequenzePiccoliElementi)
+                    Dim TableFrequenzeEl As clsTabFrequenzePiccoliElementi = CType(DataBase.TrovaTabella(eArcTable.Dettagli), clsTabFrequenzePiccoliElementi)
                     TableFrequenzeEl.FiltraDati(DesiredFilter, "")
                     ' A single index needs no per-band values. Otherwise the 16 bands are written
                     ' to the frequency table.
@@ -245,13 +245,13 @@ Friend Class clsTabElementiPiccoliElementi
 
             Case eArcPiccoliElementiTi.PathFileIMG
                 ' The name of the table returned for index 0 is passed to the path command.
-                StandardViewCommands(eViewCommand.Path, vintCampo, eArcPiccoliElementiTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcPiccoliElementiTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
 
             Case eArcPiccoliElementiTi.Scheda
                 StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "")
 
             Case eArcPiccoliElementiTi.Note
-                StandardViewCommands(eViewCommand.IMGViewer, vintCampo, eArcPiccoliElementiTi.AltroAmbiente, vobjROw, "")
+                StandardViewCommands(eViewCommand.Note, vintCampo, eArcPiccoliElementiTi.AltroAmbiente, vobjROw, "")
         End Select
 
     End Sub

@@ -14,11 +14,11 @@ Friend Class clsTabElementiPompeCalore
     Inherits clsGenericElementsTable
 
     ''' <summary>
-    ''' Binds this helper to the main table of ArchivioPompeCalore. The window type and read-only
+    ''' Binds this helper to the main table of PompeCalore. The window type and read-only
     ''' flag are passed on to the base class.
     ''' </summary>
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.ArchivioPompeCalore, eArcTable.Principale, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
+        MyBase.New(eArcDB.PompeCalore, eArcTable.Elementi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly)
     End Sub
 
     ''' <summary>
@@ -128,7 +128,7 @@ Friend Class clsTabElementiPompeCalore
         mobjCaratterizzazione.Add(CInt(eArcPompeCaloreTi.pcSCHEMA03), New TabHelper("Schema03", VariantType.String)) ' = 97,
 
         ' Columns are created only after every field above has been registered.
-        createCols(eArcDB.ArchivioPompeCalore, eArcTable.Principale)
+        createCols(eArcDB.PompeCalore, eArcTable.Elementi)
 
         ' modifiche per read only
         If DataBase.ArcReadOnly Then CampoReadOnly(eArcPompeCaloreTi.pcCodPompa, eDatoTabella.PosizioneRiga)
@@ -234,7 +234,7 @@ Friend Class clsTabElementiPompeCalore
                             If checkInt(robjDBReader("MetodoCalcolo")) = ePompeCaloreMetodoCalcolo.eAnalitico Then
                                 ' The range is read from the Valvano or the user archive
                                 ' according to DataBase.Valvano.
-                                CType(objNewRow.Cells(CType(objCurrentItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(checkInt(robjDBReader.Item("Codice")), IIf(DataBase.Valvano, EcDitte.eArcType.Valvano, EcDitte.eArcType.Utente))
+                                CType(objNewRow.Cells(CType(objCurrentItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(checkInt(robjDBReader.Item("Codice")), IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US))
                             Else
                                 CType(objNewRow.Cells(CType(objCurrentItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = Nothing
                             End If
@@ -243,7 +243,7 @@ Friend Class clsTabElementiPompeCalore
                         Case Is = eArcPompeCaloreTi.pcPU 'Prevede valori a seconda del metodo di calcolo
 
                             If checkInt(robjDBReader("MetodoCalcolo")) = ePompeCaloreMetodoCalcolo.eAnalitico Then
-                                CType(objNewRow.Cells(CType(objCurrentItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCalorePuRange(checkInt(robjDBReader.Item("Codice")), IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
+                                CType(objNewRow.Cells(CType(objCurrentItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCalorePuRange(checkInt(robjDBReader.Item("Codice")), IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
                             Else
                                 CType(objNewRow.Cells(CType(objCurrentItem.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = Nothing
                             End If
@@ -285,7 +285,7 @@ Friend Class clsTabElementiPompeCalore
         ' Only the first record returned for the code is used.
         objHashDati = SelectDato(intCodice)(0)
 
-        Dim objDlg As New frmDettagliElemento(eArcDB.ArchivioPompeCalore, mobjCaratterizzazione, objHashDati, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+        Dim objDlg As New frmDettagliElemento(eArcDB.PompeCalore, mobjCaratterizzazione, objHashDati, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
         ' The dialog is shown in every case. Read-only only suppresses the modified flag.
         If objDlg.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnModified = True
@@ -316,7 +316,7 @@ Friend Class clsTabElementiPompeCalore
             objHashDati(CInt(eArcPompeCaloreTi.pcTempSorgCalda)) = 35
             InsertDato(objHashDati)
 
-            Dim objDlg As New frmDettagliElemento(eArcDB.ArchivioPompeCalore, mobjCaratterizzazione, objHashDati, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+            Dim objDlg As New frmDettagliElemento(eArcDB.PompeCalore, mobjCaratterizzazione, objHashDati, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
             If objDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The values are copied out of the form's table before they are stored and shown.
@@ -358,7 +358,7 @@ Friend Class clsTabElementiPompeCalore
                 StandardViewCommands(eViewCommand.Ambienti, vintCampo, eArcPompeCaloreTi.pcAltroAmbiente, vobjROw, strCriteri)
 
             Case eArcPompeCaloreTi.pcPathFileIMG
-                StandardViewCommands(eViewCommand.Immagine, vintCampo, eArcPompeCaloreTi.pcAltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, eArcPompeCaloreTi.pcAltroAmbiente, vobjROw, DataBase.TrovaTabella(0).Name)
 
             Case eArcPompeCaloreTi.pcScheda
                 StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw)
@@ -372,7 +372,7 @@ Friend Class clsTabElementiPompeCalore
                 If DataBase.ArcReadOnly Then Exit Sub
 
                 ' The selector is limited to the water heat pump archive and to user records.
-                objDatiArchivio(0) = eArcDB.ArchivioPompeCaloreAcqua
+                objDatiArchivio(0) = eArcDB.Pompe
                 Dim strCodice As String = ""
                 Dim strCodModello As String = CheckString(vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position).Value)
                 ' A numeric current value is passed to the selector prefixed with "u". Anything
@@ -380,9 +380,9 @@ Friend Class clsTabElementiPompeCalore
                 If IsNumeric(strCodModello) Then strCodice = "u" & strCodModello
                 ' The cell changes only on a result of 0 with a current record. It then gets the
                 ' code of the chosen water heat pump record.
-                If Selezione(gfrmOwner, objDatiArchivio, -1, False, eArcType.Utente, strCodice, Nothing, Nothing, Nothing, Nothing) = 0 Then
+                If Selezione(gfrmOwner, objDatiArchivio, -1, False, eArcType.US, strCodice, Nothing, Nothing, Nothing, Nothing) = 0 Then
                     If CurrentRecord IsNot Nothing Then
-                        vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodPompa)), TabHelper).Position).Value = CurrentRecord(CInt(eArcPompeCaloreAcquaTU.pcCodice))
+                        vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodPompa)), TabHelper).Position).Value = CurrentRecord(CInt(eArcPompeTi.Chiave))
                     End If
                 End If
 
@@ -422,7 +422,7 @@ Friend Class clsTabElementiPompeCalore
 
             Case eArcPompeCaloreTi.pcSchema01 ' pcSchema01 = 95
 
-                StandardViewCommands(eViewCommand.ImgSchemaPompa, eArcPompeCaloreTi.pcSchema01, -1, vobjROw)
+                StandardViewCommands(eViewCommand.Schemi, eArcPompeCaloreTi.pcSchema01, -1, vobjROw)
 
 
             Case eArcPompeCaloreTi.psCdElettr, eArcPompeCaloreTi.psCcElettr, eArcPompeCaloreTi.psCdNonElettr
@@ -430,9 +430,9 @@ Friend Class clsTabElementiPompeCalore
                 Dim objFrmCoeffCorrEndotermico As frmPompaCalFattCorrEndotermico
                 ' Pump type, hot-source kind and mode come from the group row, not from the
                 ' element. vobjGRuppiRow must therefore be the group this element belongs to.
-                Dim eTipoPompa As eTipoPompaCalore11300 = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoPompaCalore2, eDatoTabella.PosizioneRiga))).Value), eTipoPompaCalore11300)
-                Dim eTipoSorgCalda As eTipoSorgenteEsternaInterna = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoSorgenteEsternaInterna, eDatoTabella.PosizioneRiga))).Value), eTipoSorgenteEsternaInterna)
-                Dim eModFunz As eModFunzPompaCalore11300 = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpModoFunzPompaCalore, eDatoTabella.PosizioneRiga))).Value), eModFunzPompaCalore11300)
+                Dim eTipoPompa As eTipoPompaCalore11300 = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoPompaCalore, eDatoTabella.PosizioneRiga))).Value), eTipoPompaCalore11300)
+                Dim eTipoSorgCalda As eTipoSorgenteEsternaInterna = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoSorgenteCalda, eDatoTabella.PosizioneRiga))).Value), eTipoSorgenteEsternaInterna)
+                Dim eModFunz As eModFunzPompaCalore11300 = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.ModoFunzionamento, eDatoTabella.PosizioneRiga))).Value), eModFunzPompaCalore11300)
 
                 ' Only endothermic, absorption and eElettricoACx groups open an editor. Any other
                 ' pump type does nothing.
@@ -581,10 +581,10 @@ Friend Class clsTabElementiPompeCalore
                             vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position).Value = frmCorrElettrica.FattCorr
 
                             ' The label here is picked by testing TipoCalcolo against
-                            ' UNI11300_4_2018, while loadData and UpdateFieldDisplayValue test
+                            ' eFattoriCorr, while loadData and UpdateFieldDisplayValue test
                             ' TipoCalcCC against 0. The labels agree after a reload only while
                             ' that enum member equals 0.
-                            If frmCorrElettrica.TipoCalcolo = ePompeCaloreTipoCalcoloCoeffCorr.UNI11300_4_2018 Then
+                            If frmCorrElettrica.TipoCalcolo = ePompeCaloreTipoCalcoloCoeffCorr.eFattoriCorr Then
                                 CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = "UNI/TS 11300-4"
                             Else
                                 CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = "UNI EN 14825"
@@ -644,7 +644,7 @@ Friend Class clsTabElementiPompeCalore
                 Dim objfrmPrestazionemEER As frmPompaCaloreEER
 
                 objfrmPrestazionemEER = New frmPompaCaloreEER(DataBase.ArcReadOnly)
-                objfrmPrestazionemEER.TipoSorgenteInterna = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoSorgenteEsternaInterna, eDatoTabella.PosizioneRiga))).Value), eTipoSorgenteEsternaInterna)
+                objfrmPrestazionemEER.TipoSorgenteInterna = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoSorgenteCalda, eDatoTabella.PosizioneRiga))).Value), eTipoSorgenteEsternaInterna)
 
                 ' Index 0 to 9 follows the load points named in the fields: 100, 75, 50, 25, 20,
                 ' 15, 10, 5, 2 and 1.
@@ -703,7 +703,7 @@ Friend Class clsTabElementiPompeCalore
 
                 Dim objFrmCOP_GUE As New frmPompaCalCOP_GUE(DataBase.ArcReadOnly)
 
-                objFrmCOP_GUE.TipoPompa = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoPompaCalore2, eDatoTabella.PosizioneRiga))).Value), eTipoPompaCalore11300)
+                objFrmCOP_GUE.TipoPompa = CType(checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoPompaCalore, eDatoTabella.PosizioneRiga))).Value), eTipoPompaCalore11300)
                 objFrmCOP_GUE.TempSorgCaldaMinCutOff = CheckDouble(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcTempCutOffMinCalda)), TabHelper).Position).Value)
                 objFrmCOP_GUE.TempSorgCaldaMaxCutOff = CheckDouble(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcTempCutOffMaxCalda)), TabHelper).Position).Value)
                 objFrmCOP_GUE.TempSorgFreddaMinCutOff = CheckDouble(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcTempCutOffMinFredda)), TabHelper).Position).Value)
@@ -717,7 +717,7 @@ Friend Class clsTabElementiPompeCalore
 
                 ' An eElettricoACx group edits the COP field with the COP label. Every other pump
                 ' type edits GUE with the GUE label.
-                If checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoPompaCalore2, eDatoTabella.PosizioneRiga))).Value) = eTipoPompaCalore11300.eElettricoACx Then
+                If checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoPompaCalore, eDatoTabella.PosizioneRiga))).Value) = eTipoPompaCalore11300.eElettricoACx Then
                     objFrmCOP_GUE.COP_GUE_Descr = My.Resources.strCOP
                     objFrmCOP_GUE.COP_GUE = CheckDouble(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position).Value)
                 Else
@@ -730,12 +730,12 @@ Friend Class clsTabElementiPompeCalore
                 Dim srcTermStr As Integer
                 ' The cold-source kind comes from gpTipoSorgenteEsterna of the group. It is cast
                 ' to eTipoSorgenteFredda11300 for the temperature lookup.
-                srcTermStr = checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoSorgenteEsterna, eDatoTabella.PosizioneRiga))).Value)
+                srcTermStr = checkInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoSorgenteFredda, eDatoTabella.PosizioneRiga))).Value)
 
                 ' Keeps only bits 1 and 2 of the group's services, the two bits
                 ' IsElemColumnVisible reads as heating, so the cooling bit 4 never reaches the
                 ' editor. For example, services 7 gives 3 and services 4 gives 0.
-                objFrmCOP_GUE.Servizi = CheckInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpServizi, eDatoTabella.PosizioneRiga))).Value) And 3
+                objFrmCOP_GUE.Servizi = CheckInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.Servizio, eDatoTabella.PosizioneRiga))).Value) And 3
 
                 Dim sorgCaldaGrp As eTipoSorgenteCalda11300
 
@@ -744,7 +744,7 @@ Friend Class clsTabElementiPompeCalore
                 ' any value with bit 1 set (1 or 3) gives eAcqua45. With masked services 0 in a
                 ' group that is not eEsterna, no branch matches and the variable keeps the enum's
                 ' default value.
-                If CheckInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoSorgenteEsternaInterna, eDatoTabella.PosizioneRiga))).Value) = eTipoSorgenteEsternaInterna.eEsterna Then
+                If CheckInt(vobjGRuppiRow.Cells(CInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoSorgenteCalda, eDatoTabella.PosizioneRiga))).Value) = eTipoSorgenteEsternaInterna.eEsterna Then
                     sorgCaldaGrp = eTipoSorgenteCalda11300.eAria20
                 ElseIf objFrmCOP_GUE.Servizi = 2 Then
                     sorgCaldaGrp = eTipoSorgenteCalda11300.eAcqua35
@@ -760,7 +760,7 @@ Friend Class clsTabElementiPompeCalore
                 ' saving.
                 Dim intCodiceFam As Integer = checkInt(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value)
 
-                Dim arcType As EcDitte.eArcType = IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente)
+                Dim arcType As EcDitte.eArcType = IIf(DataBase.Valvano, eArcType.EC, eArcType.US)
 
                 ' The stored curve is read only when the row's method is analytic. In simplified
                 ' mode the form starts from the single COP/GUE and Pu values only.
@@ -778,16 +778,16 @@ Friend Class clsTabElementiPompeCalore
                                     ' the model code as Pagina and both temperatures formatted as
                                     ' doubles. This selects the point stored for this model at
                                     ' (θf(i), θc(j)).
-                                    modArchivi.FiltraDati(eArcDB.ArchivioPompeCalore, eArcTable.CondizioniRifCOP_GUE, arcType, _
+                                    modArchivi.FiltraDati(eArcDB.PompeCalore, eArcTable.Dettagli, arcType, _
                                                String.Format("@{0}@={1} AND @{2}@={3} AND @{4}@={5}", _
-                                                             CInt(eArcPompeCaloreCOP_GUETi.pcPagina), intCodiceFam, _
-                                                             CInt(eArcPompeCaloreCOP_GUETi.TempSorgFredda), EcDataObj.SqlFormatField(objFrmCOP_GUE.Valoriθf(i), Microsoft.VisualBasic.VariantType.Double), _
-                                                             CInt(eArcPompeCaloreCOP_GUETi.TempSorgCalda), EcDataObj.SqlFormatField(objFrmCOP_GUE.Valoriθc(j), Microsoft.VisualBasic.VariantType.Double)), "")
+                                                             CInt(eArcCondRifPompeCalore.IDPagina), intCodiceFam, _
+                                                             CInt(eArcCondRifPompeCalore.TempSorgFredda), EcDataObj.SqlFormatField(objFrmCOP_GUE.Valoriθf(i), Microsoft.VisualBasic.VariantType.Double), _
+                                                             CInt(eArcCondRifPompeCalore.TempSorgCalda), EcDataObj.SqlFormatField(objFrmCOP_GUE.Valoriθc(j), Microsoft.VisualBasic.VariantType.Double)), "")
                                     ' A temperature pair with no stored row leaves that grid point
                                     ' as the form already had it, so a partial curve still loads.
                                     If CurrentRecord IsNot Nothing Then
-                                        objFrmCOP_GUE.Item(i, j) = CheckDouble(CurrentRecord.Item(CInt(eArcPompeCaloreCOP_GUETi.pcCOP_GUE)))
-                                        objFrmCOP_GUE.ValoriPu(i, j) = CheckDouble(CurrentRecord.Item(CInt(eArcPompeCaloreCOP_GUETi.pcPU)))
+                                        objFrmCOP_GUE.Item(i, j) = CheckDouble(CurrentRecord.Item(CInt(eArcCondRifPompeCalore.COP_GUE)))
+                                        objFrmCOP_GUE.ValoriPu(i, j) = CheckDouble(CurrentRecord.Item(CInt(eArcCondRifPompeCalore.Pu)))
                                     End If
                                 End If
                             Next
@@ -807,7 +807,7 @@ Friend Class clsTabElementiPompeCalore
                     ' analytic option is checked on the form. All rows of this model in
                     ' CONDRIF3102 are deleted first, so points no longer in the form do not
                     ' survive the reinsert.
-                    If arcType = eArcType.Utente AndAlso _
+                    If arcType = eArcType.US AndAlso _
                         objFrmCOP_GUE.optCalcAnalit.Checked Then
                         'elimino da condrif3102 se ho effettuato una rimisurazione 
                         eseguiComandoSQL(String.Format("DELETE FROM [CONDRIF3102] WHERE Pagina={0}", intCodiceFam), USConnection)
@@ -824,13 +824,13 @@ Friend Class clsTabElementiPompeCalore
                                     Dim objRigaCurva As Hashtable = New Hashtable
                                     ' A new key is requested just before each point is inserted.
                                     ' It comes from the user archive's reference-conditions table.
-                                    objRigaCurva(CInt(eArcPompeCaloreCOP_GUETi.pcCodice)) = CType(CType(TabArchivi(checkArcType(eArcType.Utente, eArcDB.ArchivioPompeCalore)), clsGenericArchive).TrovaTabella(eArcTable.CondizioniRifCOP_GUE), clsTabCondRifPompeCalore).NuovaChiave
-                                    objRigaCurva(CInt(eArcPompeCaloreCOP_GUETi.pcPagina)) = intCodiceFam
-                                    objRigaCurva(CInt(eArcPompeCaloreCOP_GUETi.TempSorgFredda)) = objFrmCOP_GUE.Valoriθf(iT)
-                                    objRigaCurva(CInt(eArcPompeCaloreCOP_GUETi.TempSorgCalda)) = objFrmCOP_GUE.Valoriθc(jT)
-                                    objRigaCurva(CInt(eArcPompeCaloreCOP_GUETi.pcCOP_GUE)) = objFrmCOP_GUE.Item(iT, jT)
-                                    objRigaCurva(CInt(eArcPompeCaloreCOP_GUETi.pcPU)) = objFrmCOP_GUE.ValoriPu(iT, jT)
-                                    modArchivi.InsertDato(eArcDB.ArchivioPompeCalore, eArcTable.CondizioniRifCOP_GUE, objRigaCurva)
+                                    objRigaCurva(CInt(eArcCondRifPompeCalore.ID)) = CType(CType(TabArchivi(checkArcType(eArcType.US, eArcDB.PompeCalore)), clsGenericArchive).TrovaTabella(eArcTable.Dettagli), clsTabCondRifPompeCalore).NuovaChiave
+                                    objRigaCurva(CInt(eArcCondRifPompeCalore.IDPagina)) = intCodiceFam
+                                    objRigaCurva(CInt(eArcCondRifPompeCalore.TempSorgFredda)) = objFrmCOP_GUE.Valoriθf(iT)
+                                    objRigaCurva(CInt(eArcCondRifPompeCalore.TempSorgCalda)) = objFrmCOP_GUE.Valoriθc(jT)
+                                    objRigaCurva(CInt(eArcCondRifPompeCalore.COP_GUE)) = objFrmCOP_GUE.Item(iT, jT)
+                                    objRigaCurva(CInt(eArcCondRifPompeCalore.Pu)) = objFrmCOP_GUE.ValoriPu(iT, jT)
+                                    modArchivi.InsertDato(eArcDB.PompeCalore, eArcTable.Dettagli, objRigaCurva)
                                 Next
                             Next
                         End If
@@ -853,8 +853,8 @@ Friend Class clsTabElementiPompeCalore
                         vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position).Value = 0.0
                         vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcGUE)), TabHelper).Position).Value = 0.0
 
-                        CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(intCodiceFam, IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
-                        CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcGUE)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(intCodiceFam, IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
+                        CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(intCodiceFam, IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
+                        CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcGUE)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(intCodiceFam, IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
 
                     Else
                         vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position).Value = objFrmCOP_GUE.COP_GUE
@@ -869,7 +869,7 @@ Friend Class clsTabElementiPompeCalore
                     ' single value with no override otherwise.
                     If objFrmCOP_GUE.MetodoAnalitico Then
                         vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position).Value = 0.0
-                        CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCalorePuRange(intCodiceFam, IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
+                        CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCalorePuRange(intCodiceFam, IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
                     Else
                         vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position).Value = objFrmCOP_GUE.Pu
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = Nothing
@@ -910,9 +910,9 @@ Friend Class clsTabElementiPompeCalore
         ' The analytic method shows curve ranges, read by the row's code, in COP, GUE and Pu.
         ' Otherwise the overrides are cleared and the stored numbers show.
         If CheckInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcMetodoCalcolo)), TabHelper).Position).Value) = ePompeCaloreMetodoCalcolo.eAnalitico Then
-            CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(checkInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value), IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
-            CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcGUE)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(checkInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value), IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
-            CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCalorePuRange(CheckInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value), IIf(DataBase.Valvano, eArcType.Valvano, eArcType.Utente))
+            CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(checkInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value), IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
+            CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcGUE)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCaloreCOP_GUERange(checkInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value), IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
+            CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcPU)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = GetPompaCalorePuRange(CheckInt(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCodice)), TabHelper).Position).Value), IIf(DataBase.Valvano, eArcType.EC, eArcType.US))
         Else
             CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcCop)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = Nothing
             CType(vobjRow.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcGUE)), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = Nothing
@@ -935,10 +935,10 @@ Friend Class clsTabElementiPompeCalore
     ''' and hot-source kind. All other columns keep the visibility they already had.
     ''' </summary>
     Friend Overrides Sub SetColumnsVisibility(ByVal vobjRowGruppo As Windows.Forms.DataGridViewRow, ByVal vgrdElementi As Windows.Forms.DataGridView)
-        Dim intServizi As Integer = CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpServizi, eDatoTabella.PosizioneRiga))).Value)
-        Dim eTipo As modCalcoliPompeCaloreUNITS_11300.eTipoPompaCalore11300 = CType(CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoPompaCalore2, eDatoTabella.PosizioneRiga))).Value), modCalcoliPompeCaloreUNITS_11300.eTipoPompaCalore11300)
-        Dim eModFunz As modCalcoliPompeCaloreUNITS_11300.eModFunzPompaCalore11300 = CType(CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpModoFunzPompaCalore, eDatoTabella.PosizioneRiga))).Value), modCalcoliPompeCaloreUNITS_11300.eModFunzPompaCalore11300)
-        Dim eTipoSorgCalda As modCalcoliPompeCaloreUNITS_11300.eTipoSorgenteEsternaInterna = CType(CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcGruppiPompeCalore2.gpTipoSorgenteEsternaInterna, eDatoTabella.PosizioneRiga))).Value), modCalcoliPompeCaloreUNITS_11300.eTipoSorgenteEsternaInterna)
+        Dim intServizi As Integer = CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.Servizio, eDatoTabella.PosizioneRiga))).Value)
+        Dim eTipo As modCalcoliPompeCaloreUNITS_11300.eTipoPompaCalore11300 = CType(CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoPompaCalore, eDatoTabella.PosizioneRiga))).Value), modCalcoliPompeCaloreUNITS_11300.eTipoPompaCalore11300)
+        Dim eModFunz As modCalcoliPompeCaloreUNITS_11300.eModFunzPompaCalore11300 = CType(CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.ModoFunzionamento, eDatoTabella.PosizioneRiga))).Value), modCalcoliPompeCaloreUNITS_11300.eModFunzPompaCalore11300)
+        Dim eTipoSorgCalda As modCalcoliPompeCaloreUNITS_11300.eTipoSorgenteEsternaInterna = CType(CheckInt(vobjRowGruppo.Cells(CheckInt(DataBase.TabGruppi.infoTabella(eArcPompeCaloreTg.TipoSorgenteCalda, eDatoTabella.PosizioneRiga))).Value), modCalcoliPompeCaloreUNITS_11300.eTipoSorgenteEsternaInterna)
 
         vgrdElementi.Columns(CInt(infoTabella(eArcPompeCaloreTi.pcTempCutOffMinFredda, eDatoTabella.PosizioneRiga))).Visible = IsElemColumnVisible(eArcPompeCaloreTi.pcTempCutOffMinFredda, intServizi, eTipo, eModFunz, eTipoSorgCalda)
         vgrdElementi.Columns(CInt(infoTabella(eArcPompeCaloreTi.pcTempCutOffMaxFredda, eDatoTabella.PosizioneRiga))).Visible = IsElemColumnVisible(eArcPompeCaloreTi.pcTempCutOffMaxFredda, intServizi, eTipo, eModFunz, eTipoSorgCalda)

@@ -7,7 +7,7 @@ Friend Class clsTabElementiTubi
 #Region "Costruttori"
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(EcDitte.eArcDB.Tubi, EcDitte.eArcTable.Tubi_Elementi, robjArchivio, _
+        MyBase.New(EcDitte.eArcDB.Tubi, EcDitte.eArcTable.Elementi, robjArchivio, _
                    vobjTipoFinestra, vblnAllReadOnly, "")
     End Sub
 
@@ -48,7 +48,7 @@ Friend Class clsTabElementiTubi
         mobjCaratterizzazione.Add(EcDitte.eArcTubiTi.Modello, New TabHelper("Modello", VariantType.String, False, False, False)) 'Modello del prodotto, memorizzato nei databases utente
         mobjCaratterizzazione.Add(EcDitte.eArcTubiTi.Serie, New TabHelper("Serie", VariantType.String, False, False, False)) 'Serie del prodotto, memorizzato nei databases utente
 
-        createCols(EcDitte.eArcDB.Tubi, EcDitte.eArcTable.Tubi_Elementi)
+        createCols(EcDitte.eArcDB.Tubi, EcDitte.eArcTable.Elementi)
         ' When the archive is read-only, the insulation code and thickness cells are also locked,
         ' so the cell commands below cannot change them.
         If DataBase.ArcReadOnly Then
@@ -79,7 +79,7 @@ Friend Class clsTabElementiTubi
 
         ' DirectCast yields Nothing when TrovaTabella finds no groups table. The mass lookup is
         ' then skipped, msngMassaLin stays 0, and the linear mass column is computed from 0.
-        Dim mobjGruppiTbl As clsTabGruppiTubi = DirectCast(DataBase.TrovaTabella(EcDitte.eArcTable.Tubi_Gruppi), clsTabGruppiTubi)
+        Dim mobjGruppiTbl As clsTabGruppiTubi = DirectCast(DataBase.TrovaTabella(EcDitte.eArcTable.Gruppi), clsTabGruppiTubi)
 
         'SCORRIMENTO Del DataReader
         While robjDBReader.Read
@@ -92,10 +92,10 @@ Friend Class clsTabElementiTubi
             If (mobjGruppiTbl IsNot Nothing) AndAlso (msngMassaLin = 0) Then
                 Dim strSQL As String
                 strSQL = "SELECT " & _
-                     checkString(mobjGruppiTbl.infoTabella(EcDitte.eArcTubiGrp.MassaLin, eDatoTabella.NomeCampo)) & _
+                     checkString(mobjGruppiTbl.infoTabella(EcDitte.eArcTubiTg.MassaVolumetrica, eDatoTabella.NomeCampo)) & _
                          " FROM " & mobjGruppiTbl.Name & _
-                         " WHERE " & checkString(mobjGruppiTbl.infoTabella(EcDitte.eArcTubiGrp.Codice, eDatoTabella.NomeCampo)) & _
-                         "=" & checkInt(robjDBReader.Item(CStr(Me.infoTabella(EcDitte.eArcTubiTi.CodGrp, eDatoTabella.NomeCampo)))).ToString
+                         " WHERE " & checkString(mobjGruppiTbl.infoTabella(EcDitte.eArcTubiTg.Pag, eDatoTabella.NomeCampo)) & _
+                         "=" & checkInt(robjDBReader.Item(CStr(Me.infoTabella(EcDitte.eArcTubiTi.Pagina, eDatoTabella.NomeCampo)))).ToString
 
                 ' The query goes to ECConnection when DataBase.Valvano is set and to USConnection
                 ' otherwise. The null or non-numeric result is turned into a Single by
@@ -178,7 +178,7 @@ Friend Class clsTabElementiTubi
         marrDati = SelectDato(mCodGruppo)(0)
 
         If Not vobjGRuppiRow Is Nothing Then
-            msngMassaLin = checkSingle(vobjGRuppiRow.Cells(CInt(Me.infoTabella(EcDitte.eArcTubiGrp.MassaLin, eDatoTabella.PosizioneRiga))).Value)
+            msngMassaLin = checkSingle(vobjGRuppiRow.Cells(CInt(Me.infoTabella(EcDitte.eArcTubiTg.MassaVolumetrica, eDatoTabella.PosizioneRiga))).Value)
         End If
 
         'CREAZIONE dell'oggetto form di dettaglio: Alla form vengono passati l'helper e l'aggregato dei dati caratteristici del tubo
@@ -209,10 +209,10 @@ Friend Class clsTabElementiTubi
 
         If lngCodice > 0 Then
             marrDati(EcDitte.eArcTubiTi.Codice) = lngCodice
-            marrDati(EcDitte.eArcTubiTi.CodGrp) = vintIDGruppo
+            marrDati(EcDitte.eArcTubiTi.Pagina) = vintIDGruppo
 
             If Not vobjGRuppiRow Is Nothing Then
-                msngMassaLin = checkSingle(vobjGRuppiRow.Cells(CInt(Me.infoTabella(EcDitte.eArcTubiGrp.MassaLin, eDatoTabella.PosizioneRiga))).Value)
+                msngMassaLin = checkSingle(vobjGRuppiRow.Cells(CInt(Me.infoTabella(EcDitte.eArcTubiTg.MassaVolumetrica, eDatoTabella.PosizioneRiga))).Value)
             End If
 
             mobjFrmDettaglio = New frmDettagliElemento(EcDitte.eArcDB.Tubi, Me.mobjCaratterizzazione, marrDati, _
@@ -234,7 +234,7 @@ Friend Class clsTabElementiTubi
         Dim mobjFrmSpessori As frmSpessoreIsolanti      'Permette la selezione dello spessore dell'Isolante
         Dim mlngCodIsol As Integer = -1
         Dim mobjClsArchivioIsolanti As clsGenericArchive
-        Dim mobjDatabase As EcDitte.eArcType = EcDitte.eArcType.DatiTecnici
+        Dim mobjDatabase As EcDitte.eArcType = EcDitte.eArcType.US
         Dim arrDB(0) As EcDitte.eArcDB
         Dim mstrFiltro As String
         ' The insulation archive is looked up in TabArchivi under 5 plus this offset. That gives
@@ -243,7 +243,7 @@ Friend Class clsTabElementiTubi
 
         arrDB(0) = EcDitte.eArcDB.Isolanti
         If DataBase.Valvano Then
-            mobjDatabase = EcDitte.eArcType.Campioni
+            mobjDatabase = EcDitte.eArcType.EC
             msngAdder = 0
         End If
 
@@ -256,9 +256,9 @@ Friend Class clsTabElementiTubi
             Case EcDitte.eArcTubiTi.PathFileIMG
                 ' The groups table name is passed as the extra argument for the image path
                 ' command.
-                MyBase.StandardViewCommands(eViewCommand.Percorso, vintCampo, EcDitte.eArcTubiTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(EcDitte.eArcTable.Tubi_Gruppi).Name)
+                MyBase.StandardViewCommands(eViewCommand.IMG, vintCampo, EcDitte.eArcTubiTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(EcDitte.eArcTable.Gruppi).Name)
             Case EcDitte.eArcTubiTi.Note
-                MyBase.StandardViewCommands(eViewCommand.memo, vintCampo, EcDitte.eArcTubiTi.AltroAmbiente, vobjROw, "")
+                MyBase.StandardViewCommands(eViewCommand.Note, vintCampo, EcDitte.eArcTubiTi.AltroAmbiente, vobjROw, "")
             Case EcDitte.eArcTubiTi.CodIsol
                 Dim mstrFiltroSQL As String = ""
                 Dim mvarCampo As String = checkString(vobjROw.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value)
@@ -270,9 +270,9 @@ Friend Class clsTabElementiTubi
 
                 ' The cell is updated only when Selezione returns 0 and a current record exists.
                 ' Otherwise the value is left unchanged.
-                If Selezione(gfrmOwner, arrDB, -1, False, EcDitte.eArcType.DatiTecnici, mstrFiltroSQL) = 0 Then
+                If Selezione(gfrmOwner, arrDB, -1, False, EcDitte.eArcType.US, mstrFiltroSQL) = 0 Then
                     If CurrentRecord Is Nothing Then Exit Sub
-                    vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(EcDitte.eArcIsolanti.Codice)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(EcDitte.eArcIsolTi.Codice)
                 End If
 
             Case EcDitte.eArcTubiTi.SpessIsol
@@ -304,7 +304,7 @@ Friend Class clsTabElementiTubi
 
                     ' The current thickness is passed in as the starting value. The cell changes
                     ' only on OK.
-                    mobjFrmSpessori = New frmSpessoreIsolanti(mlngCodIsol, CType(mobjClsArchivioIsolanti.TrovaTabella(EcDitte.eArcTable.Isol_Spessori), clsTabSpessoriIsolanti), False, IIf(DataBase.Valvano, ECConnection, USConnection), checkInt(vobjROw.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value))
+                    mobjFrmSpessori = New frmSpessoreIsolanti(mlngCodIsol, CType(mobjClsArchivioIsolanti.TrovaTabella(EcDitte.eArcTable.Dettagli), clsTabSpessoriIsolanti), False, IIf(DataBase.Valvano, ECConnection, USConnection), checkInt(vobjROw.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value))
 
                     If mobjFrmSpessori.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.SpessIsol), TabHelper).Position).Value = mobjFrmSpessori.SpessoreSelezionato
@@ -312,7 +312,7 @@ Friend Class clsTabElementiTubi
 
                 End If
             Case EcDitte.eArcTubiTi.Scheda
-                MyBase.StandardViewCommands(eViewCommand.Click, vintCampo, -1, vobjROw, "")
+                MyBase.StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "")
 
         End Select
 

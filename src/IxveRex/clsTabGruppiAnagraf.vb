@@ -11,7 +11,7 @@ Namespace EcArch
 Friend Class clsTabGruppiAnagraf
     Inherits clsGenericTable
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Anagrafiche, eArcAnagrafTb.Ditte, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Anagrafiche, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
         ' Clear first so the method can run again: adding a key that is already present to the
@@ -48,7 +48,7 @@ Friend Class clsTabGruppiAnagraf
         mblnCondixioniPrecedenti = False
 
 
-        createCols(eArcDB.Anagrafiche, eArcAnagrafTb.Ditte)
+        createCols(eArcDB.Anagrafiche, eArcTable.Gruppi)
 
         ' On a read-only archive the last-update field is locked as well.
         If DataBase.ArcReadOnly Then
@@ -82,7 +82,7 @@ Friend Class clsTabGruppiAnagraf
                             ' The cell keeps the integer code from checkInt, and its label comes
                             ' from creaStrImpieghi for the same code.
                             Case eArcAnagrafTg.Settore, eArcAnagrafTg.TipoDitta, eArcAnagrafTg.AbilImpiantiLettere
-                                DirectCast(objNextRow.Cells.Item(DirectCast(.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Anagrafiche, eArcAnagrafTb.Ditte, CInt(.Key), checkInt(robjDBReader.Item(DirectCast(.Value, TabHelper).NomeCampo)))
+                                DirectCast(objNextRow.Cells.Item(DirectCast(.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Anagrafiche, eArcTable.Gruppi, CInt(.Key), checkInt(robjDBReader.Item(DirectCast(.Value, TabHelper).NomeCampo)))
                                 objNextRow.Cells.Item(DirectCast(.Value, TabHelper).Position).Value = checkInt(robjDBReader.Item(DirectCast(.Value, TabHelper).NomeCampo))
 
                                 ' This runs once for each of the three coded fields, so up to
@@ -167,16 +167,16 @@ Friend Class clsTabGruppiAnagraf
     Public Overloads Overrides Sub ViewExecuteCommand(ByVal vintCampo As Integer, ByVal vobjRow As DataGridViewRow, ByVal vobjGRuppiRow As DataGridViewRow, Optional ByVal GruppiTbl As IGenericTable = Nothing, Optional ByVal ElementsGrid As ECGrid.UecDataGridView = Nothing)
         Select Case vintCampo
             Case eArcAnagrafTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.Calendar, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, String.Empty)
             Case eArcAnagrafTg.PathFileIMG
-                StandardViewCommands(eViewCommand.ToggleCheck, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, String.Empty)
             Case eArcAnagrafTg.TipoDitta
-                StandardViewCommands(eViewCommand.ImpiegoComboValue, vintCampo, -1, vobjRow, String.Empty, My.Resources.strTipoDitta)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, My.Resources.strTipoDitta)
             Case eArcAnagrafTg.Settore
-                ' Only Settore passes a list code to the combo, which is eArcImp.Settori.
-                StandardViewCommands(eViewCommand.ImpiegoComboValue, vintCampo, -1, vobjRow, String.Empty, My.Resources.strSettore, , eArcImp.Settori)
+                ' Only Settore passes the element field to check against the group, eArcAnagrafTi.Settore.
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, My.Resources.strSettore, , eArcAnagrafTi.Settore)
             Case eArcAnagrafTg.AbilImpiantiLettere
-                StandardViewCommands(eViewCommand.ImpiegoComboValue, vintCampo, -1, vobjRow, String.Empty, My.Resources.strAbilImpianti)
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, My.Resources.strAbilImpianti)
             Case eArcAnagrafTg.Note
                 StandardViewCommands(eViewCommand.Note, vintCampo, -1, vobjRow, String.Empty)
             Case eArcAnagrafTg.TipoDittaAltro, eArcAnagrafTg.LuogoIscrAlboArtigiani, eArcAnagrafTg.NumIscrAlboArtigiani
@@ -190,7 +190,7 @@ Friend Class clsTabGruppiAnagraf
     Public Overrides Sub UpdateFieldDisplayValue(ByVal vobjRow As System.Windows.Forms.DataGridViewRow, ByVal objCurrent As System.Collections.DictionaryEntry)
         Select Case checkInt(objCurrent.Key)
             Case eArcAnagrafTg.TipoDitta, eArcAnagrafTg.Settore, eArcAnagrafTg.AbilImpiantiLettere
-                DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Anagrafiche, eArcAnagrafTb.Ditte, checkInt(objCurrent.Key), checkInt(objCurrent.Value))
+                DirectCast(vobjRow.Cells(DirectCast(mobjCaratterizzazione(objCurrent.Key), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = creaStrImpieghi(eArcDB.Anagrafiche, eArcTable.Gruppi, checkInt(objCurrent.Key), checkInt(objCurrent.Value))
         End Select
 
     End Sub

@@ -11,7 +11,7 @@ Friend Class clsTabGruppiBocchette
     Inherits clsGenericTable
 
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(eArcDB.Bocchette, eArcBocchetteTb.Modelli, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(eArcDB.Bocchette, eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
     Public Overrides Sub createHelper(ByVal vobjTipoFinestra As eCodFinestra)
@@ -30,7 +30,7 @@ Friend Class clsTabGruppiBocchette
         mobjCaratterizzazione.Add(eArcBocchetteTg.Schema02, New TabHelper("Schema02", VariantType.String, False, False, False))
         mobjCaratterizzazione.Add(eArcBocchetteTg.Schema03, New TabHelper("Schema03", VariantType.String, False, False, False))
 
-        createCols(eArcDB.Bocchette, eArcBocchetteTb.Modelli)
+        createCols(eArcDB.Bocchette, eArcTable.Gruppi)
         ' On a read-only archive the last-update field is locked as well.
         If DataBase.ArcReadOnly Then
             CampoReadOnly(eArcBocchetteTg.UltimoAggiornamento, eDatoTabella.PosizioneRiga)
@@ -68,7 +68,7 @@ Friend Class clsTabGruppiBocchette
                                 Dim strValue As String
                                 ' The label comes from the usage code. The cell keeps the integer
                                 ' so edits and checks work on the number.
-                                strValue = creaStrImpieghi(eArcDB.Bocchette, eArcBocchetteTb.Modelli, eArcBocchetteTg.Impiego, checkInt(robjDBReader.Item(DirectCast(.Value, TabHelper).NomeCampo)))
+                                strValue = creaStrImpieghi(eArcDB.Bocchette, eArcTable.Gruppi, eArcBocchetteTg.Impiego, checkInt(robjDBReader.Item(DirectCast(.Value, TabHelper).NomeCampo)))
                                 DirectCast(objNextRow.Cells.Item(DirectCast(.Value, TabHelper).Position), UecTextDataGridViewCell).DisplayValue = strValue
                                 objNextRow.Cells.Item(DirectCast(.Value, TabHelper).Position).Value = checkInt(robjDBReader.Item(DirectCast(.Value, TabHelper).NomeCampo))
 
@@ -140,19 +140,19 @@ Friend Class clsTabGruppiBocchette
         ' command.
         Select Case CType(vintCampo, eArcBocchetteTg)
             Case eArcBocchetteTg.Ditta
-                StandardViewCommands(eViewCommand.Box, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.NomeMarca, vintCampo, -1, vobjRow, String.Empty)
             Case eArcBocchetteTg.UltimoAggiornamento
-                StandardViewCommands(eViewCommand.Calendar, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.DataAggiornamento, vintCampo, -1, vobjRow, String.Empty)
             Case eArcBocchetteTg.PathFileIMG
-                StandardViewCommands(eViewCommand.ToggleCheck, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.IMG, vintCampo, -1, vobjRow, String.Empty)
             Case eArcBocchetteTg.Scheda
-                StandardViewCommands(eViewCommand.Path, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, String.Empty)
             Case eArcBocchetteTg.Impiego
                 ' The combo title is built from the archive name, so the same text resource can
                 ' serve other archives.
-                StandardViewCommands(eViewCommand.ImpiegoComboValue, vintCampo, -1, vobjRow, String.Empty, String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameBocchette))
+                StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, String.Format(My.Resources.strImpieghiArchivio, My.Resources.strArcNameBocchette))
             Case eArcBocchetteTg.Schema01
-                StandardViewCommands(eViewCommand.Schema, vintCampo, -1, vobjRow, String.Empty)
+                StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow, String.Empty)
             Case eArcBocchetteTg.Modello, eArcBocchetteTg.Attacco
             Case Else
         End Select

@@ -73,11 +73,11 @@ Public Class frmDettagliGruppo
 
         ' Only DettagliValvano uses the EC archives. Insert and any other mode use the US
         ' archives.
-        meArcType = IIf(meTipoDettaglio = modConstants.eTipoDettaglio.DettagliValvano, EcDitte.eArcType.ECArchivi, EcDitte.eArcType.USArchivi)
+        meArcType = IIf(meTipoDettaglio = modConstants.eTipoDettaglio.DettagliValvano, EcDitte.eArcType.EC, EcDitte.eArcType.US)
 
         ' US archive tables are stored in TabArchivi at the archive index + 100. For example,
         ' archive 3 is at 3 for EC and at 103 for US.
-        mintTabArchIndex = IIf(meArcType = EcDitte.eArcType.ECArchivi, meArchivio, meArchivio + 100)
+        mintTabArchIndex = IIf(meArcType = EcDitte.eArcType.EC, meArchivio, meArchivio + 100)
         mobjTabella = DirectCast(TabArchivi.Item(mintTabArchIndex), clsGenericArchive).TabGruppi
         mobjGridGruppo = vobjGridGruppo
     End Sub
@@ -93,7 +93,7 @@ Public Class frmDettagliGruppo
 
     ''' <summary>
     ''' The image path is the base folder, plus the manufacturer code folder (or "Others\" for
-    ''' LibNonInUso), plus the image file name. With no manufacturer selected, only the base folder
+    ''' Anagrafiche), plus the image file name. With no manufacturer selected, only the base folder
     ''' is returned. The data sheet folder is also derived from this path.
     ''' </summary>
     Public ReadOnly Property PathImmagine() As String
@@ -106,7 +106,7 @@ Public Class frmDettagliGruppo
                 strImagePath = PathUSImages
             End If
 
-            If meArchivio = EcDitte.eArcDB.LibNonInUso Then
+            If meArchivio = EcDitte.eArcDB.Anagrafiche Then
                 strImagePath &= "Others\" & txtImage.TextS
             Else
                 If Not txtDitta.SelectedValue Is Nothing Then
@@ -264,7 +264,7 @@ Public Class frmDettagliGruppo
 
         If txtScheda.TextS.Length > 0 Then
             ' Only EC archives with web access go through the download dialog and usage tracking.
-            If CanAccessTheWeb AndAlso meArcType = EcDitte.eArcType.ECArchivi Then
+            If CanAccessTheWeb AndAlso meArcType = EcDitte.eArcType.EC Then
                 dlgDownload = New frmDownloadData(meArchivio, modUtility.checkInt(txtDitta.SelectedValue), txtScheda.TextS)
 
                 dlgDownload.ShowDialog()
@@ -333,17 +333,17 @@ Public Class frmDettagliGruppo
     ''' before the generic Note and usage-type branches.
     ''' </summary>
     Private Sub grdDati_UecCellCommandClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdDati.UecCellCommandClick
-        If meArchivio = EcDitte.eArcDB.VetrateClim AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5 Then 'Tipo Abbinamento
+        If meArchivio = EcDitte.eArcDB.Materiali AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5 Then 'Tipo Abbinamento
             Dim dlgTipoDisegno As New frmTipoDisegno(modUtility.checkString(grdDati.Rows(e.RowIndex).Cells("colVal").Value), mobjTabella.TipoFinestra, mobjTabella.AllReadOnly)
 
             dlgTipoDisegno.bReadOnly = mobjTabella.DataBase.ArcReadOnly
             If dlgTipoDisegno.ShowDialog = Windows.Forms.DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = dlgTipoDisegno.Classe
             End If
-        ElseIf ((meArchivio = EcDitte.eArcDB.Caldaie AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
-            (meArchivio = EcDitte.eArcDB.Radiatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
-            (meArchivio = EcDitte.eArcDB.Bruciatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 OrElse _
-             meArchivio = EcDitte.eArcDB.USImpianti AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7)) AndAlso _
+        ElseIf ((meArchivio = EcDitte.eArcDB.Pompe AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
+            (meArchivio = EcDitte.eArcDB.Valvole AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2) OrElse _
+            (meArchivio = EcDitte.eArcDB.VentilConv AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 OrElse _
+             meArchivio = EcDitte.eArcDB.Vari AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7)) AndAlso _
             Not mobjTabella.DataBase.ArcReadOnly Then
 
             ' Both DisplayValue (localized Yes/No) and the Boolean Value must change together. The
@@ -357,8 +357,8 @@ Public Class frmDettagliGruppo
             End If
 
             grdDati.Rows(e.RowIndex).Cells("colVal").Value = blnNewValue
-        ElseIf meArchivio = EcDitte.eArcDB.Tubazioni AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = maeCampiFissi(9) Then
-            Dim dlgNote As New frmLinkUsiTubo(EcDitte.eArcDB.Tubazioni, modUtility.checkInt(mobjDatiValori(maeCampiFissi(0))), Me.mobjTabella.DataBase.ArcReadOnly, (meTipoDettaglio = modConstants.eTipoDettaglio.DettagliValvano))
+        ElseIf meArchivio = EcDitte.eArcDB.Tubi AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = maeCampiFissi(9) Then
+            Dim dlgNote As New frmLinkUsiTubo(EcDitte.eArcDB.Tubi, modUtility.checkInt(mobjDatiValori(maeCampiFissi(0))), Me.mobjTabella.DataBase.ArcReadOnly, (meTipoDettaglio = modConstants.eTipoDettaglio.DettagliValvano))
 
             If dlgNote.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The text is rebuilt from stored data after the dialog, not taken from the dialog
@@ -379,26 +379,26 @@ Public Class frmDettagliGruppo
             Dim intPrimaryUseValue As Integer = 0
 
             ' For these three archive and field pairs, the dialog also edits a primary-use value
-            ' kept under its own key: 14 for Generatori, 13 for AreaDifesa and 24 for
-            ' AltriImpianti. A missing key means 0.
-            If (meArchivio = EcDitte.eArcDB.Generatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 6) OrElse _
-               (meArchivio = EcDitte.eArcDB.AreaDifesa AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
-               (meArchivio = EcDitte.eArcDB.AltriImpianti AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 23) Then
+            ' kept under its own key: 14 for Generatori, 13 for Bruciatori and 24 for
+            ' Generatori. A missing key means 0.
+            If (meArchivio = EcDitte.eArcDB.PompeCalore AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 6) OrElse _
+               (meArchivio = EcDitte.eArcDB.Bruciatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
+               (meArchivio = EcDitte.eArcDB.Generatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 23) Then
                 blnPrimaryUse = True
                 strPrimaryUseText = My.Resources.strCombustPrincipale
 
-                If meArchivio = EcDitte.eArcDB.Generatori AndAlso mobjDatiValori.ContainsKey(14) Then
+                If meArchivio = EcDitte.eArcDB.PompeCalore AndAlso mobjDatiValori.ContainsKey(14) Then
                     intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(14))
-                ElseIf meArchivio = EcDitte.eArcDB.AreaDifesa AndAlso mobjDatiValori.ContainsKey(13) Then
+                ElseIf meArchivio = EcDitte.eArcDB.Bruciatori AndAlso mobjDatiValori.ContainsKey(13) Then
                     intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(13))
-                ElseIf meArchivio = EcDitte.eArcDB.AltriImpianti AndAlso mobjDatiValori.ContainsKey(24) Then
+                ElseIf meArchivio = EcDitte.eArcDB.Generatori AndAlso mobjDatiValori.ContainsKey(24) Then
                     intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(24))
                 End If
             End If
 
             Dim dlgTipiImpiego As New frmImpieghi(meArchivio, GetCodiceTabella(), modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value), modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value), Me.mobjTabella.DataBase.ArcReadOnly, blnPrimaryUse, strPrimaryUseText, intPrimaryUseValue)
 
-            If meArchivio = EcDitte.eArcDB.LibNonInUso AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 Then ' Tipo Impiego
+            If meArchivio = EcDitte.eArcDB.Anagrafiche AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 Then ' Tipo Impiego
                 dlgTipiImpiego.ShowAltro = True
                 ' 2^30 = 1073741824 is the bit for "other". Its description is kept under key 20.
                 dlgTipiImpiego.BitAltro = 2 ^ 30
@@ -412,30 +412,30 @@ Public Class frmDettagliGruppo
                 ' Value holds the bitmask integer, and DisplayValue holds the text built from it.
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = dlgTipiImpiego.Impieghi
 
-                If (meArchivio = EcDitte.eArcDB.Generatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 6) OrElse _
-                   (meArchivio = EcDitte.eArcDB.AreaDifesa AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
-                   (meArchivio = EcDitte.eArcDB.AltriImpianti AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 23) Then
-                    If meArchivio = EcDitte.eArcDB.Generatori Then
+                If (meArchivio = EcDitte.eArcDB.PompeCalore AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 6) OrElse _
+                   (meArchivio = EcDitte.eArcDB.Bruciatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
+                   (meArchivio = EcDitte.eArcDB.Generatori AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 23) Then
+                    If meArchivio = EcDitte.eArcDB.PompeCalore Then
                         If mobjDatiValori.ContainsKey(14) Then
                             mobjDatiValori(14) = dlgTipiImpiego.ImpiegoMain
                         Else
                             mobjDatiValori.Add(14, dlgTipiImpiego.ImpiegoMain)
                         End If
-                    ElseIf meArchivio = EcDitte.eArcDB.AreaDifesa Then
+                    ElseIf meArchivio = EcDitte.eArcDB.Bruciatori Then
                         If mobjDatiValori.ContainsKey(13) Then
                             mobjDatiValori(13) = dlgTipiImpiego.ImpiegoMain
                         Else
                             mobjDatiValori.Add(13, dlgTipiImpiego.ImpiegoMain)
                         End If
-                    ElseIf meArchivio = EcDitte.eArcDB.AltriImpianti Then
+                    ElseIf meArchivio = EcDitte.eArcDB.Generatori Then
                         If mobjDatiValori.ContainsKey(24) Then
                             mobjDatiValori(24) = dlgTipiImpiego.ImpiegoMain
                         Else
                             mobjDatiValori.Add(24, dlgTipiImpiego.ImpiegoMain)
                         End If
                     End If
-                ElseIf meArchivio = EcDitte.eArcDB.LibNonInUso AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 Then ' Tipo Impiego
-                    ' After field 2 of LibNonInUso changes, cell enabling is recalculated from the
+                ElseIf meArchivio = EcDitte.eArcDB.Anagrafiche AndAlso modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 Then ' Tipo Impiego
+                    ' After field 2 of Anagrafiche changes, cell enabling is recalculated from the
                     ' new value.
                     modUtility.AbilitaCelleGruppoAnagrafiche(mobjTabella, grdDati)
 
@@ -453,7 +453,7 @@ Public Class frmDettagliGruppo
         ' For Generatori field 4, the edit is committed as soon as the cell becomes dirty, so
         ' CellValueChanged runs while the user is still editing rather than when the cell is left.
         ' GetIndiceRiga returns -1 when the row is missing, so no row matches.
-        If meArchivio = EcDitte.eArcDB.Generatori AndAlso _
+        If meArchivio = EcDitte.eArcDB.PompeCalore AndAlso _
            grdDati.CurrentCell.RowIndex = GetIndiceRiga(4) AndAlso _
            grdDati.CurrentCell.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
            grdDati.IsCurrentCellDirty Then
@@ -462,7 +462,7 @@ Public Class frmDettagliGruppo
     End Sub
 
     Private Sub grdDati_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdDati.CellValueChanged
-        If meArchivio = EcDitte.eArcDB.Generatori AndAlso _
+        If meArchivio = EcDitte.eArcDB.PompeCalore AndAlso _
            e.ColumnIndex = grdDati.Columns("colVal").Index AndAlso _
            modUtility.checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 Then
 
@@ -595,7 +595,7 @@ Public Class frmDettagliGruppo
             Me.cmdAnnulla.Text = My.Resources.strChiudi
         End If
 
-        If meArchivio = EcDitte.eArcDB.LibNonInUso Then
+        If meArchivio = EcDitte.eArcDB.Anagrafiche Then
             Me.pnlDitta.Visible = False
             Me.pnlScheda.Visible = False
         Else
@@ -732,10 +732,10 @@ Public Class frmDettagliGruppo
                 intCurrFieldNum = checkInt(objRd("FieldNum"))
 
                 If checkBool(objRd("ColVisible")) Then
-                    ' The manufacturer name field is shown as a row only for LibNonInUso, which
+                    ' The manufacturer name field is shown as a row only for Anagrafiche, which
                     ' has no pnlDitta. Fields 3, 5, 13 and 16 are shown by dedicated controls
                     ' instead.
-                    If intCurrFieldNum <> maeCampiFissi(2) OrElse meArchivio = EcDitte.eArcDB.LibNonInUso Then
+                    If intCurrFieldNum <> maeCampiFissi(2) OrElse meArchivio = EcDitte.eArcDB.Anagrafiche Then
                         If intCurrFieldNum <> maeCampiFissi(3) AndAlso _
                              intCurrFieldNum <> maeCampiFissi(5) AndAlso _
                              intCurrFieldNum <> maeCampiFissi(13) AndAlso _
@@ -790,13 +790,13 @@ Public Class frmDettagliGruppo
                                 End If
                             End If
 
-                            If (meArchivio = EcDitte.eArcDB.AltriImpianti AndAlso intCurrFieldNum = 3) AndAlso _
+                            If (meArchivio = EcDitte.eArcDB.Generatori AndAlso intCurrFieldNum = 3) AndAlso _
                                mobjDatiValori.ContainsKey(10) Then
                                 grdDati.Rows(intRowIndex).Cells("colVal").Value = GetGenTipoAppComboValFromStr(modUtility.checkString(mobjDatiValori(10)))
-                            ElseIf (meArchivio = EcDitte.eArcDB.Caldaie AndAlso intCurrFieldNum = 2) OrElse _
-                                    (meArchivio = EcDitte.eArcDB.Radiatori AndAlso intCurrFieldNum = 2) OrElse _
-                                    (meArchivio = EcDitte.eArcDB.Bruciatori AndAlso intCurrFieldNum = 4 OrElse _
-                                    meArchivio = EcDitte.eArcDB.USImpianti AndAlso intCurrFieldNum = 7) Then
+                            ElseIf (meArchivio = EcDitte.eArcDB.Pompe AndAlso intCurrFieldNum = 2) OrElse _
+                                    (meArchivio = EcDitte.eArcDB.Valvole AndAlso intCurrFieldNum = 2) OrElse _
+                                    (meArchivio = EcDitte.eArcDB.VentilConv AndAlso intCurrFieldNum = 4 OrElse _
+                                    meArchivio = EcDitte.eArcDB.Vari AndAlso intCurrFieldNum = 7) Then
 
                                 Dim blnCheckStatus As Boolean = False
 
@@ -811,31 +811,31 @@ Public Class frmDettagliGruppo
                                 End If
 
                                 grdDati.Rows(intRowIndex).Cells("colVal").Value = blnCheckStatus
-                            ElseIf meArchivio = EcDitte.eArcDB.Tubazioni AndAlso intCurrFieldNum = 2 Then
+                            ElseIf meArchivio = EcDitte.eArcDB.Tubi AndAlso intCurrFieldNum = 2 Then
                                 grdDati.Rows(intRowIndex).Cells("colVal").Value = creaStrImpieghiTubi(modUtility.checkInt(mobjDatiValori(maeCampiFissi(0))), _
                                                                                                           (meTipoDettaglio = modConstants.eTipoDettaglio.DettagliValvano))
-                            ElseIf meArchivio <> EcDitte.eArcDB.Tubazioni AndAlso intCurrFieldNum = maeCampiFissi(9) OrElse _
-                                (meArchivio = EcDitte.eArcDB.LibNonInUso AndAlso intCurrFieldNum = 2 OrElse _
-                                (meArchivio = EcDitte.eArcDB.LibNonInUso AndAlso intCurrFieldNum = 16 OrElse _
-                                (meArchivio = EcDitte.eArcDB.LibNonInUso AndAlso intCurrFieldNum = 23 OrElse _
-                                (meArchivio = EcDitte.eArcDB.Detergenti AndAlso intCurrFieldNum = 6 OrElse _
-                                meArchivio = EcDitte.eArcDB.Generatori AndAlso intCurrFieldNum = 3)))) Then
+                            ElseIf meArchivio <> EcDitte.eArcDB.Tubi AndAlso intCurrFieldNum = maeCampiFissi(9) OrElse _
+                                (meArchivio = EcDitte.eArcDB.Anagrafiche AndAlso intCurrFieldNum = 2 OrElse _
+                                (meArchivio = EcDitte.eArcDB.Anagrafiche AndAlso intCurrFieldNum = 16 OrElse _
+                                (meArchivio = EcDitte.eArcDB.Anagrafiche AndAlso intCurrFieldNum = 23 OrElse _
+                                (meArchivio = EcDitte.eArcDB.Strutture AndAlso intCurrFieldNum = 6 OrElse _
+                                meArchivio = EcDitte.eArcDB.PompeCalore AndAlso intCurrFieldNum = 3)))) Then
                                 If mobjDatiValori.ContainsKey(intCurrFieldNum) Then
                                     objCell.DisplayValue = modUtility.creaStrImpieghi(meArchivio, GetCodiceTabella(), intCurrFieldNum, modUtility.checkInt(mobjDatiValori(intCurrFieldNum)))
                                     grdDati.Rows(intRowIndex).Cells("colVal").Value = modUtility.checkInt(mobjDatiValori(intCurrFieldNum))
                                 End If
-                            ElseIf meArchivio = EcDitte.eArcDB.Generatori AndAlso intCurrFieldNum = 6 OrElse _
-                                meArchivio = EcDitte.eArcDB.AreaDifesa AndAlso intCurrFieldNum = 12 OrElse _
-                                meArchivio = EcDitte.eArcDB.AltriImpianti AndAlso intCurrFieldNum = 23 Then
+                            ElseIf meArchivio = EcDitte.eArcDB.PompeCalore AndAlso intCurrFieldNum = 6 OrElse _
+                                meArchivio = EcDitte.eArcDB.Bruciatori AndAlso intCurrFieldNum = 12 OrElse _
+                                meArchivio = EcDitte.eArcDB.Generatori AndAlso intCurrFieldNum = 23 Then
                                 If mobjDatiValori.ContainsKey(intCurrFieldNum) Then
                                     Dim intPrimaryUseValue As Integer = 0
 
                                     Select Case meArchivio
-                                        Case EcDitte.eArcDB.AreaDifesa
+                                        Case EcDitte.eArcDB.Bruciatori
                                             intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(13))
-                                        Case EcDitte.eArcDB.AltriImpianti
-                                            intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(24))
                                         Case EcDitte.eArcDB.Generatori
+                                            intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(24))
+                                        Case EcDitte.eArcDB.PompeCalore
                                             intPrimaryUseValue = modUtility.checkInt(mobjDatiValori(14))
                                     End Select
 
@@ -857,9 +857,9 @@ Public Class frmDettagliGruppo
 
             modDBManagement.chiudiDataReader(objRd, CFGConnection, blnConnRiuApertaEsterna)
 
-            If meArchivio = EcDitte.eArcDB.LibNonInUso Then
+            If meArchivio = EcDitte.eArcDB.Anagrafiche Then
                 modUtility.AbilitaCelleGruppoAnagrafiche(mobjTabella, grdDati)
-            ElseIf meArchivio = EcDitte.eArcDB.Generatori Then
+            ElseIf meArchivio = EcDitte.eArcDB.PompeCalore Then
                 Dim intCalore As Integer = 0
 
                 If mobjDatiValori.ContainsKey(14) Then
@@ -872,7 +872,7 @@ Public Class frmDettagliGruppo
         grdDati.ResumeLayout()
 
         'TRACKING: Dettaglio
-        If meArcType = EcDitte.eArcType.ECArchivi Then
+        If meArcType = EcDitte.eArcType.EC Then
             modArchivi.TrackAsync(modArchivi.eTrackActions.det, _
                                   meArchivio, _
                                   modUtility.checkInt(Me.txtDitta.SelectedValue), _
@@ -889,7 +889,7 @@ Public Class frmDettagliGruppo
         Dim strDstImmagine As String
         Dim strSrcScheda As String
 
-        If Me.meArchivio <> EcDitte.eArcDB.LibNonInUso Then
+        If Me.meArchivio <> EcDitte.eArcDB.Anagrafiche Then
             If mobjDatiValori.ContainsKey(Me.maeCampiFissi(1)) Then
                 ' The manufacturer code is stored as a Long.
                 mobjDatiValori(Me.maeCampiFissi(1)) = modUtility.checkLong(Me.txtDitta.SelectedValue)
@@ -989,7 +989,7 @@ Public Class frmDettagliGruppo
             bmpImage.Dispose()
         End If
 
-        ' The image name is written even when it has not changed, including for LibNonInUso.
+        ' The image name is written even when it has not changed, including for Anagrafiche.
         If mobjDatiValori.ContainsKey(Me.maeCampiFissi(3)) Then
             mobjDatiValori(Me.maeCampiFissi(3)) = Me.txtImage.TextS
         Else
@@ -1012,15 +1012,15 @@ Public Class frmDettagliGruppo
 
                 ' The Tubazioni usage row shows text rebuilt from elsewhere, so its key is stored
                 ' as Nothing instead of the displayed string.
-                If Not (meArchivio = EcDitte.eArcDB.Tubazioni AndAlso _
+                If Not (meArchivio = EcDitte.eArcDB.Tubi AndAlso _
                         modUtility.checkInt(objRow.Cells("colCodice").Value) = maeCampiFissi(9)) Then
                     objValue = modUtility.CVarType(objRow.Cells("colVal").Value, objRow.Cells("colTipo").Value)
                 End If
 
                 'Valori Dipendenti
-                If meArchivio = EcDitte.eArcDB.AltriImpianti AndAlso _
+                If meArchivio = EcDitte.eArcDB.Generatori AndAlso _
                     modUtility.checkInt(objRow.Cells("colCodice").Value) = 3 Then
-                    ' AltriImpianti field 3 is shown as a combo value. Its text form in key 10 is
+                    ' Generatori field 3 is shown as a combo value. Its text form in key 10 is
                     ' kept in step here, mirroring the load at 1131.
                     objValue = GetGenTipoAppFromComboVal(modUtility.checkInt(objRow.Cells("colVal").Value))
 
@@ -1042,15 +1042,15 @@ Public Class frmDettagliGruppo
         ' Only edit mode persists the record. In insert mode the filled Hashtable is left for the
         ' caller to read through Valori.
         If meTipoDettaglio <> modConstants.eTipoDettaglio.Inserimento Then
-            If meArchivio = EcDitte.eArcDB.LibNonInUso OrElse _
-               meArchivio = EcDitte.eArcDB.VetrateClim Then
+            If meArchivio = EcDitte.eArcDB.Anagrafiche OrElse _
+               meArchivio = EcDitte.eArcDB.Materiali Then
                 Dim intCodiceCampoStatoImp As Integer = 0
                 Dim intCodiceCampoTipoImp As Integer = 0
 
-                If meArchivio = EcDitte.eArcDB.LibNonInUso Then
+                If meArchivio = EcDitte.eArcDB.Anagrafiche Then
                     intCodiceCampoStatoImp = 16
                     intCodiceCampoTipoImp = 18
-                ElseIf meArchivio = EcDitte.eArcDB.VetrateClim Then
+                ElseIf meArchivio = EcDitte.eArcDB.Materiali Then
                     intCodiceCampoStatoImp = 9
                     intCodiceCampoTipoImp = 27
                 End If
@@ -1083,11 +1083,11 @@ Public Class frmDettagliGruppo
     End Sub
 
     ''' <summary>
-    ''' A manufacturer is required except for LibNonInUso. Validation stops at the first grid row
+    ''' A manufacturer is required except for Anagrafiche. Validation stops at the first grid row
     ''' the table rejects.
     ''' </summary>
     Private Function CheckDati() As Boolean
-        If Me.meArchivio <> EcDitte.eArcDB.LibNonInUso AndAlso Me.txtDitta.SelectedValue Is Nothing Then
+        If Me.meArchivio <> EcDitte.eArcDB.Anagrafiche AndAlso Me.txtDitta.SelectedValue Is Nothing Then
             MessageBox.Show(My.Resources.strGroupWarning02, My.Resources.strWarning, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             Return False

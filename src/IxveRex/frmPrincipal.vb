@@ -85,7 +85,7 @@ Friend Class frmPrincipal
                 lngCodiceTipo = checkInt(dgvGruppi.SelectedRows(0).Cells(intPosCampo).Value)
             End If
 
-            If mclsViewModel.CurrentArchive = eArcDB.arcMuri Then
+            If mclsViewModel.CurrentArchive = eArcDB.Strutture Then
                 ' Header row clicks arrive with RowIndex -1 and are skipped.
                 If e.RowIndex >= 0 Then
                     'Prendo la posizione della colonna tipalogia generatore se ho un archivio OPERANTE
@@ -122,7 +122,7 @@ Friend Class frmPrincipal
             cellValueChanging = True
             Select Case mclsViewModel.CurrentArchive
 
-                Case eArcDB.arcMuri
+                Case eArcDB.Strutture
 
                     ' Fields 22 and 23 are both shown as text for 1 or any other value, like the
                     ' other index columns below.
@@ -204,7 +204,7 @@ Friend Class frmPrincipal
                         End If
                     End If
 
-                Case eArcDB.arcTubi
+                Case eArcDB.Tubi
 
                     ' Cod.diametro esterno
                     Dim intPosCodDiaEstern As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(2, eDatoTabella.PosizioneRiga))
@@ -255,7 +255,7 @@ Friend Class frmPrincipal
                     End If
 
 
-                Case eArcDB.arcGruppiTermiciAnagraf
+                Case eArcDB.Anagrafiche
 
                     Dim intPosAnagraf As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(18, eDatoTabella.PosizioneRiga))
                     ' Editing this column re-evaluates which cells of the row may be edited.
@@ -264,7 +264,7 @@ Friend Class frmPrincipal
                         AbilitaCelleElementoAnagrafiche(CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, clsTabElementiAnagraf), dgvElementi.Rows(e.RowIndex))
                     End If
 
-                Case eArcDB.arcCompMacchineACAria
+                Case eArcDB.Finestre
 
                     '' Pot.Resa
                     Dim intPosPotResaNom As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(4, eDatoTabella.PosizioneRiga))
@@ -302,7 +302,7 @@ Friend Class frmPrincipal
                         ' Ag, Uw and Ug are recomputed only when SelezionaDato returns 0 for the
                         ' code in the Sup.Infisso column; otherwise those three cells keep their
                         ' old values.
-                        If SelezionaDato(eArcDB.arcCompMacchineACAria, eArcTable.arcElTabella, mclsViewModel.CurrentArchiveType, checkInt(dgvElementi.Rows(e.RowIndex).Cells(intPosSupInfisso).Value)) = 0 Then
+                        If SelezionaDato(eArcDB.Finestre, eArcTable.Elementi, mclsViewModel.CurrentArchiveType, checkInt(dgvElementi.Rows(e.RowIndex).Cells(intPosSupInfisso).Value)) = 0 Then
 
                             '' Ag
                             Dim intPosAgNew As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(7, eDatoTabella.PosizioneRiga))
@@ -331,7 +331,7 @@ Friend Class frmPrincipal
                         End If
                     End If
 
-                Case eArcDB.arcVentilConvett
+                Case eArcDB.Piccoli_Elementi
                     Dim intPosVenRemotaUc As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(8, eDatoTabella.PosizioneRiga))
                     If e.ColumnIndex = intPosVenRemotaUc Then
                         Dim intValRemotaUc As Integer = checkInt(dgvElementi(e.ColumnIndex, e.RowIndex).Value)
@@ -342,7 +342,7 @@ Friend Class frmPrincipal
                         End If
                     End If
 
-                Case eArcDB.arcGenConNorm
+                Case eArcDB.PannSoffitto
 
                     Dim usPotUtilNom As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(10, eDatoTabella.PosizioneRiga))
                     Dim usAreaMantello As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(9, eDatoTabella.PosizioneRiga))
@@ -366,7 +366,7 @@ Friend Class frmPrincipal
                         AbilitaCelleElementoPannSoffitto(CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, clsTabElementiPannSoffitto), dgvElementi.Rows(e.RowIndex))
                     End If
 
-                Case eArcDB.arcValvGen
+                Case eArcDB.Valvole
 
                     Dim intPosIsValvStand As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(42, eDatoTabella.PosizioneRiga))
                     If e.ColumnIndex = intPosIsValvStand Then
@@ -443,7 +443,7 @@ Friend Class frmPrincipal
 
         Select Case mclsViewModel.CurrentArchive
 
-            Case eArcDB.arcTubi
+            Case eArcDB.Tubi
 
                 Dim intPosTipoStr As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(3, eDatoTabella.PosizioneRiga))
                 If e.ColumnIndex = intPosTipoStr Then
@@ -453,14 +453,14 @@ Friend Class frmPrincipal
                     mclsViewModel.caricaElementi(Me, checkInt(dgvGruppi.SelectedRows(dgvGruppi.SelectedRows.Count - 1).Cells(intPosCampo).Value))
                 End If
 
-            Case eArcDB.arcGruppiTermiciAnagraf
+            Case eArcDB.Anagrafiche
 
                 Dim intTipoGruppo As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(2, eDatoTabella.PosizioneRiga))
                 If e.ColumnIndex = intTipoGruppo Then
                     AbilitaCelleGruppoAnagrafiche(CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, clsTabGruppiAnagraf), Me.dgvGruppi.Rows(e.RowIndex))
                 End If
 
-            Case eArcDB.arcGruppiTermiciPompeCalore
+            Case eArcDB.PompeCalore
 
                 'disabilita la colonna ValTermo e mette al valore della colonna PosVetoTermo
                 'preso dal gruppo un flag a zero
@@ -474,13 +474,13 @@ Friend Class frmPrincipal
                     If intPosVetoPrimo > -1 Then
 
                         Dim intValPrimo As Integer
-                        ' A type value of 0 replaces the whole cell with k_BIT_30 and drops any
+                        ' A type value of 0 replaces the whole cell with COMBUSTIBILE_EN_ELETTRICA_BIT and drops any
                         ' other bits. Any other value keeps the existing bits and clears only
-                        ' k_BIT_30.
+                        ' COMBUSTIBILE_EN_ELETTRICA_BIT.
                         If checkInt(dgvGruppi(e.ColumnIndex, e.RowIndex).Value) = 0 Then
-                            intValPrimo = k_BIT_30
+                            intValPrimo = COMBUSTIBILE_EN_ELETTRICA_BIT
                         Else
-                            intValPrimo = checkInt(dgvGruppi(intPosVetoPrimo, e.RowIndex).Value) And (Not k_BIT_30)
+                            intValPrimo = checkInt(dgvGruppi(intPosVetoPrimo, e.RowIndex).Value) And (Not COMBUSTIBILE_EN_ELETTRICA_BIT)
                         End If
                         dgvGruppi(intPosVetoPrimo, e.RowIndex).Value = intValPrimo
                     End If
@@ -553,7 +553,7 @@ Friend Class frmPrincipal
 
     Private Sub dgvGruppi_UecCellComboClick(ByVal sender As Object, ByVal e As UecComboClickGridEventArgs) Handles dgvGruppi.UecCellComboClick
 
-        If mclsViewModel.CurrentArchive = eArcDB.arcGruppiTermici Then
+        If mclsViewModel.CurrentArchive = eArcDB.Generatori Then
 
             'Controlla se la griglia attiva è dei gruppi termici
             Dim uslPosTipGenerat As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(3, eDatoTabella.PosizioneRiga))
@@ -565,7 +565,7 @@ Friend Class frmPrincipal
                 dgvGruppi(uslPosGeneratVal, e.RowIndex).Value = GENERATORI_VAL_TO_STR(checkInt(dgvGruppi(uslPosTipGenerat, e.RowIndex).Value))
             End If
 
-        ElseIf mclsViewModel.CurrentArchive = eArcDB.arcCompCentrFrigo Then
+        ElseIf mclsViewModel.CurrentArchive = eArcDB.CompCentrale Then
 
             Dim uslPosTipComp As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(26, eDatoTabella.PosizioneRiga))
 
@@ -574,7 +574,7 @@ Friend Class frmPrincipal
                 UpdateDatiTipologiaCompCentr(checkInt(dgvGruppi(uslPosTipComp, e.RowIndex).Value), dgvGruppi.Rows(e.RowIndex), CType(TabArchivi(mclsViewModel.TabArchIndex), clsArchivioCompCentr))
             End If
         Else
-            If mclsViewModel.CurrentArchive = eArcDB.arcGruppiTermiciPompeCalore Then
+            If mclsViewModel.CurrentArchive = eArcDB.PompeCalore Then
                 Dim intTipoGruppoTermo As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(4, eDatoTabella.PosizioneRiga))
                 If e.ColumnIndex = intTipoGruppoTermo Then
                     AbilitaCelleGruppoPompeCalore(CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, clsTabGruppiPompeCalore), Me.dgvGruppi.Rows(e.RowIndex))
@@ -585,9 +585,9 @@ Friend Class frmPrincipal
                     If intPosVetoPrimo > -1 Then
                         Dim intValPrimo As Integer
                         If checkInt(dgvGruppi(e.ColumnIndex, e.RowIndex).Value) = 0 Then
-                            intValPrimo = k_BIT_30
+                            intValPrimo = COMBUSTIBILE_EN_ELETTRICA_BIT
                         Else
-                            intValPrimo = checkInt(dgvGruppi(intPosVetoPrimo, e.RowIndex).Value) And (Not k_BIT_30)
+                            intValPrimo = checkInt(dgvGruppi(intPosVetoPrimo, e.RowIndex).Value) And (Not COMBUSTIBILE_EN_ELETTRICA_BIT)
                         End If
                         dgvGruppi(intPosVetoPrimo, e.RowIndex).Value = intValPrimo
                     End If
@@ -619,7 +619,7 @@ Friend Class frmPrincipal
 
         Select Case mclsViewModel.CurrentArchive
 
-            Case eArcDB.arcResiduiPotenze
+            Case eArcDB.Materiali
 
                 Dim intPosValvStandard As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(9, eDatoTabella.PosizioneRiga))
 
@@ -633,7 +633,7 @@ Friend Class frmPrincipal
                     mclsViewModel.caricaElementi(Me, checkInt(dgvGruppi.SelectedRows(dgvGruppi.SelectedRows.Count - 1).Cells(intPosCampo).Value))
                 End If
 
-            Case eArcDB.arcGruppiTermiciAnagraf
+            Case eArcDB.Anagrafiche
 
                 Dim intPosVetoTermico As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(16, eDatoTabella.PosizioneRiga))
                 If e.ColumnIndex = intPosVetoTermico Then
@@ -665,18 +665,18 @@ Friend Class frmPrincipal
         Dim ifId As clsIdentifier = CType(dgvElementi.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag, clsIdentifier)
         ' These archive and field pairs open the insulation menu instead of running the command at
         ' once.
-        If ((ifId.Archivio = eArcDB.arcIsolanti _
-        And ifId.Tabella = eArcTable.arcElTabella _
-        And ifId.Campo = CampiArcIsolanti.arcCodiceMateriale) _
-        OrElse (ifId.Archivio = eArcDB.arcGruppiTermici _
-        And ifId.Tabella = eArcTable.arcElTabella _
-        And ifId.Campo = CampiArcCaldaie.arcTipoIsolamInterno) _
-        OrElse (ifId.Archivio = eArcDB.arcSerbatoi _
-        And ifId.Tabella = eArcTable.arcElTabella _
-        And ifId.Campo = CampiArcSerbatoi.arcIsolamento) _
-        OrElse (ifId.Archivio = eArcDB.arcGruppiTermiciPompeCalore _
-        And ifId.Tabella = eArcTable.arcElTabella _
-        And ifId.Campo = CampiArcVenConv.arcCodIsola)) Then
+        If ((ifId.Archivio = eArcDB.Pannelli _
+        And ifId.Tabella = eArcTable.Elementi _
+        And ifId.Campo = eArcPannTi.CodIsol) _
+        OrElse (ifId.Archivio = eArcDB.Generatori _
+        And ifId.Tabella = eArcTable.Elementi _
+        And ifId.Campo = eArcGenTi.eGene_CodPompa) _
+        OrElse (ifId.Archivio = eArcDB.Refrigeratori _
+        And ifId.Tabella = eArcTable.Elementi _
+        And ifId.Campo = eArcRefrigTi.CodPompa) _
+        OrElse (ifId.Archivio = eArcDB.PompeCalore _
+        And ifId.Tabella = eArcTable.Elementi _
+        And ifId.Campo = eArcPompeCaloreTi.pcCodPompa)) Then
             ' Inserito gestione isolante remoto per macchine ad acqua
             objContMenuScelta.Tag = dgvElementi.Rows(e.RowIndex).Cells(e.ColumnIndex)
             ' Show(Me, p) expects form client coordinates, so the right edge of the cell's control
@@ -686,9 +686,9 @@ Friend Class frmPrincipal
             p = CType(dgvElementi.Rows(e.RowIndex).Cells(e.ColumnIndex), UecTextDataGridViewCell).InternalControl.PointToScreen(p)
             p = Me.PointToClient(p)
             objContMenuScelta.Show(Me, p)
-        ElseIf ((ifId.Archivio = eArcDB.arcMuri _
-        And ifId.Tabella = eArcTable.arcElTabella _
-        And ifId.Campo = CampiArcTubi.arcTipoIsolamInterno)) Then
+        ElseIf ((ifId.Archivio = eArcDB.Strutture _
+        And ifId.Tabella = eArcTable.Elementi _
+        And ifId.Campo = eArcStrutTi.Spessore)) Then
             'Prendo la posizione della colonna codice gruppo
             ifPosCampo = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(3, eDatoTabella.PosizioneRiga))
             idCodElenAssGr = checkInt(CType(dgvGruppi.SelectedRows(0).Cells(ifPosCampo), UecTextDataGridViewCell).SelectedValue)
@@ -697,9 +697,9 @@ Friend Class frmPrincipal
             'Inserito per la gestione del doppio isolamento
             CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand((CType(dgvElementi.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag, clsIdentifier)).Campo, dgvElementi.Rows(e.RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
             mclsViewModel.AggiornaImmagine()
-        ElseIf ((ifId.Archivio = eArcDB.arcGruppiTermici _
-        And ifId.Tabella = eArcTable.arcElTabella _
-        And ifId.Campo = CampiArcGruppiTermici.arcGeneratore)) Then
+        ElseIf ((ifId.Archivio = eArcDB.Generatori _
+        And ifId.Tabella = eArcTable.Elementi _
+        And ifId.Campo = eArcGenTi.eGene_GruppoTermico)) Then
             ' Kept for the Sì, No and ScegliElemento handlers, which write to or act on this cell.
             objMenuGruppoTermico.Tag = dgvElementi.Rows(e.RowIndex).Cells(e.ColumnIndex)
             Dim p As Point = (CType(dgvElementi.Rows(e.RowIndex).Cells(e.ColumnIndex), UecTextDataGridViewCell).InternalControl.Location)
@@ -718,7 +718,7 @@ Friend Class frmPrincipal
 
         Select Case mclsViewModel.CurrentArchive
 
-            Case eArcDB.arcValvGen
+            Case eArcDB.Valvole
 
                 'controlla che la griglia attiva sia delle Valvole Generiche
                 Dim uslPosIsValvStand As Integer = CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(42, eDatoTabella.PosizioneRiga))
@@ -733,7 +733,7 @@ Friend Class frmPrincipal
     Private Sub EliminaIsolanteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaIsolanteToolStripMenuItem.Click
         ' Clearing the cell raises dgvElementi_CellValueChanged like any user edit.
         CType(objContMenuScelta.Tag, UecTextDataGridViewCell).Value = Nothing
-        If mclsViewModel.CurrentArchive = eArcDB.arcIsolanti AndAlso Me.dgvElementi.SelectedRows.Count > 0 Then
+        If mclsViewModel.CurrentArchive = eArcDB.Pannelli AndAlso Me.dgvElementi.SelectedRows.Count > 0 Then
             ' For insulation archives, removing the material also makes the selected row's field-3
             ' cell read-only.
             CType(Me.dgvElementi.SelectedRows(0).Cells(CInt(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi.infoTabella(3, eDatoTabella.PosizioneRiga))), UecTextDataGridViewCell).UecReadOnly = True
@@ -745,15 +745,15 @@ Friend Class frmPrincipal
     ''' </summary>
     Private Sub ScegliIsolanteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScegliIsolanteToolStripMenuItem.Click
         Select Case CType(mclsViewModel.CurrentArchive, eArcDB)
-            Case eArcDB.arcGruppiTermici
-                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(CampiArcCaldaie.arcTipoIsolamInterno, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
-            Case eArcDB.arcIsolanti
-                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(CampiArcIsolanti.arcCodiceMateriale, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
-            Case eArcDB.arcSerbatoi
-                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(CampiArcSerbatoi.arcIsolamento, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
-            Case eArcDB.arcGruppiTermiciPompeCalore
-                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(CampiArcVenConv.arcCodIsola, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
-            Case eArcDB.arcGenConNorm
+            Case eArcDB.Generatori
+                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(eArcGenTi.eGene_CodPompa, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
+            Case eArcDB.Pannelli
+                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(eArcPannTi.CodIsol, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
+            Case eArcDB.Refrigeratori
+                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(eArcRefrigTi.CodPompa, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
+            Case eArcDB.PompeCalore
+                CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(eArcPompeCaloreTi.pcCodPompa, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
+            Case eArcDB.PannSoffitto
                 ' This case uses the field of the stored cell itself instead of a fixed field.
                 Dim ifId As clsIdentifier = CType(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).Tag, clsIdentifier)
                 CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(ifId.Campo, dgvElementi.Rows(CType(objContMenuScelta.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
@@ -770,7 +770,7 @@ Friend Class frmPrincipal
     End Sub
 
     Private Sub ScegliElementoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScegliElementoToolStripMenuItem.Click
-        CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(CampiArcGruppiTermici.arcGeneratore, dgvElementi.Rows(CType(objMenuGruppoTermico.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
+        CType(CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabElementi, IGenericTable).ViewExecuteCommand(eArcGenTi.eGene_GruppoTermico, dgvElementi.Rows(CType(objMenuGruppoTermico.Tag, UecTextDataGridViewCell).RowIndex), dgvGruppi.SelectedRows(0), CType(TabArchivi(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi, dgvElementi)
     End Sub
 
 #End Region
@@ -782,7 +782,7 @@ Friend Class frmPrincipal
     ''' </summary>
     Private Sub dgvGruppi_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles dgvGruppi.UserDeletingRow
 
-        If mclsViewModel.CurrentArchiveType = eArcType.UserArchive Then
+        If mclsViewModel.CurrentArchiveType = eArcType.US Then
             'Al cambio della selezione di sinistra
             mclsViewModel.eliminaGruppo()
         End If
@@ -796,7 +796,7 @@ Friend Class frmPrincipal
     ''' </summary>
     Private Sub dgvElementi_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles dgvElementi.UserDeletingRow
 
-        If mclsViewModel.CurrentArchiveType = eArcType.UserArchive Then
+        If mclsViewModel.CurrentArchiveType = eArcType.US Then
             'Al cambio della selezione di destra
             mclsViewModel.eliminaElemento()
         End If

@@ -54,7 +54,7 @@ Public Class frmRegolazioni
         Dim strDescrizione As String
         Dim dblK As Double
 
-        SelezionaDato(EcDitte.eArcDB.EC2000, EcDitte.eArcTable.RegolazioneValvole, _
+        SelezionaDato(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Elementi, _
                       meArcType, mintCodice)
         ' Read every valve field before FiltraDati below, because that call replaces CurrentRecord
         ' with the page record.
@@ -62,7 +62,7 @@ Public Class frmRegolazioni
         strCodice = CheckString(CurrentRecord(3))
         strDescrizione = CheckString(CurrentRecord(2))
         dblK = CheckDouble(CurrentRecord(5))
-        FiltraDati(EcDitte.eArcDB.EC2000, EcDitte.eArcTable.Pagine, meArcType, String.Format("@{0}@={1}", 0, mintPagina), "")
+        FiltraDati(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Gruppi, meArcType, String.Format("@{0}@={1}", 0, mintPagina), "")
         ' CurrentRecord now holds the page row, so the first part is field 3 of the page, not of
         ' the valve.
         txtDescrizione.TextS = CheckString(CurrentRecord(3)) & " - " & strCodice & " - " & strDescrizione
@@ -73,7 +73,7 @@ Public Class frmRegolazioni
         objTxt.MaxInputLength = 10
         ' Positions are editable only when neither the caller nor the archive type asks for
         ' read-only.
-        objTxt.UecReadOnly = mblnReadOnly Or meArcType = EcDitte.eArcType.ReadOnly
+        objTxt.UecReadOnly = mblnReadOnly Or meArcType = EcDitte.eArcType.EC
 
         colPosizione = New Valvano.ECGrid.UecDataGridViewColumn
         colPosizione.HeaderText = My.Resources.strPosizione
@@ -83,7 +83,7 @@ Public Class frmRegolazioni
         colPosizione.CellTemplate = objTxt
 
         Dim objTxtK As New Valvano.ECGrid.UecTextDataGridViewCell
-        If mblnReadOnly Or meArcType = EcDitte.eArcType.ReadOnly Then
+        If mblnReadOnly Or meArcType = EcDitte.eArcType.EC Then
             objTxtK.CommandType = Valvano.uecText.eCmdType.NoEditCommand
         Else
             objTxtK.CommandType = Valvano.uecText.eCmdType.EditCommand
@@ -130,7 +130,7 @@ Public Class frmRegolazioni
 
         AggiornaGriglia()
 
-        If mblnReadOnly Or meArcType = EcDitte.eArcType.ReadOnly Then
+        If mblnReadOnly Or meArcType = EcDitte.eArcType.EC Then
             ' Row 2 holds the add and delete buttons, so a zero height hides them in read-only
             ' mode.
             tblMain.RowStyles(2).Height = 0
@@ -157,8 +157,8 @@ Public Class frmRegolazioni
         Dim objPRec As New Hashtable
 
         ' The new key comes from the detail table itself, so it is unique within that table.
-        objRec = CType(CType(TabArchivi(CheckArcType(EcDitte.eArcType.EC2000, EcDitte.eArcDB.EC2000)), clsGenericArchive). _
-                       TrovaTabella(EcDitte.eArcTable.RegolazioneValvoleDett), clsTabGiriValvole)
+        objRec = CType(CType(TabArchivi(CheckArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Valvole)), clsGenericArchive). _
+                       TrovaTabella(EcDitte.eArcTable.Dettagli), clsTabGiriValvole)
 
         ' Detail fields are 0 = valve code, 1 = position, 2 = Kv, 3 = key, 4 = Dp, 5 = flow.
         objPRec(3) = objRec.NuovaChiave
@@ -167,7 +167,7 @@ Public Class frmRegolazioni
         objPRec(2) = 0.0R
         objPRec(4) = 0.0R
         objPRec(5) = 0.0R
-        Call InsertDato(EcDitte.eArcDB.EC2000, EcDitte.eArcTable.RegolazioneValvoleDett, objPRec)
+        Call InsertDato(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Dettagli, objPRec)
 
         ' The grid is reloaded from the store rather than given a row directly, so the new row
         ' carries its key in colCodice.
@@ -184,7 +184,7 @@ Public Class frmRegolazioni
                                                                  = MsgBoxResult.Yes Then
                 ' MultiSelect is off, so SelectedRows(0) is the only selected row. It leaves the
                 ' grid only if the store deleted it, which keeps both in step.
-                If RemoveDato(EcDitte.eArcDB.EC2000, EcDitte.eArcTable.RegolazioneValvoleDett, _
+                If RemoveDato(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Dettagli, _
                               CheckInt(grdRegolazione.SelectedRows(0).Cells("colCodice").Value)) Then
                     grdRegolazione.Rows.Remove(grdRegolazione.SelectedRows(0))
                 End If
@@ -217,7 +217,7 @@ Public Class frmRegolazioni
                 objPRec(5) = _
                                                            (CheckDouble(grdRegolazione.Rows(e.RowIndex). _
                                                            Cells("colPortK").Value))
-                UpdateDato(EcDitte.eArcDB.EC2000, EcDitte.eArcTable.RegolazioneValvoleDett, objPRec, _
+                UpdateDato(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Dettagli, objPRec, _
                            String.Format("@{0}@={1}", 3, CheckInt(grdRegolazione.Rows(e.RowIndex). _
                                              Cells("colCodice").Value)))
             End If
@@ -275,7 +275,7 @@ Public Class frmRegolazioni
         ' written back.
         mblnUpdatingGrid = True
         grdRegolazione.Rows.Clear()
-        FiltraDati(EcDitte.eArcDB.EC2000, EcDitte.eArcTable.RegolazioneValvoleDett, _
+        FiltraDati(EcDitte.eArcDB.Valvole, EcDitte.eArcTable.Dettagli, _
                    meArcType, String.Format("@{0}@={1}", 0, mintCodice), String.Format("@{0}@", 2))
         ' CurrentRecord becomes Nothing after the last record. An empty result leaves the grid
         ' empty.

@@ -14,41 +14,41 @@ Partial Public Module modUtility
     Friend Function creaNomeArchivio(ByVal vobjArc As Valvano.EcDitte.eArcDB) As String
 
         Select Case vobjArc
-            Case Valvano.EcDitte.eArcDB.tbClientiAnagraf : Return My.Resources.strArcNameAnagraf
-            Case Valvano.EcDitte.eArcDB.tbClientiBocch : Return My.Resources.strArcNameBocchette
-            Case Valvano.EcDitte.eArcDB.tbClientiBruc : Return My.Resources.strArcNameBruc
-            Case Valvano.EcDitte.eArcDB.tbClientiCamini : Return My.Resources.strArcNameCamini
-            Case Valvano.EcDitte.eArcDB.tbClientiColl : Return My.Resources.strArcNameColl
-            Case Valvano.EcDitte.eArcDB.tbClientiCompAntinc : Return My.Resources.strArcNameCompAntinc
-            Case Valvano.EcDitte.eArcDB.tbClientiCompCentr : Return My.Resources.strArcNameCompCentr
-            Case Valvano.EcDitte.eArcDB.tbClientiCompL46 : Return My.Resources.strArcNameCompL46
-            Case Valvano.EcDitte.eArcDB.tbClientiDitta : Return My.Resources.strArcNameDitte
-            Case Valvano.EcDitte.eArcDB.tbClientiFinestre : Return My.Resources.strArcNameFinestre
-            Case Valvano.EcDitte.eArcDB.tbClientiGen : Return My.Resources.strArcNameGen
-            Case Valvano.EcDitte.eArcDB.tbClientiIdranti : Return My.Resources.strArcNameIdranti
-            Case Valvano.EcDitte.eArcDB.tbClientiIsol : Return My.Resources.strArcNameIsol
-            Case Valvano.EcDitte.eArcDB.tbClientiMateriali : Return My.Resources.strArcNameMateriali
-            Case Valvano.EcDitte.eArcDB.tbClientiPannelli : Return My.Resources.strArcNamePannelli
-            Case Valvano.EcDitte.eArcDB.tbClientiPannFot : Return My.Resources.strArcNamePannFot
-            Case Valvano.EcDitte.eArcDB.tbClientiPannSol : Return My.Resources.strArcNamePannSol
-            Case Valvano.EcDitte.eArcDB.tbClientiPannSoffitto : Return My.Resources.strArcNamePannSoffitto
-            Case Valvano.EcDitte.eArcDB.tbClientiPompe : Return My.Resources.strArcNamePompe
-            Case Valvano.EcDitte.eArcDB.tbClientiPiccoliElementi : Return My.Resources.strArcNamePiccoliElementi
-            Case Valvano.EcDitte.eArcDB.tbClientiPompeCalore : Return My.Resources.strArcNamePompeCalore
-            Case Valvano.EcDitte.eArcDB.tbClientiRadiat : Return My.Resources.strArcNameRadiat
-            Case Valvano.EcDitte.eArcDB.tbClientiRefrig : Return My.Resources.strArcNameRefrig
-            Case Valvano.EcDitte.eArcDB.tbClientiRiduttori : Return My.Resources.strArcNameRiduttori
-            Case Valvano.EcDitte.eArcDB.tbClientiScamb : Return My.Resources.strArcNameScamb
-            Case Valvano.EcDitte.eArcDB.tbClientiSprinkler : Return My.Resources.strArcNameSprinkler
-            Case Valvano.EcDitte.eArcDB.tbClientiStrutture : Return My.Resources.strArcNameStrutture
-            Case Valvano.EcDitte.eArcDB.tbClientiTubi : Return My.Resources.strArcNameTubi
-            Case Valvano.EcDitte.eArcDB.tbClientiUTA : Return My.Resources.strArcNameUTA
-            Case Valvano.EcDitte.eArcDB.tbClientiValvGen : Return My.Resources.strArcNameValvGen
-            Case Valvano.EcDitte.eArcDB.tbClientiValvInt : Return My.Resources.strArcNameValvInt
-            Case Valvano.EcDitte.eArcDB.tbClientiValvSic : Return My.Resources.strArcNameValvSic
-            Case Valvano.EcDitte.eArcDB.tbClientiVari : Return My.Resources.strArcNameVari
-            Case Valvano.EcDitte.eArcDB.tbClientiVasi : Return My.Resources.strArcNameVasi
-            Case Valvano.EcDitte.eArcDB.tbClientiVentilC : Return My.Resources.strArcNameVentilC
+            Case Valvano.EcDitte.eArcDB.Anagrafiche : Return My.Resources.strArcNameAnagraf
+            Case Valvano.EcDitte.eArcDB.Bocchette : Return My.Resources.strArcNameBocchette
+            Case Valvano.EcDitte.eArcDB.Bruciatori : Return My.Resources.strArcNameBruc
+            Case Valvano.EcDitte.eArcDB.Camini : Return My.Resources.strArcNameCamini
+            Case Valvano.EcDitte.eArcDB.Collettori : Return My.Resources.strArcNameColl
+            Case Valvano.EcDitte.eArcDB.Antincendio : Return My.Resources.strArcNameCompAntinc
+            Case Valvano.EcDitte.eArcDB.CompCentrale : Return My.Resources.strArcNameCompCentr
+            Case Valvano.EcDitte.eArcDB.CompL46 : Return My.Resources.strArcNameCompL46
+            Case Valvano.EcDitte.eArcDB.Ditte : Return My.Resources.strArcNameDitte
+            Case Valvano.EcDitte.eArcDB.Finestre : Return My.Resources.strArcNameFinestre
+            Case Valvano.EcDitte.eArcDB.Generatori : Return My.Resources.strArcNameGen
+            Case Valvano.EcDitte.eArcDB.Idranti : Return My.Resources.strArcNameIdranti
+            Case Valvano.EcDitte.eArcDB.Isolanti : Return My.Resources.strArcNameIsol
+            Case Valvano.EcDitte.eArcDB.Materiali : Return My.Resources.strArcNameMateriali
+            Case Valvano.EcDitte.eArcDB.Pannelli : Return My.Resources.strArcNamePannelli
+            Case Valvano.EcDitte.eArcDB.PannelliFoto : Return My.Resources.strArcNamePannFot
+            Case Valvano.EcDitte.eArcDB.Pannelli_Solari : Return My.Resources.strArcNamePannSol
+            Case Valvano.EcDitte.eArcDB.PannSoffitto : Return My.Resources.strArcNamePannSoffitto
+            Case Valvano.EcDitte.eArcDB.Pompe : Return My.Resources.strArcNamePompe
+            Case Valvano.EcDitte.eArcDB.Piccoli_Elementi : Return My.Resources.strArcNamePiccoliElementi
+            Case Valvano.EcDitte.eArcDB.PompeCalore : Return My.Resources.strArcNamePompeCalore
+            Case Valvano.EcDitte.eArcDB.Radiatori : Return My.Resources.strArcNameRadiat
+            Case Valvano.EcDitte.eArcDB.Refrigeratori : Return My.Resources.strArcNameRefrig
+            Case Valvano.EcDitte.eArcDB.Riduttori : Return My.Resources.strArcNameRiduttori
+            Case Valvano.EcDitte.eArcDB.Scambiatori : Return My.Resources.strArcNameScamb
+            Case Valvano.EcDitte.eArcDB.Sprinkler : Return My.Resources.strArcNameSprinkler
+            Case Valvano.EcDitte.eArcDB.Strutture : Return My.Resources.strArcNameStrutture
+            Case Valvano.EcDitte.eArcDB.Tubi : Return My.Resources.strArcNameTubi
+            Case Valvano.EcDitte.eArcDB.UTA : Return My.Resources.strArcNameUTA
+            Case Valvano.EcDitte.eArcDB.Valvole : Return My.Resources.strArcNameValvGen
+            Case Valvano.EcDitte.eArcDB.ValvoleIntercettazione : Return My.Resources.strArcNameValvInt
+            Case Valvano.EcDitte.eArcDB.ValvoleSicurezza : Return My.Resources.strArcNameValvSic
+            Case Valvano.EcDitte.eArcDB.Vari : Return My.Resources.strArcNameVari
+            Case Valvano.EcDitte.eArcDB.Vasi : Return My.Resources.strArcNameVasi
+            Case Valvano.EcDitte.eArcDB.VentilConv : Return My.Resources.strArcNameVentilC
             ' An unknown archive yields Nothing rather than an exception, so callers showing the
             ' name must handle it.
             Case Else : Return Nothing
@@ -70,110 +70,110 @@ Partial Public Module modUtility
         ' case. An eArcDB member valued 100 or more could never match here. For a negative code
         ' VB's Mod keeps the sign, so -5 stays -5 and falls to Case Else.
         Select Case vintArc Mod 100
-            Case Valvano.EcDitte.eArcDB.tbClientiAnagraf
+            Case Valvano.EcDitte.eArcDB.Anagrafiche
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiBocch
+            Case Valvano.EcDitte.eArcDB.Bocchette
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiBruc
+            Case Valvano.EcDitte.eArcDB.Bruciatori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiCamini
+            Case Valvano.EcDitte.eArcDB.Camini
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiColl
+            Case Valvano.EcDitte.eArcDB.Collettori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiCompAntinc
+            Case Valvano.EcDitte.eArcDB.Antincendio
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiCompCentr
+            Case Valvano.EcDitte.eArcDB.CompCentrale
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiCompL46
+            Case Valvano.EcDitte.eArcDB.CompL46
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
             ' The second slot is never assigned, so Ditta returns {0, 0} while every other listed
             ' archive returns {0, 1}.
-            Case Valvano.EcDitte.eArcDB.tbClientiDitta
+            Case Valvano.EcDitte.eArcDB.Ditte
                 intArrReturn(0) = 0
-            Case Valvano.EcDitte.eArcDB.tbClientiFinestre
-                intArrReturn(0) = 0
-                intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiGen
+            Case Valvano.EcDitte.eArcDB.Finestre
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiIdranti
+            Case Valvano.EcDitte.eArcDB.Generatori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiIsol
+            Case Valvano.EcDitte.eArcDB.Idranti
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiMateriali
+            Case Valvano.EcDitte.eArcDB.Isolanti
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannelli
+            Case Valvano.EcDitte.eArcDB.Materiali
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannFot
+            Case Valvano.EcDitte.eArcDB.Pannelli
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannSol
+            Case Valvano.EcDitte.eArcDB.PannelliFoto
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannSoffitto
+            Case Valvano.EcDitte.eArcDB.Pannelli_Solari
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPiccoliElementi
+            Case Valvano.EcDitte.eArcDB.PannSoffitto
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPompe
+            Case Valvano.EcDitte.eArcDB.Piccoli_Elementi
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiPompeCalore
+            Case Valvano.EcDitte.eArcDB.Pompe
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiRadiat
+            Case Valvano.EcDitte.eArcDB.PompeCalore
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiRefrig
+            Case Valvano.EcDitte.eArcDB.Radiatori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiRiduttori
+            Case Valvano.EcDitte.eArcDB.Refrigeratori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiScamb
+            Case Valvano.EcDitte.eArcDB.Riduttori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiSprinkler
+            Case Valvano.EcDitte.eArcDB.Scambiatori
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiStrutture
+            Case Valvano.EcDitte.eArcDB.Sprinkler
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiTubi
+            Case Valvano.EcDitte.eArcDB.Strutture
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiUTA
+            Case Valvano.EcDitte.eArcDB.Tubi
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiValvGen
+            Case Valvano.EcDitte.eArcDB.UTA
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiValvInt
+            Case Valvano.EcDitte.eArcDB.Valvole
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiValvSic
+            Case Valvano.EcDitte.eArcDB.ValvoleIntercettazione
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiVari
+            Case Valvano.EcDitte.eArcDB.ValvoleSicurezza
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiVasi
+            Case Valvano.EcDitte.eArcDB.Vari
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
-            Case Valvano.EcDitte.eArcDB.tbClientiVentilC
+            Case Valvano.EcDitte.eArcDB.Vasi
+                intArrReturn(0) = 0
+                intArrReturn(1) = 1
+            Case Valvano.EcDitte.eArcDB.VentilConv
                 intArrReturn(0) = 0
                 intArrReturn(1) = 1
             ' Returns Nothing rather than an empty array, so a caller that indexes the result
@@ -198,99 +198,99 @@ Partial Public Module modUtility
         ' Nothing even though creaTabella and creaNomeArchivio recognise them. Callers must test
         ' for Nothing before indexing.
         Select Case vintArc Mod 100
-            Case Valvano.EcDitte.eArcDB.tbClientiAnagraf
+            Case Valvano.EcDitte.eArcDB.Anagrafiche
                 ' -1 is not a usable column index. Anagraf and Ditta carry it in the second slot,
                 ' so a caller reading both slots must skip a negative entry.
                 intArrReturn(0) = 19
                 intArrReturn(1) = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiBocch
+            Case Valvano.EcDitte.eArcDB.Bocchette
                 intArrReturn(0) = 5
                 intArrReturn(1) = 10
-            Case Valvano.EcDitte.eArcDB.tbClientiBruc
+            Case Valvano.EcDitte.eArcDB.Bruciatori
                 intArrReturn(0) = 9
                 intArrReturn(1) = 8
-            Case Valvano.EcDitte.eArcDB.tbClientiCamini
+            Case Valvano.EcDitte.eArcDB.Camini
                 intArrReturn(0) = 19
                 intArrReturn(1) = 10
-            Case Valvano.EcDitte.eArcDB.tbClientiColl
+            Case Valvano.EcDitte.eArcDB.Collettori
                 intArrReturn(0) = 3
                 intArrReturn(1) = 11
-            Case Valvano.EcDitte.eArcDB.tbClientiCompAntinc
+            Case Valvano.EcDitte.eArcDB.Antincendio
                 intArrReturn(0) = 5
                 intArrReturn(1) = 10
-            Case Valvano.EcDitte.eArcDB.tbClientiCompCentr
+            Case Valvano.EcDitte.eArcDB.CompCentrale
                 intArrReturn(0) = 25
                 intArrReturn(1) = 12
-            Case Valvano.EcDitte.eArcDB.tbClientiCompL46
+            Case Valvano.EcDitte.eArcDB.CompL46
                 intArrReturn(0) = 6
                 intArrReturn(1) = 11
-            Case Valvano.EcDitte.eArcDB.tbClientiDitta
+            Case Valvano.EcDitte.eArcDB.Ditte
                 intArrReturn(0) = 11
                 intArrReturn(1) = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiGen
+            Case Valvano.EcDitte.eArcDB.Generatori
                 intArrReturn(0) = 18
                 intArrReturn(1) = 29
-            Case Valvano.EcDitte.eArcDB.tbClientiIdranti
+            Case Valvano.EcDitte.eArcDB.Idranti
                 intArrReturn(0) = 5
                 intArrReturn(1) = 15
-            Case Valvano.EcDitte.eArcDB.tbClientiIsol
+            Case Valvano.EcDitte.eArcDB.Isolanti
                 intArrReturn(0) = 3
                 intArrReturn(1) = 5
-            Case Valvano.EcDitte.eArcDB.tbClientiMateriali
+            Case Valvano.EcDitte.eArcDB.Materiali
                 intArrReturn(0) = 7
                 intArrReturn(1) = 18
-            Case Valvano.EcDitte.eArcDB.tbClientiPannelli
+            Case Valvano.EcDitte.eArcDB.Pannelli
                 intArrReturn(0) = 4
                 intArrReturn(1) = 13
-            Case Valvano.EcDitte.eArcDB.tbClientiPannFot
+            Case Valvano.EcDitte.eArcDB.PannelliFoto
                 intArrReturn(0) = 6
                 intArrReturn(1) = 8
-            Case Valvano.EcDitte.eArcDB.tbClientiPannSol
+            Case Valvano.EcDitte.eArcDB.Pannelli_Solari
                 intArrReturn(0) = 6
                 intArrReturn(1) = 13
-            Case Valvano.EcDitte.eArcDB.tbClientiPompe
+            Case Valvano.EcDitte.eArcDB.Pompe
                 intArrReturn(0) = 6
                 intArrReturn(1) = 7
-            Case Valvano.EcDitte.eArcDB.tbClientiRadiat
+            Case Valvano.EcDitte.eArcDB.Radiatori
                 intArrReturn(0) = 11
                 intArrReturn(1) = 16
-            Case Valvano.EcDitte.eArcDB.tbClientiRefrig
+            Case Valvano.EcDitte.eArcDB.Refrigeratori
                 intArrReturn(0) = 5
                 intArrReturn(1) = 12
-            Case Valvano.EcDitte.eArcDB.tbClientiRiduttori
+            Case Valvano.EcDitte.eArcDB.Riduttori
                 intArrReturn(0) = 5
                 intArrReturn(1) = 14
-            Case Valvano.EcDitte.eArcDB.tbClientiScamb
+            Case Valvano.EcDitte.eArcDB.Scambiatori
                 intArrReturn(0) = 6
                 intArrReturn(1) = 13
-            Case Valvano.EcDitte.eArcDB.tbClientiSprinkler
+            Case Valvano.EcDitte.eArcDB.Sprinkler
                 intArrReturn(0) = 4
                 intArrReturn(1) = 14
-            Case Valvano.EcDitte.eArcDB.tbClientiStrutture
+            Case Valvano.EcDitte.eArcDB.Strutture
                 intArrReturn(0) = 5
                 intArrReturn(1) = 15
-            Case Valvano.EcDitte.eArcDB.tbClientiTubi
+            Case Valvano.EcDitte.eArcDB.Tubi
                 intArrReturn(0) = 15
                 intArrReturn(1) = 14
-            Case Valvano.EcDitte.eArcDB.tbClientiUTA
+            Case Valvano.EcDitte.eArcDB.UTA
                 intArrReturn(0) = 5
                 intArrReturn(1) = 14
-            Case Valvano.EcDitte.eArcDB.tbClientiValvGen
+            Case Valvano.EcDitte.eArcDB.Valvole
                 intArrReturn(0) = 5
                 intArrReturn(1) = 16
-            Case Valvano.EcDitte.eArcDB.tbClientiValvInt
+            Case Valvano.EcDitte.eArcDB.ValvoleIntercettazione
                 intArrReturn(0) = 3
                 intArrReturn(1) = 17
-            Case Valvano.EcDitte.eArcDB.tbClientiValvSic
+            Case Valvano.EcDitte.eArcDB.ValvoleSicurezza
                 intArrReturn(0) = 3
                 intArrReturn(1) = 15
-            Case Valvano.EcDitte.eArcDB.tbClientiVari
+            Case Valvano.EcDitte.eArcDB.Vari
                 intArrReturn(0) = 4
                 intArrReturn(1) = 12
-            Case Valvano.EcDitte.eArcDB.tbClientiVasi
+            Case Valvano.EcDitte.eArcDB.Vasi
                 intArrReturn(0) = 3
                 intArrReturn(1) = 13
-            Case Valvano.EcDitte.eArcDB.tbClientiVentilC
+            Case Valvano.EcDitte.eArcDB.VentilConv
                 intArrReturn(0) = 12
                 intArrReturn(1) = 27
             ' Same contract as creaCodTabella: Nothing, not an empty array, for an unmatched code.
@@ -314,65 +314,65 @@ Partial Public Module modUtility
         ' unknown code returns -1, not Nothing. A caller cannot tell "not found" from an archive
         ' that is mapped to -1.
         Select Case vintArc Mod 100
-            Case Valvano.EcDitte.eArcDB.tbClientiAnagraf
+            Case Valvano.EcDitte.eArcDB.Anagrafiche
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiBocch
+            Case Valvano.EcDitte.eArcDB.Bocchette
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiBruc
+            Case Valvano.EcDitte.eArcDB.Bruciatori
                 intArrReturn = -2
-            Case Valvano.EcDitte.eArcDB.tbClientiCamini
+            Case Valvano.EcDitte.eArcDB.Camini
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiColl
+            Case Valvano.EcDitte.eArcDB.Collettori
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiCompAntinc
+            Case Valvano.EcDitte.eArcDB.Antincendio
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiCompCentr
+            Case Valvano.EcDitte.eArcDB.CompCentrale
                 intArrReturn = -2
-            Case Valvano.EcDitte.eArcDB.tbClientiCompL46
+            Case Valvano.EcDitte.eArcDB.CompL46
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiGen
+            Case Valvano.EcDitte.eArcDB.Generatori
                 intArrReturn = -2
-            Case Valvano.EcDitte.eArcDB.tbClientiIdranti
+            Case Valvano.EcDitte.eArcDB.Idranti
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiIsol
+            Case Valvano.EcDitte.eArcDB.Isolanti
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiMateriali
+            Case Valvano.EcDitte.eArcDB.Materiali
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannelli
+            Case Valvano.EcDitte.eArcDB.Pannelli
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannFot
+            Case Valvano.EcDitte.eArcDB.PannelliFoto
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiPannSol
+            Case Valvano.EcDitte.eArcDB.Pannelli_Solari
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiPompe
+            Case Valvano.EcDitte.eArcDB.Pompe
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiRadiat
+            Case Valvano.EcDitte.eArcDB.Radiatori
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiRefrig
+            Case Valvano.EcDitte.eArcDB.Refrigeratori
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiRiduttori
+            Case Valvano.EcDitte.eArcDB.Riduttori
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiScamb
+            Case Valvano.EcDitte.eArcDB.Scambiatori
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiSprinkler
+            Case Valvano.EcDitte.eArcDB.Sprinkler
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiStrutture
+            Case Valvano.EcDitte.eArcDB.Strutture
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiTubi
+            Case Valvano.EcDitte.eArcDB.Tubi
                 intArrReturn = -2
-            Case Valvano.EcDitte.eArcDB.tbClientiUTA
+            Case Valvano.EcDitte.eArcDB.UTA
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiValvGen
+            Case Valvano.EcDitte.eArcDB.Valvole
                 intArrReturn = -3
-            Case Valvano.EcDitte.eArcDB.tbClientiValvInt
+            Case Valvano.EcDitte.eArcDB.ValvoleIntercettazione
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiValvSic
+            Case Valvano.EcDitte.eArcDB.ValvoleSicurezza
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiVari
+            Case Valvano.EcDitte.eArcDB.Vari
                 intArrReturn = -2
-            Case Valvano.EcDitte.eArcDB.tbClientiVasi
+            Case Valvano.EcDitte.eArcDB.Vasi
                 intArrReturn = -1
-            Case Valvano.EcDitte.eArcDB.tbClientiVentilC
+            Case Valvano.EcDitte.eArcDB.VentilConv
                 intArrReturn = -1
         End Select
 
