@@ -33,7 +33,7 @@ Friend MustInherit Class clsGenericElementsTable
     ''' Maps each field code to its TabHelper; filled by createHelper. Lookups pass Integer codes,
     ''' so a key stored as another numeric type would not be found.
     ''' </summary>
-    Protected mobjCaratterizzazione As New Hashtable
+    Protected mobjCaratterizzazione As Hashtable = New clsMappaCampi
     ''' <summary>
     ''' Base query; the WHERE, filter and ORDER BY pieces are appended to it. When a derived class
     ''' puts a WHERE into it, mblnCondixioniPrecedenti must be True so that later conditions start

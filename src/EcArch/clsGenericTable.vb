@@ -1132,7 +1132,7 @@ lblExit:
     ''' Maps field code to TabHelper (column name, grid position, type, flags). createHelper fills
     ''' it, and almost every method here reads it.
     ''' </summary>
-    Protected mobjCaratterizzazione As New Collections.Hashtable
+    Protected mobjCaratterizzazione As Collections.Hashtable = New clsMappaCampi
     Private mobjDataBase As clsGenericArchive
     Private mstrTabella As String = String.Empty
     Protected mobjRowTemplate As DataGridViewRow

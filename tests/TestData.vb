@@ -1,0 +1,38 @@
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Gives the tests a data folder of their own: a copy of the one the build makes (schema + sample),
+''' with the stand-ins' folder settings pointed at it, as a host's installation would be.
+''' EcArch keeps its archives open in shared state, so one copy serves the whole run.
+''' </summary>
+Public Module TestData
+    Private mstrRun As String
+
+    Public ReadOnly Property RunFolder As String
+        Get
+            If mstrRun Is Nothing Then
+                Dim strBase As String = AppDomain.CurrentDomain.BaseDirectory
+                mstrRun = Path.Combine(Path.GetTempPath(), "ecarch-tests-" & Process.GetCurrentProcess().Id)
+                CopyFolder(Path.Combine(strBase, "EcArchDitte"), Path.Combine(mstrRun, "EcArchDitte"))
+                File.Copy(Path.Combine(strBase, "EcArch.ini"), Path.Combine(mstrRun, "EcArch.ini"), True)
+                Directory.CreateDirectory(Path.Combine(mstrRun, "temp"))
+                Environment.SetEnvironmentVariable("ECARCH_INSTALL", mstrRun)
+                Environment.SetEnvironmentVariable("ECARCH_COMMONAPPDATA", mstrRun)
+                Environment.SetEnvironmentVariable("ECARCH_TEMP", Path.Combine(mstrRun, "temp"))
+            End If
+            Return mstrRun
+        End Get
+    End Property
+
+    Private Sub CopyFolder(ByVal strFrom As String, ByVal strTo As String)
+        Directory.CreateDirectory(strTo)
+        For Each strDir As String In Directory.GetDirectories(strFrom)
+            CopyFolder(strDir, Path.Combine(strTo, Path.GetFileName(strDir)))
+        Next
+        For Each strFile As String In Directory.GetFiles(strFrom)
+            File.Copy(strFile, Path.Combine(strTo, Path.GetFileName(strFile)), True)
+        Next
+    End Sub
+End Module
