@@ -51,7 +51,10 @@ Public Class frmK
     Private Sub frmK_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         optDP.Text &= " [" & New String() {"", "Pa", "daPa", "bar"}(meDpUM) & "]"
         optPortata.Text &= " [" & New String() {"", "kg/h", "m³/h"}(mePortataUM) & "]"
-        If mblnKv Then optK.Text = "Kv [m³/h]"
+        If mblnKv Then
+            optK.Text = "Kv [m³/h]"
+            Me.Text = "Calcolo Kv"
+        End If
         txtEsponente.ReadOnly = mblnKv Or mblnReadOnly
         txtDP.ReadOnly = mblnReadOnly
         txtPortata.ReadOnly = mblnReadOnly

@@ -56,6 +56,7 @@ Partial Class frmRegolazioneValv
         Me.colPosizione.Name = "colPosizione"
         Me.colKv.HeaderText = "Kv [m³/h]"
         Me.colKv.Name = "colKv"
+        Me.colKv.DefaultCellStyle.Format = "0.000"
         Me.colKv.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         Me.dgvPosizioni.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colPosizione, Me.colKv})
         Me.dgvPosizioni.AllowUserToAddRows = False

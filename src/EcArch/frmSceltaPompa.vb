@@ -16,6 +16,7 @@ Public Class frmSceltaPompa
 
     Public Sub New(ByVal vobjArcType As eArcType, ByVal vintImpieghi As Integer, ByVal vblnImpieghiTutti As Boolean)
         MyBase.New(vobjArcType, vintImpieghi, vblnImpieghiTutti)
+        Me.Name = "frmSceltaPompa"
     End Sub
 
     Protected Overrides Function DescrizioneRichiesta() As String

@@ -15,6 +15,7 @@ Public Class frmSceltaPompaCalore
 
     Public Sub New(ByVal vobjArcType As eArcType)
         MyBase.New(vobjArcType)
+        Me.Name = "frmSceltaPompaCalore"
         Me.Text = "Scelta pompa di calore"
         pnlTemperatura.Visible = True
     End Sub

@@ -9,6 +9,7 @@ Public Class frmSceltaRefrigeratore
 
     Public Sub New(ByVal vobjArcType As eArcType)
         MyBase.New(vobjArcType)
+        Me.Name = "frmSceltaRefrigeratore"
         Me.Text = "Scelta refrigeratore"
     End Sub
 

@@ -127,7 +127,7 @@ Partial Public Module modArchivi
                 Try
                     ' A pump code with no matching row skips both branches, so the return stays 1.
                     If rstGenericP.Read Then
-                        Dim IC As Integer = CInt(rstGenericP(strIC))
+                        Dim IC As Integer = Convert.ToInt32(rstGenericP(strIC))
                         ' The reader is closed and set to Nothing before continuing. The Finally
                         ' then closes it only if an exception left it open.
                         chiudiDataReader(rstGenericP, tabEP.DataBase.DBConnection, blnOk)

@@ -59,8 +59,8 @@ Namespace Valvano
             Public Const Pattern As Integer = 0
             Public Const ID As Integer = 1
             Public Const Description As Integer = 2
-            Public Const WrapMode As Integer = 3
-            Public Const Image As Integer = 4
+            Public Const WrapMode As Integer = 4
+            Public Const Image As Integer = 3
         End Class
 
         Public NotInheritable Class eColPatterns
