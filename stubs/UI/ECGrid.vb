@@ -150,6 +150,17 @@ Namespace Valvano.ECGrid
             End Set
         End Property
 
+        ''' <summary>The rows; their AddRange also takes the row array as an Object (the callers pass it late-bound).</summary>
+        Public Shadows ReadOnly Property Rows As UecDataGridViewRowCollection
+            Get
+                Return DirectCast(MyBase.Rows, UecDataGridViewRowCollection)
+            End Get
+        End Property
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New UecDataGridViewRowCollection(Me)
+        End Function
+
 #Region "INI"
         ''' <summary>Reads the column widths stored under IniSection of IniName (EcSystem.IniGet) and applies them.</summary>
         Public Sub InitGridDataFromINI()
@@ -376,6 +387,20 @@ Namespace Valvano.ECGrid
         End Sub
 #End Region
 
+    End Class
+
+    ''' <summary>The rows of a UecDataGridView.</summary>
+    Public Class UecDataGridViewRowCollection
+        Inherits DataGridViewRowCollection
+
+        Public Sub New(ByVal vobjGrid As DataGridView)
+            MyBase.New(vobjGrid)
+        End Sub
+
+        ''' <summary>Adds the rows of an array of DataGridViewRow passed as an Object.</summary>
+        Public Overloads Sub AddRange(ByVal vobjRows As Object)
+            MyBase.AddRange(DirectCast(vobjRows, DataGridViewRow()))
+        End Sub
     End Class
 
     ''' <summary>

@@ -43,12 +43,15 @@ Namespace EC2_Utility
         ''' <summary>Appends RTF: a whole document when vblnDocument is True, else raw RTF words.</summary>
         Public Sub ReportAdd(ByVal vobjRtf As Object, Optional ByVal vblnDocument As Boolean = False)
             Dim str As String = If(vobjRtf Is Nothing, String.Empty, vobjRtf.ToString())
-            If vblnDocument AndAlso str.TrimStart().StartsWith("{\rtf") Then
+            ' a whole document, possibly after RTF words of the report (e.g. "\page{\rtf1 ...}")
+            Dim intDoc As Integer = str.IndexOf("{\rtf")
+            If vblnDocument AndAlso intDoc >= 0 Then
                 Dim strHeader As String = String.Empty
                 Dim strBody As String = String.Empty
-                SplitDocument(str.Trim(), strHeader, strBody)
+                SplitDocument(str.Substring(intDoc).Trim(), strHeader, strBody)
                 If mstrHeader.Length = 0 Then mstrHeader = strHeader
-                str = strBody
+                Dim strPrima As String = str.Substring(0, intDoc)
+                str = strPrima & If(mrgxEndWord.IsMatch(strPrima), " ", "") & strBody
             End If
             msbBody.Append(str)
             If mrgxEndWord.IsMatch(str) Then msbBody.Append(" "c)

@@ -1,0 +1,222 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports EcArch
+Imports Valvano.EcDitte
+
+''' <summary>
+''' The archive jobs a host calls without a window (census-own §4: 3, 12, 13, 14, 15, 18), through
+''' clsEcArch and the public modules, on the sample archives of the run's data folder.
+''' </summary>
+Public Class JobTests
+
+    ' Job 3 (issue 3): the EC library is read and the US archive written through the SQL that the
+    ' tables build from field numbers (@n@ tokens), then the row is updated and removed again.
+    <Fact>
+    Public Sub FiltraDati_ReadsTheLibraryAndInsertDatoWritesTheUserArchive()
+        Dim strRun As String = TestData.RunFolder
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        Assert.True(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.EC, "@0@ > 102", "@2@ DESC"))
+        Assert.Equal({103, 202, 201}, modArchivi.LeggiDati().Select(Function(h) CInt(h(0))).ToArray())
+        Assert.Equal("Aria 800", objArch.GetCurrentRecordValue(1))
+
+        Dim objRiga As Hashtable = DirectCast(modArchivi.CurrentRecord.Clone(), Hashtable)
+        objRiga(0) = 9301
+        Assert.True(modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, objRiga))
+        Assert.Equal(9301, modArchivi.LastIDInserted)
+        Assert.True(modArchivi.UpdateDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{2, 170.5}}, "@0@=9301"))
+        Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=9301", ""))
+        Assert.Equal(170.5, CDbl(modArchivi.CurrentRecord(2)))
+        Assert.Equal("Aria 800", modArchivi.CurrentRecord(1))
+
+        Assert.True(modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9301))
+        Assert.False(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=9301", ""))
+        Assert.Equal(0, modArchivi.DataCount)
+    End Sub
+
+    ' The user archive keys its elements: a second row with the same code is refused, with a message.
+    <Fact>
+    Public Sub InsertDato_RefusesADuplicateKey()
+        Dim strRun As String = TestData.RunFolder
+        Dim objRiga As New Hashtable From {{0, 9302}, {1, "Doppio"}, {17, 1}}
+        Assert.True(modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, objRiga))
+        Dim blnSecondo As Boolean = True
+        Dim lstMessaggi As List(Of String) = MessageBoxesDuring(Sub() blnSecondo = modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{0, 9302}, {1, "Doppio 2"}, {17, 1}}))
+        Assert.False(blnSecondo)
+        Assert.Single(lstMessaggi)
+        Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=9302", ""))
+        Assert.Equal("Doppio", modArchivi.CurrentRecord(1))
+        modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9302)
+    End Sub
+
+    ' MuoviDato moves only inside the result set; past either end it answers 1 and stays put.
+    <Fact>
+    Public Sub MuoviDato_StaysOnTheRecordPastTheEnds()
+        Dim strRun As String = TestData.RunFolder
+        Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.EC, "", "@0@"))
+        Assert.Equal(0, modArchivi.MuoviDato(4))
+        Assert.Equal(1, modArchivi.MuoviDato(1))
+        Assert.Equal(1, modArchivi.MuoviDato(-5))
+        Assert.Equal(202, CInt(modArchivi.CurrentRecord(0)))
+    End Sub
+
+    ' A uses filter is written with Access INT/MOD over the bits; the connection's SQL must still
+    ' select by bit (sample groups: both heating = bit 1, none cooling = bit 2).
+    <Fact>
+    Public Sub SqlFiltroImpieghi_SelectsGroupsByUseBit()
+        Dim strRun As String = TestData.RunFolder
+        Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.EC, modArchivi.SqlFiltroImpieghi(1 Or 4, 0, eArcRadiatTg.Impiego), ""))
+        Assert.Equal(2, modArchivi.DataCount)
+        Assert.False(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.EC, modArchivi.SqlFiltroImpieghi(2, 0, eArcRadiatTg.Impiego), ""))
+    End Sub
+
+    ' Combo values for a host: position, stored code and text, in the order the user sees them.
+    <Fact>
+    Public Sub LeggiValoriCombo_GivesPositionCodeAndText()
+        Dim strRun As String = TestData.RunFolder
+        Dim aobjDati() As Object = Nothing
+        Assert.Equal(0, modArchivi.LeggiValoriCombo(eArcDB.Bruciatori, eArcTable.Gruppi, eArcBrucTg.CombustType, aobjDati))
+        Assert.Equal({"1", "3", "2", "0"}, aobjDati.Select(Function(o) DirectCast(o, String())(1)).ToArray())
+        Assert.Equal("2", DirectCast(aobjDati(1), String())(0))
+    End Sub
+
+    ' Job 15: the library's version read from its Versione row, the update date of each archive.
+    <Fact>
+    Public Sub DBVersion_ReadsTheLibraryVersion()
+        Dim strRun As String = TestData.RunFolder
+        Assert.True(modArchivi.AggiornaArchivi())
+        Assert.Equal("26.24.05", modArchivi.DBVersion)
+        Assert.Equal("2024.05", modArchivi.DBDataUpdatedDate(eArcType.EC))
+        Assert.Equal("x", modArchivi.DBVersion(Path.Combine(strRun, "nessuna")))
+    End Sub
+
+    ' The firm-management enablement file is checked by its checksum: one that does not match is
+    ' refused with a message and enables nothing.
+    <Fact>
+    Public Sub ReadSettingsDat_RefusesAFileWithAWrongChecksum()
+        Dim strFile As String = Path.Combine(TestData.RunFolder, "temp", "Settings.ArcEnable")
+        File.WriteAllText(strFile, "[Settings]" & vbCrLf & "BtnCount=35" & vbCrLf & "Btn6=1" & vbCrLf & "Name=2" & vbCrLf & "Check=12345" & vbCrLf)
+        Dim blnLetto As Boolean = True
+        Assert.Single(MessageBoxesDuring(Sub() blnLetto = modArchivi.ReadSettingsDat(strFile)))
+        Assert.False(blnLetto)
+        Assert.NotEqual(2, modArchivi.GestDitteID)
+    End Sub
+
+    ' Job 12: the groups and elements of one firm in an archive as SpreadsheetML files.
+    <Fact>
+    Public Sub EsportaXML_WritesGroupsAndElementsOfAFirm()
+        Dim strFolder As String = Path.Combine(TestData.RunFolder, "temp", "xml")
+        Directory.CreateDirectory(strFolder)
+        modStampe.EsportaXML(eArcDB.Pompe, eArcType.EC, 2, strFolder)
+        Dim strGruppi As String = File.ReadAllText(Path.Combine(strFolder, "Pompe_gruppi.xml"))
+        Dim strElementi As String = File.ReadAllText(Path.Combine(strFolder, "Pompe_elementi.xml"))
+        Assert.Contains("Circolatori a tre velocit", strGruppi)
+        Assert.DoesNotContain("Circolatori elettronici", strGruppi)
+        Assert.Contains("TV 25-50", strElementi)
+        Assert.DoesNotContain("AE 25-40", strElementi)
+    End Sub
+
+    ' Job 12: the user archive packed to a file and unpacked again gives back what it held.
+    <Fact>
+    Public Sub EsportaImportaArchiviUtente_RestoreTheUserArchive()
+        Dim strFile As String = Path.Combine(TestData.RunFolder, "temp", "utente.AUZ2")
+        Assert.True(modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{0, 9303}, {1, "Salvato"}, {17, 1}}))
+        Assert.True(modArchivi.EsportaArchiviUtente(strFile))
+        Assert.True(modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9303))
+        Assert.True(modArchivi.ImportaArchiviUtente(strFile))
+        Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=9303", ""))
+        Assert.True(modDBManagement.CheckVersioni(eArcType.None, True))
+        modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9303)
+    End Sub
+
+    ' Job 13: the archive printed as an RTF report: each group with its fields, then its elements.
+    <Fact>
+    Public Sub StampaArchivio_WritesTheReport()
+        Dim strRun As String = TestData.RunFolder
+        Dim frmOwner As New Form()
+        Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.EC, "", ""))
+        modStampe.StampaArchivio(eArcDB.Radiatori, eArcType.EC, modConstants.TipoStampa.Archivio, frmOwner)
+        For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text.EndsWith(".rtf")).ToList()
+            frm.Close()
+        Next
+        Dim strRtf As String = File.ReadAllText(Path.Combine(strRun, "EcArchDitte", "EC_ARCH", "rpt", "Radiatori.rtf"))
+        Assert.StartsWith("{\rtf1", strRtf)
+        Assert.Contains("Radiatori tubolari in acciaio serie Tubo", strRtf)
+        Assert.Contains("Tubo 3/1000", strRtf)
+        Assert.Contains("Aria 800", strRtf)
+        Assert.Equal(1, (strRtf.Length - strRtf.Replace("{\rtf1", "").Length) \ "{\rtf1".Length)
+    End Sub
+
+    ' Job 14: the firm's data checks run only for an enabled firm; without the enablement file
+    ' they report nothing.
+    <Fact>
+    Public Sub CheckDati00Ditta_StaysBehindTheFirmEnablement()
+        Dim strRun As String = TestData.RunFolder
+        Assert.Empty(modArchivi.CheckDati00Ditta("", New ToolStripStatusLabel()))
+    End Sub
+
+    ' Job 14: an archive without the placeholder firm -1 gets it; a missing file is reported.
+    <Fact>
+    Public Sub CheckDittaFittizia_AddsThePlaceholderFirm()
+        Dim strRun As String = TestData.RunFolder
+        Assert.True(modArchivi.AggiornaArchivi())
+        Dim strCopia As String = Path.Combine(strRun, "temp", "senza_fittizia.sdf")
+        File.Copy(Path.Combine(strRun, "EcArchDitte", "EC_ARCH", "ECLibrary.sdf"), strCopia, True)
+        Assert.Equal("", modArchivi.CheckDittaFittizia(strCopia))
+        Using objConn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strCopia)
+            objConn.Open()
+            Using objCmd As New Mono.Data.Sqlite.SqliteCommand("SELECT COUNT(*) FROM DITTE0 WHERE Codice = -1", objConn)
+                Assert.Equal(1L, CLng(objCmd.ExecuteScalar()))
+            End Using
+        End Using
+        Assert.StartsWith("File not found", modArchivi.CheckDittaFittizia(Path.Combine(strRun, "temp", "nessuno.sdf")))
+    End Sub
+
+    ' Job 18: numbers typed in the user's culture become SQL text and back.
+    <Fact>
+    Public Sub Float2SQL_ConvertsBetweenCultureAndSql()
+        Dim objCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Try
+            Assert.Equal("1234.5", modUtility.Float2SQL("1.234,5"))
+            Assert.Equal("1234.57", modUtility.Float2SQL("1234,567", 2))
+            Assert.Equal("1234,50", modUtility.SQL2Float("1234.5", 2))
+            Assert.Equal("l''acqua", modUtility.Text2SQL("l'acqua"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = objCultura
+        End Try
+    End Sub
+
+    ' Job 18: a firm's image copied from the library's image folder to the user archive's.
+    <Fact>
+    Public Sub CopiaFile_CopiesAnImageToTheUserArchive()
+        Dim strRun As String = TestData.RunFolder
+        Assert.True(modArchivi.AggiornaArchivi())
+        Dim strOrigine As String = Path.Combine(strRun, "EcArchDitte", "EC_ARCH", "EC_IMG", "1")
+        Directory.CreateDirectory(strOrigine)
+        File.WriteAllText(Path.Combine(strOrigine, "scheda.png"), "immagine")
+        modUtility.CopiaFile(eArcType.EC, 1, eArcType.US, 3, "scheda.png")
+        Assert.Equal("immagine", File.ReadAllText(Path.Combine(strRun, "EcArchDitte", "US_ARCH", "US_IMG", "3", "scheda.png")))
+    End Sub
+
+    ''' <summary>
+    ''' Runs vAction and answers every message box it shows as a user would (closing it); returns
+    ''' their titles.
+    ''' </summary>
+    Friend Shared Function MessageBoxesDuring(ByVal vAction As Action) As List(Of String)
+        Dim lstTitoli As New List(Of String)
+        Dim handler As EventHandler = Sub(sender, e)
+                                          For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name.Contains("MessageBox")).ToList()
+                                              lstTitoli.Add(frm.Text)
+                                              frm.Close()
+                                          Next
+                                      End Sub
+        AddHandler Application.Idle, handler
+        Try
+            vAction()
+        Finally
+            RemoveHandler Application.Idle, handler
+        End Try
+        Return lstTitoli
+    End Function
+
+End Class
