@@ -157,7 +157,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (73, 1
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (74, 15, 4, 4500.0, 3500.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (75, 15, 5, 6000.0, -0.0);
 -- Radiators (7)
-INSERT INTO [PAGINE700] ([Pagina], [IDMarca], [UltimoAggiornamento], [Materiale], [Modello], [Impiego]) VALUES (1, 1, '2024.05', 'Alluminio', 'Radiatori in alluminio pressofuso serie Aria', 1);
+INSERT INTO [PAGINE700] ([Pagina], [IDMarca], [UltimoAggiornamento], [Materiale], [Modello], [Impiego], [PathFileIMG]) VALUES (1, 1, '2024.05', 'Alluminio', 'Radiatori in alluminio pressofuso serie Aria', 1, 'Aria.png');
 INSERT INTO [PAGINE700] ([Pagina], [IDMarca], [UltimoAggiornamento], [Materiale], [Modello], [Impiego]) VALUES (2, 2, '2024.05', 'Acciaio', 'Radiatori tubolari in acciaio serie Tubo', 1);
 INSERT INTO [DATI701] ([Codice], [Pagina], [FuoriProduzione], [Tipo], [Descrizione], [Qn_UNI], [Altezza], [Interasse], [Larghezza], [Profondita], [Contenuto], [Massa], [Esp_N], [Filettatura], [DT]) VALUES (101, 1, 0, 'Aria 500', 'Elemento Aria 500', 108.0, 580, 500, 80, 95, 0.3, 1.2, 1.32, '1"', '50');
 INSERT INTO [DATI701] ([Codice], [Pagina], [FuoriProduzione], [Tipo], [Descrizione], [Qn_UNI], [Altezza], [Interasse], [Larghezza], [Profondita], [Contenuto], [Massa], [Esp_N], [Filettatura], [DT]) VALUES (102, 1, 0, 'Aria 600', 'Elemento Aria 600', 127.5, 680, 600, 80, 95, 0.36, 1.38, 1.33, '1"', '50');

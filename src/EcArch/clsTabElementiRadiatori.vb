@@ -136,10 +136,10 @@ Friend Class clsTabElementiRadiatori
         longNumProssimoCodice = NuovaChiave
         ' A key of zero or less opens no dialog, and the method returns False.
         If longNumProssimoCodice > 0 Then
-            hshValori.Item(eArcRadiatTi.Codice) = longNumProssimoCodice
+            hshValori.Item(CInt(eArcRadiatTi.Codice)) = longNumProssimoCodice
             ' The new record is pre-filled with its key and the owning group, stored in the Pagina
             ' field.
-            hshValori.Item(eArcRadiatTi.Pagina) = vintIDGruppo
+            hshValori.Item(CInt(eArcRadiatTi.Pagina)) = vintIDGruppo
             objFrmDettagli = New frmDettagliElemento(eArcDB.Radiatori, mobjCaratterizzazione, hshValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If objFrmDettagli.ShowDialog() = DialogResult.OK Then
                 ' InsertDato and UpdateView both work on this one copy of the dialog values.

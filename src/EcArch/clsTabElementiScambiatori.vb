@@ -236,8 +236,8 @@ Namespace EcArch
             If intNewCode > 0 Then
 
                 ' The new record starts with its code and its group page; the form fills the rest.
-                hshValori(eArcScambTi.Codice) = intNewCode
-                hshValori(eArcScambTi.NPag) = vintIDGruppo
+                hshValori(CInt(eArcScambTi.Codice)) = intNewCode
+                hshValori(CInt(eArcScambTi.NPag)) = vintIDGruppo
 
                 'Apre la form di inserimento 
 

@@ -28,7 +28,7 @@ Public Class frmDettagliDitta
     Private Sub frmDettagliDitta_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         For Each eCampo As eArcDittaTg In mobjCampi
             Dim strDesc As String = GetDBConfigText(eArcDB.Ditte, eArcTable.Gruppi, eCampo)
-            dgvDati.Rows.Add(IIf(strDesc.Length > 0, strDesc, eCampo.ToString), checkString(ValoreCampo(Valori, eCampo)))
+            dgvDati.Rows.Add(IIf(strDesc.Length > 0, strDesc, eCampo.ToString), checkString(Valori(CInt(eCampo))))
         Next
         Dim blnReadOnly As Boolean = ForceReadOnly OrElse meTipoDettaglio = eTipoDettaglio.DettagliValvano
         colVal.ReadOnly = blnReadOnly
@@ -38,9 +38,7 @@ Public Class frmDettagliDitta
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         dgvDati.EndEdit()
         For intRiga As Integer = 0 To mobjCampi.Length - 1
-            Dim objChiave As Object = mobjCampi(intRiga)
-            If Not Valori.ContainsKey(objChiave) AndAlso Valori.ContainsKey(CInt(objChiave)) Then objChiave = CInt(objChiave)
-            Valori(objChiave) = checkString(dgvDati.Rows(intRiga).Cells(colVal.Index).Value)
+            Valori(CInt(mobjCampi(intRiga))) = checkString(dgvDati.Rows(intRiga).Cells(colVal.Index).Value)
         Next
     End Sub
 

@@ -30,16 +30,14 @@ Public Class frmModPompa
     End Sub
 
     Private Sub frmModPompa_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim objCurve As IGenericTable = TabellaArchivio(meArcType, eArcDB.Pompe, eArcTable.Dettagli)
-        cmdGrafico.Enabled = objCurve IsNot Nothing
-        If objCurve Is Nothing Then Exit Sub
+        Dim objCurve As IGenericTable = CType(TabArchivi(checkArcType(meArcType, eArcDB.Pompe)), clsGenericArchive).TrovaTabella(eArcTable.Dettagli)
         Dim lstDati As List(Of Hashtable) = objCurve.FiltraDati(String.Format("@{0}@={1}", CInt(eArcCurvePompeColl.Pagina), mintCodice), _
                                                                 String.Format("@{0}@", CInt(eArcCurvePompeColl.CodCurva)))
         If lstDati Is Nothing Then Exit Sub
         For Each objRiga As Hashtable In lstDati
-            dgvCurve.Rows.Add(checkString(ValoreCampo(objRiga, eArcCurvePompeColl.Descrizione)), checkString(ValoreCampo(objRiga, eArcCurvePompeColl.Velocita)), _
-                              checkDouble(ValoreCampo(objRiga, eArcCurvePompeColl.LimitiW1)), checkDouble(ValoreCampo(objRiga, eArcCurvePompeColl.LimitiW2)), _
-                              checkInt(ValoreCampo(objRiga, eArcCurvePompeColl.Punti)))
+            dgvCurve.Rows.Add(checkString(objRiga(CInt(eArcCurvePompeColl.Descrizione))), checkString(objRiga(CInt(eArcCurvePompeColl.Velocita))), _
+                              checkDouble(objRiga(CInt(eArcCurvePompeColl.LimitiW1))), checkDouble(objRiga(CInt(eArcCurvePompeColl.LimitiW2))), _
+                              checkInt(objRiga(CInt(eArcCurvePompeColl.Punti))))
         Next
     End Sub
 

@@ -126,21 +126,20 @@ Public Class frmPotFonoisolante
             lblCtr.Visible = False
             txtCtr.Visible = False
         End If
+        Dim objArchivio As clsGenericArchive = CType(TabArchivi(checkArcType(meArcType, meArchivio)), clsGenericArchive)
         Dim objTabella As IGenericTable
         Dim strFiltro As String = String.Format("@1@={0}", mintCodice)
         If meArchivio = eArcDB.Strutture Then
-            objTabella = TabellaArchivio(meArcType, meArchivio, eArcTable.Archivio)
+            objTabella = objArchivio.TrovaTabella(eArcTable.Archivio)
             strFiltro &= String.Format(" AND @2@={0}", CInt(meFreq))
         Else
-            objTabella = TabellaArchivio(meArcType, meArchivio, eArcTable.Dettagli)
+            objTabella = objArchivio.TrovaTabella(eArcTable.Dettagli)
         End If
-        If objTabella IsNot Nothing Then
-            Dim lstDati As List(Of Hashtable) = objTabella.FiltraDati(strFiltro, "")
-            If lstDati IsNot Nothing AndAlso lstDati.Count > 0 Then
-                For intIdx As Integer = 0 To mintFrequenze.Length - 1
-                    dgvBande.Rows(intIdx).Cells(colValore.Index).Value = checkDouble(ValoreCampo(lstDati(0), intIdx + 3))
-                Next
-            End If
+        Dim lstDati As List(Of Hashtable) = objTabella.FiltraDati(strFiltro, "")
+        If lstDati IsNot Nothing AndAlso lstDati.Count > 0 Then
+            For intIdx As Integer = 0 To mintFrequenze.Length - 1
+                dgvBande.Rows(intIdx).Cells(colValore.Index).Value = checkDouble(lstDati(0)(intIdx + 3))
+            Next
         End If
         AbilitaCampi()
     End Sub

@@ -65,17 +65,16 @@ Public Class frmRegolazioneValv
 
     Private Sub frmRegolazioneValv_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If IsDetentore Then Me.Text = "Regolazione detentore"
-        Dim objTabella As IGenericTable = TabellaArchivio(meArcType, eArcDB.Valvole, eArcTable.Elementi)
-        If objTabella Is Nothing Then Exit Sub
+        Dim objTabella As IGenericTable = CType(TabArchivi(checkArcType(meArcType, eArcDB.Valvole)), clsGenericArchive).TrovaTabella(eArcTable.Elementi)
         Dim lstDati As List(Of Hashtable) = objTabella.FiltraDati(String.Format("@{0}@={1}", CInt(eArcValvGenTi.Codice), mintCodice), "")
         If lstDati IsNot Nothing AndAlso lstDati.Count > 0 Then
-            lblValvola.Text = checkString(ValoreCampo(lstDati(0), eArcValvGenTi.Serie)) & " - " & checkString(ValoreCampo(lstDati(0), eArcValvGenTi.Modello))
+            lblValvola.Text = checkString(lstDati(0)(CInt(eArcValvGenTi.Serie))) & " - " & checkString(lstDati(0)(CInt(eArcValvGenTi.Modello)))
         End If
         lstDati = objTabella.DataBase.TrovaTabella(eArcTable.Dettagli).FiltraDati(String.Format("@{0}@={1}", CInt(eArcTabGiriValvole.fldPagina), mintCodice), _
                                                                                 String.Format("@{0}@", CInt(eArcTabGiriValvole.fldKv)))
         If lstDati Is Nothing Then Exit Sub
         For Each objRiga As Hashtable In lstDati
-            dgvPosizioni.Rows.Add(checkString(ValoreCampo(objRiga, eArcTabGiriValvole.fldPosizione)), checkDouble(ValoreCampo(objRiga, eArcTabGiriValvole.fldKv)))
+            dgvPosizioni.Rows.Add(checkString(objRiga(CInt(eArcTabGiriValvole.fldPosizione))), checkDouble(objRiga(CInt(eArcTabGiriValvole.fldKv))))
         Next
     End Sub
 

@@ -24,6 +24,10 @@ Public Class frmResaPannSoffitto
         mblnReadOnly = vblnReadOnly
     End Sub
 
+    ''' <summary>
+    ''' Chiave del campo in Dati: la tabella della griglia la riempie con i membri dell'enumerazione,
+    ''' il dettaglio dell'elemento passa il record (chiavi Integer).
+    ''' </summary>
     Private Function Chiave(ByVal veCampo As eArcPannSoffittoTi) As Object
         If Dati.ContainsKey(veCampo) OrElse Not Dati.ContainsKey(CInt(veCampo)) Then Return veCampo
         Return CInt(veCampo)
@@ -36,11 +40,11 @@ Public Class frmResaPannSoffitto
         Next
         For intRiga As Integer = 0 To 5
             For intCol As Integer = 0 To 1
-                dgvResa.Rows(intRiga).Cells(intCol + 1).Value = checkDouble(ValoreCampo(Dati, mobjCampi(intRiga, intCol)))
+                dgvResa.Rows(intRiga).Cells(intCol + 1).Value = checkDouble(Dati(Chiave(mobjCampi(intRiga, intCol))))
             Next
         Next
-        chkEditRisc.Checked = checkBool(ValoreCampo(Dati, eArcPannSoffittoTi.EditDeltaTRisc))
-        chkEditRaff.Checked = checkBool(ValoreCampo(Dati, eArcPannSoffittoTi.EditDeltaTRaff))
+        chkEditRisc.Checked = checkBool(Dati(Chiave(eArcPannSoffittoTi.EditDeltaTRisc)))
+        chkEditRaff.Checked = checkBool(Dati(Chiave(eArcPannSoffittoTi.EditDeltaTRaff)))
         dgvResa.ReadOnly = mblnReadOnly
         colDesc.ReadOnly = True
         chkEditRisc.Enabled = Not mblnReadOnly

@@ -47,12 +47,12 @@ Public Class frmSceltaGeneratore
     ''' </summary>
     Protected Overridable Function CreaElemento(ByVal veTipo As eArcType, ByVal vobjRecord As Hashtable) As clsGenCompatibile
         Dim objGen As New clsGenCompatibile
-        objGen.ModelID = checkInt(ValoreCampo(vobjRecord, eArcGenTi.eGene_Codice))
-        objGen.PageID = checkInt(ValoreCampo(vobjRecord, eArcGenTi.eGene_Pagina))
-        objGen.Modello = checkString(ValoreCampo(vobjRecord, eArcGenTi.eGene_modello))
-        objGen.PotUtileNom = checkDouble(ValoreCampo(vobjRecord, eArcGenTi.eGene_PotUtNom))
-        objGen.CodPompaID = checkInt(ValoreCampo(vobjRecord, eArcGenTi.eGene_CodPompa))
-        objGen.Dp = DpDaKv(checkDouble(ValoreCampo(vobjRecord, eArcGenTi.eGene_kv)))
+        objGen.ModelID = checkInt(vobjRecord(CInt(eArcGenTi.eGene_Codice)))
+        objGen.PageID = checkInt(vobjRecord(CInt(eArcGenTi.eGene_Pagina)))
+        objGen.Modello = checkString(vobjRecord(CInt(eArcGenTi.eGene_modello)))
+        objGen.PotUtileNom = checkDouble(vobjRecord(CInt(eArcGenTi.eGene_PotUtNom)))
+        objGen.CodPompaID = checkInt(vobjRecord(CInt(eArcGenTi.eGene_CodPompa)))
+        objGen.Dp = DpDaKv(checkDouble(vobjRecord(CInt(eArcGenTi.eGene_kv))))
         Return objGen
     End Function
 
@@ -93,15 +93,14 @@ Public Class frmSceltaGeneratore
     End Sub
 
     Private Sub CaricaElementi(ByVal veTipo As eArcType)
-        Dim objGruppi As IGenericTable = TabellaArchivio(veTipo, Archivio, eArcTable.Gruppi)
-        If objGruppi Is Nothing Then Exit Sub
+        Dim objGruppi As IGenericTable = CType(TabArchivi(checkArcType(veTipo, Archivio)), clsGenericArchive).TrovaTabella(eArcTable.Gruppi)
         Dim htGruppi As New Hashtable
         Dim lstGruppi As List(Of Hashtable) = objGruppi.FiltraDati("", "")
         If lstGruppi Is Nothing Then Exit Sub
         ' Pagina, Ditta e Serie hanno gli stessi numeri di campo nei gruppi di generatori,
         ' refrigeratori e pompe di calore.
         For Each objGruppo As Hashtable In lstGruppi
-            If GruppoValido(objGruppo) Then htGruppi(checkInt(ValoreCampo(objGruppo, eArcGenTg.Pagina))) = objGruppo
+            If GruppoValido(objGruppo) Then htGruppi(checkInt(objGruppo(CInt(eArcGenTg.Pagina)))) = objGruppo
         Next
         Dim lstRecord As List(Of Hashtable) = objGruppi.DataBase.TrovaTabella(eArcTable.Elementi).FiltraDati("", "")
         If lstRecord Is Nothing Then Exit Sub
@@ -109,8 +108,8 @@ Public Class frmSceltaGeneratore
             Dim objGen As clsGenCompatibile = CreaElemento(veTipo, objRecord)
             Dim objGruppo As Hashtable = CType(htGruppi(objGen.PageID), Hashtable)
             If objGruppo IsNot Nothing AndAlso objGen.PotUtileNom * NumeroUnita >= PotUtileRich Then
-                objGen.Marca = checkString(ValoreCampo(objGruppo, eArcGenTg.Ditta))
-                objGen.Serie = checkString(ValoreCampo(objGruppo, eArcGenTg.Serie))
+                objGen.Marca = checkString(objGruppo(CInt(eArcGenTg.Ditta)))
+                objGen.Serie = checkString(objGruppo(CInt(eArcGenTg.Serie)))
                 objGen.GenOk = True
                 If objGen.CodPompaID > 0 Then
                     Dim dblDpPompa As Double

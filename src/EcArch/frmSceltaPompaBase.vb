@@ -45,24 +45,23 @@ Public Class frmSceltaPompaBase
     ''' Aggiunge alla griglia le pompe idonee di un archivio aperto.
     ''' </summary>
     Private Sub CaricaPompe(ByVal veTipo As eArcType)
-        Dim objGruppi As IGenericTable = TabellaArchivio(veTipo, eArcDB.Pompe, eArcTable.Gruppi)
-        If objGruppi Is Nothing Then Exit Sub
+        Dim objGruppi As IGenericTable = CType(TabArchivi(checkArcType(veTipo, eArcDB.Pompe)), clsGenericArchive).TrovaTabella(eArcTable.Gruppi)
         Dim htGruppi As New Hashtable
         Dim lstGruppi As List(Of Hashtable) = objGruppi.FiltraDati(SqlFiltroImpieghi(mintImpieghi, eArcTable.Gruppi, eArcPompeTg.Impiego, mblnImpieghiTutti), "")
         If lstGruppi Is Nothing Then Exit Sub
         For Each objGruppo As Hashtable In lstGruppi
-            htGruppi(checkLong(ValoreCampo(objGruppo, eArcPompeTg.Pagina))) = objGruppo
+            htGruppi(checkLong(objGruppo(CInt(eArcPompeTg.Pagina)))) = objGruppo
         Next
         Dim lstPompe As List(Of Hashtable) = objGruppi.DataBase.TrovaTabella(eArcTable.Elementi).FiltraDati("", "")
         If lstPompe Is Nothing Then Exit Sub
         For Each objPompa As Hashtable In lstPompe
-            Dim objGruppo As Hashtable = CType(htGruppi(checkLong(ValoreCampo(objPompa, eArcPompeTi.Pagina))), Hashtable)
-            Dim lngCodice As Long = checkLong(ValoreCampo(objPompa, eArcPompeTi.Chiave))
+            Dim objGruppo As Hashtable = CType(htGruppi(checkLong(objPompa(CInt(eArcPompeTi.Pagina)))), Hashtable)
+            Dim lngCodice As Long = checkLong(objPompa(CInt(eArcPompeTi.Chiave)))
             Dim strEsito As String = ""
             If objGruppo IsNot Nothing AndAlso PompaIdonea(veTipo, lngCodice, strEsito) Then
-                dgvPompe.Rows.Add(veTipo, lngCodice, checkString(ValoreCampo(objGruppo, eArcPompeTg.Ditta)), _
-                                  checkString(ValoreCampo(objGruppo, eArcPompeTg.Tipo)), _
-                                  checkString(ValoreCampo(objPompa, eArcPompeTi.Modello)), strEsito)
+                dgvPompe.Rows.Add(veTipo, lngCodice, checkString(objGruppo(CInt(eArcPompeTg.Ditta))), _
+                                  checkString(objGruppo(CInt(eArcPompeTg.Tipo))), _
+                                  checkString(objPompa(CInt(eArcPompeTi.Modello))), strEsito)
             End If
         Next
     End Sub

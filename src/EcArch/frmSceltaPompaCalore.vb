@@ -40,7 +40,7 @@ Public Class frmSceltaPompaCalore
     End Property
 
     Protected Overrides Function GruppoValido(ByVal vobjGruppo As Hashtable) As Boolean
-        Return (checkInt(ValoreCampo(vobjGruppo, eArcPompeCaloreTg.Servizio)) And Servizio) <> 0
+        Return (checkInt(vobjGruppo(CInt(eArcPompeCaloreTg.Servizio))) And Servizio) <> 0
     End Function
 
     Protected Overrides Function DescrizioneRichiesta() As String
@@ -51,14 +51,14 @@ Public Class frmSceltaPompaCalore
         Dim objGen As New clsGenCompatibile
         Dim dblCop As Double
         Dim dblPu As Double
-        objGen.ModelID = checkInt(ValoreCampo(vobjRecord, eArcPompeCaloreTi.pcCodice))
-        objGen.PageID = checkInt(ValoreCampo(vobjRecord, eArcPompeCaloreTi.pcPagina))
-        objGen.Modello = checkString(ValoreCampo(vobjRecord, eArcPompeCaloreTi.pcModello))
+        objGen.ModelID = checkInt(vobjRecord(CInt(eArcPompeCaloreTi.pcCodice)))
+        objGen.PageID = checkInt(vobjRecord(CInt(eArcPompeCaloreTi.pcPagina)))
+        objGen.Modello = checkString(vobjRecord(CInt(eArcPompeCaloreTi.pcModello)))
         GetPompaCaloreCopGuePu(veTipo, objGen.ModelID, TempSorgFredda, CInt(TempMandata), dblCop, dblPu)
-        If dblPu <= 0 Then dblPu = checkDouble(ValoreCampo(vobjRecord, eArcPompeCaloreTi.pcPU))
+        If dblPu <= 0 Then dblPu = checkDouble(vobjRecord(CInt(eArcPompeCaloreTi.pcPU)))
         objGen.PotUtileNom = dblPu
-        objGen.CodPompaID = checkInt(ValoreCampo(vobjRecord, eArcPompeCaloreTi.pcCodPompa))
-        objGen.Dp = DpDaKv(checkDouble(ValoreCampo(vobjRecord, eArcPompeCaloreTi.pcKv)))
+        objGen.CodPompaID = checkInt(vobjRecord(CInt(eArcPompeCaloreTi.pcCodPompa)))
+        objGen.Dp = DpDaKv(checkDouble(vobjRecord(CInt(eArcPompeCaloreTi.pcKv))))
         Return objGen
     End Function
 

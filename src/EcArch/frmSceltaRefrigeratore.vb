@@ -27,12 +27,12 @@ Public Class frmSceltaRefrigeratore
 
     Protected Overrides Function CreaElemento(ByVal veTipo As eArcType, ByVal vobjRecord As Hashtable) As clsGenCompatibile
         Dim objGen As New clsGenCompatibile
-        objGen.ModelID = checkInt(ValoreCampo(vobjRecord, eArcRefrigTi.Codice))
-        objGen.PageID = checkInt(ValoreCampo(vobjRecord, eArcRefrigTi.Pagina))
-        objGen.Modello = checkString(ValoreCampo(vobjRecord, eArcRefrigTi.Modello))
-        objGen.PotUtileNom = checkDouble(ValoreCampo(vobjRecord, eArcRefrigTi.PotNominale))
-        objGen.CodPompaID = checkInt(ValoreCampo(vobjRecord, eArcRefrigTi.CodPompa))
-        objGen.Dp = DpDaKv(checkDouble(ValoreCampo(vobjRecord, eArcRefrigTi.Kv)))
+        objGen.ModelID = checkInt(vobjRecord(CInt(eArcRefrigTi.Codice)))
+        objGen.PageID = checkInt(vobjRecord(CInt(eArcRefrigTi.Pagina)))
+        objGen.Modello = checkString(vobjRecord(CInt(eArcRefrigTi.Modello)))
+        objGen.PotUtileNom = checkDouble(vobjRecord(CInt(eArcRefrigTi.PotNominale)))
+        objGen.CodPompaID = checkInt(vobjRecord(CInt(eArcRefrigTi.CodPompa)))
+        objGen.Dp = DpDaKv(checkDouble(vobjRecord(CInt(eArcRefrigTi.Kv))))
         Return objGen
     End Function
 

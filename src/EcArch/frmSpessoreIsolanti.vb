@@ -49,7 +49,7 @@ Friend Class frmSpessoreIsolanti
         If lstDati IsNot Nothing Then
             For Each objRiga As Hashtable In lstDati
                 AggiungiRiga(objRiga)
-                If checkDouble(ValoreCampo(objRiga, eArcTabSpessoriIsolanti.fldSpessore)) = mdblSpessore Then lstSpessori.SelectedIndex = lstSpessori.Items.Count - 1
+                If checkDouble(objRiga(CInt(eArcTabSpessoriIsolanti.fldSpessore))) = mdblSpessore Then lstSpessori.SelectedIndex = lstSpessori.Items.Count - 1
             Next
         End If
         If lstSpessori.SelectedIndex < 0 AndAlso lstSpessori.Items.Count > 0 Then lstSpessori.SelectedIndex = 0
@@ -57,7 +57,7 @@ Friend Class frmSpessoreIsolanti
 
     Private Sub AggiungiRiga(ByVal vobjRiga As Hashtable)
         mlstRighe.Add(vobjRiga)
-        lstSpessori.Items.Add(checkDouble(ValoreCampo(vobjRiga, eArcTabSpessoriIsolanti.fldSpessore)))
+        lstSpessori.Items.Add(checkDouble(vobjRiga(CInt(eArcTabSpessoriIsolanti.fldSpessore))))
     End Sub
 
     Private Sub cmdAggiungi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAggiungi.Click
@@ -85,7 +85,7 @@ Friend Class frmSpessoreIsolanti
         If mblnModifica Then
             ' Le righe lette hanno anche il codice (tre campi); quelle aggiunte solo spessore e isolante.
             For Each objRiga As Hashtable In mlstRimosse
-                eliminaElemento(checkInt(ValoreCampo(objRiga, eArcTabSpessoriIsolanti.fldCodice)), mobjTabSpessori.Name, mobjConnessione)
+                eliminaElemento(checkInt(objRiga(CInt(eArcTabSpessoriIsolanti.fldCodice))), mobjTabSpessori.Name, mobjConnessione)
             Next
             For Each objRiga As Hashtable In mlstRighe
                 If objRiga.Count = 2 Then
@@ -95,7 +95,7 @@ Friend Class frmSpessoreIsolanti
             Next
         End If
         If lstSpessori.SelectedIndex >= 0 Then
-            _CodSpessoreSelezionato = checkInt(ValoreCampo(mlstRighe(lstSpessori.SelectedIndex), eArcTabSpessoriIsolanti.fldCodice))
+            _CodSpessoreSelezionato = checkInt(mlstRighe(lstSpessori.SelectedIndex)(CInt(eArcTabSpessoriIsolanti.fldCodice)))
             _SpessoreSelezionato = CDbl(lstSpessori.SelectedItem)
         End If
         Dim lstValori As New List(Of String)

@@ -26,15 +26,14 @@ Public Class frmTipoDisegno
 
     Private Sub frmTipoDisegno_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         For Each eTipo As eArcType In New eArcType() {eArcType.EC, eArcType.US}
-            If TabellaArchivio(eTipo, eArcDB.Materiali, eArcTable.Archivio) Is Nothing Then ApriArchivio(eArcDB.Materiali, eTipo, meTipoFinestra, True)
-            Dim objTabella As IGenericTable = TabellaArchivio(eTipo, eArcDB.Materiali, eArcTable.Archivio)
-            If objTabella Is Nothing Then Continue For
+            If Not TabArchivi.ContainsKey(checkArcType(eTipo, eArcDB.Materiali)) AndAlso Not ApriArchivio(eArcDB.Materiali, eTipo, meTipoFinestra, True) Then Continue For
+            Dim objTabella As IGenericTable = CType(TabArchivi(checkArcType(eTipo, eArcDB.Materiali)), clsGenericArchive).TrovaTabella(eArcTable.Archivio)
             Dim lstDati As List(Of Hashtable) = objTabella.FiltraDati("", "")
             If lstDati Is Nothing Then Continue For
             For Each objRiga As Hashtable In lstDati
-                Dim strClasse As String = checkString(ValoreCampo(objRiga, eArcMatTImg.fldClasse))
+                Dim strClasse As String = checkString(objRiga(CInt(eArcMatTImg.fldClasse)))
                 mlstClassi.Add(strClasse)
-                lstClassi.Items.Add(strClasse & " - " & checkString(ValoreCampo(objRiga, eArcMatTImg.fldDescr)))
+                lstClassi.Items.Add(strClasse & " - " & checkString(objRiga(CInt(eArcMatTImg.fldDescr))))
             Next
         Next
         lstClassi.SelectedIndex = mlstClassi.IndexOf(Classe)

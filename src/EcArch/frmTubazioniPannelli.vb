@@ -25,15 +25,14 @@ Friend Class frmTubazioniPannelli
         Dim eTipo As eArcType = CType(IIf(mobjArchivio.Valvano, eArcType.EC, eArcType.US), eArcType)
         Dim lstDati As List(Of Hashtable) = mobjArchivio.TrovaTabella(eArcTable.Dettagli).FiltraDati(String.Format("@{0}@={1}", CInt(eArcTabTubazioniPannelli.fldPagina), mintCodice), "")
         If lstDati IsNot Nothing Then mlstCollegamenti.AddRange(lstDati)
-        If TabellaArchivio(eTipo, eArcDB.Tubi, eArcTable.Elementi) Is Nothing Then ApriArchivio(eArcDB.Tubi, eTipo, eCodFinestra.Selezione, True)
-        Dim objTubi As IGenericTable = TabellaArchivio(eTipo, eArcDB.Tubi, eArcTable.Elementi)
-        If objTubi IsNot Nothing Then lstDati = objTubi.FiltraDati("", "") Else lstDati = Nothing
+        If Not TabArchivi.ContainsKey(checkArcType(eTipo, eArcDB.Tubi)) AndAlso Not ApriArchivio(eArcDB.Tubi, eTipo, eCodFinestra.Selezione, True) Then Exit Sub
+        lstDati = CType(TabArchivi(checkArcType(eTipo, eArcDB.Tubi)), clsGenericArchive).TrovaTabella(eArcTable.Elementi).FiltraDati("", "")
         If lstDati Is Nothing Then Exit Sub
         For Each objTubo As Hashtable In lstDati
-            Dim intTubo As Integer = checkInt(ValoreCampo(objTubo, eArcTubiTi.Codice))
+            Dim intTubo As Integer = checkInt(objTubo(CInt(eArcTubiTi.Codice)))
             mlstTubi.Add(intTubo)
-            clbTubi.Items.Add(checkString(ValoreCampo(objTubo, eArcTubiTi.Modello)) & " " & checkString(ValoreCampo(objTubo, eArcTubiTi.DiamNom)), _
-                              mlstCollegamenti.Exists(Function(h) checkInt(ValoreCampo(h, eArcTabTubazioniPannelli.fldIDArchTubi)) = intTubo))
+            clbTubi.Items.Add(checkString(objTubo(CInt(eArcTubiTi.Modello))) & " " & checkString(objTubo(CInt(eArcTubiTi.DiamNom))), _
+                              mlstCollegamenti.Exists(Function(h) checkInt(h(CInt(eArcTabTubazioniPannelli.fldIDArchTubi))) = intTubo))
         Next
         clbTubi.Enabled = Not mobjArchivio.ArcReadOnly
     End Sub
@@ -58,11 +57,11 @@ Friend Class frmTubazioniPannelli
             lstScelti.Add(mlstTubi(intIdx))
         Next
         For Each objRiga As Hashtable In mlstCollegamenti
-            Dim intTubo As Integer = checkInt(ValoreCampo(objRiga, eArcTabTubazioniPannelli.fldIDArchTubi))
+            Dim intTubo As Integer = checkInt(objRiga(CInt(eArcTabTubazioniPannelli.fldIDArchTubi)))
             If lstScelti.Contains(intTubo) Then
                 lstScelti.Remove(intTubo)
             Else
-                eliminaElemento(checkInt(ValoreCampo(objRiga, eArcTabTubazioniPannelli.fldCodice)), objTabella.Name, mobjArchivio.DBConnection)
+                eliminaElemento(checkInt(objRiga(CInt(eArcTabTubazioniPannelli.fldCodice))), objTabella.Name, mobjArchivio.DBConnection)
             End If
         Next
         For Each intTubo As Integer In lstScelti

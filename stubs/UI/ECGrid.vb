@@ -112,6 +112,8 @@ Namespace Valvano.ECGrid
         Private mptDragStart As Point = Point.Empty
         Private mintDragRow As Integer = -1
         Private mpnlAnchor As Panel
+        ''' <summary>True while a cell is given a value equal to the one it holds (no CellValueChanged then).</summary>
+        Friend SameValue As Boolean
 
         Public Property IniName As String = String.Empty
         Public Property IniSection As String = String.Empty
@@ -257,6 +259,11 @@ Namespace Valvano.ECGrid
             MyBase.OnKeyDown(e)
         End Sub
 
+        Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+            If SameValue Then Return
+            MyBase.OnCellValueChanged(e)
+        End Sub
+
         Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
             Dim cell As UecTextDataGridViewCell = UecCellAt(e.ColumnIndex, e.RowIndex)
             If cell IsNot Nothing AndAlso Not cell.CanType() Then
@@ -397,6 +404,17 @@ Namespace Valvano.ECGrid
             MyBase.New(vobjGrid)
         End Sub
 
+        ''' <summary>
+        ''' The last row whose state holds every state of the filter (None: the last row), or -1
+        ''' (Mono's own GetLastRow matches no row for None).
+        ''' </summary>
+        Public Shadows Function GetLastRow(ByVal includeFilter As DataGridViewElementStates) As Integer
+            For i As Integer = Me.Count - 1 To 0 Step -1
+                If (Me(i).State And includeFilter) = includeFilter Then Return i
+            Next
+            Return -1
+        End Function
+
         ''' <summary>Adds the rows of an array of DataGridViewRow passed as an Object.</summary>
         Public Overloads Sub AddRange(ByVal vobjRows As Object)
             MyBase.AddRange(DirectCast(vobjRows, DataGridViewRow()))
@@ -422,6 +440,16 @@ Namespace Valvano.ECGrid
         Public Property AutoDropDown As Boolean
         Public Property Image As Image
         Public Property ImageAlignment As ColumnHeaderImageAlign
+
+        ' A "|" in a header (field name|unit, as the DBConfig texts have it) starts a new line.
+        Public Shadows Property HeaderText As String
+            Get
+                Return MyBase.HeaderText
+            End Get
+            Set(ByVal value As String)
+                MyBase.HeaderText = If(value, "").Replace("|", vbCrLf)
+            End Set
+        End Property
         Public Property Sorted As UecDataGridViewColumnSortMode
 
         Public Sub New()
@@ -447,6 +475,22 @@ Namespace Valvano.ECGrid
     ''' </summary>
     Public Class UecTextDataGridViewCell
         Inherits DataGridViewTextBoxCell
+
+        ''' <summary>
+        ''' A value equal to the one held raises no CellValueChanged (as on Windows; Mono raises it
+        ''' for any other object, such as a new box of the same number, and a handler that writes
+        ''' the value back then never ends).
+        ''' </summary>
+        Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+            Dim objGrid As UecDataGridView = TryCast(Me.DataGridView, UecDataGridView)
+            If objGrid Is Nothing OrElse rowIndex < 0 OrElse Not Object.Equals(GetValue(rowIndex), value) Then Return MyBase.SetValue(rowIndex, value)
+            objGrid.SameValue = True
+            Try
+                Return MyBase.SetValue(rowIndex, value)
+            Finally
+                objGrid.SameValue = False
+            End Try
+        End Function
 
         Public Enum comboInitType
             byList = 1

@@ -217,6 +217,18 @@ Namespace ECTemplate
             End If
         End Sub
 
+        ''' <summary>
+        ''' A window docked in a panel stays enabled while a modal dialog is up (as on Windows, where
+        ''' only top-level windows are disabled; Mono's ShowDialog disables every open Form).
+        ''' </summary>
+        Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+            If Not Me.Enabled AndAlso Not Me.TopLevel AndAlso (Me.Parent Is Nothing OrElse Me.Parent.Enabled) Then
+                Me.Enabled = True
+                Return
+            End If
+            MyBase.OnEnabledChanged(e)
+        End Sub
+
         ''' <summary>In a panel: hides the window and its tab (another document becomes active).</summary>
         Public Overloads Sub Hide()
             mblnHidden = True

@@ -1,0 +1,109 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Valvano.EcDitte
+
+''' <summary>
+''' The archive window (frmArchiviNew) as a host opens it through clsEcArch, used as a user does:
+''' a row chosen in the grids, ribbon buttons pressed, the details dialogs filled and confirmed.
+''' </summary>
+Public Class WindowTests
+
+    ''' <summary>Presses a ribbon button of the window.</summary>
+    Private Shared Sub Premi(ByVal objButton As RibbonButton)
+        GetType(RibbonButton).GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objButton, Nothing)
+    End Sub
+
+    ''' <summary>Makes the row whose first cell holds the value the chosen one of the window's grid.</summary>
+    Private Shared Sub ScegliRiga(ByVal objForm As Form, ByVal strGriglia As String, ByVal strValore As String)
+        Dim dgv As DataGridView = DirectCast(objForm.Controls.Find(strGriglia, True).First(), DataGridView)
+        Dim objRiga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(0).Value) = strValore)
+        dgv.CurrentCell = objRiga.Cells(0)
+        dgv.ClearSelection()
+        objRiga.Selected = True
+    End Sub
+
+    ''' <summary>Types a value in the row of a details dialog's grid that describes the field.</summary>
+    Private Shared Sub Scrivi(ByVal objForm As Form, ByVal strCampo As String, ByVal strValore As String)
+        Dim dgv As DataGridView = DirectCast(objForm.Controls.Find("grdDati", True).First(), DataGridView)
+        dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells("colDesc").Value) = strCampo).Cells("colVal").Value = strValore
+    End Sub
+
+    ''' <summary>Runs the action; each message box shown meanwhile is read and answered with its first button.</summary>
+    Private Shared Function MessaggiDurante(ByVal vAction As Action) As List(Of String)
+        Dim lstTesti As New List(Of String)
+        Dim handler As EventHandler = Sub(sender, e)
+                                          For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
+                                              lstTesti.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                                              frm.Controls.OfType(Of Button)().First().PerformClick()
+                                          Next
+                                      End Sub
+        AddHandler Application.Idle, handler
+        Try
+            vAction()
+        Finally
+            RemoveHandler Application.Idle, handler
+        End Try
+        Return lstTesti
+    End Function
+
+    <Fact>
+    Public Sub Selezione_HandsBackTheElementChosenInTheWindow()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       ScegliRiga(f, "dgvElementi", "202")
+                                                       Premi(f.btnOK)
+                                                   End Sub)
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        Dim astrVuoti() As String = {"", ""}
+        Assert.Equal(0, objArch.Selezione(0, New Integer() {eArcDB.Radiatori, eArcDB.Pompe}, eArcDB.Radiatori, False, eArcType.EC, "", astrVuoti, astrVuoti, astrVuoti, astrVuoti))
+        Assert.Equal(202, CInt(objArch.GetCurrentRecordValue(eArcRadiatTi.Codice)))
+        Assert.Equal("Tubo 3/1000", objArch.GetCurrentRecordValue(eArcRadiatTi.Tipo))
+        Assert.Equal(2, CInt(objArch.GetCurrentGroupValue(0)))
+    End Sub
+
+    ' A new element gets the next key of its group (page 1 holds 101) and is written to the user archive.
+    <Fact>
+    Public Sub Gestione_InsertsAnElementInTheUserArchive()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d)
+                                                                                                          Scrivi(d, "Tipo", "Prova 750")
+                                                                                                          Scrivi(d, "Descrizione", "Elemento Prova 750")
+                                                                                                          Dialogs.Click(d, "cmdOK")
+                                                                                                      End Sub)
+                                                       ScegliRiga(f, "dgvGruppi", "1")
+                                                       Premi(f.btnCreaElemento)
+                                                       Premi(f.cmdExit)
+                                                   End Sub)
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        objArch.Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.US)
+
+        Assert.True(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@1@ = 'Prova 750'", ""))
+        Assert.Equal(102, CInt(objArch.GetCurrentRecordValue(eArcRadiatTi.Codice)))
+        Assert.Equal(1, CInt(objArch.GetCurrentRecordValue(eArcRadiatTi.Pagina)))
+        Assert.Equal("Elemento Prova 750", objArch.GetCurrentRecordValue(eArcRadiatTi.Descrizione))
+        EcArch.modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 102)
+    End Sub
+
+    ' A group needs its manufacturer: OK without one is refused with a message and nothing is written.
+    <Fact>
+    Public Sub Gestione_RefusesAGroupWithoutManufacturer()
+        Assert.NotNull(TestData.RunFolder)
+        Dim lstMessaggi As New List(Of String)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliGruppo)(Sub(d)
+                                                                                                        Scrivi(d, "Modello", "Serie senza ditta")
+                                                                                                        lstMessaggi = MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
+                                                                                                        Dialogs.Click(d, "cmdAnnulla")
+                                                                                                    End Sub)
+                                                       Premi(f.btnCreaGruppo)
+                                                       Premi(f.cmdExit)
+                                                   End Sub)
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        objArch.Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.US)
+
+        Assert.Equal({"Selezionare la ditta del gruppo."}, lstMessaggi)
+        Assert.False(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.US, "@2@ = 'Serie senza ditta'", ""))
+    End Sub
+
+End Class
