@@ -1,0 +1,35 @@
+Imports Valvano.EcDitte
+Imports EcArch
+
+''' <summary>
+''' An archive opened through ApriArchivio: each field of DBConfig has the column DBConfig gives it,
+''' under its header, and a record holds the sample's value under that field's number.
+''' </summary>
+Public Class ArchiveTests
+
+    <Fact>
+    Public Sub ApriArchivio_PutsGroupAndElementFieldsInTheirDBConfigColumns()
+        Assert.NotNull(TestData.RunFolder)
+        Assert.True(modArchivi.ApriArchivio(eArcDB.Radiatori, eArcType.EC, modConstants.eCodFinestra.Gestione, True))
+        Dim objArchivio As IGenericArchive = CType(modArchivi.TabArchivi(modUtility.checkArcType(eArcType.EC, eArcDB.Radiatori)), IGenericArchive)
+
+        For Each objCaso In {New With {.Tabella = eArcTable.Gruppi, .Campo = CInt(eArcRadiatTg.Modello), .Codice = 2, .Valore = "Radiatori tubolari in acciaio serie Tubo"},
+                             New With {.Tabella = eArcTable.Elementi, .Campo = CInt(eArcRadiatTi.Tipo), .Codice = 102, .Valore = "Aria 600"}}
+            Dim objTabella As IGenericTable = objArchivio.TrovaTabella(objCaso.Tabella)
+            Dim blnAperta As Boolean = False
+            Dim objDBConfig As Common.DbDataReader = modDBManagement.eseguiQuery("select FieldNUM from [DBConfig] where IDArch=7 and IDTable=" & CInt(objCaso.Tabella) & " order by ColPos", modArchivi.CFGConnection, blnAperta)
+            Dim intColonna As Integer = 0
+            Dim intColonnaCampo As Integer = -1
+            While objDBConfig.Read()
+                Dim intCampo As Integer = CInt(objDBConfig("FieldNUM"))
+                Assert.Equal(intColonna, CInt(objTabella.infoTabella(intCampo, modConstants.eDatoTabella.PosizioneRiga)))
+                Assert.Equal(modArchivi.GetDBConfigText(7, objCaso.Tabella, intCampo).Replace("|", vbCrLf), objTabella.ColsList(intColonna).HeaderText)
+                If intCampo = objCaso.Campo Then intColonnaCampo = intColonna
+                intColonna += 1
+            End While
+            modDBManagement.chiudiDataReader(objDBConfig, modArchivi.CFGConnection, blnAperta)
+            Assert.True(intColonnaCampo >= 0)
+            Assert.Equal(objCaso.Valore, objTabella.SelectDato(objCaso.Codice)(0)(objCaso.Campo))
+        Next
+    End Sub
+End Class
