@@ -7,6 +7,18 @@ Imports EcArch
 ''' </summary>
 Public Class ArchiveTests
 
+    ' Every archive of the sample opens in the library and in the user archive: schema, DBConfig
+    ' rows and field maps agree for all of them (a field of DBConfig without its column fails here).
+    <Fact>
+    Public Sub ApriArchivio_OpensEveryArchiveOfBothKinds()
+        Assert.NotNull(TestData.RunFolder)
+        For Each eArchivio As eArcDB In [Enum].GetValues(GetType(eArcDB)).Cast(Of eArcDB)().Where(Function(a) a >= eArcDB.Ditte AndAlso a <= eArcDB.PannSoffitto AndAlso a <> eArcDB.Camini)
+            For Each eTipo As eArcType In {eArcType.EC, eArcType.US}
+                Assert.True(modArchivi.ApriArchivio(eArchivio, eTipo, modConstants.eCodFinestra.Gestione, False), eArchivio.ToString() & " " & eTipo.ToString())
+            Next
+        Next
+    End Sub
+
     <Fact>
     Public Sub ApriArchivio_PutsGroupAndElementFieldsInTheirDBConfigColumns()
         Assert.NotNull(TestData.RunFolder)

@@ -995,10 +995,10 @@ INSERT INTO [DBConfig] VALUES (23, 1, 3, 3, 1, 70, 0, 2, '0.###', 15, 1, ''); --
 INSERT INTO [DBConfig] VALUES (23, 1, 4, 4, 1, 70, 2, 2, '0.###', 15, 1, 'btnSpessStrutt'); -- Spessore
 INSERT INTO [DBConfig] VALUES (23, 1, 5, 5, 1, 70, 0, 2, '0.###', 15, 1, ''); -- MassaSup
 INSERT INTO [DBConfig] VALUES (23, 1, 6, 6, 1, 70, 0, 2, '0.###', 15, 1, ''); -- Permeanza
-INSERT INTO [DBConfig] VALUES (23, 1, 7, 7, 1, 70, 0, 2, '0.###', 15, 1, ''); -- PotFonoIsol
+INSERT INTO [DBConfig] VALUES (23, 1, 7, 7, 1, 70, 2, 2, '0.###', 15, 1, 'btnCalcola'); -- PotFonoIsol
 INSERT INTO [DBConfig] VALUES (23, 1, 8, 8, 1, 70, 0, 2, '0.###', 15, 1, ''); -- C
 INSERT INTO [DBConfig] VALUES (23, 1, 9, 9, 1, 70, 0, 2, '0.###', 15, 1, ''); -- Ctr
-INSERT INTO [DBConfig] VALUES (23, 1, 10, 10, 1, 70, 0, 2, '0.###', 15, 1, ''); -- IsolCalpestio
+INSERT INTO [DBConfig] VALUES (23, 1, 10, 10, 1, 70, 2, 2, '0.###', 15, 1, 'btnCalcola'); -- IsolCalpestio
 INSERT INTO [DBConfig] VALUES (23, 1, 11, 11, 1, 70, 0, 2, '0.###', 15, 1, ''); -- CI
 INSERT INTO [DBConfig] VALUES (23, 1, 12, 12, 1, 70, 4, 3, '', 15, 1, ''); -- ProvDati
 INSERT INTO [DBConfig] VALUES (23, 1, 13, 13, 1, 160, 1, 0, '', 3000, 1, 'btnNote'); -- Note
@@ -1380,9 +1380,9 @@ INSERT INTO [DBConfig] VALUES (31, 1, 11, 11, 1, 70, 0, 2, '0.###', 15, 1, ''); 
 INSERT INTO [DBConfig] VALUES (31, 1, 12, 12, 1, 70, 0, 2, '0.###', 15, 1, ''); -- PotElettrAuxRisc
 INSERT INTO [DBConfig] VALUES (31, 1, 13, 13, 1, 70, 0, 2, '0.###', 15, 1, ''); -- PotElettrAuxRaffr
 INSERT INTO [DBConfig] VALUES (31, 1, 14, 14, 1, 70, 0, 2, '0.###', 15, 1, ''); -- Fmin
-INSERT INTO [DBConfig] VALUES (31, 1, 15, 15, 1, 70, 0, 2, '0.###', 15, 1, ''); -- CdElettr
-INSERT INTO [DBConfig] VALUES (31, 1, 16, 16, 1, 70, 0, 2, '0.###', 15, 1, ''); -- CcElettr
-INSERT INTO [DBConfig] VALUES (31, 1, 17, 17, 1, 70, 0, 2, '0.###', 15, 1, ''); -- CdNonElettr
+INSERT INTO [DBConfig] VALUES (31, 1, 15, 15, 1, 70, 2, 2, '0.###', 15, 1, 'btnCalcola'); -- CdElettr
+INSERT INTO [DBConfig] VALUES (31, 1, 16, 16, 1, 70, 2, 2, '0.###', 15, 1, 'btnCalcola'); -- CcElettr
+INSERT INTO [DBConfig] VALUES (31, 1, 17, 17, 1, 70, 2, 2, '0.###', 15, 1, 'btnCalcola'); -- CdNonElettr
 INSERT INTO [DBConfig] VALUES (31, 1, 18, 18, 1, 160, 1, 0, '', 3000, 1, 'btnNote'); -- Note
 INSERT INTO [DBConfig] VALUES (31, 1, 19, 19, 0, 110, 0, 0, '', 255, 1, ''); -- Prezzo
 INSERT INTO [DBConfig] VALUES (31, 1, 20, 20, 1, 110, 2, 0, '', 255, 1, 'btnFoto'); -- PathFileIMG

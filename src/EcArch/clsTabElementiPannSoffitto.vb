@@ -277,7 +277,7 @@ Namespace EcArch
                     Dim frmDlgPannSoffitto As New frmResaPannSoffitto(DataBase.ArcReadOnly)
                     ' A new table is built each time from the grid cells. It holds the code plus
                     ' the heating and cooling ranges and the two output points for each.
-                    frmDlgPannSoffitto.Dati = New Hashtable
+                    frmDlgPannSoffitto.Dati = New clsMappaCampi
                     frmDlgPannSoffitto.Dati(Codice) = checkInt(vobjROw.Cells(DirectCast(mobjCaratterizzazione(Codice), TabHelper).Position).Value)
                     frmDlgPannSoffitto.Dati(EditDeltaTRisc) = checkBool(vobjROw.Cells(DirectCast(mobjCaratterizzazione(EditDeltaTRisc), TabHelper).Position).Value)
                     frmDlgPannSoffitto.Dati(DeltaTminRisc) = checkDouble(vobjROw.Cells(DirectCast(mobjCaratterizzazione(DeltaTminRisc), TabHelper).Position).Value)

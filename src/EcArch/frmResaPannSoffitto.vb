@@ -24,15 +24,6 @@ Public Class frmResaPannSoffitto
         mblnReadOnly = vblnReadOnly
     End Sub
 
-    ''' <summary>
-    ''' Chiave del campo in Dati: la tabella della griglia la riempie con i membri dell'enumerazione,
-    ''' il dettaglio dell'elemento passa il record (chiavi Integer).
-    ''' </summary>
-    Private Function Chiave(ByVal veCampo As eArcPannSoffittoTi) As Object
-        If Dati.ContainsKey(veCampo) OrElse Not Dati.ContainsKey(CInt(veCampo)) Then Return veCampo
-        Return CInt(veCampo)
-    End Function
-
     Private Sub frmResaPannSoffitto_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Dati Is Nothing Then Dati = New Hashtable
         For Each strRiga As String In New String() {"ΔT minima [K]", "ΔT massima [K]", "ΔT punto 1 [K]", "Resa punto 1 [W/m²]", "ΔT punto 2 [K]", "Resa punto 2 [W/m²]"}
@@ -40,11 +31,11 @@ Public Class frmResaPannSoffitto
         Next
         For intRiga As Integer = 0 To 5
             For intCol As Integer = 0 To 1
-                dgvResa.Rows(intRiga).Cells(intCol + 1).Value = checkDouble(Dati(Chiave(mobjCampi(intRiga, intCol))))
+                dgvResa.Rows(intRiga).Cells(intCol + 1).Value = checkDouble(Dati(CInt(mobjCampi(intRiga, intCol))))
             Next
         Next
-        chkEditRisc.Checked = checkBool(Dati(Chiave(eArcPannSoffittoTi.EditDeltaTRisc)))
-        chkEditRaff.Checked = checkBool(Dati(Chiave(eArcPannSoffittoTi.EditDeltaTRaff)))
+        chkEditRisc.Checked = checkBool(Dati(CInt(eArcPannSoffittoTi.EditDeltaTRisc)))
+        chkEditRaff.Checked = checkBool(Dati(CInt(eArcPannSoffittoTi.EditDeltaTRaff)))
         dgvResa.ReadOnly = mblnReadOnly
         colDesc.ReadOnly = True
         chkEditRisc.Enabled = Not mblnReadOnly
@@ -81,11 +72,11 @@ Public Class frmResaPannSoffitto
         dgvResa.EndEdit()
         For intRiga As Integer = 0 To 5
             For intCol As Integer = 0 To 1
-                Dati(Chiave(mobjCampi(intRiga, intCol))) = checkDouble(dgvResa.Rows(intRiga).Cells(intCol + 1).Value)
+                Dati(CInt(mobjCampi(intRiga, intCol))) = checkDouble(dgvResa.Rows(intRiga).Cells(intCol + 1).Value)
             Next
         Next
-        Dati(Chiave(eArcPannSoffittoTi.EditDeltaTRisc)) = chkEditRisc.Checked
-        Dati(Chiave(eArcPannSoffittoTi.EditDeltaTRaff)) = chkEditRaff.Checked
+        Dati(CInt(eArcPannSoffittoTi.EditDeltaTRisc)) = chkEditRisc.Checked
+        Dati(CInt(eArcPannSoffittoTi.EditDeltaTRaff)) = chkEditRaff.Checked
     End Sub
 
 End Class
