@@ -1,19 +1,18 @@
+Imports System.IO
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports Valvano.EcDitte
 
 ''' <summary>
 ''' The pickers a host calls (clsEcArch / modArchivi), each answered as a user would: inputs entered,
-''' a row chosen, OK pressed; each test checks what the entry point hands back.
+''' a row chosen, OK pressed; each test checks what the entry point hands back. Then the dialogs of
+''' the archive window whose answer a job saves or prints.
 ''' </summary>
 Public Class PickerTests
 
-    Private Shared Function Ctl(Of T As Control)(ByVal objForm As Form, ByVal strName As String) As T
-        Return DirectCast(objForm.Controls.Find(strName, True).First(), T)
-    End Function
-
     ''' <summary>Makes the grid row whose cell in the given column shows the value the chosen one.</summary>
     Private Shared Sub ScegliRiga(ByVal objForm As Form, ByVal strGriglia As String, ByVal strColonna As String, ByVal strValore As String)
-        Dim dgv As DataGridView = Ctl(Of DataGridView)(objForm, strGriglia)
+        Dim dgv As DataGridView = DirectCast(objForm.Controls.Find(strGriglia, True).First(), DataGridView)
         Dim objRiga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(strColonna).Value) = strValore)
         dgv.CurrentCell = objRiga.Cells(strColonna)
         dgv.ClearSelection()
@@ -74,8 +73,8 @@ Public Class PickerTests
         Assert.NotNull(TestData.RunFolder)
         Dim lstModelli As New List(Of String)
         Dialogs.WhenShown(Of EcArch.frmSceltaPompaCalore)(Sub(f)
-                                                              Ctl(Of NumericUpDown)(f, "nudTempSorgFredda").Value = 2
-                                                              lstModelli.AddRange(Ctl(Of DataGridView)(f, "dgvElementi").Rows.Cast(Of DataGridViewRow)().Select(Function(r) Convert.ToString(r.Cells("colModello").Value)))
+                                                              f.nudTempSorgFredda.Value = 2
+                                                              lstModelli.AddRange(f.dgvElementi.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Convert.ToString(r.Cells("colModello").Value)))
                                                               ScegliRiga(f, "dgvElementi", "colModello", "HP 12")
                                                               Dialogs.Click(f, "cmdOK")
                                                           End Sub)
@@ -91,11 +90,10 @@ Public Class PickerTests
     <Fact>
     Public Sub SelezioneSpessIsol_GivesTheChosenThickness()
         Assert.NotNull(TestData.RunFolder)
-        Dialogs.WhenShown(Of Form)(Sub(f)
-                                       Dim lst As ListBox = Ctl(Of ListBox)(f, "lstSpessori")
-                                       lst.SelectedIndex = lst.Items.IndexOf(13.0)
-                                       Dialogs.Click(f, "cmdOK")
-                                   End Sub)
+        Dialogs.WhenShown(Of EcArch.frmSpessoreIsolanti)(Sub(f)
+                                                             f.lstSpessori.SelectedIndex = f.lstSpessori.Items.IndexOf(13.0)
+                                                             Dialogs.Click(f, "cmdOK")
+                                                         End Sub)
         Dim intCodSpess As Integer
         Dim dblSpess As Double
         Assert.Equal(0, New EcArch.clsEcArch().SelezioneSpessIsol(0, eArcType.EC, 101, intCodSpess, dblSpess))
@@ -106,16 +104,16 @@ Public Class PickerTests
     <Fact>
     Public Sub MostraImmagineComponente_ShowsTheSeriesPicture()
         ' The Aria radiators (group 1 of maker 1) name Aria.png; the picture is put where the EC images are.
-        Dim strCartella As String = IO.Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "EC_IMG", "1")
-        IO.Directory.CreateDirectory(strCartella)
+        Dim strCartella As String = Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "EC_IMG", "1")
+        Directory.CreateDirectory(strCartella)
         Using bmp As New Drawing.Bitmap(8, 8)
-            bmp.Save(IO.Path.Combine(strCartella, "Aria.png"), Drawing.Imaging.ImageFormat.Png)
+            bmp.Save(Path.Combine(strCartella, "Aria.png"), Drawing.Imaging.ImageFormat.Png)
         End Using
         Dim blnImmagine As Boolean
         Dim strNome As String = ""
         Dialogs.WhenShown(Of EcArch.frmIMG)(Sub(f)
-                                                blnImmagine = Ctl(Of PictureBox)(f, "picIMG").Image IsNot Nothing
-                                                strNome = Ctl(Of TextBox)(f, "uecIMGName").Text
+                                                blnImmagine = f.picIMG.Image IsNot Nothing
+                                                strNome = f.uecIMGName.Text
                                                 Dialogs.Click(f, "cmdOK")
                                             End Sub)
         Assert.Equal(0, New EcArch.clsEcArch().MostraImmagineComponente(0, eArcType.EC, eArcDB.Radiatori, 101))
@@ -127,8 +125,8 @@ Public Class PickerTests
     Public Sub CalcolaKv_GivesTheKvOfFlowAndPressureDrop()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmK)(Sub(f)
-                                              Ctl(Of Control)(f, "txtPortata").Text = "1000"
-                                              Ctl(Of Control)(f, "txtDP").Text = "1000"
+                                              f.txtPortata.Text = "1000"
+                                              f.txtDP.Text = "1000"
                                               Dialogs.Click(f, "cmdCalcola")
                                               Dialogs.Click(f, "cmdOK")
                                           End Sub)
@@ -146,8 +144,8 @@ Public Class PickerTests
         Dim dblKv As Double
         Dim strPosizione As String = ""
         Dialogs.WhenShown(Of EcArch.frmRegolazioneValv)(Sub(f)
-                                                            Ctl(Of Control)(f, "txtG").Text = "375"
-                                                            Ctl(Of Control)(f, "txtDp").Text = "2500"
+                                                            f.txtG.Text = "375"
+                                                            f.txtDp.Text = "2500"
                                                             Dialogs.Click(f, "cmdCalcola")
                                                             dblKv = f.KvRegol
                                                             strPosizione = f.PosRegol
@@ -157,6 +155,89 @@ Public Class PickerTests
         ' 375 kg/h at 0.25 bar: Kv 0.75, between setting 1 (Kv 0.45) and 2 (Kv 1.05) of the BIL 15.
         Assert.Equal(0.75, dblKv, 3)
         Assert.Equal(String.Format("{0:F2}", 1.5), strPosizione)
+    End Sub
+
+    ' The dialogs that the archive window's commands open, where the job rests on what they hand back.
+
+    Private Shared Sub Premi(ByVal objButton As RibbonButton)
+        GetType(RibbonButton).GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objButton, Nothing)
+    End Sub
+
+    ''' <summary>Clicks the button of the grid cell that shows the field, as a user does.</summary>
+    Private Shared Sub Comando(ByVal dgv As DataGridView, ByVal intRiga As Integer, ByVal intCampo As Integer)
+        Dim objCella As DataGridViewCell = dgv.Rows(intRiga).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo)
+        dgv.FirstDisplayedScrollingColumnIndex = objCella.ColumnIndex
+        Dim rect As Drawing.Rectangle = dgv.GetCellDisplayRectangle(objCella.ColumnIndex, intRiga, False)
+        Dim e As New DataGridViewCellMouseEventArgs(objCella.ColumnIndex, intRiga, rect.Width - 3, 3, New MouseEventArgs(MouseButtons.Left, 1, rect.Right - 3, rect.Y + 3, 0))
+        GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {e})
+    End Sub
+
+    ' The print dialog's group range: only the groups in those rows of the grid reach the report.
+    <Fact>
+    Public Sub StampaDati_PrintsTheGroupsChosenInTheDialog()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmStampa)(Sub(d)
+                                                                                                  d.optIntervallo.Checked = True
+                                                                                                  d.nudDa.Value = 2
+                                                                                                  d.nudA.Value = 2
+                                                                                                  Dialogs.Click(d, "cmdOK")
+                                                                                              End Sub)
+                                                       Premi(f.btnStampa)
+                                                       For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text.EndsWith(".rtf")).ToList()
+                                                           frm.Close()
+                                                       Next
+                                                       Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.EC)
+        ' The grid lists the steel series first: row 2 is the aluminium one.
+        Dim strRtf As String = File.ReadAllText(Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "rpt", "Radiatori.rtf"))
+        Assert.Contains("serie Aria", strRtf)
+        Assert.DoesNotContain("serie Tubo", strRtf)
+    End Sub
+
+    ' A ceiling panel of the user archive: the output edited in the dialog is saved with the element.
+    <Fact>
+    Public Sub ResaPannSoffitto_SavesTheOutputEditedInTheDialog()
+        Assert.NotNull(TestData.RunFolder)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.PannSoffitto, eArcTable.Gruppi, eArcType.EC, "", ""))
+        Dim objGruppo As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objGruppo(-1) = 1
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.PannSoffitto, eArcTable.Gruppi, objGruppo))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.PannSoffitto, eArcTable.Elementi, eArcType.EC, "", ""))
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.PannSoffitto, eArcTable.Elementi, DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)))
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmResaPannSoffitto)(Sub(d)
+                                                                                                            d.dgvResa.Rows(3).Cells(1).Value = 65.0
+                                                                                                            Dialogs.Click(d, "cmdOK")
+                                                                                                        End Sub)
+                                                       Comando(Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi, 0, eArcPannSoffittoTi.Modello)
+                                                       Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.PannSoffitto}, New String() {""}, New String() {""}, eArcType.US)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.PannSoffitto, eArcTable.Elementi, eArcType.US, "@0@=101", ""))
+        ' Output at point 1 in heating, 60 W/m2 in the library's panel; the others are kept.
+        Assert.Equal(65.0, CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcPannSoffittoTi.Resa1Risc))))
+        Assert.Equal(95.0, CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcPannSoffittoTi.Resa2Risc))))
+        EcArch.modArchivi.RemoveDato(eArcDB.PannSoffitto, eArcTable.Gruppi, 1)
+    End Sub
+
+    ' A firm typed in the details dialog of the firms' window is added to the user archive.
+    <Fact>
+    Public Sub CreaDitta_AddsTheFirmTypedInTheDialog()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliDitta)(Sub(d)
+                                                                                                         d.dgvDati.Rows(0).Cells(1).Value = "Ditta di prova nuova"
+                                                                                                         d.dgvDati.Rows(3).Cells(1).Value = "Verona"
+                                                                                                         Dialogs.Click(d, "cmdOK")
+                                                                                                     End Sub)
+                                                       Premi(f.btnCreaElemento)
+                                                       Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Ditte}, New String() {""}, New String() {""}, eArcType.US)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Ditte, eArcTable.Gruppi, eArcType.US, "@1@ = 'Ditta di prova nuova'", ""))
+        Assert.Equal("Verona", EcArch.modArchivi.CurrentRecord(CInt(eArcDittaTg.Comune)))
     End Sub
 
 End Class

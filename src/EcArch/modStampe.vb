@@ -807,7 +807,7 @@ Public Module modStampe
         Dim strRet As String = String.Empty
         ' A missing file yields an empty string, so the template prints no picture.
         If mstrIMGPath.Length > 0 AndAlso File.Exists(mstrIMGPath) Then
-            Dim imgPict As New Bitmap(mstrIMGPath)
+            Dim imgPict As Bitmap = CreaBitmapDaFile(mstrIMGPath)
             mclsRTFHandler.Format = False
             Dim pictHeight As Integer
             Dim pictWidth As Integer
