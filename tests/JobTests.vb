@@ -198,6 +198,30 @@ Public Class JobTests
         Assert.Equal("immagine", File.ReadAllText(Path.Combine(strRun, "EcArchDitte", "US_ARCH", "US_IMG", "3", "scheda.png")))
     End Sub
 
+    ' Job 5, fixed speeds: pump 202's speed 1 (CURVE602 DescrizioneCurva '1') already gives
+    ' (2520 - 0.000346 * 720^2) 1E-4 = 0.234 bar >= 0.2 at 12 kg/min, so it meets the circuit
+    ' 0.2/144 W^2 at W^2 = 0.252 / (0.2/144 + 0.000346 * 3600 * 1E-4), W = 12.90 kg/min.
+    <Fact>
+    Public Sub CalcolaDPPompaEx_NamesTheFixedSpeedCurveItUses()
+        Dim strRun As String = TestData.RunFolder
+        Dim dblCurve(,) As Double = {{0, 12, 0.2, 0.2 / 144, 0, 12}, {0, 12, 0.2, 0.2 / 144, 0, 12}}
+        Dim dblW, dblDp, dblDp1, dblDp2 As Double, shtCurva, shtCurve As Short
+        Assert.Equal(0L, modArchivi.CalcolaDPPompaEx(202, eArcType.EC, dblCurve, dblW, dblDp, dblDp1, dblDp2, shtCurva, shtCurve))
+        Assert.Equal(1S, shtCurva)
+        Assert.InRange(dblW, Math.Sqrt(0.252 / (0.2 / 144 + 0.000346 * 0.36)) - 0.01, Math.Sqrt(0.252 / (0.2 / 144 + 0.000346 * 0.36)))
+    End Sub
+
+    ' Job 5, electronic pump: the band's top is pump 101's highest curve (two coefficients, CURVE602
+    ' Punti = 2) at 720 kg/h, (4200 - 0.875 * 720) 1E-4 = 0.357 bar.
+    <Fact>
+    Public Sub CalcolaDPPompaEx_ElectronicPumpBandTopIsItsHighestCurve()
+        Dim strRun As String = TestData.RunFolder
+        Dim dblCurve(,) As Double = {{0, 12, 0.2, 0, 0, 0}, {0, 12, 0.2, 0, 0, 0}}
+        Dim dblW, dblDp, dblDp1, dblDp2 As Double, shtCurva, shtCurve As Short
+        Assert.Equal(0L, modArchivi.CalcolaDPPompaEx(101, eArcType.EC, dblCurve, dblW, dblDp, dblDp1, dblDp2, shtCurva, shtCurve))
+        Assert.Equal(0.357, dblDp1, 9)
+    End Sub
+
     ''' <summary>
     ''' Runs vAction and answers every message box it shows as a user would (closing it); returns
     ''' their titles.

@@ -23,7 +23,7 @@ INSERT INTO [DITTE0] ([Codice], [Ditta], [Indirizzo], [CAP], [Comune], [Provinci
 INSERT INTO [PAGINE600] ([Pagina], [IDMarca], [UltimoAggiornamento], [Tipo], [Elettronica], [PerGeneratori], [Impiego]) VALUES (1, 1, '2024.05', 'Circolatori elettronici a rotore bagnato', 1, 0, 1);
 INSERT INTO [PAGINE600] ([Pagina], [IDMarca], [UltimoAggiornamento], [Tipo], [Elettronica], [PerGeneratori], [Impiego]) VALUES (2, 2, '2024.05', 'Circolatori a tre velocità', 0, 0, 1);
 INSERT INTO [DATI601] ([Codice], [Pagina], [FuoriProduzione], [Modello], [Attacchi], [PotenzaEl], [PotenzaMax], [PotenzaMin], [Serie], [Motore], [NPSHR]) VALUES (101, 1, 0, 'AE 25-40', '1" 1/2 M', 25.0, 25.0, 4.0, 'AE', 1, 0.5);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (1, 101, '1', 2, 144, 1440, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (1, 101, '1', 1, 144, 1440, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (1, 1, 1512.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (2, 1, -0.525);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (1, 1, 1, 0.0, 1512.0);
@@ -39,7 +39,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (7, 2,
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (8, 2, 3, 960.0, 2016.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (9, 2, 4, 1440.0, 1680.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (10, 2, 5, 1920.0, 1344.0);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (3, 101, '3', 2, 240, 2400, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (3, 101, '3', 3, 240, 2400, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (7, 3, 4200.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (8, 3, -0.875);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (11, 3, 1, 0.0, 4200.0);
@@ -48,7 +48,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (13, 3
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (14, 3, 4, 1800.0, 2625.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (15, 3, 5, 2400.0, 2100.0);
 INSERT INTO [DATI601] ([Codice], [Pagina], [FuoriProduzione], [Modello], [Attacchi], [PotenzaEl], [PotenzaMax], [PotenzaMin], [Serie], [Motore], [NPSHR]) VALUES (102, 1, 0, 'AE 25-60', '1" 1/2 M', 45.0, 45.0, 5.0, 'AE', 1, 0.5);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (4, 102, '1', 2, 192, 1920, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (4, 102, '1', 1, 192, 1920, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (10, 4, 2160.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (11, 4, -0.5625);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (16, 4, 1, 0.0, 2160.0);
@@ -64,7 +64,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (22, 5
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (23, 5, 3, 1280.0, 2880.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (24, 5, 4, 1920.0, 2400.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (25, 5, 5, 2560.0, 1920.0);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (6, 102, '3', 2, 320, 3200, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (6, 102, '3', 3, 320, 3200, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (16, 6, 6000.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (17, 6, -0.9375);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (26, 6, 1, 0.0, 6000.0);
@@ -73,7 +73,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (28, 6
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (29, 6, 4, 2400.0, 3750.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (30, 6, 5, 3200.0, 3000.0);
 INSERT INTO [DATI601] ([Codice], [Pagina], [FuoriProduzione], [Modello], [Attacchi], [PotenzaEl], [PotenzaMax], [PotenzaMin], [Serie], [Motore], [NPSHR]) VALUES (201, 2, 0, 'TV 25-50', '1" 1/2 M', 75.0, 75.0, 40.0, 'TV', 1, 0.5);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (7, 201, '1', 2, 168, 1680, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (7, 201, '1', 1, 168, 1680, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (19, 7, 1800.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (20, 7, 0.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (21, 7, -0.000638);
@@ -91,7 +91,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (37, 8
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (38, 8, 3, 1120.0, 2400.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (39, 8, 4, 1680.0, 1400.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (40, 8, 5, 2240.0, 0.0);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (9, 201, '3', 2, 280, 2800, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (9, 201, '3', 3, 280, 2800, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (25, 9, 5000.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (26, 9, 0.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (27, 9, -0.000638);
@@ -101,7 +101,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (43, 9
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (44, 9, 4, 2100.0, 2187.5);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (45, 9, 5, 2800.0, 0.0);
 INSERT INTO [DATI601] ([Codice], [Pagina], [FuoriProduzione], [Modello], [Attacchi], [PotenzaEl], [PotenzaMax], [PotenzaMin], [Serie], [Motore], [NPSHR]) VALUES (202, 2, 0, 'TV 32-70', '2" M', 120.0, 120.0, 60.0, 'TV', 1, 0.5);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (10, 202, '1', 2, 270, 2700, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (10, 202, '1', 1, 270, 2700, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (28, 10, 2520.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (29, 10, 0.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (30, 10, -0.000346);
@@ -119,7 +119,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (52, 1
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (53, 11, 3, 1800.0, 3360.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (54, 11, 4, 2700.0, 1960.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (55, 11, 5, 3600.0, 0.0);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (12, 202, '3', 2, 450, 4500, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (12, 202, '3', 3, 450, 4500, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (34, 12, 7000.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (35, 12, 0.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (36, 12, -0.000346);
@@ -129,7 +129,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (58, 1
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (59, 12, 4, 3375.0, 3062.5);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (60, 12, 5, 4500.0, 0.0);
 INSERT INTO [DATI601] ([Codice], [Pagina], [FuoriProduzione], [Modello], [Attacchi], [PotenzaEl], [PotenzaMax], [PotenzaMin], [Serie], [Motore], [NPSHR]) VALUES (203, 2, 0, 'TV 32-80', '2" M', 160.0, 160.0, 80.0, 'TV', 1, 0.5);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (13, 203, '1', 2, 360, 3600, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (13, 203, '1', 1, 360, 3600, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (37, 13, 2880.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (38, 13, 0.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (39, 13, -0.000222);
@@ -147,7 +147,7 @@ INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (67, 1
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (68, 14, 3, 2400.0, 3840.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (69, 14, 4, 3600.0, 2240.0);
 INSERT INTO [PUNTI603] ([Codice], [Pagina], [NumPunto], [W], [dP]) VALUES (70, 14, 5, 4800.0, 0.0);
-INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (15, 203, '3', 2, 600, 6000, 2);
+INSERT INTO [CURVE602] ([Codice], [Pagina], [DescrizioneCurva], [Velocita], [LimitiW1], [LimitiW2], [Punti]) VALUES (15, 203, '3', 3, 600, 6000, 2);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (43, 15, 8000.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (44, 15, 0.0);
 INSERT INTO [COEFFICIENTI604] ([Codice], [Pagina], [Valore]) VALUES (45, 15, -0.000222);

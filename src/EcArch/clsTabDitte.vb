@@ -173,7 +173,7 @@ Namespace EcArch
 
             ' The seed table holds only the ID, so the dialog shows the key it will be saved
             ' under.
-            objColl.Add(eArcDittaTg.ID, intNewKey)
+            objColl.Add(CInt(eArcDittaTg.ID), intNewKey)
 
             '----------Form Dettaglio----------
             Using objForm As New frmDettagliDitta(objColl, eTipoDettaglio.Inserimento, intNewKey)

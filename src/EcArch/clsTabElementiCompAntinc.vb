@@ -158,9 +158,9 @@ Class clsTabElementiCompAntinc
         ' A key of 0 or less means no dialog opens and False is returned.
         Dim vintIDElemento As Integer = NuovaChiave
         If vintIDElemento > 0 Then
-            objHashT.Item(eArcCompAntincTi.Codice) = vintIDElemento
+            objHashT.Item(CInt(eArcCompAntincTi.Codice)) = vintIDElemento
             ' Pagina is set to the selected group id.
-            objHashT.Item(eArcCompAntincTi.Pagina) = vintIDGruppo
+            objHashT.Item(CInt(eArcCompAntincTi.Pagina)) = vintIDGruppo
 
             Dim frmDett = New frmDettagliElemento(eArcDB.Antincendio, mobjCaratterizzazione, objHashT, _
                                                   eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)

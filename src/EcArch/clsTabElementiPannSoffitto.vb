@@ -209,10 +209,10 @@ Namespace EcArch
             If intNewKey > 0 Then
 
                 ' The new record starts with its key, the group it belongs to and one circuit.
-                hashBreakers(Codice) = intNewKey
-                hashBreakers(Pagina) = vintIDGruppo
+                hashBreakers(CInt(Codice)) = intNewKey
+                hashBreakers(CInt(Pagina)) = vintIDGruppo
 
-                hashBreakers(NumCircuiti) = 1
+                hashBreakers(CInt(NumCircuiti)) = 1
 
                 'creo i default per il db
                 InsertDato(hashBreakers, -1, -1)
@@ -226,13 +226,13 @@ Namespace EcArch
                     hashBreakers = New Hashtable(objFrmElemento.Valori)
                     ' The condition is built as "@", the Codice field number, "@=" and the new
                     ' key.
-                    UpdateDato(hashBreakers, "@" & Codice & "@=" & checkString(hashBreakers(Codice)))
+                    UpdateDato(hashBreakers, "@" & Codice & "@=" & checkString(hashBreakers(CInt(Codice))))
                     UpdateView(vobjRow, hashBreakers)
                     blnAggiornato = True
                 Else
                     ' Any result other than OK removes the record inserted above, so no empty
                     ' panel is left behind.
-                    RemoveDato(checkInt(hashBreakers(Codice)))
+                    RemoveDato(checkInt(hashBreakers(CInt(Codice))))
                 End If
             End If
             Return blnAggiornato

@@ -174,8 +174,8 @@ Partial Friend Class clsTabElementiRiduttori
         If intNewKey > 0 Then
             ' Codice and IDGruppo are preset so the new record has its key and its group before
             ' the user edits it.
-            ht(eArcRiduttTi.Codice) = intNewKey
-            ht(eArcRiduttTi.Pagina) = vintIDGruppo
+            ht(CInt(eArcRiduttTi.Codice)) = intNewKey
+            ht(CInt(eArcRiduttTi.Pagina)) = vintIDGruppo
 
             objForm = New frmDettagliElemento(eArcDB.Riduttori, mobjCaratterizzazione, ht, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 

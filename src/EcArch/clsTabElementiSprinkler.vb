@@ -148,10 +148,10 @@ Friend Class clsTabElementiSprinkler
         intID = Me.NuovaChiave
 
         If intID > 0 Then
-            vConstRowData.Item(eArcSprinkTi.Codice) = intID
+            vConstRowData.Item(CInt(eArcSprinkTi.Codice)) = intID
             ' The new element is placed in the selected group; the form receives Codice and Pagina
             ' already filled.
-            vConstRowData.Item(eArcSprinkTi.Pagina) = vintIDGruppo
+            vConstRowData.Item(CInt(eArcSprinkTi.Pagina)) = vintIDGruppo
 
             Dim frmDettagliElemento As New frmDettagliElemento(eArcDB.Sprinkler, Me.mobjCaratterizzazione, vConstRowData, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 

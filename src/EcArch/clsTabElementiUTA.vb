@@ -152,7 +152,7 @@ Friend Class clsTabElementiUTA
 
         If nuovaCodice > 0 Then
             lstRecord(0) = nuovaCodice
-            lstRecord(eArcUTATi.pagina) = vintIDGruppo
+            lstRecord(CInt(eArcUTATi.pagina)) = vintIDGruppo
 
             Dim dlg As New frmDettagliElemento(eArcDB.UTA, mobjCaratterizzazione, lstRecord, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then

@@ -138,8 +138,8 @@ Namespace EcArch
             If intNewKey > 0 Then
                 ' The new key and the group are set before the dialog so the insert form starts
                 ' with them.
-                newRowData(EcDitte.eArcValvSicTi.codice) = intNewKey
-                newRowData(EcDitte.eArcValvSicTi.pagina) = vintIDGruppo
+                newRowData(CInt(EcDitte.eArcValvSicTi.codice)) = intNewKey
+                newRowData(CInt(EcDitte.eArcValvSicTi.pagina)) = vintIDGruppo
                 Dim objDetailsForm As New frmDettagliElemento(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, newRowData, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If objDetailsForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' The values from the dialog replace the preset ones. They are saved first and

@@ -213,8 +213,8 @@ Friend Class clsTabElementiVentilconv
         Dim intnewKey As Integer = NuovaChiave
 
         If intnewKey > 0 Then
-            colValori(eArcVentilCTi.Codice) = intnewKey
-            colValori(eArcVentilCTi.Pagina) = vintIDGruppo
+            colValori(CInt(eArcVentilCTi.Codice)) = intnewKey
+            colValori(CInt(eArcVentilCTi.Pagina)) = vintIDGruppo
             With New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
                                         colValori, eTipoDettaglio.Inserimento, _
                                          vintIDDitta, vobjGridElementi)

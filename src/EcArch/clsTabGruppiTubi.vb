@@ -136,8 +136,8 @@ Namespace EcArch
 
             ' The record is written before the dialog opens, with a new page key and MarcaId -1,
             ' so the page exists in the table while it is being edited.
-            newHash(eArcTubiTg.MarcaId) = -1
-            newHash(eArcTubiTg.Pag) = NuovaChiave
+            newHash(CInt(eArcTubiTg.MarcaId)) = -1
+            newHash(CInt(eArcTubiTg.Pag)) = NuovaChiave
             InsertDato(newHash)
 
             Dim f As New frmDettagliGruppo(eArcDB.Tubi, mobjCaratterizzazione, newHash, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
@@ -147,14 +147,14 @@ Namespace EcArch
 
                 ' On confirm, the pre-inserted record is updated by its page key rather than
                 ' inserted again.
-                UpdateDato(newHash, "@" & eArcTubiTg.Pag & "@=" & checkString(newHash(eArcTubiTg.Pag)))
+                UpdateDato(newHash, "@" & eArcTubiTg.Pag & "@=" & checkString(newHash(CInt(eArcTubiTg.Pag))))
 
                 UpdateView(vobjRow, newHash)
 
                 blnRet = True
             Else
                 ' On cancel, the pre-inserted record is removed, so no placeholder row remains.
-                RemoveDato(checkInt(newHash(eArcTubiTg.Pag)))
+                RemoveDato(checkInt(newHash(CInt(eArcTubiTg.Pag))))
 
             End If
 

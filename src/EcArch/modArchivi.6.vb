@@ -113,7 +113,7 @@ Partial Public Module modArchivi
 
                             Dim strCampoNumCurva1 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.CodCurva, eDatoTabella.NomeCampo).ToString
                             Dim strCampoAngoloCoeff1 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Pagina, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoNumCoeff As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Velocita, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumCoeff As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Punti, eDatoTabella.NomeCampo).ToString
                             Dim strCampoLimiteW1 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW1, eDatoTabella.NomeCampo).ToString
                             Dim strCampoLimiteW2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW2, eDatoTabella.NomeCampo).ToString
 
@@ -251,9 +251,9 @@ Partial Public Module modArchivi
 
                             Dim NumCurve As Integer = 0
                             Dim strCampoNumCurva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.CodCurva, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoNumDiPunti As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Punti, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumDiPunti As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Descrizione, eDatoTabella.NomeCampo).ToString
                             Dim strCampoAngCurva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Pagina, eDatoTabella.NomeCampo).ToString
-                            Dim strCampoNumCoeff2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Velocita, eDatoTabella.NomeCampo).ToString
+                            Dim strCampoNumCoeff2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.Punti, eDatoTabella.NomeCampo).ToString
                             Dim strw1Curva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW1, eDatoTabella.NomeCampo).ToString
                             Dim strw2Curva2 As String = mobjTabCurvePompe.infoTabella(eArcCurvePompeColl.LimitiW2, eDatoTabella.NomeCampo).ToString
 

@@ -149,8 +149,8 @@ Namespace EcArch
             If intKey > 0 Then
                 ' The code and the group are preset, so the form starts with the new key and the
                 ' group the product belongs to.
-                valori.Item(Valvano.EcDitte.eArcPannSolTi.Codice) = intKey
-                valori.Item(Valvano.EcDitte.eArcPannSolTi.Pagina) = vintIDGruppo
+                valori.Item(CInt(Valvano.EcDitte.eArcPannSolTi.Codice)) = intKey
+                valori.Item(CInt(Valvano.EcDitte.eArcPannSolTi.Pagina)) = vintIDGruppo
                 objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Pannelli_Solari, mobjCaratterizzazione, valori, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
                 intButton = objForm.ShowDialog()

@@ -202,8 +202,8 @@ Friend Class clsTabElementiPannelli
         ' False and the row is left as is.
         If frmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
 
-            Dim sngSpessore As Single = checkSingle(frmDettagli.Valori(eArcPannTi.SpessoreStd))
-            Dim _Isolante As Integer = checkInt(frmDettagli.Valori(eArcPannTi.CodIsol))
+            Dim sngSpessore As Single = checkSingle(frmDettagli.Valori(CInt(eArcPannTi.SpessoreStd)))
+            Dim _Isolante As Integer = checkInt(frmDettagli.Valori(CInt(eArcPannTi.CodIsol)))
 
             ' This is the same rule as in loadData, minus the archive check, which the condition
             ' above already covers.
@@ -235,8 +235,8 @@ Friend Class clsTabElementiPannelli
             ' A non-positive key inserts nothing and the function returns False.
             If intNuovaChiave > 0 Then
 
-                objRigaDati.Add(eArcPannTi.Codice, intNuovaChiave)
-                objRigaDati.Add(eArcPannTi.Pagina, vintIDGruppo)
+                objRigaDati.Add(CInt(eArcPannTi.Codice), intNuovaChiave)
+                objRigaDati.Add(CInt(eArcPannTi.Pagina), vintIDGruppo)
 
                 'Inserisce il nuovo dato in datatable
                 Call InsertDato(objRigaDati)
@@ -245,13 +245,13 @@ Friend Class clsTabElementiPannelli
                 If frmDett.ShowDialog = DialogResult.OK Then
                     objRigaDati = New Hashtable(frmDett.Valori)
                     ' The filter has the form "@<Codice field number>@=<code>".
-                    Call UpdateDato(objRigaDati, "@" & eArcPannTi.Codice & "@=" & checkString(objRigaDati(eArcPannTi.Codice)))
+                    Call UpdateDato(objRigaDati, "@" & eArcPannTi.Codice & "@=" & checkString(objRigaDati(CInt(eArcPannTi.Codice))))
                     Call UpdateView(vobjRow, objRigaDati)
 
                     blnInserito = True
                 Else
                     ' Cancel undoes the insert above so that no empty panel is left behind.
-                    Call RemoveDato(checkInt(objRigaDati(eArcPannTi.Codice)))
+                    Call RemoveDato(checkInt(objRigaDati(CInt(eArcPannTi.Codice))))
                 End If
 
             End If
@@ -317,7 +317,7 @@ Friend Class clsTabElementiPannelli
                 ' actually chosen.
                 If Selezione(gfrmOwner, objDitte, -1, False, eArcType.US, CodIsolanteInserito, objHashtable, Nothing, Nothing, Nothing) = 0 AndAlso Not CurrentRecord Is Nothing Then
                     Dim sngOldSpessoreStd As Single = checkSingle(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value)
-                    Dim sngNewSpessoreStd As Single = checkSingle(CurrentRecord.Item(eArcIsolTi.Spessori))
+                    Dim sngNewSpessoreStd As Single = checkSingle(CurrentRecord.Item(CInt(eArcIsolTi.Spessori)))
 
                     Dim blnCheck As Boolean = True
 
@@ -335,13 +335,13 @@ Friend Class clsTabElementiPannelli
 
                     ' Both Spessore and SpessoreStd take the insulation thickness, so the standard
                     ' value then governs the display and the lock.
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Codice)
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Spessori)
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.SpessoreStd), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Spessori)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(CInt(eArcIsolTi.Codice))
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value = CurrentRecord.Item(CInt(eArcIsolTi.Spessori))
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.SpessoreStd), TabHelper).Position).Value = CurrentRecord.Item(CInt(eArcIsolTi.Spessori))
 
                     ' This mirrors the loadData rule: a positive insulation thickness locks the
                     ' cell, and zero leaves it editable.
-                    If CDbl(CurrentRecord.Item(eArcIsolTi.Spessori)) > 0 Then
+                    If CDbl(CurrentRecord.Item(CInt(eArcIsolTi.Spessori))) > 0 Then
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position), UecTextDataGridViewCell).UecReadOnly = True
                     Else
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position), UecTextDataGridViewCell).UecReadOnly = False

@@ -138,7 +138,7 @@ Friend Class clsTabElementiPiccoliElementi
             objHT.Item(1) = vintIDGruppo
             ' CheckDato rejects a missing ProvenienzaDati, so the new record gets a value up
             ' front.
-            objHT.Item(eArcPiccoliElementiTi.ProvenienzaDati) = eProvenienzaDati.Altro
+            objHT.Item(CInt(eArcPiccoliElementiTi.ProvenienzaDati)) = eProvenienzaDati.Altro
             InsertDato(objHT)
 
             objNewDlg = New frmDettagliElemento(eArcDB.Piccoli_Elementi, mobjCaratterizzazione, objHT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
@@ -149,7 +149,7 @@ Friend Class clsTabElementiPiccoliElementi
                 objHT = New Hashtable(objNewDlg.Valori)
 
                 'aggiorno la cache della tabella
-                UpdateDato(objHT, String.Concat("@", eArcPiccoliElementiTi.Codice, "@=", checkString(objHT.Item(eArcPiccoliElementiTi.Codice))))
+                UpdateDato(objHT, String.Concat("@", CStr(eArcPiccoliElementiTi.Codice), "@=", checkString(objHT.Item(CInt(eArcPiccoliElementiTi.Codice)))))
                 ' The grid row is refreshed only after the cache update. This keeps the view
                 ' matching the stored values.
                 UpdateView(vobjRow, objHT)
@@ -157,7 +157,7 @@ Friend Class clsTabElementiPiccoliElementi
             Else
                 ' Cancelling the dialog removes the placeholder record inserted above. This leaves
                 ' no empty row behind.
-                RemoveDato(checkInt(objHT.Item(eArcPiccoliElementiTi.Codice)))
+                RemoveDato(checkInt(objHT.Item(CInt(eArcPiccoliElementiTi.Codice))))
             End If
         End If
 
