@@ -85,6 +85,32 @@ Public Class WindowTests
         EcArch.modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 102)
     End Sub
 
+    ' A small element is stored before its dialog opens, with the data origin the dialog requires;
+    ' on OK the stored row is updated (by its code) with what was typed.
+    <Fact>
+    Public Sub Gestione_StoresASmallElementAndUpdatesItOnOK()
+        Assert.NotNull(TestData.RunFolder)
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Piccoli_Elementi, eArcTable.Gruppi, New Hashtable From {{0, 1}, {-1, 1}, {2, "Serramenti prova"}}))
+        Dim lstMessaggi As New List(Of String)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d)
+                                                                                                          Scrivi(d, "Descrizione", "Cassonetto prova")
+                                                                                                          lstMessaggi = MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
+                                                                                                          If d.Visible Then Dialogs.Click(d, "cmdAnnulla")
+                                                                                                      End Sub)
+                                                       ScegliRiga(f, "dgvGruppi", "1")
+                                                       Premi(f.btnCreaElemento)
+                                                       Premi(f.cmdExit)
+                                                   End Sub)
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        objArch.Gestione(0, New Integer() {eArcDB.Piccoli_Elementi}, New String() {""}, New String() {""}, eArcType.US)
+
+        Assert.Empty(lstMessaggi)
+        Assert.True(objArch.FiltraDati(eArcDB.Piccoli_Elementi, eArcTable.Elementi, eArcType.US, "@1@ = 1", ""))
+        Assert.Equal("Cassonetto prova", objArch.GetCurrentRecordValue(eArcPiccoliElementiTi.Descrizione))
+        EcArch.modArchivi.RemoveDato(eArcDB.Piccoli_Elementi, eArcTable.Gruppi, 1)
+    End Sub
+
     ' A group needs its manufacturer: OK without one is refused with a message and nothing is written.
     <Fact>
     Public Sub Gestione_RefusesAGroupWithoutManufacturer()
