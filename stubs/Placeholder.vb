@@ -1,2 +1,0 @@
-Namespace Valvano
-End Namespace
