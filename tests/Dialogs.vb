@@ -21,4 +21,14 @@ Public Module Dialogs
     Public Sub Click(ByVal objForm As Form, ByVal strButton As String)
         DirectCast(objForm.Controls.Find(strButton, True).First(), Button).PerformClick()
     End Sub
+
+    ''' <summary>Makes the grid row whose cell (in the named column, else the first) shows the value the chosen one.</summary>
+    Public Sub ScegliRiga(ByVal objForm As Form, ByVal strGriglia As String, ByVal strValore As String, Optional ByVal strColonna As String = Nothing)
+        Dim dgv As DataGridView = DirectCast(objForm.Controls.Find(strGriglia, True).First(), DataGridView)
+        Dim intColonna As Integer = If(strColonna Is Nothing, 0, dgv.Columns(strColonna).Index)
+        Dim objRiga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(intColonna).Value) = strValore)
+        dgv.CurrentCell = objRiga.Cells(intColonna)
+        dgv.ClearSelection()
+        objRiga.Selected = True
+    End Sub
 End Module

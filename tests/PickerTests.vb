@@ -10,20 +10,11 @@ Imports Valvano.EcDitte
 ''' </summary>
 Public Class PickerTests
 
-    ''' <summary>Makes the grid row whose cell in the given column shows the value the chosen one.</summary>
-    Private Shared Sub ScegliRiga(ByVal objForm As Form, ByVal strGriglia As String, ByVal strColonna As String, ByVal strValore As String)
-        Dim dgv As DataGridView = DirectCast(objForm.Controls.Find(strGriglia, True).First(), DataGridView)
-        Dim objRiga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(strColonna).Value) = strValore)
-        dgv.CurrentCell = objRiga.Cells(strColonna)
-        dgv.ClearSelection()
-        objRiga.Selected = True
-    End Sub
-
     <Fact>
     Public Sub ScegliPompa_GivesTheChosenPump()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmSceltaPompaBase)(Sub(f)
-                                                            ScegliRiga(f, "dgvPompe", "colCodice", "102")
+                                                            Dialogs.ScegliRiga(f, "dgvPompe", "102", "colCodice")
                                                             Dialogs.Click(f, "cmdOK")
                                                         End Sub)
         Dim intPompa As Integer
@@ -35,7 +26,7 @@ Public Class PickerTests
     Public Sub ScegliPompaExEx_SelectsThePumpChosenForBothCircuits()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmSceltaPompa)(Sub(f)
-                                                        ScegliRiga(f, "dgvPompe", "colCodice", "101")
+                                                        Dialogs.ScegliRiga(f, "dgvPompe", "101", "colCodice")
                                                         Dialogs.Click(f, "cmdOK")
                                                     End Sub)
         ' Unfavourable circuit 12 kg/min at 0.2 bar, favourable 9.6 kg/min at 0.16 bar.
@@ -48,7 +39,7 @@ Public Class PickerTests
     Public Sub ScegliGeneratore_GivesTheChosenModel()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmSceltaGeneratore)(Sub(f)
-                                                             ScegliRiga(f, "dgvElementi", "colModello", "Gamma B 70")
+                                                             Dialogs.ScegliRiga(f, "dgvElementi", "Gamma B 70", "colModello")
                                                              Dialogs.Click(f, "cmdOK")
                                                          End Sub)
         Dim intGen As Integer
@@ -60,7 +51,7 @@ Public Class PickerTests
     Public Sub ScegliRefrigeratore_GivesTheChosenModel()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmSceltaRefrigeratore)(Sub(f)
-                                                                ScegliRiga(f, "dgvElementi", "colModello", "WW 90")
+                                                                Dialogs.ScegliRiga(f, "dgvElementi", "WW 90", "colModello")
                                                                 Dialogs.Click(f, "cmdOK")
                                                             End Sub)
         Dim intRefr As Integer
@@ -75,7 +66,7 @@ Public Class PickerTests
         Dialogs.WhenShown(Of EcArch.frmSceltaPompaCalore)(Sub(f)
                                                               f.nudTempSorgFredda.Value = 2
                                                               lstModelli.AddRange(f.dgvElementi.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Convert.ToString(r.Cells("colModello").Value)))
-                                                              ScegliRiga(f, "dgvElementi", "colModello", "HP 12")
+                                                              Dialogs.ScegliRiga(f, "dgvElementi", "HP 12", "colModello")
                                                               Dialogs.Click(f, "cmdOK")
                                                           End Sub)
         Dim intPdc As Integer

@@ -13,15 +13,6 @@ Public Class WindowTests
         GetType(RibbonButton).GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objButton, Nothing)
     End Sub
 
-    ''' <summary>Makes the row whose first cell holds the value the chosen one of the window's grid.</summary>
-    Private Shared Sub ScegliRiga(ByVal objForm As Form, ByVal strGriglia As String, ByVal strValore As String)
-        Dim dgv As DataGridView = DirectCast(objForm.Controls.Find(strGriglia, True).First(), DataGridView)
-        Dim objRiga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(0).Value) = strValore)
-        dgv.CurrentCell = objRiga.Cells(0)
-        dgv.ClearSelection()
-        objRiga.Selected = True
-    End Sub
-
     ''' <summary>Types a value in the row of a details dialog's grid that describes the field.</summary>
     Private Shared Sub Scrivi(ByVal objForm As Form, ByVal strCampo As String, ByVal strValore As String)
         Dim dgv As DataGridView = DirectCast(objForm.Controls.Find("grdDati", True).First(), DataGridView)
@@ -50,7 +41,7 @@ Public Class WindowTests
     Public Sub Selezione_HandsBackTheElementChosenInTheWindow()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
-                                                       ScegliRiga(f, "dgvElementi", "202")
+                                                       Dialogs.ScegliRiga(f, "dgvElementi", "202")
                                                        Premi(f.btnOK)
                                                    End Sub)
         Dim objArch As Object = CreateObject("EcArch.clsEcArch")
@@ -71,7 +62,7 @@ Public Class WindowTests
                                                                                                           Scrivi(d, "Descrizione", "Elemento Prova 750")
                                                                                                           Dialogs.Click(d, "cmdOK")
                                                                                                       End Sub)
-                                                       ScegliRiga(f, "dgvGruppi", "1")
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "1")
                                                        Premi(f.btnCreaElemento)
                                                        Premi(f.cmdExit)
                                                    End Sub)
@@ -98,7 +89,7 @@ Public Class WindowTests
                                                                                                           lstMessaggi = MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
                                                                                                           If d.Visible Then Dialogs.Click(d, "cmdAnnulla")
                                                                                                       End Sub)
-                                                       ScegliRiga(f, "dgvGruppi", "1")
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "1")
                                                        Premi(f.btnCreaElemento)
                                                        Premi(f.cmdExit)
                                                    End Sub)
