@@ -29,7 +29,14 @@ Public Class ArchiveTests
                              New With {.Tabella = eArcTable.Elementi, .Campo = CInt(eArcRadiatTi.Tipo), .Codice = 102, .Valore = "Aria 600"}}
             Dim objTabella As IGenericTable = objArchivio.TrovaTabella(objCaso.Tabella)
             Dim blnAperta As Boolean = False
-            Dim objDBConfig As Common.DbDataReader = modDBManagement.eseguiQuery("select FieldNUM from [DBConfig] where IDArch=7 and IDTable=" & CInt(objCaso.Tabella) & " order by ColPos", modArchivi.CFGConnection, blnAperta)
+            modDBManagement.apriConnessione(modArchivi.CFGConnection, blnAperta)
+            Dim objComando As Common.DbCommand = modArchivi.CFGConnection.CreateCommand()
+            objComando.CommandText = "select FieldNUM from [DBConfig] where IDArch=7 and IDTable=@tabella order by ColPos"
+            Dim objParametro As Common.DbParameter = objComando.CreateParameter()
+            objParametro.ParameterName = "@tabella"
+            objParametro.Value = CInt(objCaso.Tabella)
+            objComando.Parameters.Add(objParametro)
+            Dim objDBConfig As Common.DbDataReader = objComando.ExecuteReader()
             Dim intColonna As Integer = 0
             Dim intColonnaCampo As Integer = -1
             While objDBConfig.Read()

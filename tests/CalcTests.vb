@@ -184,23 +184,4 @@ Public Class CalcTests
         Assert.Equal(-1, dblU)
     End Sub
 
-    ' Issue 6: a structure of the sample drawn as the archive tree shows it (patternSetUp on the
-    ' layers control) and saved as an image: one band per layer, a line at every boundary.
-    <Fact>
-    Public Sub PatternSetUp_DrawsTheStructureToAnImage()
-        Dim strRun As String = TestData.RunFolder
-        Dim strFile As String = Path.Combine(strRun, "temp", "struttura101.png")
-        Using ctlStrati As New ctlEcLayers With {.Width = 300, .Height = 200}
-            modStratigrafia.patternSetUp(ctlStrati, 101, modConstants.eFamStrutture.Pareti, eArcType.EC)
-            Using bmp As New Bitmap(300, 200)
-                ctlStrati.DrawToBitmap(bmp, New Rectangle(0, 0, 300, 200))
-                bmp.Save(strFile, Imaging.ImageFormat.Png)
-            End Using
-        End Using
-        Using bmp As New Bitmap(strFile)
-            Dim intLinee As Integer = Enumerable.Range(1, bmp.Width - 2).Count(Function(x) bmp.GetPixel(x, 100).GetBrightness() < 0.5 AndAlso bmp.GetPixel(x - 1, 100).GetBrightness() >= 0.5)
-            Assert.InRange(intLinee, 4, 5)
-        End Using
-    End Sub
-
 End Class

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -30,5 +31,37 @@ Public Module Dialogs
         dgv.CurrentCell = objRiga.Cells(intColonna)
         dgv.ClearSelection()
         objRiga.Selected = True
+    End Sub
+
+    ''' <summary>Presses a ribbon button of the archive window.</summary>
+    Public Sub Premi(ByVal objButton As RibbonButton)
+        GetType(RibbonButton).GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objButton, Nothing)
+    End Sub
+
+    ''' <summary>Runs the action; each message box shown meanwhile is read and answered with its first button. Returns their texts.</summary>
+    Public Function MessaggiDurante(ByVal vAction As Action) As List(Of String)
+        Dim lstTesti As New List(Of String)
+        Dim handler As EventHandler = Sub(sender, e)
+                                          For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
+                                              lstTesti.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                                              frm.Controls.OfType(Of Button)().First().PerformClick()
+                                          Next
+                                      End Sub
+        AddHandler Application.Idle, handler
+        Try
+            vAction()
+        Finally
+            RemoveHandler Application.Idle, handler
+        End Try
+        Return lstTesti
+    End Function
+
+    ''' <summary>Clicks the button of the grid cell that shows the field, as a user does.</summary>
+    Public Sub Comando(ByVal dgv As DataGridView, ByVal intRiga As Integer, ByVal intCampo As Integer)
+        Dim objCella As DataGridViewCell = dgv.Rows(intRiga).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo)
+        dgv.FirstDisplayedScrollingColumnIndex = objCella.ColumnIndex
+        Dim rect As Drawing.Rectangle = dgv.GetCellDisplayRectangle(objCella.ColumnIndex, intRiga, False)
+        Dim e As New DataGridViewCellMouseEventArgs(objCella.ColumnIndex, intRiga, rect.Width - 3, 3, New MouseEventArgs(MouseButtons.Left, 1, rect.Right - 3, rect.Y + 3, 0))
+        GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {e})
     End Sub
 End Module

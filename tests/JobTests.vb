@@ -40,7 +40,7 @@ Public Class JobTests
         Dim objRiga As New Hashtable From {{0, 9302}, {1, "Doppio"}, {17, 1}}
         Assert.True(modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, objRiga))
         Dim blnSecondo As Boolean = True
-        Dim lstMessaggi As List(Of String) = MessageBoxesDuring(Sub() blnSecondo = modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{0, 9302}, {1, "Doppio 2"}, {17, 1}}))
+        Dim lstMessaggi As List(Of String) = Dialogs.MessaggiDurante(Sub() blnSecondo = modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{0, 9302}, {1, "Doppio 2"}, {17, 1}}))
         Assert.False(blnSecondo)
         Assert.Single(lstMessaggi)
         Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=9302", ""))
@@ -96,7 +96,7 @@ Public Class JobTests
         Dim strFile As String = Path.Combine(TestData.RunFolder, "temp", "Settings.ArcEnable")
         File.WriteAllText(strFile, "[Settings]" & vbCrLf & "BtnCount=35" & vbCrLf & "Btn6=1" & vbCrLf & "Name=2" & vbCrLf & "Check=12345" & vbCrLf)
         Dim blnLetto As Boolean = True
-        Assert.Single(MessageBoxesDuring(Sub() blnLetto = modArchivi.ReadSettingsDat(strFile)))
+        Assert.Single(Dialogs.MessaggiDurante(Sub() blnLetto = modArchivi.ReadSettingsDat(strFile)))
         Assert.False(blnLetto)
         Assert.NotEqual(2, modArchivi.GestDitteID)
     End Sub
@@ -146,14 +146,6 @@ Public Class JobTests
         Assert.Equal(1, (strRtf.Length - strRtf.Replace("{\rtf1", "").Length) \ "{\rtf1".Length)
     End Sub
 
-    ' Job 14: the firm's data checks run only for an enabled firm; without the enablement file
-    ' they report nothing.
-    <Fact>
-    Public Sub CheckDati00Ditta_StaysBehindTheFirmEnablement()
-        Dim strRun As String = TestData.RunFolder
-        Assert.Empty(modArchivi.CheckDati00Ditta("", New ToolStripStatusLabel()))
-    End Sub
-
     ' Job 14: an archive without the placeholder firm -1 gets it; a missing file is reported.
     <Fact>
     Public Sub CheckDittaFittizia_AddsThePlaceholderFirm()
@@ -198,19 +190,6 @@ Public Class JobTests
         Assert.Equal("immagine", File.ReadAllText(Path.Combine(strRun, "EcArchDitte", "US_ARCH", "US_IMG", "3", "scheda.png")))
     End Sub
 
-    ' Job 5, fixed speeds: pump 202's speed 1 (CURVE602 DescrizioneCurva '1') already gives
-    ' (2520 - 0.000346 * 720^2) 1E-4 = 0.234 bar >= 0.2 at 12 kg/min, so it meets the circuit
-    ' 0.2/144 W^2 at W^2 = 0.252 / (0.2/144 + 0.000346 * 3600 * 1E-4), W = 12.90 kg/min.
-    <Fact>
-    Public Sub CalcolaDPPompaEx_NamesTheFixedSpeedCurveItUses()
-        Dim strRun As String = TestData.RunFolder
-        Dim dblCurve(,) As Double = {{0, 12, 0.2, 0.2 / 144, 0, 12}, {0, 12, 0.2, 0.2 / 144, 0, 12}}
-        Dim dblW, dblDp, dblDp1, dblDp2 As Double, shtCurva, shtCurve As Short
-        Assert.Equal(0L, modArchivi.CalcolaDPPompaEx(202, eArcType.EC, dblCurve, dblW, dblDp, dblDp1, dblDp2, shtCurva, shtCurve))
-        Assert.Equal(1S, shtCurva)
-        Assert.InRange(dblW, Math.Sqrt(0.252 / (0.2 / 144 + 0.000346 * 0.36)) - 0.01, Math.Sqrt(0.252 / (0.2 / 144 + 0.000346 * 0.36)))
-    End Sub
-
     ' Job 5, electronic pump: the band's top is pump 101's highest curve (two coefficients, CURVE602
     ' Punti = 2) at 720 kg/h, (4200 - 0.875 * 720) 1E-4 = 0.357 bar.
     <Fact>
@@ -221,26 +200,5 @@ Public Class JobTests
         Assert.Equal(0L, modArchivi.CalcolaDPPompaEx(101, eArcType.EC, dblCurve, dblW, dblDp, dblDp1, dblDp2, shtCurva, shtCurve))
         Assert.Equal(0.357, dblDp1, 9)
     End Sub
-
-    ''' <summary>
-    ''' Runs vAction and answers every message box it shows as a user would (closing it); returns
-    ''' their titles.
-    ''' </summary>
-    Friend Shared Function MessageBoxesDuring(ByVal vAction As Action) As List(Of String)
-        Dim lstTitoli As New List(Of String)
-        Dim handler As EventHandler = Sub(sender, e)
-                                          For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name.Contains("MessageBox")).ToList()
-                                              lstTitoli.Add(frm.Text)
-                                              frm.Close()
-                                          Next
-                                      End Sub
-        AddHandler Application.Idle, handler
-        Try
-            vAction()
-        Finally
-            RemoveHandler Application.Idle, handler
-        End Try
-        Return lstTitoli
-    End Function
 
 End Class

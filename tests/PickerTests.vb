@@ -150,19 +150,6 @@ Public Class PickerTests
 
     ' The dialogs that the archive window's commands open, where the job rests on what they hand back.
 
-    Private Shared Sub Premi(ByVal objButton As RibbonButton)
-        GetType(RibbonButton).GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objButton, Nothing)
-    End Sub
-
-    ''' <summary>Clicks the button of the grid cell that shows the field, as a user does.</summary>
-    Private Shared Sub Comando(ByVal dgv As DataGridView, ByVal intRiga As Integer, ByVal intCampo As Integer)
-        Dim objCella As DataGridViewCell = dgv.Rows(intRiga).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo)
-        dgv.FirstDisplayedScrollingColumnIndex = objCella.ColumnIndex
-        Dim rect As Drawing.Rectangle = dgv.GetCellDisplayRectangle(objCella.ColumnIndex, intRiga, False)
-        Dim e As New DataGridViewCellMouseEventArgs(objCella.ColumnIndex, intRiga, rect.Width - 3, 3, New MouseEventArgs(MouseButtons.Left, 1, rect.Right - 3, rect.Y + 3, 0))
-        GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {e})
-    End Sub
-
     ' The print dialog's group range: only the groups in those rows of the grid reach the report.
     <Fact>
     Public Sub StampaDati_PrintsTheGroupsChosenInTheDialog()
@@ -174,11 +161,11 @@ Public Class PickerTests
                                                                                                   d.nudA.Value = 2
                                                                                                   Dialogs.Click(d, "cmdOK")
                                                                                               End Sub)
-                                                       Premi(f.btnStampa)
+                                                       Dialogs.Premi(f.btnStampa)
                                                        For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Text.EndsWith(".rtf")).ToList()
                                                            frm.Close()
                                                        Next
-                                                       Premi(f.cmdExit)
+                                                       Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.EC)
         ' The grid lists the steel series first: row 2 is the aluminium one.
@@ -202,8 +189,8 @@ Public Class PickerTests
                                                                                                             d.dgvResa.Rows(3).Cells(1).Value = 65.0
                                                                                                             Dialogs.Click(d, "cmdOK")
                                                                                                         End Sub)
-                                                       Comando(Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi, 0, eArcPannSoffittoTi.Modello)
-                                                       Premi(f.cmdExit)
+                                                       Dialogs.Comando(Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi, 0, eArcPannSoffittoTi.Modello)
+                                                       Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.PannSoffitto}, New String() {""}, New String() {""}, eArcType.US)
         Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.PannSoffitto, eArcTable.Elementi, eArcType.US, "@0@=101", ""))
@@ -223,8 +210,8 @@ Public Class PickerTests
                                                                                                          d.dgvDati.Rows(3).Cells(1).Value = "Verona"
                                                                                                          Dialogs.Click(d, "cmdOK")
                                                                                                      End Sub)
-                                                       Premi(f.btnCreaElemento)
-                                                       Premi(f.cmdExit)
+                                                       Dialogs.Premi(f.btnCreaElemento)
+                                                       Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Ditte}, New String() {""}, New String() {""}, eArcType.US)
         Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Ditte, eArcTable.Gruppi, eArcType.US, "@1@ = 'Ditta di prova nuova'", ""))

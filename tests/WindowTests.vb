@@ -8,41 +8,18 @@ Imports Valvano.EcDitte
 ''' </summary>
 Public Class WindowTests
 
-    ''' <summary>Presses a ribbon button of the window.</summary>
-    Private Shared Sub Premi(ByVal objButton As RibbonButton)
-        GetType(RibbonButton).GetMethod("PerformClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objButton, Nothing)
-    End Sub
-
     ''' <summary>Types a value in the row of a details dialog's grid that describes the field.</summary>
     Private Shared Sub Scrivi(ByVal objForm As Form, ByVal strCampo As String, ByVal strValore As String)
         Dim dgv As DataGridView = DirectCast(objForm.Controls.Find("grdDati", True).First(), DataGridView)
         dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells("colDesc").Value) = strCampo).Cells("colVal").Value = strValore
     End Sub
 
-    ''' <summary>Runs the action; each message box shown meanwhile is read and answered with its first button.</summary>
-    Private Shared Function MessaggiDurante(ByVal vAction As Action) As List(Of String)
-        Dim lstTesti As New List(Of String)
-        Dim handler As EventHandler = Sub(sender, e)
-                                          For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
-                                              lstTesti.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
-                                              frm.Controls.OfType(Of Button)().First().PerformClick()
-                                          Next
-                                      End Sub
-        AddHandler Application.Idle, handler
-        Try
-            vAction()
-        Finally
-            RemoveHandler Application.Idle, handler
-        End Try
-        Return lstTesti
-    End Function
-
     <Fact>
     Public Sub Selezione_HandsBackTheElementChosenInTheWindow()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dialogs.ScegliRiga(f, "dgvElementi", "202")
-                                                       Premi(f.btnOK)
+                                                       Dialogs.Premi(f.btnOK)
                                                    End Sub)
         Dim objArch As Object = CreateObject("EcArch.clsEcArch")
         Dim astrVuoti() As String = {"", ""}
@@ -63,8 +40,8 @@ Public Class WindowTests
                                                                                                           Dialogs.Click(d, "cmdOK")
                                                                                                       End Sub)
                                                        Dialogs.ScegliRiga(f, "dgvGruppi", "1")
-                                                       Premi(f.btnCreaElemento)
-                                                       Premi(f.cmdExit)
+                                                       Dialogs.Premi(f.btnCreaElemento)
+                                                       Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         Dim objArch As Object = CreateObject("EcArch.clsEcArch")
         objArch.Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.US)
@@ -86,12 +63,12 @@ Public Class WindowTests
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d)
                                                                                                           Scrivi(d, "Descrizione", "Cassonetto prova")
-                                                                                                          lstMessaggi = MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
+                                                                                                          lstMessaggi = Dialogs.MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
                                                                                                           If d.Visible Then Dialogs.Click(d, "cmdAnnulla")
                                                                                                       End Sub)
                                                        Dialogs.ScegliRiga(f, "dgvGruppi", "1")
-                                                       Premi(f.btnCreaElemento)
-                                                       Premi(f.cmdExit)
+                                                       Dialogs.Premi(f.btnCreaElemento)
+                                                       Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         Dim objArch As Object = CreateObject("EcArch.clsEcArch")
         objArch.Gestione(0, New Integer() {eArcDB.Piccoli_Elementi}, New String() {""}, New String() {""}, eArcType.US)
@@ -110,11 +87,11 @@ Public Class WindowTests
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dialogs.WhenShown(Of EcArch.frmDettagliGruppo)(Sub(d)
                                                                                                         Scrivi(d, "Modello", "Serie senza ditta")
-                                                                                                        lstMessaggi = MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
+                                                                                                        lstMessaggi = Dialogs.MessaggiDurante(Sub() Dialogs.Click(d, "cmdOK"))
                                                                                                         Dialogs.Click(d, "cmdAnnulla")
                                                                                                     End Sub)
-                                                       Premi(f.btnCreaGruppo)
-                                                       Premi(f.cmdExit)
+                                                       Dialogs.Premi(f.btnCreaGruppo)
+                                                       Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         Dim objArch As Object = CreateObject("EcArch.clsEcArch")
         objArch.Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.US)
