@@ -461,7 +461,14 @@ Partial Public Module modArchivi
 
     'SRI (Stampa Report Integrata)
     Public Sub Stampa(Optional ByVal vshtArchivi() As Integer = Nothing, Optional ByVal vobjECArch As EcDitte.eArcType = CType(-1, EcDitte.eArcType))
-
+        Dim frmOwner As New Form
+        For Each intArchivio As Integer In If(vshtArchivi, New Integer() {})
+            'Apro l'archivio se non è già aperto, come EsportaXML
+            If Not TabArchivi.ContainsKey(intArchivio) Then
+                ApriArchivio(CType(intArchivio, EcDitte.eArcDB), vobjECArch, eCodFinestra.Selezione, False)
+            End If
+            modStampe.StampaArchivio(CType(intArchivio, EcDitte.eArcDB), vobjECArch, TipoStampa.Archivio, frmOwner)
+        Next
     End Sub
 #End Region
 
