@@ -561,6 +561,7 @@ Public Module modStampe
             mblnTabGruppi = True
             mstrNomeDitta = checkString(objCurrent(CampiTabCorrente(2)))
             mintIDDitta = checkInt(objCurrent(CampiTabCorrente(1)))
+            mstrModello = checkString(objCurrent(CampiTabCorrente(11)))
 
             mclsRTFHandler.ReportAdd(mclsRTFHandler.RtfCicloLink(strGruppoIntDet), True)
             'Adesso cicla i campi dell'intestazione
