@@ -778,6 +778,8 @@ Partial Public Module modArchivi
                         CheckDati05IsolTubi(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Pompe
                         CheckDati06Pompe(vDataMin, intIDDitta, logLabel)
+                    Case eArcDB.Radiatori
+                        CheckDati07Radiatori(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Refrigeratori
                         CheckDati08Refrigeratori(vDataMin, intIDDitta, logLabel)
                     Case eArcDB.Scambiatori
