@@ -18,6 +18,20 @@ Public Module Dialogs
         AddHandler Application.Idle, handler
     End Sub
 
+    ''' <summary>Once the open-file dialog shows, types the path as its file name and presses Open.</summary>
+    Public Sub ScegliFile(ByVal strFile As String)
+        Dim handler As EventHandler = Nothing
+        handler = Sub(sender, e)
+                      Dim objForm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
+                      If objForm IsNot Nothing Then
+                          RemoveHandler Application.Idle, handler
+                          objForm.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
+                          DirectCast(objForm.AcceptButton, Button).PerformClick()
+                      End If
+                  End Sub
+        AddHandler Application.Idle, handler
+    End Sub
+
     ''' <summary>Clicks the dialog's button with the given name (as a user would).</summary>
     Public Sub Click(ByVal objForm As Form, ByVal strButton As String)
         DirectCast(objForm.Controls.Find(strButton, True).First(), Button).PerformClick()

@@ -128,6 +128,53 @@ Public Class JobTests
         modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9303)
     End Sub
 
+    ' Job 12: a file that is not an archive zip, chosen in the import dialog, is refused with the
+    ' import error and the zip library's text; the user archive stays as it was.
+    <Fact>
+    Public Sub ImportaArchiviUtente_RefusesAFileThatIsNotAZip()
+        Dim strFile As String = Path.Combine(TestData.RunFolder, "temp", "nonzip.AUZ2")
+        File.WriteAllText(strFile, "non un archivio")
+        Dim strSdf As String = Path.Combine(TestData.RunFolder, "EcArchDitte", "US_ARCH", "ECLibrary.sdf")
+        Dim abytPrima() As Byte = File.ReadAllBytes(strSdf)
+        Dim blnImportato As Boolean = True
+        Dialogs.ScegliFile(strFile)
+        Dim lstMessaggi As List(Of String) = Dialogs.MessaggiDurante(Sub() blnImportato = modArchivi.ImportaArchiviUtente())
+        Assert.False(blnImportato)
+        Assert.Equal("Errore durante l'importazione: Central Directory corrupt.", lstMessaggi.Last())
+        Assert.Equal(abytPrima, File.ReadAllBytes(strSdf))
+    End Sub
+
+    ' Job 13: the host's print call, as its first call (a domain of its own, where no archive was
+    ' opened yet), writes the report of each archive passed.
+    <Fact>
+    Public Sub Stampa_AsTheFirstCallWritesEachArchivesReport()
+        Dim strRpt As String = Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "rpt")
+        For Each strNome As String In {"Radiatori.rtf", "Pompe.rtf"}
+            File.Delete(Path.Combine(strRpt, strNome))
+        Next
+        Dim objDominio As AppDomain = AppDomain.CreateDomain("PrimaChiamata", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        objDominio.DoCallBack(Sub() modArchivi.Stampa({eArcDB.Radiatori, eArcDB.Pompe}, eArcType.EC))
+        AppDomain.Unload(objDominio)
+        Assert.Contains("Aria 800", File.ReadAllText(Path.Combine(strRpt, "Radiatori.rtf")))
+        Assert.Contains("TV 25-50", File.ReadAllText(Path.Combine(strRpt, "Pompe.rtf")))
+    End Sub
+
+    ' Job 13: a group heading shows the group's own model (Bocchette keep theirs on the group).
+    <Fact>
+    Public Sub Stampa_GroupHeadingShowsTheGroupsModel()
+        Dim strRun As String = TestData.RunFolder
+        Assert.True(modArchivi.InsertDato(eArcDB.Bocchette, eArcTable.Gruppi, New Hashtable From {{0, 9401}, {-1, 1}, {2, "Griglie di prova"}}))
+        Assert.True(modArchivi.InsertDato(eArcDB.Bocchette, eArcTable.Elementi, New Hashtable From {{0, 9402}, {1, 9401}, {2, "Griglia 200"}}))
+        modArchivi.Stampa({eArcDB.Bocchette}, eArcType.US)
+        For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text.EndsWith(".rtf")).ToList()
+            frm.Close()
+        Next
+        modArchivi.RemoveDato(eArcDB.Bocchette, eArcTable.Elementi, 9402)
+        modArchivi.RemoveDato(eArcDB.Bocchette, eArcTable.Gruppi, 9401)
+        Dim strRtf As String = File.ReadAllText(Path.Combine(strRun, "EcArchDitte", "EC_ARCH", "rpt", "Bocchette e diffusori.rtf"))
+        Assert.Contains("GRUPPO: Ditta utente di prova - Griglie di prova}", strRtf)
+    End Sub
+
     ' Job 13: the archive printed as an RTF report: each group with its fields, then its elements.
     <Fact>
     Public Sub StampaArchivio_WritesTheReport()
