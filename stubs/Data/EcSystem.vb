@@ -1,6 +1,7 @@
 ' Stands in for Valvano.EcSystem, the outside system module: INI files (read and written for
-' real), the folders the archives live in, the SQL CE provider switch, image helpers, and plain
-' stand-ins for the tracking, mail and version services (no network call is made).
+' real), the folders the archives live in, the SQL CE provider switch, image helpers, usage
+' tracking (sent to the media server, stubs/MediaServer in a run), and plain stand-ins for the
+' mail service (nothing is sent) and the help viewer (a window naming the document).
 '
 ' Folders come from these environment variables, so that a run or a test points them at a folder
 ' of its own:
@@ -16,7 +17,8 @@
 '                         (default: the EC install folder)
 ' INI layout read here: IniGetPath(name, key) reads key from section [PERCORSI] of name (".ini"
 ' added when name has no extension); GetUseNativeSqlCeProviderFromIni(name) reads
-' [Settings] UseNativeSqlCeProvider (1/True = native SQL CE provider; default off).
+' [Settings] UseNativeSqlCeProvider (1/True = native SQL CE provider; default off); TrackAction and
+' TrackActionWait send to trk.php under [Settings] WebAccessURL unless CanAccessTheWeb is off.
 Imports System.Drawing.Drawing2D
 Imports System.IO
 
@@ -176,17 +178,53 @@ Namespace Valvano
 
 #Region "Services (plain stand-ins)"
 
-        ''' <summary>Usage tracking: no tracking server here, nothing is sent.</summary>
+        ''' <summary>
+        ''' The tracking request of an action: GET trk.php under EcArch.ini [Settings] WebAccessURL,
+        ''' with a query built as modArchivi.TrackAsync builds its own (app, act, ...), or Nothing
+        ''' when CanAccessTheWeb is off (only "1", the default, allows it) or no address is set.
+        ''' </summary>
+        Private Function TrackRequest(ByVal vstrApp As String, ByVal vintMajor As Integer, ByVal vintMinor As Integer, ByVal vintPrivate As Integer,
+                                      ByVal vstrUserCode As String, ByVal vintKeyType As Integer, ByVal vstrKeySerial As String,
+                                      ByVal veType As eTrackActionTypes, ByVal vstrData As String, ByVal vstrKeyInfo As String) As Net.HttpWebRequest
+            Dim strUrl As String = IniGet("EcArch.ini", "Settings", "WebAccessURL", "")
+            If IniGet("EcArch.ini", "Settings", "CanAccessTheWeb", "1") <> "1" OrElse strUrl.Length = 0 Then Return Nothing
+            Dim res As Net.HttpWebRequest = CType(Net.WebRequest.Create(String.Format(AddSlash(strUrl, "/"c) & "trk.php?app={0}&act={1}&ver={2}.{3}.{4}&user={5}&keytype={6}&keyserial={7}&keyinfo={8}&data={9}",
+                Uri.EscapeDataString(vstrApp), veType.ToString(), vintMajor, vintMinor, vintPrivate, Uri.EscapeDataString(vstrUserCode), vintKeyType,
+                Uri.EscapeDataString(vstrKeySerial), Uri.EscapeDataString(vstrKeyInfo), Uri.EscapeDataString(vstrData))), Net.HttpWebRequest)
+            res.Method = "GET"
+            res.Timeout = 10000
+            res.Proxy = ProxyManager.GetProxyIni
+            Return res
+        End Function
+
+        ''' <summary>Usage tracking: sends the action and does not wait for the answer.</summary>
         Public Sub TrackAction(ByVal vstrApp As String, ByVal vintMajor As Integer, ByVal vintMinor As Integer, ByVal vintPrivate As Integer,
                                ByVal vstrUserCode As String, ByVal vintKeyType As Integer, ByVal vstrKeySerial As String,
                                ByVal veType As eTrackActionTypes, ByVal vstrData As String, ByVal vstrKeyInfo As String)
+            Dim objReq As Net.HttpWebRequest = TrackRequest(vstrApp, vintMajor, vintMinor, vintPrivate, vstrUserCode, vintKeyType, vstrKeySerial, veType, vstrData, vstrKeyInfo)
+            If objReq Is Nothing Then Exit Sub
+            objReq.BeginGetResponse(Sub(ar)
+                                        Try
+                                            objReq.EndGetResponse(ar).Close()
+                                        Catch ex As Exception
+                                        End Try
+                                    End Sub, Nothing)
         End Sub
 
-        ''' <summary>Usage tracking: no tracking server here, so there is no response (Nothing).</summary>
+        ''' <summary>
+        ''' Usage tracking: sends the action and returns the server's response (an error status
+        ''' too), which the caller closes; Nothing when nothing is sent.
+        ''' </summary>
         Public Function TrackActionWait(ByVal vstrApp As String, ByVal vintMajor As Integer, ByVal vintMinor As Integer, ByVal vintPrivate As Integer,
                                         ByVal vstrUserCode As String, ByVal vintKeyType As Integer, ByVal vstrKeySerial As String,
                                         ByVal veType As eTrackActionTypes, ByVal vstrData As String, ByVal vstrKeyInfo As String) As Net.HttpWebResponse
-            Return Nothing
+            Dim objReq As Net.HttpWebRequest = TrackRequest(vstrApp, vintMajor, vintMinor, vintPrivate, vstrUserCode, vintKeyType, vstrKeySerial, veType, vstrData, vstrKeyInfo)
+            If objReq Is Nothing Then Return Nothing
+            Try
+                Return CType(objReq.GetResponse(), Net.HttpWebResponse)
+            Catch ex As Net.WebException When ex.Response IsNot Nothing
+                Return CType(ex.Response, Net.HttpWebResponse)
+            End Try
         End Function
 
         ''' <summary>Mail: no mail service here; nothing is sent and False comes back.</summary>
@@ -199,9 +237,22 @@ Namespace Valvano
             Process.Start(CStr(vobjTarget))
         End Sub
 
-        ''' <summary>Opens the help PDF when it exists (the topic cannot be passed to a viewer here).</summary>
+        ''' <summary>
+        ''' The help viewer's stand-in (no PDF viewer here): when the PDF exists, a plain window
+        ''' names the document and the topic asked for.
+        ''' </summary>
         Public Sub ShowHelp(ByVal vobjOwner As Object, ByVal vstrPdfPath As String, ByVal vstrTopic As String)
-            If File.Exists(vstrPdfPath) Then Process.Start(vstrPdfPath)
+            If Not File.Exists(vstrPdfPath) Then Exit Sub
+            Dim frm As New Form()
+            frm.Text = Path.GetFileName(vstrPdfPath)
+            frm.StartPosition = FormStartPosition.CenterScreen
+            frm.ClientSize = New Size(480, 160)
+            Dim lbl As New Label()
+            lbl.Dock = DockStyle.Fill
+            lbl.TextAlign = ContentAlignment.MiddleCenter
+            lbl.Text = vstrPdfPath & vbCrLf & "Topic: " & vstrTopic
+            frm.Controls.Add(lbl)
+            If TypeOf vobjOwner Is IWin32Window Then frm.Show(CType(vobjOwner, IWin32Window)) Else frm.Show()
         End Sub
 
 #End Region
