@@ -5,16 +5,19 @@ Namespace Example
     ''' <summary>
     ''' The host's part and no more: creates EcArch.clsEcArch the way a COM host does and calls the
     ''' methods named on the command line, then prints what comes back.
-    ''' Usage: Example.exe Method [arg ...] [+ Method [arg ...]] ... [--record f,f,...] [--group f,f,...]
+    ''' Usage: Example.exe Method [arg ...] [+ Method [arg ...]] ... [--record f,f,...] [--group f,f,...] [--offline]
     ''' Arguments as a host passes them: numbers and text as they are, "i:7,6" an Integer array,
     ''' "s:a|b" a String array, "-" Nothing. The window handle is passed as 0.
+    ''' The media server's stand-in (stubs/MediaServer) is started first and the run's EcArch.ini
+    ''' points at it, with CanAccessTheWeb=1 (0 with --offline); what reached it is printed last.
     ''' </summary>
     Module Program
 
         Function Main(ByVal args() As String) As Integer
-            PrepareRunFolder()
-            Dim objArch As Object = CreateObject("EcArch.clsEcArch")
             Dim lstArgs As New List(Of String)(args)
+            Dim blnOffline As Boolean = lstArgs.Remove("--offline")
+            Dim objServer As MediaServer = PrepareRunFolder(Not blnOffline)
+            Dim objArch As Object = CreateObject("EcArch.clsEcArch")
             Dim lstRecord As List(Of String) = TakeOption(lstArgs, "--record")
             Dim lstGroup As List(Of String) = TakeOption(lstArgs, "--group")
 
@@ -33,6 +36,9 @@ Namespace Example
             Next
             For Each strField As String In lstGroup
                 Console.WriteLine("group[" & strField & "] = " & Show(CallByName(objArch, "GetCurrentGroupValue", CallType.Method, CInt(strField))))
+            Next
+            For Each strRichiesta As String In objServer.Richieste
+                Console.WriteLine("media server: " & strRichiesta)
             Next
             Return 0
         End Function
@@ -75,9 +81,11 @@ Namespace Example
 
         ''' <summary>
         ''' The run's own data folder (the US archive is written): copied once from the one the build
-        ''' makes, then kept, so that a second run reads what the first one wrote.
+        ''' makes, then kept, so that a second run reads what the first one wrote. Starts the media
+        ''' server's stand-in on the folder built beside the host and writes its address in the
+        ''' run's EcArch.ini (requests are logged to MediaServer.log in the run folder).
         ''' </summary>
-        Private Sub PrepareRunFolder()
+        Private Function PrepareRunFolder(ByVal blnWeb As Boolean) As MediaServer
             Dim strBase As String = AppDomain.CurrentDomain.BaseDirectory
             Dim strRun As String = Environment.GetEnvironmentVariable("ECARCH_RUN")
             If String.IsNullOrEmpty(strRun) Then strRun = Path.Combine(strBase, "run")
@@ -90,7 +98,10 @@ Namespace Example
             Environment.SetEnvironmentVariable("ECARCH_INSTALL", strRun)
             Environment.SetEnvironmentVariable("ECARCH_COMMONAPPDATA", strRun)
             Environment.SetEnvironmentVariable("ECARCH_TEMP", Path.Combine(strRun, "temp"))
-        End Sub
+            Dim objServer As New MediaServer(Path.Combine(strBase, "MediaServer"), Path.Combine(strRun, "MediaServer.log"))
+            objServer.ScriviIni(Path.Combine(strRun, "EcArch.ini"), blnWeb)
+            Return objServer
+        End Function
 
         Private Sub CopyFolder(ByVal strFrom As String, ByVal strTo As String)
             Directory.CreateDirectory(strTo)
