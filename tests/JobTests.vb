@@ -201,4 +201,22 @@ Public Class JobTests
         Assert.Equal(0.357, dblDp1, 9)
     End Sub
 
+    ' An action is tracked on the media server only while EcArch.ini lets the program on the web:
+    ' its status comes back (200), and with CanAccessTheWeb=0 nothing is sent (-1).
+    <Fact>
+    Public Sub TrackActionWait_SendsOnlyWithTheWebSwitchedOn()
+        Dim objServer As MediaServer = TestData.Server
+        Dim strIni As String = Path.Combine(TestData.RunFolder, "EcArch.ini")
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        Assert.Equal(200, CInt(objArch.TrackActionWait(1, "acceso")))
+        Assert.Contains(objServer.Richieste, Function(r) r.StartsWith("GET /trk.php?app=") AndAlso r.Contains("&act=Video&") AndAlso r.EndsWith("&data=acceso"))
+        objServer.ScriviIni(strIni, False)
+        Try
+            Assert.Equal(-1, CInt(objArch.TrackActionWait(1, "spento")))
+        Finally
+            objServer.ScriviIni(strIni, True)
+        End Try
+        Assert.DoesNotContain(objServer.Richieste, Function(r) r.Contains("data=spento"))
+    End Sub
+
 End Class

@@ -4,11 +4,21 @@ Imports System.IO
 
 ''' <summary>
 ''' Gives the tests a data folder of their own: a copy of the one the build makes (schema + sample),
-''' with the stand-ins' folder settings pointed at it, as a host's installation would be.
-''' EcArch keeps its archives open in shared state, so one copy serves the whole run.
+''' with the stand-ins' folder settings pointed at it, as a host's installation would be, and
+''' the media server's stand-in started on its folder with EcArch.ini pointing at it, as the
+''' example host does. EcArch keeps its archives open in shared state, so one copy serves the whole run.
 ''' </summary>
 Public Module TestData
     Private mstrRun As String
+    Private mobjServer As MediaServer
+
+    ''' <summary>The media server that the run's EcArch.ini points at (started with the run folder).</summary>
+    Public ReadOnly Property Server As MediaServer
+        Get
+            Assert.NotNull(RunFolder)
+            Return mobjServer
+        End Get
+    End Property
 
     Public ReadOnly Property RunFolder As String
         Get
@@ -21,6 +31,8 @@ Public Module TestData
                 Environment.SetEnvironmentVariable("ECARCH_INSTALL", mstrRun)
                 Environment.SetEnvironmentVariable("ECARCH_COMMONAPPDATA", mstrRun)
                 Environment.SetEnvironmentVariable("ECARCH_TEMP", Path.Combine(mstrRun, "temp"))
+                mobjServer = New MediaServer(Path.Combine(strBase, "MediaServer"), Path.Combine(mstrRun, "MediaServer.log"))
+                mobjServer.ScriviIni(Path.Combine(mstrRun, "EcArch.ini"), True)
             End If
             Return mstrRun
         End Get

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports Valvano.EcDitte
@@ -98,6 +99,32 @@ Public Class WindowTests
 
         Assert.Equal({"Selezionare la ditta del gruppo."}, lstMessaggi)
         Assert.False(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.US, "@2@ = 'Serie senza ditta'", ""))
+    End Sub
+
+    ' A library group's data sheet comes from the media server: HEAD for its time and size, GET into
+    ' EC_IMG\<firm> with the server's time, and the view tracked with archive, firm and group.
+    <Fact>
+    Public Sub Scheda_DownloadsTheGroupDataSheetFromTheMediaServer()
+        Dim objServer As MediaServer = TestData.Server
+        Dim strRemoto As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MediaServer", "EC_IMG", "2", "Tubo.pdf")
+        Dim strLocale As String = Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "EC_IMG", "2", "Tubo.pdf")
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvGruppi
+                                                       Dim objRiga As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells.Cast(Of DataGridViewCell)().Any(Function(c) Convert.ToString(c.Value) = "Radiatori tubolari in acciaio serie Tubo"))
+                                                       Dialogs.MessaggiDurante(Sub() Dialogs.Comando(dgv, objRiga.Index, eArcRadiatTg.Scheda))
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.EC)
+
+        Assert.Equal(File.ReadAllBytes(strRemoto), File.ReadAllBytes(strLocale))
+        Assert.Equal(File.GetLastWriteTimeUtc(strRemoto).ToString("R"), File.GetLastWriteTimeUtc(strLocale).ToString("R"))
+        Dim objAttesa As Stopwatch = Stopwatch.StartNew()
+        Do Until objServer.Richieste.Any(Function(r) r.StartsWith("GET /trk.php?") AndAlso r.EndsWith("&act=sch&ida=7&idd=2&idg=2")) OrElse objAttesa.ElapsedMilliseconds > 10000
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.Contains(objServer.Richieste, Function(r) r.StartsWith("GET /trk.php?") AndAlso r.EndsWith("&act=sch&ida=7&idd=2&idg=2"))
+        Assert.Contains("HEAD /EC_IMG/2/Tubo.pdf", objServer.Richieste)
+        Assert.Contains("GET /EC_IMG/2/Tubo.pdf", objServer.Richieste)
     End Sub
 
 End Class
