@@ -64,4 +64,26 @@ Public Module Dialogs
         Dim e As New DataGridViewCellMouseEventArgs(objCella.ColumnIndex, intRiga, rect.Width - 3, 3, New MouseEventArgs(MouseButtons.Left, 1, rect.Right - 3, rect.Y + 3, 0))
         GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {e})
     End Sub
+
+    ''' <summary>Clicks, in the drop-down list that is open (Mono gives it the keyboard), the row whose first column shows the text.</summary>
+    Public Sub ScegliDallaLista(ByVal strTesto As String)
+        Dim objLista As ToolStrip = DirectCast(GetType(Application).GetField("keyboard_capture", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), ToolStrip)
+        Dim ctl As Control = DirectCast(objLista.Items(0), ToolStripControlHost).Control
+        Dim rect As Drawing.Rectangle
+        If TypeOf ctl Is ListBox Then
+            rect = DirectCast(ctl, ListBox).GetItemRectangle(DirectCast(ctl, ListBox).Items.IndexOf(strTesto))
+        Else
+            rect = DirectCast(ctl, ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = strTesto).Bounds
+        End If
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, rect.X + 3, rect.Y + 3, 0)})
+    End Sub
+
+    ''' <summary>Presses a key on the control: key down and up (WM_KEYDOWN, WM_KEYUP) posted to its window's message loop, as the keyboard does.</summary>
+    Public Sub Tasto(ByVal ctl As Control, ByVal eTasto As Keys)
+        Dim asm As Assembly = GetType(Control).Assembly
+        Dim objPost As MethodInfo = asm.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), asm.GetType("System.Windows.Forms.Msg"), GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        For Each intMsg As Integer In {&H100, &H101}
+            objPost.Invoke(Nothing, {ctl.Handle, [Enum].ToObject(asm.GetType("System.Windows.Forms.Msg"), intMsg), New IntPtr(eTasto), IntPtr.Zero})
+        Next
+    End Sub
 End Module

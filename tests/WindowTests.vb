@@ -100,4 +100,63 @@ Public Class WindowTests
         Assert.False(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.US, "@2@ = 'Serie senza ditta'", ""))
     End Sub
 
+    ' A group's firm comes only from its drop-down list: chosen there (then a key pressed), the group
+    ' is stored with it and takes an element (the sample's user archive holds group 1, so it is 2).
+    <Fact>
+    Public Sub Gestione_CreatesAGroupWithTheFirmChosenFromTheList()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliGruppo)(Sub(d)
+                                                                                                        Scrivi(d, "Modello", "Serie dalla lista")
+                                                                                                        Dim txtDitta As Control = d.Controls.Find("txtDitta", True).First()
+                                                                                                        txtDitta.Controls.OfType(Of Button)().First().PerformClick()
+                                                                                                        Dialogs.ScegliDallaLista("Ditta utente di prova")
+                                                                                                        Dialogs.Tasto(txtDitta, Keys.Tab)
+                                                                                                        Dialogs.WhenShown(Of EcArch.frmDettagliGruppo)(Sub(d2) Dialogs.Click(d2, "cmdOK"))
+                                                                                                    End Sub)
+                                                       Dialogs.Premi(f.btnCreaGruppo)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d)
+                                                                                                          Scrivi(d, "Tipo", "Lista 500")
+                                                                                                          Dialogs.Click(d, "cmdOK")
+                                                                                                      End Sub)
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "2")
+                                                       Dialogs.Premi(f.btnCreaElemento)
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        objArch.Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.US)
+
+        Assert.True(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.US, "@2@ = 'Serie dalla lista'", ""))
+        Assert.Equal("Ditta utente di prova", objArch.GetCurrentRecordValue(eArcRadiatTg.Ditta))
+        Dim intPagina As Integer = CInt(objArch.GetCurrentRecordValue(eArcRadiatTg.Pagina))
+        Assert.True(objArch.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@1@ = 'Lista 500'", ""))
+        Assert.Equal(intPagina, CInt(objArch.GetCurrentRecordValue(eArcRadiatTi.Pagina)))
+    End Sub
+
+    ' A pump's motor is chosen from the list of its cell (then a key pressed); the row stored before
+    ' the dialog opened is updated with it and no blank one is left.
+    <Fact>
+    Public Sub Gestione_CreatesAPumpWithTheMotorChosenFromTheList()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d)
+                                                                                                          Scrivi(d, "Modello", "Pompa dalla lista")
+                                                                                                          Dim dgv As DataGridView = DirectCast(d.Controls.Find("grdDati", True).First(), DataGridView)
+                                                                                                          Dialogs.Comando(dgv, dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells("colCodice").Value) = eArcPompeTi.Motore).Index, eArcPompeTi.Motore)
+                                                                                                          Dialogs.ScegliDallaLista("Trifase")
+                                                                                                          Dialogs.Tasto(dgv, Keys.Tab)
+                                                                                                          Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d2) Dialogs.Click(d2, "cmdOK"))
+                                                                                                      End Sub)
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "1")
+                                                       Dialogs.Premi(f.btnCreaElemento)
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        Dim objArch As Object = CreateObject("EcArch.clsEcArch")
+        objArch.Gestione(0, New Integer() {eArcDB.Pompe}, New String() {""}, New String() {""}, eArcType.US)
+
+        Assert.True(objArch.FiltraDati(eArcDB.Pompe, eArcTable.Elementi, eArcType.US, "@1@ = 'Pompa dalla lista'", ""))
+        Assert.Equal(2, CInt(objArch.GetCurrentRecordValue(eArcPompeTi.Motore)))
+        Assert.False(objArch.FiltraDati(eArcDB.Pompe, eArcTable.Elementi, eArcType.US, "@1@ IS NULL", ""))
+    End Sub
+
 End Class

@@ -447,7 +447,7 @@ Namespace Valvano
                 If mobjCustomPopup Is Nothing Then
                     Dim ctl As Control = TryCast(mobjCustom, Control)
                     If ctl Is Nothing Then Return
-                    mobjCustomPopup = New ToolStripDropDown()
+                    mobjCustomPopup = New UecDropDown()
                     Dim host As New ToolStripControlHost(ctl)
                     host.Margin = Padding.Empty
                     host.Padding = Padding.Empty
@@ -676,11 +676,26 @@ Namespace Valvano
     End Module
 
     ''' <summary>
+    ''' A drop-down that gives the keyboard back when it closes. Mono hands the keys to a shown
+    ''' drop-down and takes them back when one of its items is clicked or it is dismissed (Esc, a
+    ''' click elsewhere), not when it is closed after a pick: the window's message loop would go on
+    ''' sending them to the hidden, later disposed, drop-down.
+    ''' </summary>
+    Friend Class UecDropDown
+        Inherits ToolStripDropDown
+
+        Protected Overrides Sub OnClosed(ByVal e As ToolStripDropDownClosedEventArgs)
+            Me.OnItemClicked(New ToolStripItemClickedEventArgs(Me.Items(0)))
+            MyBase.OnClosed(e)
+        End Sub
+    End Class
+
+    ''' <summary>
     ''' The drop-down list of a uecText or grid cell: one row per item; a list of texts when one
     ''' column without caption is shown, else a table with one column per shown tCols.
     ''' </summary>
     Friend Class UecComboPopup
-        Inherits ToolStripDropDown
+        Inherits UecDropDown
 
         Private WithEvents mlvw As ListView
         Private WithEvents mlst As ListBox
