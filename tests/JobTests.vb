@@ -33,7 +33,8 @@ Public Class JobTests
         Assert.Equal(0, modArchivi.DataCount)
     End Sub
 
-    ' The user archive keys its elements: a second row with the same code is refused, with a message.
+    ' The user archive keys its elements: a second row with the same code is refused, with a message
+    ' that names the failed insert.
     <Fact>
     Public Sub InsertDato_RefusesADuplicateKey()
         Dim strRun As String = TestData.RunFolder
@@ -42,7 +43,7 @@ Public Class JobTests
         Dim blnSecondo As Boolean = True
         Dim lstMessaggi As List(Of String) = Dialogs.MessaggiDurante(Sub() blnSecondo = modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{0, 9302}, {1, "Doppio 2"}, {17, 1}}))
         Assert.False(blnSecondo)
-        Assert.Single(lstMessaggi)
+        Assert.StartsWith("Errore durante l'inserimento", Assert.Single(lstMessaggi))
         Assert.True(modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=9302", ""))
         Assert.Equal("Doppio", modArchivi.CurrentRecord(1))
         modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9302)
