@@ -22,6 +22,20 @@ Public Class PickerTests
         Assert.Equal(102, intPompa)
     End Sub
 
+    ' 3000 kg/h at 5000 daPa: only the TV 32-80's speed 3 serves it, 8000 - 0.000222 * 3000^2 = 6002 daPa; the
+    ' AE 25-40 (electronic) and TV 25-50 have no curve to 3000 kg/h, the AE 25-60 gives 3187.5, the TV 32-70 3886.
+    <Fact>
+    Public Sub ScegliPompa_ListsOnlyThePumpsThatServeTheDuty()
+        Assert.NotNull(TestData.RunFolder)
+        Dim lstPompe As New List(Of String)
+        Dialogs.WhenShown(Of EcArch.frmSceltaPompaBase)(Sub(f)
+                                                            lstPompe.AddRange(f.dgvPompe.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Format("{0} {1}", r.Cells("colModello").Value, r.Cells("colEsito").Value)))
+                                                            Dialogs.Click(f, "cmdAnnulla")
+                                                        End Sub)
+        Call New EcArch.clsEcArch().ScegliPompa(0, eArcType.EC, 3000, 5000, 0)
+        Assert.Equal({"TV 32-80 3 - 6002.00"}, lstPompe)
+    End Sub
+
     <Fact>
     Public Sub ScegliPompaExEx_SelectsThePumpChosenForBothCircuits()
         Assert.NotNull(TestData.RunFolder)

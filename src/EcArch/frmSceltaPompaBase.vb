@@ -76,7 +76,7 @@ Public Class frmSceltaPompaBase
     Protected Overridable Function PompaIdonea(ByVal veTipo As eArcType, ByVal vlngCodice As Long, ByRef rstrEsito As String) As Boolean
         Dim dblDp As Double
         Dim strCurva As String = ""
-        If GetDpPompa(veTipo, CInt(vlngCodice), portataRich, dpRich, dblDp, strCurva) <> 0 Then Return False
+        If GetDpPompa(veTipo, CInt(vlngCodice), portataRich, dpRich, dblDp, strCurva) <> 0 OrElse strCurva = "" OrElse dblDp < dpRich Then Return False
         rstrEsito = String.Format("{0} - {1:0.00}", strCurva, dblDp)
         Return True
     End Function
