@@ -424,6 +424,7 @@ Partial Public Module modArchivi
             End If
 
             frmPuntoLavoroPompa.ShowDialog(frmOwner)
+            MostraPuntoDiLavoroPompa = 0
 
         Else
             MostraPuntoDiLavoroPompa = 1
