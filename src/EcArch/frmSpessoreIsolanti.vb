@@ -82,6 +82,11 @@ Friend Class frmSpessoreIsolanti
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        ' Fuori dalla modifica l'OK vale solo con uno spessore scelto.
+        If Not mblnModifica AndAlso lstSpessori.SelectedIndex < 0 Then
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Exit Sub
+        End If
         If mblnModifica Then
             ' Le righe lette hanno anche il codice (tre campi); quelle aggiunte solo spessore e isolante.
             For Each objRiga As Hashtable In mlstRimosse
