@@ -108,12 +108,8 @@ Public Class PickerTests
 
     <Fact>
     Public Sub MostraImmagineComponente_ShowsTheSeriesPicture()
-        ' The Aria radiators (group 1 of maker 1) name Aria.png; the picture is put where the EC images are.
-        Dim strCartella As String = Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "EC_IMG", "1")
-        Directory.CreateDirectory(strCartella)
-        Using bmp As New Drawing.Bitmap(8, 8)
-            bmp.Save(Path.Combine(strCartella, "Aria.png"), Drawing.Imaging.ImageFormat.Png)
-        End Using
+        ' The Aria radiators (group 1 of maker 1) name Aria.png, which the data folder ships in EC_IMG\1.
+        Assert.NotNull(TestData.RunFolder)
         Dim blnImmagine As Boolean
         Dim strNome As String = ""
         Dialogs.WhenShown(Of EcArch.frmIMG)(Sub(f)
