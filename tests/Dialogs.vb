@@ -60,6 +60,8 @@ Public Module Dialogs
     Public Sub Comando(ByVal dgv As DataGridView, ByVal intRiga As Integer, ByVal intCampo As Integer)
         Dim objCella As DataGridViewCell = dgv.Rows(intRiga).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo)
         dgv.FirstDisplayedScrollingColumnIndex = objCella.ColumnIndex
+        ' The press makes the cell the current one (editing it, in a grid that edits on enter).
+        dgv.CurrentCell = objCella
         Dim rect As Drawing.Rectangle = dgv.GetCellDisplayRectangle(objCella.ColumnIndex, intRiga, False)
         Dim e As New DataGridViewCellMouseEventArgs(objCella.ColumnIndex, intRiga, rect.Width - 3, 3, New MouseEventArgs(MouseButtons.Left, 1, rect.Right - 3, rect.Y + 3, 0))
         GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {e})

@@ -213,6 +213,8 @@ Namespace Valvano.ECGrid
             If vcell.HasComboList() Then
                 ShowCellCombo(vcell, vintCol, vintRow)
             Else
+                ' As the list: the pending edit ends first, so what the command writes in the cell stays.
+                Me.EndEdit()
                 RaiseEvent UecCellCommandClick(Me, New DataGridViewCellEventArgs(vintCol, vintRow))
             End If
         End Sub
