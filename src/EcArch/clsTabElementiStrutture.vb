@@ -334,6 +334,7 @@ Friend Class clsTabElementiStrutture
                         ' exists, 0 otherwise. It is written to the archive even when no group row
                         ' was passed and the layers were not saved.
                         intElement = IIf(.DatiNoti = False, 1, 0)
+                        vobjROw.Cells(infoTabella(eArcStrutTi.ConStratigrafia, eDatoTabella.PosizioneRiga)).Value = intElement
                         Dim datoConStrat As New Hashtable
                         datoConStrat.Add(CInt(eArcStrutTi.ConStratigrafia), intElement)
                         UpdateDato(datoConStrat, "@" & 0 & "@=" & checkString(vobjROw.Cells(infoTabella(eArcStrutTi.Codice, eDatoTabella.PosizioneRiga)).Value))
