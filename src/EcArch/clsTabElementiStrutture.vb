@@ -187,6 +187,7 @@ Friend Class clsTabElementiStrutture
         ' A key of zero or less means no new key was available. Then nothing is inserted, no
         ' dialog opens and the function returns False.
         If intnuovaChiave > 0 Then
+            InitCurrentRecord(intnuovaChiave)
             Dato(0) = intnuovaChiave
             Dato(1) = vintIDGruppo
             ' Field 12 is ProvDati, so a new element starts with eProvenienzaDati.Altro as its
@@ -220,6 +221,19 @@ Friend Class clsTabElementiStrutture
 
         Return RetValue
     End Function
+
+    ''' <summary>
+    ''' A new key can be the one of a deleted structure (RefreshKey hands out the page's highest key
+    ''' + 1 again), and deleting a structure leaves its layers and sound bands behind: those stored
+    ''' under the key are removed, so the new record does not take them over.
+    ''' </summary>
+    Private Sub InitCurrentRecord(ByVal vintChiave As Integer)
+        Dim objStrati As IGenericTable = DataBase.TrovaTabella(eArcTable.Dettagli)
+        Dim objFrequenze As IGenericTable = DataBase.TrovaTabella(eArcTable.Archivio)
+
+        eliminaElemento(vintChiave, objStrati.Name, DataBase.DBConnection, objStrati.infoTabella(clsTabDettagliStrutture.iKeyElemStrutturaEXT, eDatoTabella.NomeCampo))
+        eliminaElemento(vintChiave, objFrequenze.Name, DataBase.DBConnection, objFrequenze.infoTabella(eArcTabFrequenzeStrutture.fldPagina, eDatoTabella.NomeCampo))
+    End Sub
 
     Public Overrides Sub ViewExecuteCommand(ByVal vintCampo As Integer, ByVal vobjROw As DataGridViewRow, ByVal vobjGRuppiRow As DataGridViewRow, _
                 Optional ByVal GruppiTbl As IGenericTable = Nothing, Optional ByVal ElementsGrid As UecDataGridView = Nothing)
