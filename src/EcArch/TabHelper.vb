@@ -11,9 +11,13 @@ Friend Class TabHelper
     ''' <summary>
     ''' Fake comes before read-only in the parameter order, so positional calls must follow this
     ''' order.
+    ''' A field given without a type is text (VariantType.String).
+    ''' fieldShow and fieldList (field shown in the grid and in lists) are taken but not kept: the
+    ''' columns shown follow DBConfig (ColVisible), and nothing reads them from the map.
     ''' </summary>
-    Public Sub New(ByVal vstrNomeCampo As String, ByVal vobjTipoCampo As Object, Optional ByVal vblnFake As Boolean = False,
-                   Optional ByVal vblnReadOnly As Boolean = False, Optional ByVal vblnIsAutoNumber As Boolean = False)
+    Public Sub New(ByVal vstrNomeCampo As String, Optional ByVal vobjTipoCampo As Object = VariantType.String, Optional ByVal vblnFake As Boolean = False,
+                   Optional ByVal vblnReadOnly As Boolean = False, Optional ByVal vblnIsAutoNumber As Boolean = False,
+                   Optional ByVal fieldShow As Boolean = True, Optional ByVal fieldList As Boolean = True)
         mstrNomeCampo = vstrNomeCampo : mobjTipoCampo = vobjTipoCampo : mblnReadOnly = vblnReadOnly : mblnFake = vblnFake
         mblnIsAutoNumber = vblnIsAutoNumber
     End Sub

@@ -20,33 +20,33 @@ Namespace EcArch
         End Sub
 
         ''' <summary>
-        ''' loadData walks this collection, so a field missing here gets no cell value when rows are
-        ''' loaded.
+        ''' Every field is registered with fieldShow and fieldList set to False. loadData walks this
+        ''' collection, so a field missing here gets no cell value when rows are loaded.
         ''' </summary>
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
             'OK
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCodice), New TabHelper("Codice", VariantType.Long))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPagina), New TabHelper("Pagina", VariantType.Long))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDescrizione), New TabHelper("Descrizione", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDiametro), New TabHelper("Diametro", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato1), New TabHelper("Lato1", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato2), New TabHelper("Lato2", VariantType.Single))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCodice), New TabHelper("Codice", VariantType.Long, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPagina), New TabHelper("Pagina", VariantType.Long, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDescrizione), New TabHelper("Descrizione", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDiametro), New TabHelper("Diametro", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato1), New TabHelper("Lato1", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchLato2), New TabHelper("Lato2", VariantType.Single, fieldShow:=False, fieldList:=False))
 
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPortNom), New TabHelper("PortNom", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDpNom), New TabHelper("DPNom", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNote), New TabHelper("Note", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPrezzo), New TabHelper("Prezzo", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPathFileImg), New TabHelper("PathFileIMG", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCertificazione), New TabHelper("Certificazione", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNorme), New TabHelper("Norme", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAmbienti), New TabHelper("Ambienti", VariantType.Integer))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBcocchScheda), New TabHelper("Scheda", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCosto), New TabHelper("Costo", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema01), New TabHelper("Schema01", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema02), New TabHelper("Schema02", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema03), New TabHelper("Schema03", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPortNom), New TabHelper("PortNom", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchDpNom), New TabHelper("DPNom", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNote), New TabHelper("Note", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPrezzo), New TabHelper("Prezzo", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchPathFileImg), New TabHelper("PathFileIMG", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCertificazione), New TabHelper("Certificazione", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchNorme), New TabHelper("Norme", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAmbienti), New TabHelper("Ambienti", VariantType.Integer, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBcocchScheda), New TabHelper("Scheda", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchCosto), New TabHelper("Costo", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema01), New TabHelper("Schema01", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema02), New TabHelper("Schema02", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBocchetteTi.arcBocchSchema03), New TabHelper("Schema03", VariantType.String, fieldShow:=False, fieldList:=False))
             ' Called only after every helper has been added, with the same pair given to the base
             ' constructor.
             createCols(28, 1)

@@ -20,32 +20,32 @@ Namespace EcArch
         End Sub
 
         ''' <summary>
-        ''' loadData walks this collection, so a field missing here gets no cell value when rows are
-        ''' loaded.
+        ''' Every field is registered with fieldShow and fieldList set to False. loadData walks this
+        ''' collection, so a field missing here gets no cell value when rows are loaded.
         ''' </summary>
         Public Overrides Sub createHelper(ByVal vobjTipoFinestra As modConstants.eCodFinestra)
 
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAccessori), New TabHelper("Accessori", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAmbienti), New TabHelper("Ambienti", VariantType.Integer))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCertificazione), New TabHelper("Certificazione", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCodice), New TabHelper("Codice", VariantType.Long))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPathFileIMG), New TabHelper("PathFileIMG", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucModello), New TabHelper("Modello", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNorme), New TabHelper("Norme", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNote), New TabHelper("Note", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPagina), New TabHelper("Pagina", VariantType.Long))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotElettrica), New TabHelper("PotElettrica", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMax), New TabHelper("PotMassima", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMin), New TabHelper("PotMinima", VariantType.Single))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPrezzo), New TabHelper("Prezzo", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSerie), New TabHelper("Serie", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucScheda), New TabHelper("Scheda", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCosto), New TabHelper("Costo", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema01), New TabHelper("Schema01", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema02), New TabHelper("Schema02", VariantType.String))
-            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema03), New TabHelper("Schema03", VariantType.String))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAccessori), New TabHelper("Accessori", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAltroAmbiente), New TabHelper("AltroAmbiente", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucAmbienti), New TabHelper("Ambienti", VariantType.Integer, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCertificazione), New TabHelper("Certificazione", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCodice), New TabHelper("Codice", VariantType.Long, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucFuoriProduzione), New TabHelper("FuoriProduzione", VariantType.Integer, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPathFileIMG), New TabHelper("PathFileIMG", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucModello), New TabHelper("Modello", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNorme), New TabHelper("Norme", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucNote), New TabHelper("Note", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPagina), New TabHelper("Pagina", VariantType.Long, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotElettrica), New TabHelper("PotElettrica", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMax), New TabHelper("PotMassima", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPotMin), New TabHelper("PotMinima", VariantType.Single, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucPrezzo), New TabHelper("Prezzo", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSerie), New TabHelper("Serie", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucScheda), New TabHelper("Scheda", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucCosto), New TabHelper("Costo", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema01), New TabHelper("Schema01", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema02), New TabHelper("Schema02", VariantType.String, fieldShow:=False, fieldList:=False))
+            mobjCaratterizzazione.Add(CInt(eArcBrucTi.arcbrucSchema03), New TabHelper("Schema03", VariantType.String, fieldShow:=False, fieldList:=False))
             ' Called only after every helper has been added, with the same pair given to the base
             ' constructor.
             createCols(2, 1)

@@ -28,13 +28,13 @@ Friend Class clsTabGruppiValvSicurezza
             ' are already there.
             .Clear()
             .Add(EcDitte.eArcValvSicTg.Pagina, New TabHelper("Pagina", VariantType.Long))
-            .Add(EcDitte.eArcValvSicTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento", VariantType.String))
+            .Add(EcDitte.eArcValvSicTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento"))
             .Add(EcDitte.eArcValvSicTg.IDMarca, New TabHelper("IDMarca", VariantType.Long))
-            .Add(EcDitte.eArcValvSicTg.PathImmagine, New TabHelper("PathFileIMG", VariantType.String))
+            .Add(EcDitte.eArcValvSicTg.PathImmagine, New TabHelper("PathFileIMG"))
             .Add(EcDitte.eArcValvSicTg.Ditta, New TabHelper("Ditta", VariantType.String, True))
             ' Scheda uses the default type, as PathImmagine does. Its cell shows only Sì or No and
             ' holds the stored text or an empty string.
-            .Add(EcDitte.eArcValvSicTg.Scheda, New TabHelper("Scheda", VariantType.String))
+            .Add(EcDitte.eArcValvSicTg.Scheda, New TabHelper("Scheda"))
             .Add(EcDitte.eArcValvSicTg.Impiego, New TabHelper("Impiego", VariantType.Long))
             .Add(EcDitte.eArcValvSicTg.Schema1, New TabHelper("Schema01", VariantType.String))
             .Add(EcDitte.eArcValvSicTg.Schema2, New TabHelper("Schema02", VariantType.String))

@@ -27,11 +27,11 @@ Friend Class clsTabGruppiValvole
             ' Cleared first so a repeated call rebuilds the field map rather than adding keys that
             ' are already there.
             .Clear()
-            .Add(EcDitte.eArcValvGenTg.Categoria, New TabHelper("Categoria", VariantType.String))
+            .Add(EcDitte.eArcValvGenTg.Categoria, New TabHelper("Categoria"))
             .Add(EcDitte.eArcValvGenTg.Pagina, New TabHelper("Pagina", VariantType.Long))
-            .Add(EcDitte.eArcValvGenTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento", VariantType.String))
+            .Add(EcDitte.eArcValvGenTg.UltimoAggiornamento, New TabHelper("UltimoAggiornamento"))
             .Add(EcDitte.eArcValvGenTg.IDMarca, New TabHelper("IDMarca", VariantType.Long))
-            .Add(EcDitte.eArcValvGenTg.PathImmagine, New TabHelper("PathFileIMG", VariantType.String))
+            .Add(EcDitte.eArcValvGenTg.PathImmagine, New TabHelper("PathFileIMG"))
             .Add(EcDitte.eArcValvGenTg.Ditta, New TabHelper("Ditta", VariantType.String, True))
             .Add(EcDitte.eArcValvGenTg.Regolabile, New TabHelper("Regolabile", VariantType.Boolean))
             .Add(EcDitte.eArcValvGenTg.Scheda, New TabHelper("Scheda", VariantType.String))
