@@ -293,7 +293,7 @@ Friend MustInherit Class clsGenericElementsTable
         Dim lhstDatoSingolo As New Hashtable
         Try
             Do While vobjDataReader.Read
-                lhstDatoSingolo = New Hashtable
+                lhstDatoSingolo = New clsMappaCampi
                 Dim objEnumer As IDictionaryEnumerator = mobjCaratterizzazione.GetEnumerator
                 Dim objValueType As DictionaryEntry
                 While objEnumer.MoveNext

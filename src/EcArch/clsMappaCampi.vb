@@ -3,6 +3,7 @@ Namespace EcArch
 ''' The field map of a table (field code -> TabHelper). createHelper files some codes as field-enum
 ''' members and others as Integer, while the grid code and the records (whose keys are this map's
 ''' keys) are read with the Integer FieldNUM: every code is kept and looked up as an Integer.
+''' The records that the tables build, and those the insert forms start, are kept the same way.
 ''' </summary>
 Friend Class clsMappaCampi
     Inherits Hashtable

@@ -166,14 +166,14 @@ Namespace EcArch
         ''' </summary>
         Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow) As Boolean
             Dim intNewKey As Integer
-            Dim objColl As New Hashtable
+            Dim objColl As Hashtable = New clsMappaCampi
             Dim blnResult As Boolean = False
 
             intNewKey = Me.NuovaChiave
 
             ' The seed table holds only the ID, so the dialog shows the key it will be saved
             ' under.
-            objColl.Add(CInt(eArcDittaTg.ID), intNewKey)
+            objColl.Add(eArcDittaTg.ID, intNewKey)
 
             '----------Form Dettaglio----------
             Using objForm As New frmDettagliDitta(objColl, eTipoDettaglio.Inserimento, intNewKey)

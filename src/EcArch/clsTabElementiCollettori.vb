@@ -177,7 +177,7 @@ Inherits clsGenericElementsTable
                                                        ByVal vintIDDitta As Integer, _
                                                         ByVal vobjGRuppiRow As DataGridViewRow, _
                                                         ByVal vobjGridElementi As DataGridView) As Boolean
-        Dim objHashT As New Hashtable
+        Dim objHashT As Hashtable = New clsMappaCampi
         ShowInsertForm = False
         ' A key of 0 or less stops the insert before any dialog opens, and the function returns
         ' False.
@@ -185,8 +185,8 @@ Inherits clsGenericElementsTable
         If vintIDElemento > 0 Then
             ' The new record is pre-filled with its code, and Pagina is set to the selected group
             ' id.
-            objHashT.Item(CInt(eArcCollTi.Codice)) = vintIDElemento
-            objHashT.Item(CInt(eArcCollTi.Pagina)) = vintIDGruppo
+            objHashT.Item(eArcCollTi.Codice) = vintIDElemento
+            objHashT.Item(eArcCollTi.Pagina) = vintIDGruppo
             Dim frmDett = New frmDettagliElemento(eArcDB.Collettori, mobjCaratterizzazione, objHashT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If frmDett.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' A new Hashtable is built from the dialog's values and used for both the insert

@@ -153,14 +153,14 @@ Class clsTabElementiCompAntinc
                                                        ByVal vintIDDitta As Integer, _
                                                        ByVal vobjGRuppiRow As DataGridViewRow, _
                                                        ByVal vobjGridElementi As DataGridView) As Boolean
-        Dim objHashT As New Hashtable
+        Dim objHashT As Hashtable = New clsMappaCampi
         ShowInsertForm = False
         ' A key of 0 or less means no dialog opens and False is returned.
         Dim vintIDElemento As Integer = NuovaChiave
         If vintIDElemento > 0 Then
-            objHashT.Item(CInt(eArcCompAntincTi.Codice)) = vintIDElemento
+            objHashT.Item(eArcCompAntincTi.Codice) = vintIDElemento
             ' Pagina is set to the selected group id.
-            objHashT.Item(CInt(eArcCompAntincTi.Pagina)) = vintIDGruppo
+            objHashT.Item(eArcCompAntincTi.Pagina) = vintIDGruppo
 
             Dim frmDett = New frmDettagliElemento(eArcDB.Antincendio, mobjCaratterizzazione, objHashT, _
                                                   eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)

@@ -126,7 +126,7 @@ Namespace EcArch
         'Note:      
         '*******************************************************************************
         Public Overrides Function ShowInsertForm(ByRef vobjRow As System.Windows.Forms.DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
-            Dim dicValori As New Hashtable
+            Dim dicValori As Hashtable = New clsMappaCampi
             Dim objDett As frmDettagliElemento
             Dim intKey As Integer
             Dim inserted As Boolean = False
@@ -135,13 +135,13 @@ Namespace EcArch
             ' and False is returned.
             intKey = NuovaChiave
             If intKey > 0 Then
-                dicValori.Item(CInt(eArcMatTi.enuCodice)) = intKey
-                dicValori.Item(CInt(eArcMatTi.enuPagina)) = vintIDGruppo 'il codice del gruppo al quale è legato il dato
+                dicValori.Item(eArcMatTi.enuCodice) = intKey
+                dicValori.Item(eArcMatTi.enuPagina) = vintIDGruppo 'il codice del gruppo al quale è legato il dato
                 'vado a vedere a quale gruppo ROOT sono legato e memorizzo la norma associata.
                 If Not vobjGRuppiRow Is Nothing Then
                     Dim ColNorme As Integer
                     ColNorme = CInt(DataBase.TabGruppi.infoTabella(eArcMatGruppoTg.NormaUni, eDatoTabella.PosizioneRiga))
-                    dicValori.Item(CInt(eArcMatTi.enuNorme)) = checkString(vobjGRuppiRow.Cells(ColNorme).Value)
+                    dicValori.Item(eArcMatTi.enuNorme) = checkString(vobjGRuppiRow.Cells(ColNorme).Value)
                 End If
                 objDett = New frmDettagliElemento(eArcDB.Materiali, mobjCaratterizzazione, dicValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If objDett.ShowDialog = DialogResult.OK Then

@@ -199,7 +199,7 @@ Namespace EcArch
         ''' <remarks></remarks>
         Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As DataGridView) As Boolean
             Dim objFrmElemento As frmDettagliElemento
-            Dim hashBreakers As New Hashtable
+            Dim hashBreakers As Hashtable = New clsMappaCampi
 
             Dim intNewKey As Integer
             Dim blnAggiornato As Boolean = False
@@ -209,10 +209,10 @@ Namespace EcArch
             If intNewKey > 0 Then
 
                 ' The new record starts with its key, the group it belongs to and one circuit.
-                hashBreakers(CInt(Codice)) = intNewKey
-                hashBreakers(CInt(Pagina)) = vintIDGruppo
+                hashBreakers(Codice) = intNewKey
+                hashBreakers(Pagina) = vintIDGruppo
 
-                hashBreakers(CInt(NumCircuiti)) = 1
+                hashBreakers(NumCircuiti) = 1
 
                 'creo i default per il db
                 InsertDato(hashBreakers, -1, -1)
@@ -232,7 +232,7 @@ Namespace EcArch
                 Else
                     ' Any result other than OK removes the record inserted above, so no empty
                     ' panel is left behind.
-                    RemoveDato(checkInt(hashBreakers(CInt(Codice))))
+                    RemoveDato(checkInt(hashBreakers(Codice)))
                 End If
             End If
             Return blnAggiornato

@@ -128,7 +128,7 @@ Friend Class clsTabElementiRadiatori
 
     Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As DataGridView) As Boolean
 
-        Dim hshValori As New Hashtable
+        Dim hshValori As Hashtable = New clsMappaCampi
         Dim objFrmDettagli As frmDettagliElemento
         Dim blnNeedRefresh As Boolean = False
         Dim longNumProssimoCodice As Integer
@@ -136,10 +136,10 @@ Friend Class clsTabElementiRadiatori
         longNumProssimoCodice = NuovaChiave
         ' A key of zero or less opens no dialog, and the method returns False.
         If longNumProssimoCodice > 0 Then
-            hshValori.Item(CInt(eArcRadiatTi.Codice)) = longNumProssimoCodice
+            hshValori.Item(eArcRadiatTi.Codice) = longNumProssimoCodice
             ' The new record is pre-filled with its key and the owning group, stored in the Pagina
             ' field.
-            hshValori.Item(CInt(eArcRadiatTi.Pagina)) = vintIDGruppo
+            hshValori.Item(eArcRadiatTi.Pagina) = vintIDGruppo
             objFrmDettagli = New frmDettagliElemento(eArcDB.Radiatori, mobjCaratterizzazione, hshValori, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If objFrmDettagli.ShowDialog() = DialogResult.OK Then
                 ' InsertDato and UpdateView both work on this one copy of the dialog values.

@@ -164,7 +164,7 @@ Partial Friend Class clsTabElementiRiduttori
 
     Public Overrides Function ShowInsertForm(ByRef vobjRow As System.Windows.Forms.DataGridViewRow, vintIDGruppo As Integer, vintIDDitta As Integer, vobjGRuppiRow As System.Windows.Forms.DataGridViewRow, vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
         Dim objForm As frmDettagliElemento
-        Dim ht As Hashtable = New Hashtable
+        Dim ht As Hashtable = New clsMappaCampi
         Dim blnFormOk As Boolean = False
         Dim intNewKey As Integer
 
@@ -174,8 +174,8 @@ Partial Friend Class clsTabElementiRiduttori
         If intNewKey > 0 Then
             ' Codice and IDGruppo are preset so the new record has its key and its group before
             ' the user edits it.
-            ht(CInt(eArcRiduttTi.Codice)) = intNewKey
-            ht(CInt(eArcRiduttTi.Pagina)) = vintIDGruppo
+            ht(eArcRiduttTi.Codice) = intNewKey
+            ht(eArcRiduttTi.Pagina) = vintIDGruppo
 
             objForm = New frmDettagliElemento(eArcDB.Riduttori, mobjCaratterizzazione, ht, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 

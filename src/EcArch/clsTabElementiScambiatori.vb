@@ -225,7 +225,7 @@ Namespace EcArch
                                                  vobjGridElementi As DataGridView) As Boolean
 
             Dim frmDettagli As frmDettagliElemento
-            Dim hshValori As New Hashtable
+            Dim hshValori As Hashtable = New clsMappaCampi
             Dim blnReturn As Boolean = False
             Dim intNewCode As Integer
 
@@ -236,8 +236,8 @@ Namespace EcArch
             If intNewCode > 0 Then
 
                 ' The new record starts with its code and its group page; the form fills the rest.
-                hshValori(CInt(eArcScambTi.Codice)) = intNewCode
-                hshValori(CInt(eArcScambTi.NPag)) = vintIDGruppo
+                hshValori(eArcScambTi.Codice) = intNewCode
+                hshValori(eArcScambTi.NPag) = vintIDGruppo
 
                 'Apre la form di inserimento 
 

@@ -139,7 +139,7 @@ Friend Class clsTabElementiSprinkler
 
     Public Overloads Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As DataGridView) As Boolean
         Dim intID As Integer
-        Dim vConstRowData As New Hashtable
+        Dim vConstRowData As Hashtable = New clsMappaCampi
         Dim vRowData As Hashtable
 
         ShowInsertForm = False
@@ -148,10 +148,10 @@ Friend Class clsTabElementiSprinkler
         intID = Me.NuovaChiave
 
         If intID > 0 Then
-            vConstRowData.Item(CInt(eArcSprinkTi.Codice)) = intID
+            vConstRowData.Item(eArcSprinkTi.Codice) = intID
             ' The new element is placed in the selected group; the form receives Codice and Pagina
             ' already filled.
-            vConstRowData.Item(CInt(eArcSprinkTi.Pagina)) = vintIDGruppo
+            vConstRowData.Item(eArcSprinkTi.Pagina) = vintIDGruppo
 
             Dim frmDettagliElemento As New frmDettagliElemento(eArcDB.Sprinkler, Me.mobjCaratterizzazione, vConstRowData, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 

@@ -143,7 +143,7 @@ Friend Class clsTabElementiUTA
     'Data creazione: 22/01/09
     '****************************************************
     Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As DataGridView) As Boolean
-        Dim lstRecord As New Hashtable
+        Dim lstRecord As Hashtable = New clsMappaCampi
 
         Dim blnInserito As Boolean = False
         ' A key of zero or less means no new code was obtained, so no dialog opens and the
@@ -152,7 +152,7 @@ Friend Class clsTabElementiUTA
 
         If nuovaCodice > 0 Then
             lstRecord(0) = nuovaCodice
-            lstRecord(CInt(eArcUTATi.pagina)) = vintIDGruppo
+            lstRecord(eArcUTATi.pagina) = vintIDGruppo
 
             Dim dlg As New frmDettagliElemento(eArcDB.UTA, mobjCaratterizzazione, lstRecord, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
             If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then

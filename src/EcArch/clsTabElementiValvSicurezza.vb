@@ -131,15 +131,15 @@ Namespace EcArch
         End Function
 
         Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, vintIDGruppo As Integer, vintIDDitta As Integer, vobjGRuppiRow As System.Windows.Forms.DataGridViewRow, vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
-            Dim newRowData As Hashtable = New Hashtable
+            Dim newRowData As Hashtable = New clsMappaCampi
             Dim blnCommitted As Boolean = False
             Dim intNewKey As Integer = NuovaChiave
             ' If no positive key is available, no dialog opens and False is returned.
             If intNewKey > 0 Then
                 ' The new key and the group are set before the dialog so the insert form starts
                 ' with them.
-                newRowData(CInt(EcDitte.eArcValvSicTi.codice)) = intNewKey
-                newRowData(CInt(EcDitte.eArcValvSicTi.pagina)) = vintIDGruppo
+                newRowData(EcDitte.eArcValvSicTi.codice) = intNewKey
+                newRowData(EcDitte.eArcValvSicTi.pagina) = vintIDGruppo
                 Dim objDetailsForm As New frmDettagliElemento(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, newRowData, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
                 If objDetailsForm.ShowDialog = Windows.Forms.DialogResult.OK Then
                     ' The values from the dialog replace the preset ones. They are saved first and

@@ -208,13 +208,13 @@ Friend Class clsTabElementiVentilconv
     ''' Hashtable, inserted, and then shown in vobjRow.
     ''' </summary>
     Public Overrides Function ShowInsertForm(ByRef vobjRow As System.Windows.Forms.DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As System.Windows.Forms.DataGridViewRow, ByVal vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
-        Dim colValori As New Hashtable
+        Dim colValori As Hashtable = New clsMappaCampi
         Dim blnValReturn As Boolean = False
         Dim intnewKey As Integer = NuovaChiave
 
         If intnewKey > 0 Then
-            colValori(CInt(eArcVentilCTi.Codice)) = intnewKey
-            colValori(CInt(eArcVentilCTi.Pagina)) = vintIDGruppo
+            colValori(eArcVentilCTi.Codice) = intnewKey
+            colValori(eArcVentilCTi.Pagina) = vintIDGruppo
             With New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
                                         colValori, eTipoDettaglio.Inserimento, _
                                          vintIDDitta, vobjGridElementi)

@@ -88,7 +88,7 @@ Namespace EcArch
 
             'eseguiamo le operazoioni di popolamento dell'hashtable
             While vobjDataReader.Read
-                objItem = New Hashtable
+                objItem = New clsMappaCampi
                 For Each de In mobjCaratterizzazione
                     'creiamo un compo particolare 
                     'creiamo un compo particolare da aggiungere alla hastable
@@ -186,11 +186,11 @@ Namespace EcArch
             objListItem = objColl.Item(0)
 
             'mi serve il codice nel caso di dropdownlist
-            If Not objListItem.ContainsKey(CInt(eArcRefrigTg.RangePot)) Then
+            If Not objListItem.ContainsKey(eArcRefrigTg.RangePot) Then
                 ' If the query did not fill the range, the text shown in the grid row is used
                 ' instead. objListItem is the same object as objColl.Item(0), so the form receives
                 ' this value.
-                objListItem(CInt(eArcRefrigTg.RangePot)) = vobjRow.Cells(infoTabella(eArcRefrigTg.RangePot, eDatoTabella.PosizioneRiga)).Value
+                objListItem(eArcRefrigTg.RangePot) = vobjRow.Cells(infoTabella(eArcRefrigTg.RangePot, eDatoTabella.PosizioneRiga)).Value
             End If
             ' Catalogue databases open the Valvano detail mode; all others open the user mode.
             objdettagli = New frmDettagliGruppo(eArcDB.Refrigeratori, _

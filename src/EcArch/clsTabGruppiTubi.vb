@@ -131,13 +131,13 @@ Namespace EcArch
 
         Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow) As Boolean
 
-            Dim newHash As New Hashtable
+            Dim newHash As Hashtable = New clsMappaCampi
             Dim blnRet As Boolean = False
 
             ' The record is written before the dialog opens, with a new page key and MarcaId -1,
             ' so the page exists in the table while it is being edited.
-            newHash(CInt(eArcTubiTg.MarcaId)) = -1
-            newHash(CInt(eArcTubiTg.Pag)) = NuovaChiave
+            newHash(eArcTubiTg.MarcaId) = -1
+            newHash(eArcTubiTg.Pag) = NuovaChiave
             InsertDato(newHash)
 
             Dim f As New frmDettagliGruppo(eArcDB.Tubi, mobjCaratterizzazione, newHash, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
@@ -154,7 +154,7 @@ Namespace EcArch
                 blnRet = True
             Else
                 ' On cancel, the pre-inserted record is removed, so no placeholder row remains.
-                RemoveDato(checkInt(newHash(CInt(eArcTubiTg.Pag))))
+                RemoveDato(checkInt(newHash(eArcTubiTg.Pag)))
 
             End If
 

@@ -138,7 +138,7 @@ Namespace EcArch
 
         Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As System.Windows.Forms.DataGridViewRow, ByVal vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
             Dim objForm As frmDettagliElemento
-            Dim valori As New Hashtable
+            Dim valori As Hashtable = New clsMappaCampi
             Dim intButton As DialogResult
             Dim blnRet As Boolean = False
 
@@ -149,8 +149,8 @@ Namespace EcArch
             If intKey > 0 Then
                 ' The code and the group are preset, so the form starts with the new key and the
                 ' group the product belongs to.
-                valori.Item(CInt(Valvano.EcDitte.eArcPannSolTi.Codice)) = intKey
-                valori.Item(CInt(Valvano.EcDitte.eArcPannSolTi.Pagina)) = vintIDGruppo
+                valori.Item(Valvano.EcDitte.eArcPannSolTi.Codice) = intKey
+                valori.Item(Valvano.EcDitte.eArcPannSolTi.Pagina) = vintIDGruppo
                 objForm = New frmDettagliElemento(Valvano.EcDitte.eArcDB.Pannelli_Solari, mobjCaratterizzazione, valori, modConstants.eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
 
                 intButton = objForm.ShowDialog()

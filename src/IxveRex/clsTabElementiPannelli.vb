@@ -202,8 +202,8 @@ Friend Class clsTabElementiPannelli
         ' False and the row is left as is.
         If frmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
 
-            Dim sngSpessore As Single = checkSingle(frmDettagli.Valori(CInt(eArcPannTi.SpessoreStd)))
-            Dim _Isolante As Integer = checkInt(frmDettagli.Valori(CInt(eArcPannTi.CodIsol)))
+            Dim sngSpessore As Single = checkSingle(frmDettagli.Valori(eArcPannTi.SpessoreStd))
+            Dim _Isolante As Integer = checkInt(frmDettagli.Valori(eArcPannTi.CodIsol))
 
             ' This is the same rule as in loadData, minus the archive check, which the condition
             ' above already covers.
@@ -226,7 +226,7 @@ Friend Class clsTabElementiPannelli
     Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As DataGridView) As Boolean
 
         Dim frmDett As frmDettagliElemento
-        Dim objRigaDati As New Hashtable()
+        Dim objRigaDati As Hashtable = New clsMappaCampi()
         Dim blnInserito As Boolean = False
 
         Try
@@ -235,8 +235,8 @@ Friend Class clsTabElementiPannelli
             ' A non-positive key inserts nothing and the function returns False.
             If intNuovaChiave > 0 Then
 
-                objRigaDati.Add(CInt(eArcPannTi.Codice), intNuovaChiave)
-                objRigaDati.Add(CInt(eArcPannTi.Pagina), vintIDGruppo)
+                objRigaDati.Add(eArcPannTi.Codice, intNuovaChiave)
+                objRigaDati.Add(eArcPannTi.Pagina, vintIDGruppo)
 
                 'Inserisce il nuovo dato in datatable
                 Call InsertDato(objRigaDati)
@@ -251,7 +251,7 @@ Friend Class clsTabElementiPannelli
                     blnInserito = True
                 Else
                     ' Cancel undoes the insert above so that no empty panel is left behind.
-                    Call RemoveDato(checkInt(objRigaDati(CInt(eArcPannTi.Codice))))
+                    Call RemoveDato(checkInt(objRigaDati(eArcPannTi.Codice)))
                 End If
 
             End If
@@ -317,7 +317,7 @@ Friend Class clsTabElementiPannelli
                 ' actually chosen.
                 If Selezione(gfrmOwner, objDitte, -1, False, eArcType.US, CodIsolanteInserito, objHashtable, Nothing, Nothing, Nothing) = 0 AndAlso Not CurrentRecord Is Nothing Then
                     Dim sngOldSpessoreStd As Single = checkSingle(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value)
-                    Dim sngNewSpessoreStd As Single = checkSingle(CurrentRecord.Item(CInt(eArcIsolTi.Spessori)))
+                    Dim sngNewSpessoreStd As Single = checkSingle(CurrentRecord.Item(eArcIsolTi.Spessori))
 
                     Dim blnCheck As Boolean = True
 
@@ -335,13 +335,13 @@ Friend Class clsTabElementiPannelli
 
                     ' Both Spessore and SpessoreStd take the insulation thickness, so the standard
                     ' value then governs the display and the lock.
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(CInt(eArcIsolTi.Codice))
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value = CurrentRecord.Item(CInt(eArcIsolTi.Spessori))
-                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.SpessoreStd), TabHelper).Position).Value = CurrentRecord.Item(CInt(eArcIsolTi.Spessori))
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Codice)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Spessori)
+                    vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.SpessoreStd), TabHelper).Position).Value = CurrentRecord.Item(eArcIsolTi.Spessori)
 
                     ' This mirrors the loadData rule: a positive insulation thickness locks the
                     ' cell, and zero leaves it editable.
-                    If CDbl(CurrentRecord.Item(CInt(eArcIsolTi.Spessori))) > 0 Then
+                    If CDbl(CurrentRecord.Item(eArcIsolTi.Spessori)) > 0 Then
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position), UecTextDataGridViewCell).UecReadOnly = True
                     Else
                         CType(vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Spessore), TabHelper).Position), UecTextDataGridViewCell).UecReadOnly = False
@@ -374,7 +374,7 @@ Friend Class clsTabElementiPannelli
         While vobjDataReader.Read
 
             ' A fresh table per record keeps the list entries independent of each other.
-            objNewHashTable = New Hashtable
+            objNewHashTable = New clsMappaCampi
 
             'Riempe le caselle delle colonne presenti nel gruppo visualizzato nella griglia.
             For Each objCurrent As DictionaryEntry In mobjCaratterizzazione

@@ -125,7 +125,7 @@ Friend Class clsTabElementiPiccoliElementi
     End Function
 
     Public Overrides Function ShowInsertForm(ByRef vobjRow As System.Windows.Forms.DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
-        Dim objHT As New Hashtable
+        Dim objHT As Hashtable = New clsMappaCampi
 
         Dim objNewDlg As frmDettagliElemento
         Dim blnValoreCambiato As Boolean = False
@@ -138,7 +138,7 @@ Friend Class clsTabElementiPiccoliElementi
             objHT.Item(1) = vintIDGruppo
             ' CheckDato rejects a missing ProvenienzaDati, so the new record gets a value up
             ' front.
-            objHT.Item(CInt(eArcPiccoliElementiTi.ProvenienzaDati)) = eProvenienzaDati.Altro
+            objHT.Item(eArcPiccoliElementiTi.ProvenienzaDati) = eProvenienzaDati.Altro
             InsertDato(objHT)
 
             objNewDlg = New frmDettagliElemento(eArcDB.Piccoli_Elementi, mobjCaratterizzazione, objHT, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
@@ -157,7 +157,7 @@ Friend Class clsTabElementiPiccoliElementi
             Else
                 ' Cancelling the dialog removes the placeholder record inserted above. This leaves
                 ' no empty row behind.
-                RemoveDato(checkInt(objHT.Item(CInt(eArcPiccoliElementiTi.Codice))))
+                RemoveDato(checkInt(objHT.Item(eArcPiccoliElementiTi.Codice)))
             End If
         End If
 

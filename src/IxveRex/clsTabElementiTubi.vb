@@ -199,7 +199,7 @@ Friend Class clsTabElementiTubi
     ''' <remarks>ATTENZIONE:conviene verificare che se possibile l'inserimento se la chiave immessa e' valida e rientra negli intervalli fissati</remarks>
     Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow, ByVal vintIDGruppo As Integer, ByVal vintIDDitta As Integer, ByVal vobjGRuppiRow As DataGridViewRow, ByVal vobjGridElementi As System.Windows.Forms.DataGridView) As Boolean
         Dim mobjFrmDettaglio As frmDettagliElemento
-        Dim marrDati As New Hashtable
+        Dim marrDati As Hashtable = New clsMappaCampi
         Dim mblnmodificato As Boolean = False
         Dim lngCodice As Integer
         Dim msngMassaLin As Single
@@ -208,8 +208,8 @@ Friend Class clsTabElementiTubi
         lngCodice = Me.NuovaChiave
 
         If lngCodice > 0 Then
-            marrDati(CInt(EcDitte.eArcTubiTi.Codice)) = lngCodice
-            marrDati(CInt(EcDitte.eArcTubiTi.Pagina)) = vintIDGruppo
+            marrDati(EcDitte.eArcTubiTi.Codice) = lngCodice
+            marrDati(EcDitte.eArcTubiTi.Pagina) = vintIDGruppo
 
             If Not vobjGRuppiRow Is Nothing Then
                 msngMassaLin = checkSingle(vobjGRuppiRow.Cells(CInt(Me.infoTabella(EcDitte.eArcTubiTg.MassaVolumetrica, eDatoTabella.PosizioneRiga))).Value)
@@ -272,7 +272,7 @@ Friend Class clsTabElementiTubi
                 ' Otherwise the value is left unchanged.
                 If Selezione(gfrmOwner, arrDB, -1, False, EcDitte.eArcType.US, mstrFiltroSQL) = 0 Then
                     If CurrentRecord Is Nothing Then Exit Sub
-                    vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(CInt(EcDitte.eArcIsolTi.Codice))
+                    vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(EcDitte.eArcIsolTi.Codice)
                 End If
 
             Case EcDitte.eArcTubiTi.SpessIsol
