@@ -1,5 +1,4 @@
 Imports EcArch.modConstants
-Imports Valvano.EcDitte
 Imports Valvano.EcDitte.eArcPannSoffittoTi
 Imports Valvano.ECGrid
 

@@ -1,4 +1,3 @@
-Imports Valvano
 Namespace EcArch
     ''' <summary>
     ''' Grid handler for the PAGINE table of the Vari database. It lists groups of
