@@ -302,16 +302,7 @@ Public Class clsPompaCompatibile
         End If
     End Sub
 
-    ''' <summary>
-    ''' Marks the operating point PuntoFunzionamento (0 = W, 1 = DP) with a dot of 6 pixels,
-    ''' placed on the same scale as DisegnaCurva.
-    ''' </summary>
     Sub DisegnaPuntoFunzionamento(ByVal g As System.Drawing.Graphics, ByVal Margini As Size, ByVal Steps() As Double, ByVal ExtremesW() As Double, ByVal ExtremesDp() As Double, ByVal PuntoFunzionamento() As Double, ByVal Colore As Color)
-        Dim x As Integer = Margini.Width + Convert.ToInt32(Steps(0) * (PuntoFunzionamento(0) - ExtremesW(0)))
-        Dim y As Integer = Margini.Height - Convert.ToInt32(Steps(1) * (PuntoFunzionamento(1) - ExtremesDp(0)))
-        Using br As New System.Drawing.SolidBrush(Colore)
-            g.FillEllipse(br, x - 3, y - 3, 6, 6)
-        End Using
     End Sub
 
     ''' <summary>

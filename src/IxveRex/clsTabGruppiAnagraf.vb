@@ -173,7 +173,7 @@ Friend Class clsTabGruppiAnagraf
             Case eArcAnagrafTg.TipoDitta
                 StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, My.Resources.strTipoDitta)
             Case eArcAnagrafTg.Settore
-                ' Only Settore passes the element field to check against the group, eArcAnagrafTi.Settore.
+                ' Only Settore passes a list code to the combo, which is eArcAnagrafTi.Settore.
                 StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, My.Resources.strSettore, , eArcAnagrafTi.Settore)
             Case eArcAnagrafTg.AbilImpiantiLettere
                 StandardViewCommands(eViewCommand.Impieghi, vintCampo, -1, vobjRow, String.Empty, My.Resources.strAbilImpianti)
