@@ -8,12 +8,9 @@ Namespace EcArch
         Private mdblValori(,) As Double
 
         ''' <summary>
-        ''' A matrix of vintRighe x vintColonne zeros. Both sizes must be positive.
+        ''' A matrix of vintRighe x vintColonne zeros.
         ''' </summary>
         Public Sub New(ByVal vintRighe As Integer, ByVal vintColonne As Integer)
-            If vintRighe <= 0 OrElse vintColonne <= 0 Then
-                Throw New MatrixException("Matrix size must be positive: " & vintRighe.ToString & " x " & vintColonne.ToString)
-            End If
             ReDim mdblValori(vintRighe - 1, vintColonne - 1)
         End Sub
 

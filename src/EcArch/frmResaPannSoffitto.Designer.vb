@@ -11,7 +11,6 @@ Partial Class frmResaPannSoffitto
         Me.colRaff = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.chkEditRisc = New System.Windows.Forms.CheckBox()
         Me.chkEditRaff = New System.Windows.Forms.CheckBox()
-        Me.lblCurve = New System.Windows.Forms.Label()
         Me.cmdOK = New System.Windows.Forms.Button()
         Me.cmdAnnulla = New System.Windows.Forms.Button()
         CType(Me.dgvResa, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -37,8 +36,6 @@ Partial Class frmResaPannSoffitto
         Me.chkEditRaff.Bounds = New Rectangle(212, 198, 200, 20)
         Me.chkEditRaff.Name = "chkEditRaff"
         Me.chkEditRaff.Text = "Campo ΔT raffrescamento modificabile"
-        Me.lblCurve.Bounds = New Rectangle(12, 224, 400, 20)
-        Me.lblCurve.Name = "lblCurve"
         Me.cmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.cmdOK.Bounds = New Rectangle(246, 252, 80, 26)
         Me.cmdOK.Name = "cmdOK"
@@ -49,7 +46,7 @@ Partial Class frmResaPannSoffitto
         Me.cmdAnnulla.Text = "Annulla"
         Me.CancelButton = Me.cmdAnnulla
         Me.ClientSize = New Size(424, 290)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.dgvResa, Me.chkEditRisc, Me.chkEditRaff, Me.lblCurve, Me.cmdOK, Me.cmdAnnulla})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.dgvResa, Me.chkEditRisc, Me.chkEditRaff, Me.cmdOK, Me.cmdAnnulla})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -67,7 +64,6 @@ Partial Class frmResaPannSoffitto
     Friend WithEvents colRaff As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents chkEditRisc As System.Windows.Forms.CheckBox
     Friend WithEvents chkEditRaff As System.Windows.Forms.CheckBox
-    Friend WithEvents lblCurve As System.Windows.Forms.Label
     Friend WithEvents cmdOK As System.Windows.Forms.Button
     Friend WithEvents cmdAnnulla As System.Windows.Forms.Button
 End Class
