@@ -569,9 +569,9 @@ Module modCalcoli
       Dim dblConduttivita As Double = checkDouble(IIf(vblnTelaioInterno, _
                                                       checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaioVetro_Lambda1_x_user)), _
                                                       checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaioVetro_Lambda2_x_user))))
-      ' Each pane adds Lambda × 0.001 / s, and a pane with s of 0 adds nothing.
+      ' Each pane adds s × 0.001 / Lambda (s in mm), and a pane with s of 0 adds nothing.
       dblTerm_CSITot += CDbl(IIf(dblspessore <> 0, _
-                                 (dblConduttivita * 0.001 / dblspessore), _
+                                 (dblspessore * 0.001 / dblConduttivita), _
                                  0.0))
       ' The second pane and its separator term count only when the pane count is over 1, and the
       ' third pane and its gap term only when it is over 2. The True pass reads s1, VetroInt_s2
@@ -585,7 +585,7 @@ Module modCalcoli
                                           checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaioVetroInt_Lambda2_x_user)), _
                                           checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaioVetroEst_Lambda1_x_user))))
         dblTerm_CSITot += CDbl(IIf(dblspessore <> 0, _
-                                   (dblConduttivita * 0.001 / dblspessore), _
+                                   (dblspessore * 0.001 / dblConduttivita), _
                                    0.0))
 
         dblTerm_Isol_err += checkDouble(IIf(vblnTelaioInterno, _
@@ -602,7 +602,7 @@ Module modCalcoli
                                           checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaioVetroEst_Lambda2_x_user))))
 
         dblTerm_CSITot += CDbl(IIf(dblspessore <> 0, _
-                                   (dblConduttivita * 0.001 / dblspessore), _
+                                   (dblspessore * 0.001 / dblConduttivita), _
                                    0.0))
 
         dblTerm_Isol_err += checkDouble(IIf(vblnTelaioInterno, _
@@ -852,9 +852,9 @@ Module modCalcoli
     Dim blnTelaioArrotondato As Boolean = checkBool(vobjDati(eFinestreSerr.blnFinestraTelaioArrot))
     If blnTelaioArrotondato Then
       If vblnTelaioInterno Then
-        dblReturn = checkInt(vobjDati(eFinestreSerr.dblPerimetroVetrocameraInterno))
+        dblReturn = checkDouble(vobjDati(eFinestreSerr.dblPerimetroVetrocameraInterno))
       Else
-        dblReturn = checkInt(vobjDati(eFinestreSerr.dblPerimetroVetrocameraEsterno))
+        dblReturn = checkDouble(vobjDati(eFinestreSerr.dblPerimetroVetrocameraEsterno))
       End If
     Else
       If vblnTelaioInterno Then
