@@ -287,6 +287,47 @@ Namespace Valvano.ECGrid
         End Sub
 #End Region
 
+#Region "Binding"
+        ''' <summary>The list the grid is bound to, whose added items are announced as RowsAdded.</summary>
+        Private mobjListaLegata As IBindingList
+
+        ''' <summary>
+        ''' Windows raises RowsAdded for the row that the binding adds when an item joins the bound
+        ''' list; Mono adds that row without it. The grid listens to the list after the binding's
+        ''' currency manager does (it subscribes again after each rebinding), so the row is there
+        ''' when RowsAdded is raised.
+        ''' </summary>
+        Private Sub LegaLista()
+            If mobjListaLegata IsNot Nothing Then RemoveHandler mobjListaLegata.ListChanged, AddressOf ListaLegata_ListChanged
+            mobjListaLegata = Nothing
+            If Me.DataSource Is Nothing OrElse Me.BindingContext Is Nothing Then Return
+            Dim objManager As CurrencyManager = TryCast(Me.BindingContext(Me.DataSource, Me.DataMember), CurrencyManager)
+            If objManager IsNot Nothing Then mobjListaLegata = TryCast(objManager.List, IBindingList)
+            If mobjListaLegata IsNot Nothing Then AddHandler mobjListaLegata.ListChanged, AddressOf ListaLegata_ListChanged
+        End Sub
+
+        Private Sub ListaLegata_ListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
+            If e.ListChangedType = ListChangedType.ItemAdded AndAlso e.NewIndex >= 0 AndAlso e.NewIndex < MyBase.Rows.Count Then
+                Me.OnRowsAdded(New DataGridViewRowsAddedEventArgs(e.NewIndex, 1))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
+            MyBase.OnDataSourceChanged(e)
+            LegaLista()
+        End Sub
+
+        Protected Overrides Sub OnDataMemberChanged(ByVal e As EventArgs)
+            MyBase.OnDataMemberChanged(e)
+            LegaLista()
+        End Sub
+
+        Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+            MyBase.OnBindingContextChanged(e)
+            LegaLista()
+        End Sub
+#End Region
+
 #Region "Painting"
         Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
