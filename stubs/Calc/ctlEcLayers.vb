@@ -118,6 +118,7 @@ Namespace Valvano
         Private mintSelectedLayer As Integer = -1
         Private mblnShowIndices As Boolean = False
         Private mblnShowSelection As Boolean = False
+        Private mobjParent As Control
 
         Public Sub New()
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
@@ -247,6 +248,29 @@ Namespace Valvano
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             Disegna(e.Graphics)
+        End Sub
+
+        ''' <summary>
+        ''' A control with no window of its own, as when its parent is drawn into a bitmap
+        ''' (DrawToBitmap, which on Mono paints the parent alone), is drawn by its parent's paint.
+        ''' </summary>
+        Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+            If mobjParent IsNot Nothing Then RemoveHandler mobjParent.Paint, AddressOf Parent_Paint
+            mobjParent = Parent
+            If mobjParent IsNot Nothing Then AddHandler mobjParent.Paint, AddressOf Parent_Paint
+            MyBase.OnParentChanged(e)
+        End Sub
+
+        Private Sub Parent_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
+            If IsHandleCreated OrElse Not Visible Then Exit Sub
+            Dim objStato As GraphicsState = e.Graphics.Save()
+            e.Graphics.TranslateTransform(Left, Top)
+            e.Graphics.IntersectClip(New Rectangle(Point.Empty, Size))
+            Using objBrush As New SolidBrush(BackColor)
+                e.Graphics.FillRectangle(objBrush, New Rectangle(Point.Empty, Size))
+            End Using
+            Disegna(e.Graphics)
+            e.Graphics.Restore(objStato)
         End Sub
 
         Private Sub Disegna(ByVal g As Graphics)
