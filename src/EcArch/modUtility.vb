@@ -1000,7 +1000,7 @@ Partial Public Module modUtility
                         intArray(4) = -10
                         intArray(5) = 24
                         intArray(6) = 21
-                        intArray(7) = 21
+                        intArray(7) = 22
                         intArray(9) = -10
                         intArray(11) = 1
                         intArray(10) = 26
