@@ -267,4 +267,14 @@ Public Class JobTests
         Assert.DoesNotContain(objServer.Richieste, Function(r) r.Contains("data=spento"))
     End Sub
 
+    ' The layer drawing of a structure without a host database holds the no-layer text it is given.
+    <Fact>
+    Public Sub CreaImmagineStratigrafia_DrawsTheNoLayerText()
+        Dim strFile As String = Path.Combine(TestData.RunFolder, "temp", "strati.png")
+        Assert.Equal(0, CInt(CreateObject("EcArch.clsEcArch").CreaImmagineStratigrafia(strFile, 300, 200, 0, False, 25.0F, 500.0F, "Nessuno strato", -1, False, "", "", "", -1)))
+        Using bmp As New Drawing.Bitmap(strFile)
+            Assert.Contains(Enumerable.Range(0, 300 * 200), Function(i) bmp.GetPixel(i Mod 300, i \ 300).GetBrightness() < 0.5)
+        End Using
+    End Sub
+
 End Class

@@ -186,4 +186,118 @@ Public Class WindowTests
         Assert.False(objArch.FiltraDati(eArcDB.Pompe, eArcTable.Elementi, eArcType.US, "@1@ IS NULL", ""))
     End Sub
 
+    ''' <summary>Copies a group of the library and one of its elements into the user archive.</summary>
+    Private Shared Sub CopiaInUtente(ByVal eArchivio As eArcDB, ByVal intPagina As Integer, ByVal intCodice As Integer)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, eArcTable.Gruppi, eArcType.EC, "@0@=" & intPagina, ""))
+        Dim objGruppo As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objGruppo(-1) = 1
+        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Gruppi, objGruppo))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, eArcTable.Elementi, eArcType.EC, "@0@=" & intCodice, ""))
+        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Elementi, DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)))
+    End Sub
+
+    Private Shared Function Valore(ByVal dgv As DataGridView, ByVal intCampo As Integer) As Double
+        Return CDbl(dgv.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo).Value)
+    End Function
+
+    ' Window 201, 80 x 140 cm, frame given as glass area 0.72 m2 and edge 3.6 m, Uf 1.4, panes 4 + 4 mm
+    ' (lambda 1.0), cavity 0.173, psi 0.06 (EN ISO 10077-1): Ug = 1 / (0.13 + 2 x 0.004 + 0.173 + 0.04)
+    ' = 2.849, Uw = (0.72 x 2.849 + 0.40 x 1.4 + 3.6 x 0.06) / 1.12 = 2.52; the row shows what is saved.
+    <Fact>
+    Public Sub Finestra_ShowsAndSavesTheGlassAreaAndUwOfItsTools()
+        Assert.NotNull(TestData.RunFolder)
+        CopiaInUtente(eArcDB.Finestre, 2, 201)
+        Dim adblRiga(2) As Double
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
+                                                       Dialogs.WhenShown(Of EcArch.frmTelaioFinestra)(Sub(d)
+                                                                                                          d.txtAgf_i.TextD = 0.72
+                                                                                                          d.txtLgf_i.TextD = 3.6
+                                                                                                          Dialogs.Click(d, "cmdOK")
+                                                                                                      End Sub)
+                                                       Dialogs.Comando(dgv, 0, eArcFinestreTi.dblAreaVetro)
+                                                       Dialogs.WhenShown(Of EcArch.frmTrasmFinestra)(Sub(d)
+                                                                                                         d.chkNoti.Checked = False
+                                                                                                         d.txtUf_i.TextD = 1.4
+                                                                                                         d.optDoppio_i.Checked = True
+                                                                                                         d.txtSp1_i.TextD = 4
+                                                                                                         d.txtSp2_i.TextD = 4
+                                                                                                         d.txtLambda1_i.TextD = 1.0
+                                                                                                         d.txtLambda2_i.TextD = 1.0
+                                                                                                         d.txtRsInt12_i.TextD = 0.173
+                                                                                                         d.txtUdist_i.TextD = 0.06
+                                                                                                         Dialogs.Click(d, "cmdOK")
+                                                                                                     End Sub)
+                                                       Dialogs.Comando(dgv, 0, eArcFinestreTi.dblUw)
+                                                       adblRiga = {Valore(dgv, eArcFinestreTi.dblAreaVetro), Valore(dgv, eArcFinestreTi.dblUw), Valore(dgv, eArcFinestreTi.dblUg)}
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Finestre}, New String() {""}, New String() {""}, eArcType.US)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Finestre, eArcTable.Elementi, eArcType.US, "@0@=201", ""))
+        Dim adblSalvati() As Double = {CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcFinestreTi.dblAreaVetro))), CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcFinestreTi.dblUw))), CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcFinestreTi.dblUg)))}
+        EcArch.modArchivi.RemoveDato(eArcDB.Finestre, eArcTable.Gruppi, 2)
+        Assert.Equal(0.72, adblRiga(0), 3)
+        Assert.Equal(2.52, adblRiga(1), 2)
+        Assert.Equal(2.849, adblRiga(2), 3)
+        Assert.Equal(adblRiga, adblSalvati)
+    End Sub
+
+    ' A wall of 200 mm (lambda 2.0), 50 mm (0.04) and 10 mm (0.5): its middle layer set to 100 mm gives
+    ' U = 1 / (0.13 + 0.1 + 2.5 + 0.02 + 0.04) = 0.358 and 310 mm, in the dialog, the row and the archive.
+    <Fact>
+    Public Sub Stratigrafia_RecomputesUWhenALayerChanges()
+        Assert.NotNull(TestData.RunFolder)
+        CopiaInUtente(eArcDB.Strutture, 1, 101)
+        Dim astrStrati(,) As Object = {{200, 2.0}, {50, 0.04}, {10, 0.5}}
+        For i As Integer = 0 To 2
+            Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Dettagli, New Hashtable From {{-1, 9100 + i}, {0, 101}, {1, i + 1}, {2, "e30" & i}, {3, "Strato " & i}, _
+                                                                                                                {4, astrStrati(i, 0)}, {5, astrStrati(i, 1)}, {15, "P02"}, {16, 3}}))
+        Next
+        Dim adblDialogo(1) As Double, adblRiga(1) As Double
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
+                                                       Dialogs.WhenShown(Of EcArch.frmStratigrafia)(Sub(d)
+                                                                                                        Dim grd As DataGridView = DirectCast(d.Controls.Find("grdStrati", True).First(), DataGridView)
+                                                                                                        grd.Rows(1).Cells("colSpessore").Value = 100.0F
+                                                                                                        adblDialogo = {d.Trasmittanza, d.Spessore}
+                                                                                                        Dialogs.Click(d, "OK_Button")
+                                                                                                    End Sub)
+                                                       Dialogs.Comando(dgv, 0, eArcStrutTi.Spessore)
+                                                       adblRiga = {Valore(dgv, eArcStrutTi.UPotenza), Valore(dgv, eArcStrutTi.Spessore)}
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Strutture}, New String() {""}, New String() {""}, eArcType.US)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Elementi, eArcType.US, "@0@=101", ""))
+        Dim adblSalvati() As Double = {CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.UPotenza))), CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.Spessore)))}
+        EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Gruppi, 1)
+        For Each adblValori As Double() In {adblDialogo, adblRiga, adblSalvati}
+            Assert.Equal(0.358, adblValori(0), 3)
+            Assert.Equal(310.0, adblValori(1), 1)
+        Next
+    End Sub
+
+    ' A radiator's rooms and other-room text, chosen in its details dialog, land in their own fields.
+    <Fact>
+    Public Sub DettagliElemento_SavesTheRoomsAndTheOtherRoomOfARadiator()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d)
+                                                                                                            Dialogs.WhenShown(Of EcArch.frmAmbienti)(Sub(a)
+                                                                                                                                                         a.clbAmbienti.SetItemChecked(0, True)
+                                                                                                                                                         a.uecAltro.Text = "Sottotetto"
+                                                                                                                                                         Dialogs.Click(a, "cmdOK")
+                                                                                                                                                     End Sub)
+                                                                                                            d.txtAmbienti.Controls.OfType(Of Button)().First().PerformClick()
+                                                                                                            Dialogs.Click(d, "cmdOK")
+                                                                                                        End Sub)
+                                                       Dialogs.ScegliRiga(f, "dgvElementi", "101")
+                                                       Dialogs.Premi(f.btnDettagliElemento)
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Radiatori}, New String() {""}, New String() {""}, eArcType.US)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@0@=101", ""))
+        Assert.Equal(CInt(EcArch.eCodAmbienti.CentraleTermica), CInt(EcArch.modArchivi.CurrentRecord(CInt(eArcRadiatTi.Ambienti))))
+        Assert.Equal("Sottotetto", EcArch.modArchivi.CurrentRecord(CInt(eArcRadiatTi.AltroAmbiente)))
+    End Sub
+
 End Class
