@@ -324,8 +324,8 @@ Friend Class clsTabElementiFinestre
                     vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcFinestreTi.dblAltezza)), TabHelper).Position).Value = frmEspos.Altezza
                     UpdateDato(objCurrentRow, "@" & eArcFinestreTi.enuCodiceTi & "@=" & modUtility.checkString(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
                 End If
-            ' After the frame editor, the glass-area cell is recomputed with Ag from the record, and
-            ' the record saves what the cell shows.
+            ' After the frame editor, the glass-area cell is recomputed with Ag from the record; the
+            ' record saves what the cell shows, and the row then shows the whole saved record.
             Case eArcFinestreTi.dblAreaVetro
                 '******richiama il comando di istanza della finestra
                 '**** apre la maschera di editing per l'esposione
@@ -337,9 +337,11 @@ Friend Class clsTabElementiFinestre
                     vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcFinestreTi.dblAreaVetro)), TabHelper).Position).Value = Ag(objCurrentRow)
                     objCurrentRow(CInt(eArcFinestreTi.dblAreaVetro)) = vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcFinestreTi.dblAreaVetro)), TabHelper).Position).Value
                     UpdateDato(objCurrentRow, "@" & eArcFinestreTi.enuCodiceTi & "@=" & modUtility.checkString(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
+                    UpdateView(vobjROw, objCurrentRow)
                 End If
             ' Uw and Ug are both recomputed from the record, because the transmittance editor can
-            ' change either one, and the record saves what the cells show.
+            ' change either one; the record saves what the cells show, and the row then shows the
+            ' whole saved record.
             Case eArcFinestreTi.dblUw
                 '******richiama il comando di istanza della finestra
                 '**** apre la maschera di editing per l'esposione
@@ -353,6 +355,7 @@ Friend Class clsTabElementiFinestre
                     objCurrentRow(CInt(eArcFinestreTi.dblUw)) = vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcFinestreTi.dblUw)), TabHelper).Position).Value
                     objCurrentRow(CInt(eArcFinestreTi.dblUg)) = vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcFinestreTi.dblUg)), TabHelper).Position).Value
                     UpdateDato(objCurrentRow, "@" & eArcFinestreTi.enuCodiceTi & "@=" & modUtility.checkString(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
+                    UpdateView(vobjROw, objCurrentRow)
                 End If
 
             Case eArcFinestreTi.dblRw
