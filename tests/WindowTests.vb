@@ -186,21 +186,25 @@ Public Class WindowTests
         Assert.False(objArch.FiltraDati(eArcDB.Pompe, eArcTable.Elementi, eArcType.US, "@1@ IS NULL", ""))
     End Sub
 
-    ''' <summary>Copies a group of the library and one of its elements into the user archive.</summary>
+    ''' <summary>Copies a group of the library into the user archive as group 9, and one of its elements as element 9000 + code.</summary>
     Private Shared Sub CopiaInUtente(ByVal eArchivio As eArcDB, ByVal intPagina As Integer, ByVal intCodice As Integer)
         Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, eArcTable.Gruppi, eArcType.EC, "@0@=" & intPagina, ""))
-        Dim objGruppo As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
-        objGruppo(-1) = 1
-        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Gruppi, objGruppo))
+        Dim objRecord As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objRecord(-1) = 1
+        objRecord(0) = 9
+        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Gruppi, objRecord))
         Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, eArcTable.Elementi, eArcType.EC, "@0@=" & intCodice, ""))
-        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Elementi, DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)))
+        objRecord = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objRecord(0) = 9000 + intCodice
+        objRecord(1) = 9
+        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Elementi, objRecord))
     End Sub
 
     Private Shared Function Valore(ByVal dgv As DataGridView, ByVal intCampo As Integer) As Double
         Return CDbl(dgv.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo).Value)
     End Function
 
-    ' Window 201, 80 x 140 cm, frame given as glass area 0.72 m2 and edge 3.6 m, Uf 1.4, panes 4 + 4 mm
+    ' Window 201 (copied as 9201), 80 x 140 cm, frame given as glass area 0.72 m2 and edge 3.6 m, Uf 1.4, panes 4 + 4 mm
     ' (lambda 1.0), cavity 0.173, psi 0.06 (EN ISO 10077-1): Ug = 1 / (0.13 + 2 x 0.004 + 0.173 + 0.04)
     ' = 2.849, Uw = (0.72 x 2.849 + 0.40 x 1.4 + 3.6 x 0.06) / 1.12 = 2.52; the row shows what is saved.
     <Fact>
@@ -233,9 +237,9 @@ Public Class WindowTests
                                                        Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Finestre}, New String() {""}, New String() {""}, eArcType.US)
-        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Finestre, eArcTable.Elementi, eArcType.US, "@0@=201", ""))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Finestre, eArcTable.Elementi, eArcType.US, "@0@=9201", ""))
         Dim adblSalvati() As Double = {CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcFinestreTi.dblAreaVetro))), CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcFinestreTi.dblUw))), CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcFinestreTi.dblUg)))}
-        EcArch.modArchivi.RemoveDato(eArcDB.Finestre, eArcTable.Gruppi, 2)
+        EcArch.modArchivi.RemoveDato(eArcDB.Finestre, eArcTable.Gruppi, 9)
         Assert.Equal(0.72, adblRiga(0), 3)
         Assert.Equal(2.52, adblRiga(1), 2)
         Assert.Equal(2.849, adblRiga(2), 3)
@@ -250,7 +254,7 @@ Public Class WindowTests
         CopiaInUtente(eArcDB.Strutture, 1, 101)
         Dim astrStrati(,) As Object = {{200, 2.0}, {50, 0.04}, {10, 0.5}}
         For i As Integer = 0 To 2
-            Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Dettagli, New Hashtable From {{-1, 9100 + i}, {0, 101}, {1, i + 1}, {2, "e30" & i}, {3, "Strato " & i}, _
+            Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Dettagli, New Hashtable From {{-1, 9100 + i}, {0, 9101}, {1, i + 1}, {2, "e30" & i}, {3, "Strato " & i}, _
                                                                                                                 {4, astrStrati(i, 0)}, {5, astrStrati(i, 1)}, {15, "P02"}, {16, 3}}))
         Next
         Dim adblDialogo(1) As Double, adblRiga(1) As Double
@@ -258,7 +262,10 @@ Public Class WindowTests
                                                        Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
                                                        Dialogs.WhenShown(Of EcArch.frmStratigrafia)(Sub(d)
                                                                                                         Dim grd As DataGridView = DirectCast(d.Controls.Find("grdStrati", True).First(), DataGridView)
-                                                                                                        grd.Rows(1).Cells("colSpessore").Value = 100.0F
+                                                                                                        grd.CurrentCell = grd.Rows(1).Cells("colSpessore")
+                                                                                                        grd.BeginEdit(True)
+                                                                                                        grd.EditingControl.Text = "100"
+                                                                                                        grd.EndEdit()
                                                                                                         adblDialogo = {d.Trasmittanza, d.Spessore}
                                                                                                         Dialogs.Click(d, "OK_Button")
                                                                                                     End Sub)
@@ -267,9 +274,9 @@ Public Class WindowTests
                                                        Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Strutture}, New String() {""}, New String() {""}, eArcType.US)
-        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Elementi, eArcType.US, "@0@=101", ""))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Elementi, eArcType.US, "@0@=9101", ""))
         Dim adblSalvati() As Double = {CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.UPotenza))), CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.Spessore)))}
-        EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Gruppi, 1)
+        EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Gruppi, 9)
         For Each adblValori As Double() In {adblDialogo, adblRiga, adblSalvati}
             Assert.Equal(0.358, adblValori(0), 3)
             Assert.Equal(310.0, adblValori(1), 1)
