@@ -114,9 +114,6 @@ Namespace Valvano.ECGrid
         Private mpnlAnchor As Panel
         ''' <summary>True while a cell is given a value equal to the one it holds (no CellValueChanged then).</summary>
         Friend SameValue As Boolean
-        ''' <summary>True once the user has changed the text of the cell being edited (Mono keeps no dirty state).</summary>
-        Friend TestoModificato As Boolean
-        Private mblnRinfresco As Boolean
 
         Public Property IniName As String = String.Empty
         Public Property IniSection As String = String.Empty
@@ -266,16 +263,6 @@ Namespace Valvano.ECGrid
 
         Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
             If SameValue Then Return
-            ' A value given from code to the cell being edited, whose text the user has not
-            ' changed, shows in the editing control.
-            If Not TestoModificato AndAlso Me.IsCurrentCellInEditMode AndAlso Me.CurrentCell.ColumnIndex = e.ColumnIndex AndAlso Me.CurrentCell.RowIndex = e.RowIndex Then
-                mblnRinfresco = True
-                Try
-                    Me.RefreshEdit()
-                Finally
-                    mblnRinfresco = False
-                End Try
-            End If
             MyBase.OnCellValueChanged(e)
         End Sub
 
@@ -291,19 +278,12 @@ Namespace Valvano.ECGrid
         Protected Overrides Sub OnEditingControlShowing(ByVal e As DataGridViewEditingControlShowingEventArgs)
             MyBase.OnEditingControlShowing(e)
             Dim cell As UecTextDataGridViewCell = TryCast(Me.CurrentCell, UecTextDataGridViewCell)
-            TestoModificato = False
-            RemoveHandler e.Control.TextChanged, AddressOf EditingControl_Modificato
-            AddHandler e.Control.TextChanged, AddressOf EditingControl_Modificato
             RemoveHandler e.Control.TextChanged, AddressOf EditingControl_TextChanged
             If cell IsNot Nothing AndAlso cell.RaiseValueChangedOnTextChanged Then AddHandler e.Control.TextChanged, AddressOf EditingControl_TextChanged
         End Sub
 
-        Private Sub EditingControl_Modificato(ByVal sender As Object, ByVal e As EventArgs)
-            If Not mblnRinfresco Then TestoModificato = True
-        End Sub
-
         Private Sub EditingControl_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-            If Me.IsCurrentCellInEditMode AndAlso Not mblnRinfresco Then Me.CommitEdit(DataGridViewDataErrorContexts.Commit)
+            If Me.IsCurrentCellInEditMode Then Me.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Sub
 #End Region
 
@@ -658,14 +638,8 @@ Namespace Valvano.ECGrid
             Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
         End Function
 
-        ''' <summary>
-        ''' Typed text: numbers for numeric kinds (kept within MinValue..MaxValue when MaxValue is above
-        ''' MinValue). An edit whose text the user did not change gives the value held, as on Windows,
-        ''' where only a changed cell is committed (Mono commits every edit that ends).
-        ''' </summary>
+        ''' <summary>Typed text: numbers for numeric kinds (kept within MinValue..MaxValue when MaxValue is above MinValue).</summary>
         Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As TypeConverter, ByVal valueTypeConverter As TypeConverter) As Object
-            Dim objGrid As UecDataGridView = TryCast(Me.DataGridView, UecDataGridView)
-            If objGrid IsNot Nothing AndAlso Me.IsInEditMode AndAlso Not objGrid.TestoModificato Then Return Me.Value
             Me.DisplayValue = Nothing
             Dim str As String = TryCast(formattedValue, String)
             If IsNumericKind() AndAlso str IsNot Nothing Then
