@@ -94,7 +94,12 @@ Namespace EC2_Utility
             rtb.Dock = DockStyle.Fill
             rtb.ReadOnly = True
             frm.Controls.Add(rtb)
-            rtb.LoadFile(strFile, RichTextBoxStreamType.RichText)
+            Try
+                rtb.LoadFile(strFile, RichTextBoxStreamType.RichText)
+            Catch ex As IOException
+                ' Mono's RichTextBox fails on a document with more than one picture: the viewer then shows it without them.
+                rtb.Rtf = Regex.Replace(File.ReadAllText(strFile, Encoding.GetEncoding(1252)), "\{\\pict[^}]*\}", "")
+            End Try
             If vfrmOwner IsNot Nothing Then frm.Show(vfrmOwner) Else frm.Show()
         End Sub
 
