@@ -18,15 +18,18 @@ Public Module Dialogs
         AddHandler Application.Idle, handler
     End Sub
 
-    ''' <summary>Once the open-file dialog shows, types the path as its file name and presses Open.</summary>
+    ''' <summary>Once the open-file dialog shows, goes to the file's folder, then types the path as its file name and presses Open.</summary>
     Public Sub ScegliFile(ByVal strFile As String)
         Dim handler As EventHandler = Nothing
         handler = Sub(sender, e)
                       Dim objForm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
                       If objForm IsNot Nothing Then
                           RemoveHandler Application.Idle, handler
-                          objForm.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = strFile
-                          DirectCast(objForm.AcceptButton, Button).PerformClick()
+                          ' The folder first: Mono's dialog opens in the last folder it used, which may be gone.
+                          For Each strTesto As String In {IO.Path.GetDirectoryName(strFile), strFile}
+                              objForm.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = strTesto
+                              DirectCast(objForm.AcceptButton, Button).PerformClick()
+                          Next
                       End If
                   End Sub
         AddHandler Application.Idle, handler
