@@ -75,7 +75,7 @@ Public Module Dialogs
 
     ''' <summary>Clicks the button of the grid cell that shows the field, as a user does.</summary>
     Public Sub Comando(ByVal dgv As DataGridView, ByVal intRiga As Integer, ByVal intCampo As Integer)
-        Dim objCella As DataGridViewCell = dgv.Rows(intRiga).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo)
+        Dim objCella As DataGridViewCell = Cella(dgv, intRiga, intCampo)
         dgv.FirstDisplayedScrollingColumnIndex = objCella.ColumnIndex
         ' The press makes the cell the current one (editing it, in a grid that edits on enter).
         dgv.CurrentCell = objCella
@@ -104,5 +104,23 @@ Public Module Dialogs
         For Each intMsg As Integer In {&H100, &H101}
             objPost.Invoke(Nothing, {ctl.Handle, [Enum].ToObject(asm.GetType("System.Windows.Forms.Msg"), intMsg), New IntPtr(eTasto), IntPtr.Zero})
         Next
+    End Sub
+    ''' <summary>The cell of the archive grid's row that shows the field.</summary>
+    Public Function Cella(ByVal dgv As DataGridView, ByVal intRiga As Integer, ByVal intCampo As Integer) As DataGridViewCell
+        Return dgv.Rows(intRiga).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo)
+    End Function
+
+    ''' <summary>Copies a group of the library into the user archive as group intGruppo, and one of its elements as element intGruppo x 1000 + code.</summary>
+    Public Sub CopiaInUtente(ByVal eArchivio As Valvano.EcDitte.eArcDB, ByVal intPagina As Integer, ByVal intCodice As Integer, Optional ByVal intGruppo As Integer = 9)
+        Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, Valvano.EcDitte.eArcTable.Gruppi, Valvano.EcDitte.eArcType.EC, "@0@=" & intPagina, ""))
+        Dim objRecord As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objRecord(-1) = 1
+        objRecord(0) = intGruppo
+        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, Valvano.EcDitte.eArcTable.Gruppi, objRecord))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, Valvano.EcDitte.eArcTable.Elementi, Valvano.EcDitte.eArcType.EC, "@0@=" & intCodice, ""))
+        objRecord = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objRecord(0) = intGruppo * 1000 + intCodice
+        objRecord(1) = intGruppo
+        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, Valvano.EcDitte.eArcTable.Elementi, objRecord))
     End Sub
 End Module

@@ -216,16 +216,7 @@ Public Class PickerTests
     <Fact>
     Public Sub Stratigrafia_SavesTheKnownDataOfTheDialog()
         Assert.NotNull(TestData.RunFolder)
-        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Gruppi, eArcType.EC, "", ""))
-        Dim objGruppo As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
-        objGruppo(-1) = 1
-        objGruppo(0) = 8
-        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Gruppi, objGruppo))
-        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Elementi, eArcType.EC, "", ""))
-        Dim objElemento As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
-        objElemento(0) = 801
-        objElemento(1) = 8
-        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Elementi, objElemento))
+        Dialogs.CopiaInUtente(eArcDB.Strutture, 1, 101, 8)
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dialogs.WhenShown(Of EcArch.frmStratigrafia)(Sub(d)
                                                                                                         d.rdbDati.Checked = True
@@ -236,15 +227,15 @@ Public Class PickerTests
                                                        Dialogs.ScegliRiga(f, "dgvGruppi", "8")
                                                        Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
                                                        Dialogs.Comando(dgv, 0, eArcStrutTi.Spessore)
-                                                       dgv.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = eArcStrutTi.Descrizione).Value = "Parete a dati noti"
+                                                       Dialogs.Cella(dgv, 0, eArcStrutTi.Descrizione).Value = "Parete a dati noti"
                                                        Dialogs.Premi(f.cmdExit)
                                                    End Sub)
         CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Strutture}, New String() {""}, New String() {""}, eArcType.US)
-        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Elementi, eArcType.US, "@0@=801", ""))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Strutture, eArcTable.Elementi, eArcType.US, "@0@=8101", ""))
         Assert.Equal(300.0, CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.Spessore))))
         Assert.Equal(0.5, CDbl(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.UPotenza))))
         Assert.Equal(0, CInt(EcArch.modArchivi.CurrentRecord(CInt(eArcStrutTi.ConStratigrafia))))
-        EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Elementi, 801)
+        EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Elementi, 8101)
         EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Gruppi, 8)
     End Sub
 

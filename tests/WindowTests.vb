@@ -208,22 +208,8 @@ Public Class WindowTests
         EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Gruppi, 9)
     End Sub
 
-    ''' <summary>Copies a group of the library into the user archive as group 9, and one of its elements as element 9000 + code.</summary>
-    Private Shared Sub CopiaInUtente(ByVal eArchivio As eArcDB, ByVal intPagina As Integer, ByVal intCodice As Integer)
-        Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, eArcTable.Gruppi, eArcType.EC, "@0@=" & intPagina, ""))
-        Dim objRecord As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
-        objRecord(-1) = 1
-        objRecord(0) = 9
-        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Gruppi, objRecord))
-        Assert.True(EcArch.modArchivi.FiltraDati(eArchivio, eArcTable.Elementi, eArcType.EC, "@0@=" & intCodice, ""))
-        objRecord = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
-        objRecord(0) = 9000 + intCodice
-        objRecord(1) = 9
-        Assert.True(EcArch.modArchivi.InsertDato(eArchivio, eArcTable.Elementi, objRecord))
-    End Sub
-
     Private Shared Function Valore(ByVal dgv As DataGridView, ByVal intCampo As Integer) As Double
-        Return CDbl(dgv.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Tag IsNot Nothing AndAlso CInt(CallByName(c.Tag, "Campo", CallType.Get)) = intCampo).Value)
+        Return CDbl(Dialogs.Cella(dgv, 0, intCampo).Value)
     End Function
 
     ' Window 201 (copied as 9201), 80 x 140 cm, frame given as glass area 0.72 m2 and edge 3.6 m, Uf 1.4, panes 4 + 4 mm
@@ -232,7 +218,7 @@ Public Class WindowTests
     <Fact>
     Public Sub Finestra_ShowsAndSavesTheGlassAreaAndUwOfItsTools()
         Assert.NotNull(TestData.RunFolder)
-        CopiaInUtente(eArcDB.Finestre, 2, 201)
+        Dialogs.CopiaInUtente(eArcDB.Finestre, 2, 201)
         Dim adblRiga(2) As Double
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
@@ -273,7 +259,7 @@ Public Class WindowTests
     <Fact>
     Public Sub Stratigrafia_RecomputesUWhenALayerChanges()
         Assert.NotNull(TestData.RunFolder)
-        CopiaInUtente(eArcDB.Strutture, 1, 101)
+        Dialogs.CopiaInUtente(eArcDB.Strutture, 1, 101)
         Dim astrStrati(,) As Object = {{200, 2.0}, {50, 0.04}, {10, 0.5}}
         For i As Integer = 0 To 2
             Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Dettagli, New Hashtable From {{-1, 9100 + i}, {0, 9101}, {1, i + 1}, {2, "e30" & i}, {3, "Strato " & i}, _
