@@ -22,8 +22,9 @@ Public Class PickerTests
         Assert.Equal(102, intPompa)
     End Sub
 
-    ' 3000 kg/h at 5000 daPa: only the TV 32-80's speed 3 serves it, 8000 - 0.000222 * 3000^2 = 6002 daPa; the
-    ' AE 25-40 (electronic) and TV 25-50 have no curve to 3000 kg/h, the AE 25-60 gives 3187.5, the TV 32-70 3886.
+    ' 3000 kg/h at 5000 daPa: of the three-speed pumps only the TV 32-80's speed 3 serves it, 8000 - 0.000222 *
+    ' 3000^2 = 6002 daPa (TV 25-50 has no curve to 3000 kg/h, TV 32-70 gives 3886); the electronic AE 25-40 and
+    ' AE 25-60 are taken to deliver the head asked.
     <Fact>
     Public Sub ScegliPompa_ListsOnlyThePumpsThatServeTheDuty()
         Assert.NotNull(TestData.RunFolder)
@@ -33,7 +34,7 @@ Public Class PickerTests
                                                             Dialogs.Click(f, "cmdAnnulla")
                                                         End Sub)
         Call New EcArch.clsEcArch().ScegliPompa(0, eArcType.EC, 3000, 5000, 0)
-        Assert.Equal({"TV 32-80 3 - 6002.00"}, lstPompe)
+        Assert.Equal({"AE 25-40 Elettronica - 5000.00", "AE 25-60 Elettronica - 5000.00", "TV 32-80 3 - 6002.00"}, lstPompe)
     End Sub
 
     <Fact>

@@ -127,6 +127,15 @@ Partial Public Module modArchivi
 
             If GetDpPompa = 0 Then  'NO errore
 
+                ' An electronic pump is taken to deliver exactly DpRichiesto, so no curve is read
+                ' and DescrCurva gets a fixed label.
+                If bGruppoElettronica Then
+
+                    'in caso di pompa elettronica il Dp della pompa è quello richiesto
+                    DpPompa = DpRichiesto
+                    DescrCurva = "Elettronica"
+
+                Else
                     'cerco il numero di curve associate al modello di pompa indicato
                     Dim lngNumCurve As Integer
 
@@ -349,18 +358,13 @@ Partial Public Module modArchivi
 
                                 End If
 
-                                ' An electronic pump regulates itself to DpRichiesto where one of its curves reaches it.
-                                'in caso di pompa elettronica il Dp della pompa è quello richiesto
-                                If bGruppoElettronica AndAlso DpPompa >= DpRichiesto Then
-                                    DpPompa = DpRichiesto
-                                    DescrCurva = "Elettronica"
-                                End If
-
                             End If
 
                         End If
 
                     End If
+
+                End If
             End If
 
         End If
