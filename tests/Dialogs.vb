@@ -58,9 +58,11 @@ Public Module Dialogs
     ''' <summary>Runs the action; each message box shown meanwhile is read and answered with its first button. Returns their texts.</summary>
     Public Function MessaggiDurante(ByVal vAction As Action) As List(Of String)
         Dim lstTesti As New List(Of String)
+        Dim lstForm As New List(Of Form)
         Dim handler As EventHandler = Sub(sender, e)
                                           For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
                                               lstTesti.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
+                                              lstForm.Add(frm)
                                               frm.Controls.OfType(Of Button)().First().PerformClick()
                                           Next
                                       End Sub
@@ -69,6 +71,8 @@ Public Module Dialogs
             vAction()
         Finally
             RemoveHandler Application.Idle, handler
+            ' Mono leaves an answered message box to the finalizer, which fails where its owner window is gone by then.
+            lstForm.ForEach(Sub(f) f.Dispose())
         End Try
         Return lstTesti
     End Function

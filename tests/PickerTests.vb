@@ -258,4 +258,28 @@ Public Class PickerTests
         Assert.Equal("Verona", EcArch.modArchivi.CurrentRecord(CInt(eArcDittaTg.Comune)))
     End Sub
 
+    ' A firm deleted in the firms' window, the question answered Yes, takes its groups with it: a firm
+    ' added later under the same code starts with none.
+    <Fact>
+    Public Sub EliminaDitta_DeletesTheFirmAndItsGroups()
+        Assert.NotNull(TestData.RunFolder)
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Ditte, eArcTable.Gruppi, New Hashtable From {{0, 50}, {1, "Ditta da eliminare"}}))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.EC, "@0@=1", ""))
+        Dim objGruppo As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objGruppo(0) = 50
+        objGruppo(-1) = 50
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Gruppi, objGruppo))
+        Dim lstMessaggi As List(Of String) = Nothing
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "50")
+                                                       lstMessaggi = Dialogs.MessaggiDurante(Sub() Dialogs.Premi(f.btnEliminaElemento))
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Ditte}, New String() {""}, New String() {""}, eArcType.US)
+        Assert.Contains("Radiatori", lstMessaggi.Single())
+        Assert.False(EcArch.modArchivi.FiltraDati(eArcDB.Ditte, eArcTable.Gruppi, eArcType.US, "@0@=50", ""))
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Ditte, eArcTable.Gruppi, New Hashtable From {{0, 50}, {1, "Ditta nuova"}}))
+        Assert.False(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.US, "@0@=50", ""))
+    End Sub
+
 End Class
