@@ -40,6 +40,9 @@ Namespace Example
             For Each strRichiesta As String In objServer.Richieste
                 Console.WriteLine("media server: " & strRichiesta)
             Next
+            ' Mono finalizes the library's closed windows on exit, which can end in a GDI+ crash
+            ' report after all is printed; ending the process here leaves them to the system.
+            Environment.Exit(0)
             Return 0
         End Function
 

@@ -164,6 +164,7 @@ Public Class CalcTests
         For Each objStrato As Strato In modStratigrafia.creaListaStrati(101, eArcType.EC)
             If objStrato.NumStrato = 2 OrElse objStrato.NumStrato = 3 Then lstStrati.Add(objStrato)
         Next
+        Assert.True(modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Gruppi, New Hashtable From {{0, 1}, {-1, 1}, {2, "Pareti utente"}, {3, 1}}))
         Dim hstStruttura As New Hashtable From {{1, 1}, {2, "Parete a due strati"}}
         Assert.True(modStratigrafia.SaveStrutturaSuArchivi(1, hstStruttura, CalcoliStratigrafia.eTipoElem.Parete, 400, lstStrati))
         Dim dblU, dblUSoff, dblUPav As Double

@@ -258,10 +258,11 @@ Public Class PickerTests
         Assert.Equal("Verona", EcArch.modArchivi.CurrentRecord(CInt(eArcDittaTg.Comune)))
     End Sub
 
-    ' A firm deleted in the firms' window, the question answered Yes, takes its groups with it: a firm
-    ' added later under the same code starts with none.
+    ' A firm deleted in the firms' window, the question answered Yes, takes its groups and their
+    ' elements with it (the archive's integrity rules): a firm added later under the same code
+    ' starts with none, and a group made for it under the same page, with no elements.
     <Fact>
-    Public Sub EliminaDitta_DeletesTheFirmAndItsGroups()
+    Public Sub EliminaDitta_DeletesTheFirmItsGroupsAndTheirElements()
         Assert.NotNull(TestData.RunFolder)
         Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Ditte, eArcTable.Gruppi, New Hashtable From {{0, 50}, {1, "Ditta da eliminare"}}))
         Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.EC, "@0@=1", ""))
@@ -269,6 +270,11 @@ Public Class PickerTests
         objGruppo(0) = 50
         objGruppo(-1) = 50
         Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Gruppi, objGruppo))
+        Assert.True(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.EC, "@0@=101", ""))
+        Dim objElemento As Hashtable = DirectCast(EcArch.modArchivi.CurrentRecord.Clone(), Hashtable)
+        objElemento(0) = 5001
+        objElemento(CInt(eArcRadiatTi.Pagina)) = 50
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, objElemento))
         Dim lstMessaggi As List(Of String) = Nothing
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dialogs.ScegliRiga(f, "dgvGruppi", "50")
@@ -280,6 +286,9 @@ Public Class PickerTests
         Assert.False(EcArch.modArchivi.FiltraDati(eArcDB.Ditte, eArcTable.Gruppi, eArcType.US, "@0@=50", ""))
         Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Ditte, eArcTable.Gruppi, New Hashtable From {{0, 50}, {1, "Ditta nuova"}}))
         Assert.False(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Gruppi, eArcType.US, "@0@=50", ""))
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Gruppi, objGruppo))
+        Assert.False(EcArch.modArchivi.FiltraDati(eArcDB.Radiatori, eArcTable.Elementi, eArcType.US, "@" & eArcRadiatTi.Pagina & "@=50", ""))
+        EcArch.modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Gruppi, 50)
     End Sub
 
 End Class

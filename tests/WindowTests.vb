@@ -186,14 +186,14 @@ Public Class WindowTests
         Assert.False(objArch.FiltraDati(eArcDB.Pompe, eArcTable.Elementi, eArcType.US, "@1@ IS NULL", ""))
     End Sub
 
-    ' A new structure can get the key of a deleted one, whose layers and sound bands stay behind:
-    ' the new record starts without them (group 9: its first key is 901).
+    ' A new structure can get the key of a deleted one, whose layers stay behind (its sound bands go
+    ' with it, by the archive's integrity rules): the new record starts without them (group 9: its
+    ' first key is 901).
     <Fact>
     Public Sub Gestione_NewStructureDoesNotTakeOverTheLayersLeftUnderItsKey()
         Assert.NotNull(TestData.RunFolder)
         Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Gruppi, New Hashtable From {{0, 9}, {-1, 1}, {2, "Pareti prova"}, {3, 1}}))
         Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Dettagli, New Hashtable From {{0, 901}, {1, 1}, {3, "Strato rimasto"}}))
-        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Strutture, eArcTable.Archivio, New Hashtable From {{0, 1}, {1, 901}, {2, 1}}))
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dialogs.WhenShown(Of EcArch.frmDettagliElemento)(Sub(d) Dialogs.Click(d, "cmdAnnulla"))
                                                        Dialogs.ScegliRiga(f, "dgvGruppi", "9")
@@ -204,7 +204,6 @@ Public Class WindowTests
         objArch.Gestione(0, New Integer() {eArcDB.Strutture}, New String() {""}, New String() {""}, eArcType.US)
 
         Assert.False(objArch.FiltraDati(eArcDB.Strutture, eArcTable.Dettagli, eArcType.US, "@0@ = 901", ""))
-        Assert.False(objArch.FiltraDati(eArcDB.Strutture, eArcTable.Archivio, eArcType.US, "@1@ = 901", ""))
         EcArch.modArchivi.RemoveDato(eArcDB.Strutture, eArcTable.Gruppi, 9)
     End Sub
 

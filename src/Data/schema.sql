@@ -1,5 +1,8 @@
 -- Tables of the EC library and the US user archive (ECLibrary.sdf, SQLite here), version 2.26.
 -- Columns and types as the createHelper maps of src/EcArch/clsTab*.vb and src/IxveRex/clsTab*.vb treat them.
+-- Integrity rules as AggiornaDB_* in src/EcArch/modDBManagement.vb write them (ON UPDATE/DELETE CASCADE): a group's
+-- IDMarca to its firm, an element's Pagina to its group, and a detail's Pagina to the row that its table class
+-- keys it to (the element; a pump curve for PUNTI603 and COEFFICIENTI604, a panel's piping row for ROTOLI2103).
 CREATE TABLE [Versione] ([Versione] nvarchar(20) COLLATE NOCASE, [Tipo DB] nvarchar(255) COLLATE NOCASE);
 CREATE TABLE [DITTE0] (
   [CAP] nvarchar(255) COLLATE NOCASE,
@@ -28,7 +31,8 @@ CREATE TABLE [PAGINE100] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI101] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -55,7 +59,8 @@ CREATE TABLE [DATI101] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE100]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE200] (
   [Pagina] integer,
@@ -72,7 +77,8 @@ CREATE TABLE [PAGINE200] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI201] (
   [Accessori] nvarchar(255) COLLATE NOCASE,
@@ -96,7 +102,8 @@ CREATE TABLE [DATI201] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE200]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE300] (
   [Pagina] integer,
@@ -125,7 +132,8 @@ CREATE TABLE [PAGINE300] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI301] (
   [Accessori] nvarchar(255) COLLATE NOCASE,
@@ -178,7 +186,8 @@ CREATE TABLE [DATI301] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE300]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE400] (
   [Pagina] integer,
@@ -212,7 +221,8 @@ CREATE TABLE [PAGINE400] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI401] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -241,7 +251,8 @@ CREATE TABLE [DATI401] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE400]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE500] (
   [Pagina] integer,
@@ -250,7 +261,8 @@ CREATE TABLE [PAGINE500] (
   [PathFileIMG] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI501] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -271,13 +283,15 @@ CREATE TABLE [DATI501] (
   [Costo] nvarchar(255) COLLATE NOCASE,
   [Modello] nvarchar(255) COLLATE NOCASE,
   [Serie] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE500]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [SPESSORI502] (
   [Codice] integer,
   [Pagina] integer,
   [Spessore] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI501]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE600] (
   [Pagina] integer,
@@ -293,7 +307,8 @@ CREATE TABLE [PAGINE600] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI601] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -319,7 +334,8 @@ CREATE TABLE [DATI601] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE600]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [CURVE602] (
   [Codice] integer,
@@ -329,7 +345,8 @@ CREATE TABLE [CURVE602] (
   [LimitiW2] float,
   [Punti] int,
   [Velocita] real,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI601]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PUNTI603] (
   [Codice] integer,
@@ -337,13 +354,15 @@ CREATE TABLE [PUNTI603] (
   [NumPunto] int,
   [dP] float,
   [W] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [CURVE602]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [COEFFICIENTI604] (
   [Codice] int,
   [Pagina] integer,
   [Valore] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [CURVE602]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE700] (
   [Pagina] integer,
@@ -357,7 +376,8 @@ CREATE TABLE [PAGINE700] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI701] (
   [Altezza] float,
@@ -387,7 +407,8 @@ CREATE TABLE [DATI701] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE700]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE800] (
   [Apparecchio] nvarchar(255) COLLATE NOCASE,
@@ -398,7 +419,8 @@ CREATE TABLE [PAGINE800] (
   [Serie] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI801] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -427,7 +449,8 @@ CREATE TABLE [DATI801] (
   [Costo] nvarchar(255) COLLATE NOCASE,
   [DpKv] float,
   [PortKv] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE800]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE900] (
   [Apparecchio] nvarchar(255) COLLATE NOCASE,
@@ -442,7 +465,8 @@ CREATE TABLE [PAGINE900] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI901] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -477,7 +501,8 @@ CREATE TABLE [DATI901] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE900]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1000] (
   [Apparecchio] nvarchar(255) COLLATE NOCASE,
@@ -488,7 +513,8 @@ CREATE TABLE [PAGINE1000] (
   [Serie] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1001] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -521,7 +547,8 @@ CREATE TABLE [DATI1001] (
   [PortKvFreddo] float,
   [DpKvPost] float,
   [PortKvPost] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1000]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1100] (
   [Pagina] integer,
@@ -533,7 +560,8 @@ CREATE TABLE [PAGINE1100] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1101] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -561,7 +589,8 @@ CREATE TABLE [DATI1101] (
   [Schema03] nvarchar(255) COLLATE NOCASE,
   [DiamIntAttacco] real,
   [PressionePrecarica] real,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1100]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1200] (
   [Pagina] integer,
@@ -573,7 +602,8 @@ CREATE TABLE [PAGINE1200] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1201] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -606,7 +636,8 @@ CREATE TABLE [DATI1201] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1200]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1300] (
   [Pagina] integer,
@@ -618,7 +649,8 @@ CREATE TABLE [PAGINE1300] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1301] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -650,7 +682,8 @@ CREATE TABLE [DATI1301] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1300]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1400] (
   [Anche_freddo] bit DEFAULT 0,
@@ -665,7 +698,8 @@ CREATE TABLE [PAGINE1400] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1401] (
   [Altezza] float,
@@ -707,7 +741,8 @@ CREATE TABLE [DATI1401] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1400]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1500] (
   [Categoria] nvarchar(255) COLLATE NOCASE,
@@ -721,7 +756,8 @@ CREATE TABLE [PAGINE1500] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1501] (
   [Certificazione] nvarchar(255) COLLATE NOCASE,
@@ -757,7 +793,8 @@ CREATE TABLE [DATI1501] (
   [GasDiProva] int DEFAULT 27,
   [DpKv] float,
   [PortKv] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1500]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [GIRI1502] (
   [Codice] integer,
@@ -766,7 +803,8 @@ CREATE TABLE [GIRI1502] (
   [DpK] float,
   [PortK] float,
   [Posizione] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI1501]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE1600] (
   [Tipo] nvarchar(255) COLLATE NOCASE,
@@ -777,7 +815,8 @@ CREATE TABLE [PAGINE1600] (
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
   [CalcPerdite] bit DEFAULT 0,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1601] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -801,7 +840,8 @@ CREATE TABLE [DATI1601] (
   [DpK] float,
   [PortK] float,
   [Misura] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1600]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DETTAGLI1602] (
   [Codice] integer,
@@ -831,7 +871,8 @@ CREATE TABLE [PAGINE1700] (
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Norme] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1701] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -857,7 +898,8 @@ CREATE TABLE [DATI1701] (
   [Costo] nvarchar(255) COLLATE NOCASE,
   [Modello] nvarchar(255) COLLATE NOCASE,
   [Serie] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1700]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [UTILIZZI1702] (
   [Codice] integer,
@@ -874,7 +916,8 @@ CREATE TABLE [PAGINE1900] (
   [IDTipologia] int,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI1901] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -893,7 +936,8 @@ CREATE TABLE [DATI1901] (
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Costo] nvarchar(255) COLLATE NOCASE,
   [Serie] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE1900]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2000] (
   [Pagina] integer,
@@ -907,7 +951,8 @@ CREATE TABLE [PAGINE2000] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2001] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -935,7 +980,8 @@ CREATE TABLE [DATI2001] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2000]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2100] (
   [Pagina] integer,
@@ -945,7 +991,8 @@ CREATE TABLE [PAGINE2100] (
   [Serie] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2101] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -971,19 +1018,22 @@ CREATE TABLE [DATI2101] (
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Costo] nvarchar(255) COLLATE NOCASE,
   [Serie] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2100]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [TUBAZIONI2102] (
   [Pagina] integer,
   [Codice] integer,
   [IDArchTubi] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI2101]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [ROTOLI2103] (
   [Codice] int,
   [Lunghezza] float,
   [Pagina] int,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [TUBAZIONI2102]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2200] (
   [Pagina] integer,
@@ -996,7 +1046,8 @@ CREATE TABLE [PAGINE2200] (
   [TipoDis] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2201] (
   [CapacitaTerm] real,
@@ -1026,7 +1077,8 @@ CREATE TABLE [DATI2201] (
   [Modello] nvarchar(255) COLLATE NOCASE,
   [Serie] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2200]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [IMMAGINI2203] (
   [Classe] nvarchar(255) COLLATE NOCASE,
@@ -1052,7 +1104,8 @@ CREATE TABLE [PAGINE2300] (
   [Sottocategoria] tinyint,
   [Tipo] int,
   [Scheda] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2301] (
   [C] real,
@@ -1086,7 +1139,8 @@ CREATE TABLE [DATI2301] (
   [Applicazione] int,
   [EditPotFonoIsol] bit DEFAULT 0,
   [EditIsolCalpestio] bit DEFAULT 0,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2300]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DETTAGLI2302] (
   [CapacitaTerm] real,
@@ -1137,7 +1191,8 @@ CREATE TABLE [FREQUENZE2303] (
   [Codice] integer,
   [Pagina] integer,
   [TipoCalcolo] int,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI2301]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2400] (
   [Pagina] integer,
@@ -1152,7 +1207,8 @@ CREATE TABLE [PAGINE2400] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2401] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -1178,7 +1234,8 @@ CREATE TABLE [DATI2401] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2400]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2500] (
   [Pagina] integer,
@@ -1193,7 +1250,8 @@ CREATE TABLE [PAGINE2500] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2501] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -1224,7 +1282,8 @@ CREATE TABLE [DATI2501] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2500]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2600] (
   [Pagina] integer,
@@ -1235,7 +1294,8 @@ CREATE TABLE [PAGINE2600] (
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
   [Tipologia] int,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2601] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -1263,7 +1323,8 @@ CREATE TABLE [DATI2601] (
   [Descrizione] nvarchar(255) COLLATE NOCASE,
   [Serie] nvarchar(255) COLLATE NOCASE,
   [TempIntervento] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2600]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2700] (
   [Pagina] integer,
@@ -1274,7 +1335,8 @@ CREATE TABLE [PAGINE2700] (
   [Tipo] int,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2701] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
@@ -1307,7 +1369,8 @@ CREATE TABLE [DATI2701] (
   [KvMan] real,
   [KLancia] real,
   [DNLancia] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2700]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2800] (
   [IDMarca] integer,
@@ -1321,7 +1384,8 @@ CREATE TABLE [PAGINE2800] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI2801] (
   [Codice] integer,
@@ -1345,7 +1409,8 @@ CREATE TABLE [DATI2801] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2800]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE2900] (
   [Pagina] integer,
@@ -1405,7 +1470,8 @@ CREATE TABLE [DATI2901] (
   [DataNascita] datetime,
   [AcusticaRegione] nvarchar(255) COLLATE NOCASE,
   [AcusticaIscrizione] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE2900]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE3000] (
   [IDMarca] integer,
@@ -1416,7 +1482,8 @@ CREATE TABLE [PAGINE3000] (
   [PathFileIMG] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI3001] (
   [Codice] integer,
@@ -1437,7 +1504,8 @@ CREATE TABLE [DATI3001] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Costo] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE3000]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE3100] (
   [IDMarca] integer,
@@ -1458,7 +1526,8 @@ CREATE TABLE [PAGINE3100] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI3101] (
   [Codice] integer,
@@ -1559,7 +1628,8 @@ CREATE TABLE [DATI3101] (
   [Schema01] nvarchar(255) COLLATE NOCASE,
   [Schema02] nvarchar(255) COLLATE NOCASE,
   [Schema03] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE3100]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [CONDRIF3102] (
   [Codice] integer,
@@ -1568,7 +1638,8 @@ CREATE TABLE [CONDRIF3102] (
   [COP_GUE] float,
   [TempSorgFredda] float,
   [TempSorgCalda] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI3101]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE3200] (
   [IDMarca] integer,
@@ -1578,7 +1649,8 @@ CREATE TABLE [PAGINE3200] (
   [PathFileIMG] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI3201] (
   [Codice] integer,
@@ -1659,7 +1731,8 @@ CREATE TABLE [DATI3201] (
   [UgNota] bit DEFAULT 0,
   [UwNota] bit DEFAULT 0,
   [HFinestra] float,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE3200]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [FREQUENZE3202] (
   [100] real,
@@ -1680,7 +1753,8 @@ CREATE TABLE [FREQUENZE3202] (
   [3150] real,
   [Codice] integer,
   [Pagina] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI3201]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE3300] (
   [IDMarca] integer,
@@ -1690,7 +1764,8 @@ CREATE TABLE [PAGINE3300] (
   [PathFileIMG] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI3301] (
   [Codice] integer,
@@ -1713,7 +1788,8 @@ CREATE TABLE [DATI3301] (
   [AltroAmbiente] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Costo] nvarchar(255) COLLATE NOCASE,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE3300]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [FREQUENZE3302] (
   [100] real,
@@ -1734,7 +1810,8 @@ CREATE TABLE [FREQUENZE3302] (
   [3150] real,
   [Codice] integer,
   [Pagina] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI3301]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [PAGINE3400] (
   [IDMarca] integer,
@@ -1745,7 +1822,8 @@ CREATE TABLE [PAGINE3400] (
   [PathFileIMG] nvarchar(255) COLLATE NOCASE,
   [Scheda] nvarchar(255) COLLATE NOCASE,
   [Impiego] integer,
-  PRIMARY KEY ([Pagina])
+  PRIMARY KEY ([Pagina]),
+  FOREIGN KEY ([IDMarca]) REFERENCES [DITTE0]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [DATI3401] (
   [Codice] integer,
@@ -1791,13 +1869,15 @@ CREATE TABLE [DATI3401] (
   [PortataAcqua] float,
   [CodIsol] integer,
   [CodMat] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [PAGINE3400]([Pagina]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [TUBAZIONI3402] (
   [Pagina] integer,
   [Codice] integer,
   [IDArchTubi] integer,
-  PRIMARY KEY ([Codice])
+  PRIMARY KEY ([Codice]),
+  FOREIGN KEY ([Pagina]) REFERENCES [DATI3401]([Codice]) ON UPDATE CASCADE ON DELETE CASCADE
 );
 CREATE TABLE [LINK_IMPIEGHI] (
   [Codice] int,

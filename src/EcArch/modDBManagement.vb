@@ -467,7 +467,6 @@ Module modDBManagement
         If blnNotSharedData Then
             ' Elimina pagina
             strError = EcSqlExecEx(robjConnection, "delete from " & NomeDitta & " where codice=" & SqlFormatField(vintID, VariantType.Empty), 1)
-            If strError.Equals(String.Empty) Then eliminaGruppiDitta(vintID, robjConnection)
         End If
 
         If Not strError.Equals(String.Empty) Then

@@ -2,7 +2,8 @@
 ' archives' .sdf files are SQLite databases here, opened through Mono.Data.Sqlite. SqlCeConnection
 ' is a DbConnection; its commands hand the SQL that src/ sends on to SQLite, translated where
 ' SQLite lacks the SQL Server Compact form (see SqlCeDialect). The password is not passed on
-' (SQLite files carry none), and a missing file is an error, as with SQL Server Compact.
+' (SQLite files carry none), a missing file is an error and foreign keys are enforced, as with
+' SQL Server Compact.
 Imports System.Data.Common
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
@@ -70,6 +71,11 @@ Namespace Global.System.Data.SqlServerCe
 
         Public Overrides Sub Open()
             Inner.Open()
+            ' SQL Server Compact always enforces the archives' integrity rules; SQLite only where
+            ' the connection turns them on.
+            Using objPragma As New SqliteCommand("PRAGMA foreign_keys = ON", Inner)
+                objPragma.ExecuteNonQuery()
+            End Using
         End Sub
 
         Public Overrides Sub Close()
