@@ -13,6 +13,8 @@ Namespace Example
     ''' </summary>
     Module Program
 
+        Private Declare Sub _exit Lib "libc" (ByVal status As Integer)
+
         Function Main(ByVal args() As String) As Integer
             Dim lstArgs As New List(Of String)(args)
             Dim blnOffline As Boolean = lstArgs.Remove("--offline")
@@ -40,9 +42,9 @@ Namespace Example
             For Each strRichiesta As String In objServer.Richieste
                 Console.WriteLine("media server: " & strRichiesta)
             Next
-            ' Mono finalizes the library's closed windows on exit, which can end in a GDI+ crash
-            ' report after all is printed; ending the process here leaves them to the system.
-            Environment.Exit(0)
+            ' Mono finalizes the library's closed windows on exit (Environment.Exit too), which can
+            ' end in a GDI+ crash report after all is printed; _exit ends the process without them.
+            _exit(0)
             Return 0
         End Function
 

@@ -49,6 +49,25 @@ Public Class JobTests
         modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9302)
     End Sub
 
+    ' The user archive's integrity rules: an element whose group is missing is refused; a pump
+    ' deleted takes its curves, and their points and coefficients, with it.
+    <Fact>
+    Public Sub IntegrityRules_RefuseAnOrphanAndDeleteAPumpsCurvesWithIt()
+        Dim strRun As String = TestData.RunFolder
+        Dim blnOrfano As Boolean = True
+        Dim lstMessaggi As List(Of String) = Dialogs.MessaggiDurante(Sub() blnOrfano = modArchivi.InsertDato(eArcDB.Radiatori, eArcTable.Elementi, New Hashtable From {{0, 9901}, {1, "Orfano"}, {17, 99}}))
+        Assert.False(blnOrfano)
+        Assert.Contains("FOREIGN KEY", Assert.Single(lstMessaggi))
+        Assert.True(modArchivi.InsertDato(eArcDB.Pompe, eArcTable.Elementi, New Hashtable From {{0, 9101}, {1, "Pompa prova"}, {CInt(eArcPompeTi.Pagina), 1}}))
+        Assert.True(modArchivi.InsertDato(eArcDB.Pompe, eArcTable.Dettagli, New Hashtable From {{0, 91}, {1, 9101}}))
+        Assert.True(modArchivi.InsertDato(eArcDB.Pompe, eArcTable.Archivio, New Hashtable From {{0, 91}, {1, 91}, {2, 1}}))
+        Assert.True(modArchivi.InsertDato(eArcDB.Pompe, eArcTable.Coefficienti, New Hashtable From {{0, 91}, {1, 91}}))
+        Assert.True(modArchivi.RemoveDato(eArcDB.Pompe, eArcTable.Elementi, 9101))
+        Assert.False(modArchivi.FiltraDati(eArcDB.Pompe, eArcTable.Dettagli, eArcType.US, "@1@=9101", ""))
+        Assert.False(modArchivi.FiltraDati(eArcDB.Pompe, eArcTable.Archivio, eArcType.US, "@1@=91", ""))
+        Assert.False(modArchivi.FiltraDati(eArcDB.Pompe, eArcTable.Coefficienti, eArcType.US, "@1@=91", ""))
+    End Sub
+
     ' MuoviDato moves only inside the result set; past either end it answers 1 and stays put.
     <Fact>
     Public Sub MuoviDato_StaysOnTheRecordPastTheEnds()
