@@ -187,7 +187,7 @@ Friend MustInherit Class clsGenericElementsTable
         ' missing, reading NomeCampo throws a NullReferenceException.
         Me.createHelper(vobjTipoFinestra)
         'Imposto la chiave di ricerca del campo select
-        mstrChiave = CType(mobjCaratterizzazione(larrFields(larrFields(0))), TabHelper).NomeCampo
+        mstrChiave = CType(mobjCaratterizzazione(larrFields(0)), TabHelper).NomeCampo
 
     End Sub
     Private Function Replace(ByVal vstrSource As String) As String Implements IGenericTable.Replace
@@ -378,7 +378,7 @@ Friend MustInherit Class clsGenericElementsTable
                 If checkString(OrdinamentoElementi(CInt(mobjArchivio))).Length < 3 Then
                     Return String.Empty
                 Else
-                    Return "order by " & Replace(checkString(OrdinamentoElementi(CInt(mobjArchivio))))
+                    Return " order by " & Replace(checkString(OrdinamentoElementi(CInt(mobjArchivio))))
                 End If
             End If
         Else
@@ -765,6 +765,7 @@ Friend MustInherit Class clsGenericElementsTable
                             TrackAsync(eTrackActions.sch, mobjArchivio, lArcid, modUtility.checkInt(vobjRow.Cells(lintListKey).Value), modUtility.checkInt(vobjRow.Cells(lintRow).Value))
                         End If
                     End If
+                    modDBManagement.chiudiDataReader(lobjReader, DataBase.DBConnection, lblnMarchioReadingResult)
                 Else
                     If lobjReader.Read Then
                         If DataBase.Valvano Then
@@ -793,6 +794,7 @@ Friend MustInherit Class clsGenericElementsTable
                 ' Stays Integer.MaxValue when no group row is given or the group field has no
                 ' column, and is passed to frmImpieghi as it is.
                 Dim lIndxGroupData As Integer = Integer.MaxValue
+                lintIndImp = infoTabella(If(vintExtData = NO_VALUE, lintArrayElm(9), vintCampo), eDatoTabella.PosizioneRiga)
                 If vobjGRuppiRow IsNot Nothing Then
                     Dim lintIndxElementData As Integer = -1
 
