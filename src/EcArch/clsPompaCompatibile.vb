@@ -162,9 +162,9 @@ Public Class clsPompaCompatibile
             dblValori_A(1, i) = dblCoeffCurve(c, 0)
             Dim x As Double
             x = dblValori_A(0, i)
-            ' All four coefficient slots of the row are summed. Slots this call did not write keep
-            ' their earlier values, which are zero after construction.
-            For j As Integer = 1 To UBound(dblCoeffCurve, 2)
+            ' Only the powers up to intPuntiCurve(c) are summed, so slots left from an earlier
+            ' call with more coefficients are not used.
+            For j As Integer = 1 To intPuntiCurve(c)
                 dblValori_A(1, i) += dblCoeffCurve(c, j) * x
                 x *= dblValori_A(0, i)
             Next
@@ -300,6 +300,7 @@ Public Class clsPompaCompatibile
                 End If
             Next
         End If
+        p.Dispose()
     End Sub
 
     Sub DisegnaPuntoFunzionamento(ByVal g As System.Drawing.Graphics, ByVal Margini As Size, ByVal Steps() As Double, ByVal ExtremesW() As Double, ByVal ExtremesDp() As Double, ByVal PuntoFunzionamento() As Double, ByVal Colore As Color)
@@ -383,6 +384,9 @@ Public Class clsPompaCompatibile
             gp.AddPolygon(PuntiGr)
             rg = New System.Drawing.Region(gp)
             g.FillRegion(br, rg)
+            rg.Dispose()
+            gp.Dispose()
+            br.Dispose()
         End If
     End Sub
 
@@ -417,13 +421,14 @@ Public Class clsPompaCompatibile
                 Intersezione(1) = dblValori(1, 0)
                 Exit Sub
             Else
-                ' Stops when the bracket width is within 0.0001 of its lower end. With limits 1
+                ' Stops when the bracket width is within 0.0001 of its lower end, or of the
+                ' starting width when the lower end is zero. With limits 1
                 ' and 3, 15 halvings leave a width of 2/32768 ≈ 6.1e-5, which is below 0.0001 ×
                 ' m(0) since m(0) ≥ 1. If 999 halvings never reach this, Intersezione keeps its
                 ' incoming values.
-                If Math.Abs(m(1) - m(0)) / m(0) <= 0.0001 Then
+                If (m(0) <> 0 AndAlso Math.Abs(m(1) - m(0)) / m(0) <= 0.0001) OrElse (m(0) = 0 AndAlso Math.Abs(m(1) - m(0)) <= 0.0001 * (dblEstremiCurve(1, 1) - dblEstremiCurve(1, 0))) Then
                     Intersezione(0) = m(0)
-                    Intersezione(1) = fx(0) + dblValori(1, 0)
+                    Intersezione(1) = fx(0) + dblCoeffCurve(0, 0)
                     Exit Sub
                 Else
                     Medio = (m(1) + m(0)) / 2
