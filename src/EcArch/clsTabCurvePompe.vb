@@ -58,6 +58,7 @@ Namespace EcArch
 
             'svuoto la collection
             Tuple.Clear()
+            RowHeaderColumn.Clear()
 
             While robjDBReader.Read()
 
