@@ -155,6 +155,8 @@ Namespace EcArch
 
             End If
 
+            objForm.Dispose()
+
 
 
             Return blnResult
