@@ -134,6 +134,7 @@ Namespace EcArch
             ' Returns True only when the dialog is confirmed and the archive is not read-only. A
             ' read-only archive can view details but never reports a selection.
             If frmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then blnSelected = True
+            frmDettagli.Dispose()
             Return blnSelected
         End Function
 
@@ -175,6 +176,7 @@ Namespace EcArch
                     UpdateView(vobjRow, htbTempTabella)
                     blnInserito = True
                 End If
+                frmDettagli.Dispose()
             End If
 
             Return blnInserito
