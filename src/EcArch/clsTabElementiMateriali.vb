@@ -112,6 +112,7 @@ Namespace EcArch
             If objDett.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRefresh = True
             End If
+            objDett.Dispose()
 
             Return blnRefresh
 
@@ -153,6 +154,7 @@ Namespace EcArch
                     UpdateView(vobjRow, dicValori)
                     inserted = True
                 End If
+                objDett.Dispose()
             End If
 
             Return inserted
@@ -207,6 +209,7 @@ Namespace EcArch
                     Exit Sub
 
             End Select
+            If objFrmCalcolo IsNot Nothing Then objFrmCalcolo.Dispose()
         End Sub
 
         ''' <summary>
