@@ -116,6 +116,7 @@ Namespace EcArch
             If frmDEttagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnModificato = True
             End If
+            frmDEttagli.Dispose()
             Return blnModificato
         End Function
 
@@ -146,6 +147,7 @@ Namespace EcArch
                     ' behind.
                     RemoveDato(checkInt(Valori.Item(CInt(eArcPompeTi.Chiave))))
                 End If
+                frmDEttagli.Dispose()
             End If
             Return blnNuovoRecord
         End Function
@@ -179,6 +181,7 @@ Namespace EcArch
                     Dim strGruppo As String = checkString(vobjGRuppiRow.Cells(CInt(objtable.infoTabella(1, eDatoTabella.PosizioneRiga))).Value)
                     objForm.SetData(checkInt(vobjROw.Cells(CType(infoTabella(eArcPompeTi.Chiave, eDatoTabella.PosizioneRiga), Integer)).Value), strCod, strGruppo, vobjGRuppiRow)
                     objForm.ShowDialog()
+                    objForm.Dispose()
                     ElementsGrid.BeginEdit(True)
                 Case eArcPompeTi.Scheda
                     StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, "")
