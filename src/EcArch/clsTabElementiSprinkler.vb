@@ -134,6 +134,7 @@ Friend Class clsTabElementiSprinkler
         If ArchivioForm.ShowDialog = DialogResult.OK And Not dataBase.ArcReadOnly Then
             ShowDetailsForm = True
         End If
+        ArchivioForm.Dispose()
 
     End Function
 
@@ -165,6 +166,7 @@ Friend Class clsTabElementiSprinkler
 
                 ShowInsertForm = True
             End If
+            frmDettagliElemento.Dispose()
         End If
 
     End Function
