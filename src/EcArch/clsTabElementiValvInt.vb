@@ -150,6 +150,7 @@ Namespace EcArch
             If frmTmp.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnDataSaved = True
             End If
+            frmTmp.Dispose()
 
             Return blnDataSaved
         End Function
@@ -179,6 +180,7 @@ Namespace EcArch
                     UpdateView(vobjRow, tblValori)
                     blnDataSaved = True
                 End If
+                frmTmp.Dispose()
             End If
 
             Return blnDataSaved
