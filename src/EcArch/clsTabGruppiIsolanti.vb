@@ -108,6 +108,7 @@ Friend Class clsTabGruppiIsolanti
         If mobjDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
             mblnInsert = True
         End If
+        mobjDettagli.Dispose()
         Return mblnInsert
     End Function
 
@@ -129,6 +130,7 @@ Friend Class clsTabGruppiIsolanti
 
             mblnInsert = True
         End If
+        mobjDettagli.Dispose()
 
         Return mblnInsert
 
