@@ -125,6 +125,7 @@ Friend Class clsTabGruppiPannelli
         If objDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             ShowDetailsForm = True
         End If
+        objDettagli.Dispose()
 
     End Function
 
@@ -149,6 +150,7 @@ Friend Class clsTabGruppiPannelli
 
             ShowInsertForm = True
         End If
+        objDettagli.Dispose()
 
     End Function
 
