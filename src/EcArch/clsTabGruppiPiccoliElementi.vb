@@ -87,6 +87,7 @@ Friend Class clsTabGruppiPiccoliElementi
         If (lFrmDettagli.ShowDialog = Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
             lblnRet = True
         End If
+        lFrmDettagli.Dispose()
         Return lblnRet
     End Function
     Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow) As Boolean
@@ -106,6 +107,7 @@ Friend Class clsTabGruppiPiccoliElementi
             UpdateView(vobjRow, lhshInsert)
             lblnRet = True
         End If
+        lfrmDettagli.Dispose()
 
         Return lblnRet
     End Function
