@@ -112,11 +112,11 @@ Friend Class clsTabGruppiPompe
         ' dialog receives the first match.
         colData = FiltraDati("@" & eArcPompeTg.Pagina & "@=" & intCodice, String.Empty)
 
-        With New frmDettagliGruppo(eArcDB.Pompe, mobjCaratterizzazione, colData(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
+        Using objDettagli As New frmDettagliGruppo(eArcDB.Pompe, mobjCaratterizzazione, colData(0), CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vobjRow.DataGridView)
             ' Returns True only on OK with a writable archive. A read-only archive never reports a
             ' change, even when the dialog is confirmed.
-            If .ShowDialog = System.Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then blnRet = True
-        End With
+            If objDettagli.ShowDialog = System.Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then blnRet = True
+        End Using
         Return blnRet
     End Function
 
@@ -127,16 +127,20 @@ Friend Class clsTabGruppiPompe
 
 
         objForm = New frmDettagliGruppo(eArcDB.Pompe, mobjCaratterizzazione, colVal, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
-        If objForm.ShowDialog = DialogResult.OK Then
-            ' Copies the dialog values into a new table before the insert, so later changes to the
-            ' form's collection do not reach the inserted data.
-            colVal = New Hashtable(CType(objForm.Valori, IDictionary))
-            ' The insert runs before the grid row is updated. If InsertDato throws, the view is
-            ' left unchanged.
-            InsertDato(colVal)
-            UpdateView(vobjRow, colVal)
-            blnRet = True
-        End If
+        Try
+            If objForm.ShowDialog = DialogResult.OK Then
+                ' Copies the dialog values into a new table before the insert, so later changes to the
+                ' form's collection do not reach the inserted data.
+                colVal = New Hashtable(CType(objForm.Valori, IDictionary))
+                ' The insert runs before the grid row is updated. If InsertDato throws, the view is
+                ' left unchanged.
+                InsertDato(colVal)
+                UpdateView(vobjRow, colVal)
+                blnRet = True
+            End If
+        Finally
+            objForm.Dispose()
+        End Try
         Return blnRet
     End Function
 
