@@ -120,6 +120,7 @@ Friend Class clsTabGruppiValvInt
         If dlgFrmDett.ShowDialog() = System.Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             lblnModificato = True
         End If
+        dlgFrmDett.Dispose()
         Return lblnModificato
     End Function
     Public Overrides Function ShowInsertForm(ByRef vobjRow As System.Windows.Forms.DataGridViewRow) As Boolean
@@ -140,6 +141,7 @@ Friend Class clsTabGruppiValvInt
             UpdateView(vobjRow, mlstrDatiGruppo)
             lblnModificato = True
         End If
+        dlgFrmDettInsGrp.Dispose()
 
         Return lblnModificato
     End Function
