@@ -91,6 +91,7 @@ Namespace EcArch
             If objFrmIMG.ShowDialog = DialogResult.OK Then
                 vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position).Value = objFrmIMG.uecIMGName.Text
             End If
+            objFrmIMG.Dispose()
         End Sub
 
         ''' <summary>
