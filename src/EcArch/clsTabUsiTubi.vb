@@ -31,6 +31,7 @@ Namespace EcArch
         ''' </summary>
         Public Overrides Sub loadData(ByRef robjDBReader As System.Data.Common.DbDataReader)
             Tuple.Clear()
+            RowHeaderColumn.Clear()
             Do While robjDBReader.Read
                 Dim objRow As System.Windows.Forms.DataGridViewRow
                 objRow = mobjRowTemplate.Clone
