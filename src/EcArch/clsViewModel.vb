@@ -494,8 +494,8 @@ Friend Class clsViewModel
         ' preselected as "u…" gives 105.
         Dim intSelectedArch As Integer = mintSelectedArchive + (100 * mobjSelectedType)
 
-        intIDGruppo = creaCodTabella(intSelectedArch)
-        intCampi = creaArrayCampi(CType(intSelectedArch, eArcDB), intIDGruppo(0))
+        intIDGruppo = creaCodTabella(mintSelectedArchive)
+        intCampi = creaArrayCampi(CType(mintSelectedArchive, eArcDB), intIDGruppo(0))
         If TabArchivi.ContainsKey(intSelectedArch) Then
             intSelectedRowIDX = CType(TabArchivi(intSelectedArch).TabGruppi.infoTabella(intCampi(0), eDatoTabella.PosizioneRiga), Integer)
             ' The grids are chosen by the displayed type, while the key above uses the preselected
@@ -533,7 +533,7 @@ Friend Class clsViewModel
                     ' Only rows already in the element grid are searched. If none matches
                     ' mintSelectedObject, the current selection is kept.
                     If mintSelectedObject > 0 And intSelectedArch > 0 Then
-                        intCampi = creaArrayCampi(CType(intSelectedArch, eArcDB), intIDGruppo(1))
+                        intCampi = creaArrayCampi(CType(mintSelectedArchive, eArcDB), intIDGruppo(1))
                         Dim intSelectedObjectIDX As Integer = CType(TabArchivi(intSelectedArch).TabElementi.infoTabella(intCampi(0), eDatoTabella.PosizioneRiga), Integer)
                         While Not blnFound And i < myGridElementi.Rows.Count
                             If CheckInt(myGridElementi.Rows(i).Cells(intSelectedObjectIDX).Value) = mintSelectedObject Then
@@ -1271,7 +1271,7 @@ Friend Class clsViewModel
 
             If .dgvGruppi.SelectedRows.Count > 0 Then
                 vintCurrCodice = CheckInt(.dgvGruppi.SelectedRows(0).Cells(intPosCodice).Value)
-                ' Any exception ends the deletion silently. Steps already done are not undone.
+                ' Any exception ends the deletion and is shown to the user. Steps already done are not undone.
                 Try
                     Dim strMessage As String = My.Resources.strDeleteDittaQuest
                     ' When the company still has data in other archives, the question lists those
@@ -1297,7 +1297,7 @@ Friend Class clsViewModel
                         End If
                     End If
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Resources.strMsgboxTitle)
                 End Try
             Else
                 MsgBox(My.Resources.strNoSelDitta, MsgBoxStyle.Exclamation, My.Resources.strMsgboxTitle)
@@ -1641,7 +1641,7 @@ Friend Class clsViewModel
             'in base all'appartenence della pagina (vintTipo) ai case 0, 1
             Case 0
                 For Each dgvr As DataGridViewRow In FormPrincipale.dgvGruppi.SelectedRows
-                    intColIDX = CType(TabArchivi(TabArchIndex).TabElementi.infoTabella(intCampiP(0), eDatoTabella.PosizioneRiga), Integer)
+                    intColIDX = CType(TabArchivi(TabArchIndex).TabGruppi.infoTabella(intCampiP(0), eDatoTabella.PosizioneRiga), Integer)
                     ' Each row adds " @n@=value or", where n is the field number between @ signs,
                     ' the form FiltraDati receives throughout this class. Values are written as
                     ' they are, without quotes.
@@ -1659,7 +1659,7 @@ Friend Class clsViewModel
                     Next
                 Else
                     For Each dgvr As DataGridViewRow In FormPrincipale.dgvElementi.SelectedRows
-                        intColIDX = CType(TabArchivi(TabArchIndex).TabGruppi.infoTabella(intCampiP(0), eDatoTabella.PosizioneRiga), Integer)
+                        intColIDX = CType(TabArchivi(TabArchIndex).TabElementi.infoTabella(intCampiP(0), eDatoTabella.PosizioneRiga), Integer)
                         strRet = strRet & " @" & intCampiP(0) & "@=" & CheckString(dgvr.Cells(intColIDX).Value) & " or"
                         RetVal = True
                     Next
@@ -2463,7 +2463,7 @@ Friend Class clsViewModel
         Select Case vobjTipoStampa
             Case TipoStampa.Archivio
                 ' For archive 0 the company grid decides whether there is anything to print.
-                If FormPrincipale.dgvGruppi.Rows.Count > 0 OrElse (CurrentArchive = 0 AndAlso FormDitte.dgvGruppi.Rows.Count > 0) Then
+                If (CurrentArchive = 0 AndAlso FormDitte.dgvGruppi.Rows.Count > 0) OrElse (FormPrincipale IsNot Nothing AndAlso FormPrincipale.dgvGruppi.Rows.Count > 0) Then
                     frmStampe.ShowDialog()
                 End If
             Case TipoStampa.Gruppo
@@ -2473,11 +2473,11 @@ Friend Class clsViewModel
                     StampaArchivio(CType(CurrentArchive, eArcDB), CurrentArchiveType, vobjTipoStampa, FormArchivi, CheckInt(FormPrincipale.dgvGruppi.SelectedRows(0).Cells(intIDGruppoSel).Value), -1, Nothing, Nothing, False)
                 End If
             Case TipoStampa.Elemento
-                If (FormPrincipale.dgvGruppi.SelectedRows.Count > 0 AndAlso FormPrincipale.dgvElementi.SelectedRows.Count > 0) OrElse (CurrentArchive = 0 AndAlso FormDitte.dgvGruppi.SelectedRows.Count > 0) Then
+                If (FormPrincipale IsNot Nothing AndAlso FormPrincipale.dgvGruppi.SelectedRows.Count > 0 AndAlso FormPrincipale.dgvElementi.SelectedRows.Count > 0) OrElse (CurrentArchive = 0 AndAlso FormDitte.dgvGruppi.SelectedRows.Count > 0) Then
                     If CurrentArchive <> 0 Then
                         intIDOggetto = CType(TabArchivi(TabArchIndex).TabElementi.infoTabella(intCampi(0), eDatoTabella.PosizioneRiga), Integer)
                         intIDGruppoSel = CType(TabArchivi(TabArchIndex).TabGruppi.infoTabella(intCampiP(0), eDatoTabella.PosizioneRiga), Integer)
-                        StampaArchivio(CType(CurrentArchive, eArcDB), CurrentArchiveType, vobjTipoStampa, FormArchivi, CheckInt(FormPrincipale.dgvElementi.SelectedRows(0).Cells(intIDGruppoSel).Value), CheckInt(FormPrincipale.dgvGruppi.SelectedRows(0).Cells(intIDGruppoSel).Value), Nothing, Nothing, False)
+                        StampaArchivio(CType(CurrentArchive, eArcDB), CurrentArchiveType, vobjTipoStampa, FormArchivi, CheckInt(FormPrincipale.dgvElementi.SelectedRows(0).Cells(intIDOggetto).Value), CheckInt(FormPrincipale.dgvGruppi.SelectedRows(0).Cells(intIDGruppoSel).Value), Nothing, Nothing, False)
                     Else
                         intIDGruppoSel = CType(TabArchivi(TabArchIndex).TabGruppi.infoTabella(intCampiP(1), eDatoTabella.PosizioneRiga), Integer)
                         StampaArchivio(CType(CurrentArchive, eArcDB), CurrentArchiveType, vobjTipoStampa, FormArchivi, -100, CheckInt(FormDitte.dgvGruppi.SelectedRows(0).Cells(intIDGruppoSel).Value), Nothing, Nothing, False)
