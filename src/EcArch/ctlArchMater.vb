@@ -9,6 +9,8 @@ Public Class ctlArchMater
     Private mblnInitializeForm  As Boolean = True               ' indica il caricamento del form (per il set delle proprietà iniziali)
 
     Private mblnPreferiti       As Boolean = False
+    Private mblnAcustica        As Boolean = False
+    Private mfntBold            As Font = Nothing
 
     ' -------------------------------------------------------------------------------------- '
     '   Eventi
@@ -182,8 +184,8 @@ Public Class ctlArchMater
         '
         grdElementi.Columns("colArcMV").Visible = blnOpaca
         grdElementi.Columns("colArcCond").Visible = blnOpaca
-        grdElementi.Columns("colArcRV").Visible = blnOpaca
-        grdElementi.Columns("colArcCT").Visible = blnOpaca
+        grdElementi.Columns("colArcRV").Visible = blnOpaca AndAlso Not mblnAcustica
+        grdElementi.Columns("colArcCT").Visible = blnOpaca AndAlso Not mblnAcustica
         '
         grdElementi.Columns("colArcHBugna").Visible = blnPassi
         grdElementi.Columns("colArcPassoMin").Visible = blnPassi
@@ -213,8 +215,8 @@ Public Class ctlArchMater
         grdElementi.Columns("colArcRV").DataPropertyName = "Perm50"
         grdElementi.Columns("colArcCT").DataPropertyName = "CapacitaTermica"
         grdElementi.Columns("colArcHBugna").DataPropertyName = "HBugna"
-        grdElementi.Columns("colArcPassoMin").DataPropertyName = "PassoMax"
-        grdElementi.Columns("colArcPassoMax").DataPropertyName = "PassoMin"
+        grdElementi.Columns("colArcPassoMin").DataPropertyName = "PassoMin"
+        grdElementi.Columns("colArcPassoMax").DataPropertyName = "PassoMax"
         grdElementi.Columns("colArcPassoStep").DataPropertyName = "PassoStep"
         grdElementi.Columns("colArcNorme").DataPropertyName = "NormaRif"
     End Sub
@@ -822,7 +824,9 @@ Public Class ctlArchMater
             '
             ' *** setta la tabpage relativa e il tipo di archivio
             '
-            If blnValvano Then cmdValvano.PerformClick() Else cmdUtente.PerformClick()
+            ' Intercapedini are listed only in the Valvano archive, under "e" and their number.
+            If eFamiglia = eMatFamiglie.Intercapedini Then vstrCodice = "e" & intCodice
+            If blnValvano OrElse eFamiglia = eMatFamiglie.Intercapedini Then cmdValvano.PerformClick() Else cmdUtente.PerformClick()
             ' The archive button is clicked before the tab is chosen. cmdToolbar_Click adds the
             ' intercapedini tab only for the Valvano archive, and Fam2Tab's index 8 exists only
             ' while that tab is present.
@@ -835,7 +839,7 @@ Public Class ctlArchMater
             FamSetCol()
             '
             Dim objTipList As EcBindingList(Of clsTipologie) = grdTipologie.DataSource
-            Dim objGruppo As clsTipologie = objTipList.GetItem("CodGruppo", intGruppo)
+            Dim objGruppo As clsTipologie = objTipList.GetItem("CodGruppo", If(eFamiglia = eMatFamiglie.Pannello, -intGruppo, intGruppo))
             '
             If Not objGruppo Is Nothing Then
                 ' Row index and list index are taken as equal, so the grid must show the bound
@@ -935,9 +939,14 @@ Public Class ctlArchMater
         '
         For Each objRow As DataGridViewRow In grdTipologie.Rows
             If modUtility.checkString(objRow.Cells("colTipoMateriale").Value).ToLower.Contains("stn 730540-3") Then
-                objRow.Cells("colTipoMateriale").Style.Font = New Font(grdTipologie.Font, FontStyle.Bold)
+                If mfntBold Is Nothing Then mfntBold = New Font(grdTipologie.Font, FontStyle.Bold)
+                objRow.Cells("colTipoMateriale").Style.Font = mfntBold
             End If
         Next
+    End Sub
+    Private Sub ctlArchMater_Disposed(sender As Object, e As System.EventArgs) Handles Me.Disposed
+        If Not mfntBold Is Nothing Then mfntBold.Dispose()
+        mfntBold = Nothing
     End Sub
 
     <System.Reflection.Obfuscation(Exclude:=True, ApplyToMembers:=True)>
@@ -991,6 +1000,7 @@ Public Class ctlArchMater
             Return Not colArcRV.Visible
         End Get
         Set(value As Boolean)
+            mblnAcustica = value
             colArcRV.Visible = Not value
             colArcCT.Visible = Not value
         End Set
