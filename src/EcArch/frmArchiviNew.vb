@@ -634,7 +634,7 @@ Friend Class frmArchiviNew
             Splash.BGImage = My.Resources.Archivi
             ' The ECSplash2014 casts appear only in the non-Striscia branches, where Splash was
             ' created as ECSplash2014. In the Striscia branches it is an ECSplashSTR.
-            DirectCast(Splash, ECSplash2014).LinkUrl = WebLinkText
+            DirectCast(Splash, ECSplash2014).LinkUrl = WebLinkUrl
         End If
 
         'aggiunta info sistema
