@@ -41,12 +41,14 @@ Partial Public Class frmDettagliElemento
             ' previous sheet and flags untouched.
             If MaxSizeSchedaTecnica > 0 AndAlso lngFileSize > MaxSizeSchedaTecnica Then
                 MessageBox.Show(ECStringFormat(My.Resources.strGenericWarning05, MaxSizeSchedaTecnica.ToString("0,000")), My.Resources.strWarning, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                oDlg.Dispose()
                 Exit Sub
             End If
             txtScheda.TextS = Path.GetFileName(oDlg.FileName)
             mblnNewScheda = True
             mstrNewSchedaPath = oDlg.FileName
         End If
+        oDlg.Dispose()
     End Sub
     Private Sub cmdDeleteScheda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteScheda.Click
         Dim bOK As Boolean = True
@@ -67,6 +69,7 @@ Partial Public Class frmDettagliElemento
             If CanAccessTheWeb AndAlso meArcType = eArcType.EC Then
                 Dim oDown As New frmDownloadData(meArchivio, mintCodiceDitta, txtScheda.TextS)
                 oDown.ShowDialog()
+                oDown.Dispose()
                 TrackAsync(eTrackActions.sch, meArchivio, mintCodiceDitta, _
                     checkInt(mobjDatiValori.Item(maeCampiFissi(1))), _
                     checkInt(mobjDatiValori.Item(maeCampiFissi(0))))
@@ -109,6 +112,7 @@ Partial Public Class frmDettagliElemento
             mstrAltroAmbiente = oAmb.uecAltro.Text
             txtAmbienti.Text = creaStrAmbienti(mshtAmbienti, mstrAltroAmbiente)
         End If
+        oAmb.Dispose()
     End Sub
     Private Sub txtNote_CommandClick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles txtNote.CommandClick
         'mostra la maschera per le note
@@ -118,6 +122,7 @@ Partial Public Class frmDettagliElemento
             mstrNote = oNote.rtbNote.Text
             txtNote.Text = mstrNote
         End If
+        oNote.Dispose()
     End Sub
     Private Sub grdDati_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDati.SelectionChanged
         Try
