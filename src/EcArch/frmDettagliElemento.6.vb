@@ -279,6 +279,9 @@ layout_Imp:
 
                             ' ... then let's customize this cell
 
+                            'Aggiungere ora il CommandType
+                            objCell.CommandType = checkInt(rsControl("ColType"))
+
                             ' Here we take care of Editability
                             If mobjTabella.DataBase.ArcReadOnly Then
                                 ' In case of *READONLY* DB, buttons become image buttons,
@@ -297,8 +300,6 @@ layout_Imp:
                             End If
 
 
-                            'Aggiungere ora il CommandType
-                            objCell.CommandType = checkInt(rsControl("ColType"))
                             objCell.TextType = checkInt(rsControl("TxtType"))
                             objCell.TextFormat = checkString(rsControl("CellFormat"))
                             objCell.MaxInputLength = checkInt(rsControl("TextMaxLen"))
