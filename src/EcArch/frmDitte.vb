@@ -63,9 +63,9 @@ Friend Class frmDitte
         arrCampi = creaArrayCampi(mclsViewModel.CurrentArchive, myTable(0))
         'aggiornamento
         iRow = CInt(CType(modArchivi.TabArchivi.Item(mclsViewModel.TabArchIndex), clsGenericArchive).TabGruppi.infoTabella(arrCampi(0), eDatoTabella.PosizioneRiga))
-        ' Because this uses And, not AndAlso, ViewUpdate always runs. The archive tree is
+        ' Because this uses And, not AndAlso, ViewUpdate always runs for a data row. The archive tree is
         ' refreshed only when ViewUpdate returns True and column 1 was edited.
-        If CType(modArchivi.TabArchivi.Item(mclsViewModel.TabArchIndex), IGenericArchive).TrovaTabella(creaCodTabella(mclsViewModel.CurrentArchive)(0)).ViewUpdate(dgvGruppi.Rows(e.RowIndex), iRow) And e.ColumnIndex = 1 Then
+        If e.RowIndex >= 0 AndAlso (CType(modArchivi.TabArchivi.Item(mclsViewModel.TabArchIndex), IGenericArchive).TrovaTabella(creaCodTabella(mclsViewModel.CurrentArchive)(0)).ViewUpdate(dgvGruppi.Rows(e.RowIndex), iRow) And e.ColumnIndex = 1) Then
             mclsViewModel.UpdateUSArchivesTree()
         End If
 
