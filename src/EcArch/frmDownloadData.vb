@@ -92,8 +92,8 @@ Public Class frmDownloadData
 
                 If Not myHttpWebResponse Is Nothing Then
                     mtsRemote = myHttpWebResponse.LastModified
-                    ' The downloaded file must later match this size exactly, or it is thrown
-                    ' away.
+                    ' When the server reports a size, the downloaded file must later match it
+                    ' exactly, or it is thrown away.
                     mintNewFileSize = myHttpWebResponse.ContentLength
                     myHttpWebResponse.Close()
 
@@ -164,7 +164,7 @@ Public Class frmDownloadData
             If File.Exists(mstrLocalPath & ".new") Then
                 FileInfo = New System.IO.FileInfo(mstrLocalPath & ".new")
                 ' An empty file or a size mismatch rejects the download.
-                If FileInfo IsNot Nothing AndAlso FileInfo.Length > 0 AndAlso FileInfo.Length = mintNewFileSize Then
+                If FileInfo IsNot Nothing AndAlso FileInfo.Length > 0 AndAlso (mintNewFileSize < 0 OrElse FileInfo.Length = mintNewFileSize) Then
                     blnOK = True
                     WebAccessError = False
                 End If
@@ -203,6 +203,10 @@ Public Class frmDownloadData
     End Sub
 
     Private Sub mobjWebClient_DownloadProgressChanged(ByVal sender As Object, ByVal e As System.Net.DownloadProgressChangedEventArgs) Handles mobjWebClient.DownloadProgressChanged
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New DownloadProgressChangedEventHandler(AddressOf mobjWebClient_DownloadProgressChanged), sender, e)
+            Return
+        End If
         barProgress.Value = e.ProgressPercentage
         Me.Refresh()
     End Sub
