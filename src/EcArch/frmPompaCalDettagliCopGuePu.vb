@@ -42,7 +42,7 @@ Public Class frmPompaCalDettagliCopGuePu
         ' The row header holds the cold-source temperature and the column header the hot-source
         ' one. So a cell turns gold when its column is a reference hot-source temperature and its
         ' row a reference cold-source one. Before buildDataGrid fills the lists, no colour is set.
-        If mlstθc.Count > 0 AndAlso mlstθf.Count > 0 Then
+        If mlstθc.Count > 0 AndAlso mlstθf.Count > 0 AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
             Dim θc As Integer = dgvDati.Rows(e.RowIndex).HeaderCell.Value
             Dim θf As Integer = dgvDati.Columns(e.ColumnIndex).HeaderCell.Value
             e.CellStyle.BackColor = IIf(mlstθc.Contains(θf) AndAlso mlstθf.Contains(θc), Color.Gold, SystemColors.Window)
