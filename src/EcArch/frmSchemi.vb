@@ -195,7 +195,9 @@ Public Class frmSchemi
             ' have an empty path and are already in the folder.
             If checkString(oRow.Cells("colPath").Value).Length > 0 Then
                 If Not Directory.Exists(strPath) Then Directory.CreateDirectory(strPath)
-                File.Copy(checkString(oRow.Cells("colPath").Value), AddSlash(strPath) & checkString(oRow.Cells("colNome").Value), True)
+                If String.Compare(Path.GetFullPath(checkString(oRow.Cells("colPath").Value)), Path.GetFullPath(AddSlash(strPath) & checkString(oRow.Cells("colNome").Value)), True) <> 0 Then
+                    File.Copy(checkString(oRow.Cells("colPath").Value), AddSlash(strPath) & checkString(oRow.Cells("colNome").Value), True)
+                End If
             End If
         Next
 
@@ -255,7 +257,7 @@ Public Class frmSchemi
         For i As Integer = 0 To lstExt.Length - 1
             ' Filter entries look like "*.dwg", so matching the end of the entry against ".DWG"
             ' lowercased accepts it.
-            If lstExt(i).ToLower.EndsWith(Path.GetExtension(vstrPath).ToLower) Then
+            If Path.GetExtension(vstrPath).Length > 0 AndAlso lstExt(i).ToLower.EndsWith(Path.GetExtension(vstrPath).ToLower) Then
                 Return True
             End If
         Next
