@@ -176,10 +176,14 @@ Public Class frmStratigrafia
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        ' Read back through Strati after OK. Only in layer mode on an editable dialog does it take
-        ' the control's list; otherwise the list set through Strati is emptied in place, so Strati
+        ' Read back through Strati after OK. In layer mode on an editable dialog it takes the
+        ' control's list; in data mode the list set through Strati is emptied in place, so Strati
         ' must be assigned before OK is pressed.
-        If rdbStratigrafia.Checked And Not mblnReadOnly Then mlstStrati = ctlStratigrafia.Strati Else mlstStrati.Clear()
+        If rdbStratigrafia.Checked Then
+            If Not mblnReadOnly Then mlstStrati = ctlStratigrafia.Strati
+        Else
+            mlstStrati.Clear()
+        End If
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
