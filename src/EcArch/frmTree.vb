@@ -25,7 +25,7 @@ Friend Class frmTree
         ' Only root nodes are checked, so expanding one root collapses the other roots and leaves
         ' deeper levels alone.
         For Each objCurNode In tvwAlbero.Nodes
-            If Not objCurNode Is e.Node Then objCurNode.Collapse()
+            If e.Node.Level = 0 AndAlso Not objCurNode Is e.Node Then objCurNode.Collapse()
         Next objCurNode
 
         RaiseEvent NodeExpanded(Me, e)
@@ -47,8 +47,9 @@ Friend Class frmTree
                 intIDDitta = CInt(objCurNode.Name) Mod 100
 
             Case 1, 2
-                mclsViewModel.CambiaArchivio(CInt(objCurNode.Parent.Name) Mod 100, CInt(objCurNode.Parent.Name) \ 100, CInt(objCurNode.Name))
-                intIDDitta = CInt(objCurNode.Parent.Name) Mod 100
+                Dim objRadice As TreeNode = If(objCurNode.Level = 2, objCurNode.Parent.Parent, objCurNode.Parent)
+                mclsViewModel.CambiaArchivio(CInt(objRadice.Name) Mod 100, CInt(objRadice.Name) \ 100, CInt(objCurNode.Name))
+                intIDDitta = CInt(objRadice.Name) Mod 100
         End Select
 
         ' The label of the first tab depends on the last two digits of the root name.
