@@ -243,7 +243,7 @@ Partial Public Module modArchivi
         lngArchivio = checkArcType(vobjECArch, vintArchivio)
 
         If Not TabArchivi.ContainsKey(lngArchivio) Then
-            ApriArchivio(vintArchivio, vobjECArch, eCodFinestra.Selezione, False)
+            If Not ApriArchivio(vintArchivio, vobjECArch, eCodFinestra.Selezione, False) Then Return 1
         End If
 
         intIDTabArchivio = modUtility.creaArrayCampi(vintArchivio, vintCodTabelle(1))
@@ -377,9 +377,9 @@ Partial Public Module modArchivi
                 objProperty = vobjControl.GetType.GetProperty(vstrImageProperty)
                 If objProperty IsNot Nothing Then
                     If IO.File.Exists(vstrImagePath) Then
-                        objProperty.SetValue(vobjControl, CreaBitmapDaFile(vstrImagePath), Nothing)
+                        SetPropertyValue(objProperty, vobjControl, CreaBitmapDaFile(vstrImagePath))
                     Else
-                        objProperty.SetValue(vobjControl, Nothing, Nothing)
+                        SetPropertyValue(objProperty, vobjControl, Nothing)
                     End If
                 End If
 
@@ -391,6 +391,14 @@ Partial Public Module modArchivi
 
     End Sub
 
+
+    Private Sub SetPropertyValue(ByVal vobjProperty As Reflection.PropertyInfo, ByVal vobjControl As Control, ByVal vobjValue As Object)
+        If vobjControl.InvokeRequired Then
+            vobjControl.BeginInvoke(New Action(Sub() vobjProperty.SetValue(vobjControl, vobjValue, Nothing)))
+        Else
+            vobjProperty.SetValue(vobjControl, vobjValue, Nothing)
+        End If
+    End Sub
 
     Friend Sub UpdateImageAsync(ByVal veIDArchivio As EcDitte.eArcDB, ByVal vintIDDitta As Integer, ByVal vstrNomeImmagine As String, _
                                 ByVal vobjControllo As Control, ByVal vstrPropImgControllo As String, ByVal vePlaceOfView As eUpdateImagePlaceOfView)
@@ -487,12 +495,13 @@ Partial Public Module modArchivi
                     If IO.File.Exists(strLocalFilePath & ".new") Then
                         objFileInfo = New IO.FileInfo(strLocalFilePath & ".new")
                         If objFileInfo IsNot Nothing Then
-                            If objFileInfo.Length > 0 AndAlso objFileInfo.Length = lngNewFileSize Then
+                            If objFileInfo.Length > 0 AndAlso (lngNewFileSize < 0 OrElse objFileInfo.Length = lngNewFileSize) Then
                                 blnNewFileOK = True
                             End If
                         End If
                     End If
 
+                    Try
                     If blnNewFileOK Then
                         If IO.File.Exists(strLocalFilePath) Then
                             IO.File.Delete(strLocalFilePath)
@@ -505,6 +514,9 @@ Partial Public Module modArchivi
                             IO.File.Delete(strLocalFilePath & ".new")
                         End If
                     End If
+                    Catch ex As Exception
+
+                    End Try
 
                     SyncLock mhtSyncList.SyncRoot
                         For Each obj As UpdateImage_Argument In CType(mhtSyncList(strLocalFilePath), List(Of UpdateImage_Argument))
@@ -547,6 +559,7 @@ Partial Public Module modArchivi
 
         'Get response
         Dim httpResp As System.Net.HttpWebResponse = CType(httpRequest.GetResponse, System.Net.HttpWebResponse)
+        Try
         If httpResp IsNot Nothing AndAlso httpResp.ContentLength > 0 Then
             Dim arrByteData(CInt(httpResp.ContentLength - 1)) As Byte
             Dim objFileStream As IO.FileStream 'Binary file
@@ -568,6 +581,7 @@ Partial Public Module modArchivi
                 End If
 
             Loop While lngContentLength < httpResp.ContentLength AndAlso DateDiff(DateInterval.Second, datLastActivity, Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 5
+            objReader.Close()
 
             If lngContentLength > 0 Then
                 objFileStream = New IO.FileStream(vstrLocalPath, IO.FileMode.Create, IO.FileAccess.ReadWrite)
@@ -581,6 +595,9 @@ Partial Public Module modArchivi
             End If
 
         End If
+        Finally
+            If httpResp IsNot Nothing Then httpResp.Close()
+        End Try
 
         Return lngContentLength
 
