@@ -207,6 +207,8 @@ Partial Public Module modArchivi
                                 Dim sNItemColCoeffPress As String = tabCoefficientiPompe.infoTabella(0, eDatoTabella.NomeCampo).ToString
 
                                 Dim lngRow As Integer = 0
+                                Dim errRepeat2 As Boolean = False
+                                Dim current2 As DbDataReader = Nothing
                                 Try
                                     ' The loop stops at the first curve whose coefficients could
                                     ' not be read.
@@ -217,8 +219,8 @@ Partial Public Module modArchivi
 
                                         If lngKit > 0 Then
 
-                                            Dim errRepeat2 As Boolean = False
-                                            Dim current2 As DbDataReader = Nothing
+                                            errRepeat2 = False
+                                            current2 = Nothing
 
                                             Dim strSQLSelectCampioni As String
 
@@ -289,6 +291,7 @@ Partial Public Module modArchivi
                                                 GetDpPompa = 1
                                             End If
                                             chiudiDataReader(current2, tabKitPomp.DataBase.DBConnection, errRepeat2)
+                                            current2 = Nothing
                                         End If
 
                                         ' lngRow advances for every curve row, including rows with
@@ -298,6 +301,8 @@ Partial Public Module modArchivi
                                         lngRow = lngRow + 1
                                     Loop
                                 Catch ex As Exception
+                                    GetDpPompa = 1
+                                    If current2 IsNot Nothing Then chiudiDataReader(current2, tabKitPomp.DataBase.DBConnection, errRepeat2)
                                 End Try
                             End If
 
@@ -789,7 +794,7 @@ Partial Public Module modArchivi
                 chiudiDataReader(current, ValvGiriTabElements.DataBase.DBConnection, errRepeat)
 
             Else
-                Posizione = "La valvola non è regolabile!"
+                Posizione = "Valvola non trovata!"
                 TrovaPosizioneValvola = 1
             End If
 
