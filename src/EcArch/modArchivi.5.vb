@@ -672,9 +672,9 @@ Partial Public Module modArchivi
                             dblNewW(1) = dblW(1)
                             shtNumCurva(1) = ShortNumCurve(1)
                             shtNumCurve = ShortnumCurv
-                            ' Both intersection outputs end as point 1's head in this branch,
-                            ' because these lines replace the values set just above.
-                            dblDpIntersez1 = DblDP(1)
+                            ' The first intersection output keeps point 0's head and the second
+                            ' takes point 1's head.
+                            dblDpIntersez1 = DblDP(0)
                             dblDpIntersez2 = DblDP(1)
 
                             ' 0 means at least one of the two points was matched, not both.
