@@ -204,14 +204,14 @@ Partial Public Module modArchivi
                                 ' The reference value comes from whichever flow case has the
                                 ' larger WMaxP, and it does not depend on CntPortate, so both
                                 ' passes compare against the same number. For example, WMaxP
-                                ' values 3.2 and 2.5 with Dp(0) = 0.5 give dblMaxPortata = 3.2 and
-                                ' dblMaxPortataL = 30.
+                                ' values 3.2 and 2.5 give dblMaxPortata = 3.2 and
+                                ' dblMaxPortataL = 192.
                                 If dblSingoloWMaxP(0) >= dblSingoloWMaxP(1) Then
                                     dblMaxPortata = dblSingoloWMaxP(0)
-                                    dblMaxPortataL = dblSingoloDp(0) * 60
+                                    dblMaxPortataL = dblSingoloWMaxP(0) * 60
                                 Else
                                     dblMaxPortata = dblSingoloWMaxP(1)
-                                    dblMaxPortataL = dblSingoloDp(1) * 60
+                                    dblMaxPortataL = dblSingoloWMaxP(1) * 60
                                 End If
 
                                 strSQLsel1 = "SELECT Count(" & TabCurve.Name & ".[" & strTabCurveFieldIdCurva & "]) AS NumCurve"
@@ -516,12 +516,10 @@ Partial Public Module modArchivi
                             Next
 
                             dblNewDp(0) = dblNewDpApp(0) : dblNewW(0) = dblNewWApp(0)
-                            dblDpIntersez1 = dblNewDpApp(0) : dblDpIntersez2 = dblNewDpApp(0)
+                            dblDpIntersez1 = dblNewDpApp(0)
 
                             dblNewDp(1) = dblNewDpApp(1) : dblNewW(1) = dblNewWApp(1)
-                            ' The intersection outputs are assigned twice, so after this line both
-                            ' hold case 1's dblNewDpApp value.
-                            dblDpIntersez1 = dblNewDpApp(1) : dblDpIntersez2 = dblNewDpApp(1)
+                            dblDpIntersez2 = dblNewDpApp(1)
 
                             'se ho calcolato delle perdite di carico in ritorno allora riporto un risultato positivo..
                             CalcolaDPPompaCurvaFavSfav = CType(IIf(Valid(0) Or Valid(1), 0, 1), Long)
