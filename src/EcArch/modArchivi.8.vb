@@ -507,6 +507,7 @@ Partial Public Module modArchivi
     Else
       ApriStratigrafia611 = 1
     End If
+    frmStrati.Dispose()
 
   End Function
   Public Function ApriStratigrafia611(ByVal frmOwner As IWin32Window,
@@ -522,6 +523,7 @@ Partial Public Module modArchivi
     Else
       ApriStratigrafia611 = 1
     End If
+    frmStrati.Dispose()
 
   End Function
   Public Function CalcUStrutturaConPannello(ByVal vstrDBPath As String,
@@ -698,6 +700,8 @@ Partial Public Module modArchivi
     ctlLayers.DrawToBitmap(imgBounds, rcImage)
 
     imgBounds.Save(vstrImagePath, mimeType)
+    imgBounds.Dispose()
+    ctlLayers.Dispose()
 
     Return 0
 
@@ -717,7 +721,7 @@ Partial Public Module modArchivi
 
     If Not TabArchivi.ContainsKey(intArch) Then
       'Se l'archivio non risulta fra quelli aperti, lo apre (altrimenti l'accesso al database dar? errore!!)
-      ApriArchivio(vshtArchivio, vobjECArch, eCodFinestra.Selezione, False)
+      If Not ApriArchivio(vshtArchivio, vobjECArch, eCodFinestra.Selezione, False) Then Return 1
     End If
 
     lstValori = CType(mtabArchivi(intArch), IGenericArchive).TrovaTabella(vobjTabella).SelectDato(vintCodice)
