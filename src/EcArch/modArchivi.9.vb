@@ -51,7 +51,9 @@ Partial Public Module modArchivi
         Dim intKey As Integer = 0
         intKey = modUtility.checkArcType(eArcType.US, vshtArchivio)
         If Not TabArchivi.ContainsKey(intKey) Then
-            ApriArchivio(vshtArchivio, eArcType.US, modConstants.eCodFinestra.Gestione, False)
+            If Not ApriArchivio(vshtArchivio, eArcType.US, modConstants.eCodFinestra.Gestione, False) Then
+                Return False
+            End If
         End If
         Return CType(mtabArchivi(intKey), IGenericArchive).TrovaTabella(vobjTabella).UpdateDato(vobjValueTable, vstrWhere)
     End Function
@@ -64,7 +66,9 @@ Partial Public Module modArchivi
         Dim intKey As Integer = 0
         intKey = modUtility.checkArcType(eArcType.US, veArchivio)
         If Not TabArchivi.ContainsKey(intKey) Then
-            ApriArchivio(veArchivio, eArcType.US, modConstants.eCodFinestra.Selezione, False)
+            If Not ApriArchivio(veArchivio, eArcType.US, modConstants.eCodFinestra.Selezione, False) Then
+                Return False
+            End If
         End If
         Return CType(mtabArchivi(intKey), clsGenericArchive).TrovaTabella(veTabella).RemoveDato(vintCodice)
     End Function
@@ -218,33 +222,39 @@ Partial Public Module modArchivi
             Directory.Delete(strTmpPath, True)
         End If
         Directory.CreateDirectory(strTmpPath)
-        If Directory.Exists(strTmpPath) Then
-            File.Copy(Valvano.EcSystem.AddSlash(PathUSArch) & "ECLibrary.sdf", Valvano.EcSystem.AddSlash(strTmpPath) & "ECLibrary.sdf")
-            ' Images are taken from US_IMG\<company id> and stored in the package under a folder
-            ' named with that id only.
-            Dim strImgPath As String = Valvano.EcSystem.AddSlash(PathUSArch) & "US_IMG\" & vintIDDitta.ToString().Trim()
-            If Directory.Exists(strImgPath) Then
-                Dim strImgDest As String = Valvano.EcSystem.AddSlash(strTmpPath) & vintIDDitta.ToString().Trim()
-                Directory.CreateDirectory(strImgDest)
-                If Directory.Exists(strImgDest) Then
-                    Valvano.EcSystem.DirCopy(strImgPath, strImgDest)
+        Try
+            If Directory.Exists(strTmpPath) Then
+                File.Copy(Valvano.EcSystem.AddSlash(PathUSArch) & "ECLibrary.sdf", Valvano.EcSystem.AddSlash(strTmpPath) & "ECLibrary.sdf")
+                ' Images are taken from US_IMG\<company id> and stored in the package under a folder
+                ' named with that id only.
+                Dim strImgPath As String = Valvano.EcSystem.AddSlash(PathUSArch) & "US_IMG\" & vintIDDitta.ToString().Trim()
+                If Directory.Exists(strImgPath) Then
+                    Dim strImgDest As String = Valvano.EcSystem.AddSlash(strTmpPath) & vintIDDitta.ToString().Trim()
+                    Directory.CreateDirectory(strImgDest)
+                    If Directory.Exists(strImgDest) Then
+                        Valvano.EcSystem.DirCopy(strImgPath, strImgDest)
+                    End If
                 End If
+                File.Copy(Valvano.EcSystem.AddSlash(My.Application.Info.DirectoryPath) & "Settings.ArcEnable", Valvano.EcSystem.AddSlash(strTmpPath) & "Settings.ArcEnable")
+                ' The trailing backslash is trimmed so Zip receives a plain folder path.
+                blnResult = Valvano.EcBase.Zip(strTmpPath.TrimEnd("\"c), vstrPathFile, True)
+                ' The temporary folder is always deleted after zipping, whether Zip succeeded or not.
+                Directory.Delete(strTmpPath, True)
+            Else
+                MessageBox.Show(My.Resources.strSaveArchErr01 & " " & My.Resources.strSaveArchErr03, My.Resources.strWarning, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                blnResult = False
             End If
-            File.Copy(Valvano.EcSystem.AddSlash(My.Application.Info.DirectoryPath) & "Settings.ArcEnable", Valvano.EcSystem.AddSlash(strTmpPath) & "Settings.ArcEnable")
-            ' The trailing backslash is trimmed so Zip receives a plain folder path.
-            blnResult = Valvano.EcBase.Zip(strTmpPath.TrimEnd("\"c), vstrPathFile, True)
-            ' The temporary folder is always deleted after zipping, whether Zip succeeded or not.
-            Directory.Delete(strTmpPath, True)
-        Else
-            MessageBox.Show(My.Resources.strSaveArchErr01 & " " & My.Resources.strSaveArchErr03, My.Resources.strWarning, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            blnResult = False
-        End If
-        If blnECOpen Then
-            modDBManagement.apriConnessione(ECConnection, blnErr)
-        End If
-        If blnUSOpen Then
-            modDBManagement.apriConnessione(USConnection, blnErr)
-        End If
+        Finally
+            If Directory.Exists(strTmpPath) Then
+                Directory.Delete(strTmpPath, True)
+            End If
+            If blnECOpen Then
+                modDBManagement.apriConnessione(ECConnection, blnErr)
+            End If
+            If blnUSOpen Then
+                modDBManagement.apriConnessione(USConnection, blnErr)
+            End If
+        End Try
         Return blnResult
     End Function
 
@@ -367,6 +377,8 @@ Partial Public Module modArchivi
             If blnResult Then
                 blnResult = modDBManagement.CheckVersioni(eArcType.US, True)
             End If
+        Else
+            blnResult = False
         End If
         If blnUSOpen Then
             modDBManagement.apriConnessione(USConnection, blnErr)
@@ -572,8 +584,8 @@ Partial Public Module modArchivi
     Public ReadOnly Property CurrentRecord() As Hashtable
         Get
             Dim objResult As Hashtable
-            ' Guards only against missing data and a cursor at or past the end.
-            If mlstData IsNot Nothing AndAlso mintCurrent < mlstData.Count Then
+            ' Guards against missing data and a cursor before the start or at or past the end.
+            If mlstData IsNot Nothing AndAlso mintCurrent >= 0 AndAlso mintCurrent < mlstData.Count Then
                 objResult = mlstData(mintCurrent)
             Else
                 objResult = Nothing
