@@ -343,7 +343,9 @@ Partial Public Module modArchivi
             ' connection and uses key 0.
             Case EcDitte.eArcType.EC
                 vintCont = CType(vobjArchivio, Integer)
-                ApriConnessioneEC()
+                If Not ApriConnessioneEC() Then
+                    Return False
+                End If
             Case EcDitte.eArcType.US
                 ' US entries are keyed at value + 100 so they never collide with the EC entry of
                 ' the same archive in mtabArchivi. For example, archive 3 is key 3 for EC and key
@@ -394,6 +396,7 @@ Partial Public Module modArchivi
                 End If
             Else
                 MsgBox(My.Resources.strModArchWarning04 + vbCrLf + vbCrLf + My.Resources.strPath + ": " + strTempPath + vbCrLf, MsgBoxStyle.Critical, My.Resources.strMsgboxTitle)
+                Return False
             End If
         End If
 
@@ -415,6 +418,10 @@ Partial Public Module modArchivi
             End If
 
             mobjConnectionEC = apriConnessioneDB(PathECArch + "ECLibrary.sdf")
+
+            If mobjConnectionEC Is Nothing Then
+                Return False
+            End If
         End If
 
         Return True
@@ -427,6 +434,10 @@ Partial Public Module modArchivi
             ' mstrPathUSArch always ends with a separator, because every branch of
             ' SetPathArchiviUS passes through AddSlash.
             mobjConnectionUS = apriConnessioneDB(mstrPathUSArch + "ECLibrary.sdf")
+
+            If mobjConnectionUS Is Nothing Then
+                Return False
+            End If
         End If
 
         Return True
