@@ -391,7 +391,7 @@ Partial Public Module modArchivi
         mobjStack.Push(OrdinamentoGruppi) 'Indice 3
 
         FiltroElementi = vobjWhereI
-        FiltroGruppi = vobjWhereG
+        FiltroGruppi = If(vobjWhereG Is Nothing, Nothing, DirectCast(vobjWhereG.Clone(), Hashtable))
 
         'Filtro i gruppi per escludere quelli cancellati
         Dim mstrClauWhere As String = String.Format("@{0}@ <> {1} AND (@{2}@ <> '- inserimento nuova ditta -' OR @{2}@ IS NULL)", 0.ToString.Trim, -1, 1.ToString.Trim)
@@ -495,7 +495,8 @@ Partial Public Module modArchivi
         If mblnOk Then
             ' Key is type * 100 + archive number, e.g. type 1 and archive 5 give 105.
             Dim mobjSpessIso As clsTabSpessoriIsolanti = DirectCast(TabArchivi(CInt(vobjECArch) * 100 + EcDitte.eArcDB.Isolanti), clsGenericArchive).TrovaTabella(EcDitte.eArcTable.Dettagli)
-            With New frmSpessoreIsolanti(CodIsol, mobjSpessIso, False, mobjSpessIso.DataBase.DBConnection, ValSpessIsol)
+            Using mfrmSpess As New frmSpessoreIsolanti(CodIsol, mobjSpessIso, False, mobjSpessIso.DataBase.DBConnection, ValSpessIsol)
+            With mfrmSpess
                 .Selectable = True
                 If .ShowDialog = Windows.Forms.DialogResult.OK Then
                     CodSpessIsol = .CodSpessoreSelezionato
@@ -507,6 +508,7 @@ Partial Public Module modArchivi
                     selectSpessIsolante = 1
                 End If
             End With
+            End Using
         Else
             Cursor.Current = Cursors.Default
             selectSpessIsolante = 1
@@ -608,6 +610,7 @@ Partial Public Module modArchivi
                 Dim mfrmTemp As New frmIMG(mstrPathImmagini & AddSlash(mstrIDMarca), mstrImmaginePIF, False, vobjArchNum, vobjECArch, CInt(mstrIDMarca))
                 mfrmTemp.stretchImage = True
                 mfrmTemp.ShowDialog()
+                mfrmTemp.Dispose()
                 Return 0
             Else
                 'L'immagine non c'è e mando un msg
@@ -644,7 +647,8 @@ Partial Public Module modArchivi
             If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
         End If
         If mblnOk Then
-            With New frmSceltaPompaBase(vobjECArch, vintImpieghi, vblnImpieghiTutti)
+            Using mfrmPompa As New frmSceltaPompaBase(vobjECArch, vintImpieghi, vblnImpieghiTutti)
+            With mfrmPompa
                 .portataRich = Portata
                 .dpRich = Dp
                 If .ShowDialog(frmOwner) = Windows.Forms.DialogResult.OK Then
@@ -665,6 +669,7 @@ Partial Public Module modArchivi
                     ScegliPompa = 1
                 End If
             End With
+            End Using
         Else
             ScegliPompa = 1
         End If
