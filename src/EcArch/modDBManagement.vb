@@ -507,7 +507,6 @@ Module modDBManagement
 
                 Case Else
                     Dim strSQL As String = String.Format("DELETE FROM PAGINE{0} WHERE IDMarca = {1}", (i * 100).ToString.Trim, vintIDDitta)
-                    lblnCurrent = False
                     strError = eseguiComandoSQL(strSQL, robjConnection)
                     ' The first failure stops the loop. Groups already deleted from earlier tables
                     ' stay deleted.
@@ -635,7 +634,8 @@ Module modDBManagement
         ' code. A code below that base breaks this, because it is moved upwards onto codes still
         ' waiting to be read. The condition uses And, not AndAlso, so Read runs once more after a
         ' failure before the loop stops.
-        While objRec.Read() And blnOk
+        If objRec Is Nothing Then blnOk = False
+        While objRec IsNot Nothing AndAlso (objRec.Read() And blnOk)
             intOldID = checkInt(objRec(strFieldCodElem))
             ' A row already at its target code is not written, but the counter still advances, so
             ' the next row gets the following number.
@@ -2093,6 +2093,7 @@ Module modDBManagement
                     String.Format("UPDATE PAGINE200 SET Combustibile = {0}, CombustMain = {1} WHERE Pagina = {2}", _
                                   SqlFormatField(combCod, VariantType.Integer), SqlFormatField(combustCod, VariantType.Integer), SqlFormatField(objRec("Pagina"), VariantType.Integer)), vobjCnn)
                 If strErr.Length > 0 Then
+                    chiudiDataReader(objRec, vobjCnn, blnCurrent)
                     Throw New Exception(strErr)
                 End If
 
@@ -2181,6 +2182,7 @@ Module modDBManagement
                     String.Format("UPDATE PAGINE300 SET Combustibile = {0}, CombustMain = {1} WHERE Pagina = {2}", _
                                   SqlFormatField(combCod, VariantType.Integer), SqlFormatField(combustCod, VariantType.Integer), SqlFormatField(objRec("Pagina"), VariantType.Integer)), vobjCnn)
                 If strErr.Length > 0 Then
+                    chiudiDataReader(objRec, vobjCnn, blnCurrent)
                     Throw New Exception(strErr)
                 End If
 
