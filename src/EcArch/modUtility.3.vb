@@ -362,8 +362,8 @@ Partial Public Module modUtility
                         Select Case eCBXTi
                             Case EcDitte.eArcAnagrafTi.Qualifica
                                 odsp.Add(New clsGenericComboItem(My.Resources.strComboDesc_29_1_17_0, CInt(0)))
-                                odsp.Add(New clsGenericComboItem(My.Resources.strComboDesc_29_1_17_1, CInt(0)))
-                                odsp.Add(New clsGenericComboItem(My.Resources.strComboDesc_29_1_17_2, CInt(0)))
+                                odsp.Add(New clsGenericComboItem(My.Resources.strComboDesc_29_1_17_1, CInt(1)))
+                                odsp.Add(New clsGenericComboItem(My.Resources.strComboDesc_29_1_17_2, CInt(2)))
                             Case EcDitte.eArcAnagrafTi.tipoAlbo
                                 ' Codes 0 and 1, in that order.
                                 odsp.Add(New clsGenericComboItem(My.Resources.strComboDesc_29_1_21_0, CInt(0)))
