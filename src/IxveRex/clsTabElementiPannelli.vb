@@ -215,6 +215,8 @@ Friend Class clsTabElementiPannelli
             blnCampiModificati = True
         End If
 
+        frmDettagli.Dispose()
+
         Return blnCampiModificati
 
     End Function
@@ -298,6 +300,7 @@ Friend Class clsTabElementiPannelli
                     ' unchanged.
                     vobjROw.Cells(CType(mobjCaratterizzazione(eArcPannTi.Tubazioni), TabHelper).Position).Value = frmTubPann.creaStringa(1)
                 End If
+                frmTubPann.Dispose()
 
             Case eArcPannTi.CodIsol
                 objDitte(0) = eArcDB.Materiali
