@@ -121,6 +121,7 @@ Friend Class clsTabElementiPiccoliElementi
         If objDlg.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnValoreCambiato = True
         End If
+        objDlg.Dispose()
         Return blnValoreCambiato
     End Function
 
@@ -159,6 +160,7 @@ Friend Class clsTabElementiPiccoliElementi
                 ' no empty row behind.
                 RemoveDato(checkInt(objHT.Item(eArcPiccoliElementiTi.Codice)))
             End If
+            objNewDlg.Dispose()
         End If
 
         Return blnValoreCambiato
@@ -193,15 +195,14 @@ Friend Class clsTabElementiPiccoliElementi
                     ' as a single index.
                     vobjROw.Cells(CInt(infoTabella(eArcPiccoliElementiTi.IndiceUnico, eDatoTabella.PosizioneRiga))).Value = IIf(objDlgFonoisolante.IndiceUnico, 1, 0)
                     Dim TableFrequenzeEl As clsTabFrequenzePiccoliElementi = CType(DataBase.TrovaTabella(eArcTable.Dettagli), clsTabFrequenzePiccoliElementi)
-                    TableFrequenzeEl.FiltraDati(DesiredFilter, "")
+                    Dim lstFrequenze As List(Of Hashtable) = If(TableFrequenzeEl.FiltraDati(DesiredFilter, ""), New List(Of Hashtable))
                     ' A single index needs no per-band values. Otherwise the 16 bands are written
                     ' to the frequency table.
                     If objDlgFonoisolante.IndiceUnico = True Then
 
-                        While Not CurrentRecord Is Nothing
-                            TableFrequenzeEl.RemoveDato(checkInt(CurrentRecord.Item(0)))
-                            AvanzaDato()
-                        End While
+                        For Each objFrequenza As Hashtable In lstFrequenze
+                            TableFrequenzeEl.RemoveDato(checkInt(objFrequenza.Item(0)))
+                        Next
                     Else
                         ' Dictionary keys 3 to 18 carry the 16 band values R(0) to R(15) in order.
                         ' Keys 0 and 1 (row key and element code) are added only when a new row is
@@ -224,9 +225,9 @@ Friend Class clsTabElementiPiccoliElementi
                         DataHT.Add(17, objDlgFonoisolante.R(14))
                         DataHT.Add(18, objDlgFonoisolante.R(15))
 
-                        ' With no current record, a new frequency row is created with a fresh key.
+                        ' With no matching row, a new frequency row is created with a fresh key.
                         ' Otherwise the rows matched by DesiredFilter are updated.
-                        If CurrentRecord Is Nothing Then
+                        If lstFrequenze.Count = 0 Then
                             DataHT.Add(0, TableFrequenzeEl.NuovaChiave) 'idnuovofonoisolante
                             DataHT.Add(1, intIDDato) 'idPiccoloElemento
                             TableFrequenzeEl.InsertDato(DataHT) 'mando insert
@@ -235,6 +236,7 @@ Friend Class clsTabElementiPiccoliElementi
                         End If
                     End If
                 End If
+                objDlgFonoisolante.Dispose()
 
             Case eArcPiccoliElementiTi.Ambienti
                 ' AltroAmbiente is read from the database for the row's code rather than from the
