@@ -290,6 +290,7 @@ Friend Class clsTabElementiPompeCalore
         If objDlg.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnModified = True
         End If
+        objDlg.Dispose()
 
         Return blnModified
 
@@ -333,6 +334,7 @@ Friend Class clsTabElementiPompeCalore
                 ' archive.
                 RemoveDato(CheckInt(objHashDati(CInt(eArcPompeCaloreTi.pcCodice))))
             End If
+            objDlg.Dispose()
 
         End If
         Return blnInserted
@@ -419,6 +421,7 @@ Friend Class clsTabElementiPompeCalore
                     End If
 
                 End If
+                objFrmK.Dispose()
 
             Case eArcPompeCaloreTi.pcSchema01 ' pcSchema01 = 95
 
@@ -499,6 +502,7 @@ Friend Class clsTabElementiPompeCalore
 
                             If DataBase.ArcReadOnly Then Exit Sub
 
+                            CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position), UecTextDataGridViewCell).Value = -1.0
                             CType(vobjROw.Cells(CType(mobjCaratterizzazione.Item(vintCampo), TabHelper).Position), UecTextDataGridViewCell).DisplayValue = My.Resources.strSi
 
                             vobjROw.Cells(CType(mobjCaratterizzazione.Item(CInt(eArcPompeCaloreTi.pcFattCorr01)), TabHelper).Position).Value = objFrmCoeffCorrAssoluto.FattCorr01
