@@ -515,10 +515,12 @@ Public Class frmDettagliGruppo
             End If
 
             If vintRowIdx >= 0 AndAlso vintRowIdx < mobjGridGruppo.RowCount AndAlso vintRowIdx <> intCurrentSelRow Then
-                ' If CheckDati fails, its warning is shown but navigation still goes ahead, and
-                ' InizializzaControlli then reloads the new record over the unsaved edits. In
-                ' read-only mode nothing is saved.
-                If Not mobjTabella.DataBase.ArcReadOnly AndAlso CheckDati() Then
+                ' If CheckDati fails, its warning is shown and navigation stops, so the unsaved
+                ' edits stay on screen. In read-only mode nothing is saved.
+                If Not mobjTabella.DataBase.ArcReadOnly Then
+                    If Not CheckDati() Then
+                        Exit Sub
+                    End If
                     SalvaDati(intCurrentSelRow)
                 End If
 
@@ -748,6 +750,7 @@ Public Class frmDettagliGruppo
                                 GetDBConfigText(meArchivio, GetCodiceTabella(), intCurrFieldNum).Replace("|", " ")
 
                             objCell = DirectCast(grdDati.Rows(intRowIndex).Cells("colVal"), UecTextDataGridViewCell)
+                            objCell.CommandType = checkInt(objRd("ColType"))
 
                             If mobjTabella.DataBase.ArcReadOnly Then
                                 If objCell.CommandType = uecText.eCmdType.Button Or _
@@ -762,7 +765,6 @@ Public Class frmDettagliGruppo
                                 objCell.UecReadOnly = (Not checkBool(objRd("ColEditable")) And CBool(IIf(checkInt(objRd("coltype")) = 0, True, False)))
                             End If
 
-                            objCell.CommandType = checkInt(objRd("ColType"))
                             objCell.TextType = checkInt(objRd("TxtType"))
                             objCell.TextFormat = checkString(objRd("CellFormat"))
                             objCell.MaxInputLength = checkInt(objRd("TextMaxLen"))
@@ -951,8 +953,11 @@ Public Class frmDettagliGruppo
                 End If
 
                 ' The destination folder comes from PathImmagine, which follows the currently
-                ' selected manufacturer. An existing file with the same name is overwritten.
-                System.IO.File.Copy(Me.mstrNewSchedaPath, AddSlash(System.IO.Path.GetDirectoryName(PathImmagine)) & txtScheda.TextS, True)
+                ' selected manufacturer. An existing file with the same name is overwritten; a
+                ' sheet already in that folder is not copied onto itself.
+                If String.Compare(System.IO.Path.GetFullPath(Me.mstrNewSchedaPath), System.IO.Path.GetFullPath(AddSlash(System.IO.Path.GetDirectoryName(PathImmagine)) & txtScheda.TextS), True) <> 0 Then
+                    System.IO.File.Copy(Me.mstrNewSchedaPath, AddSlash(System.IO.Path.GetDirectoryName(PathImmagine)) & txtScheda.TextS, True)
+                End If
             End If
         End If
 
