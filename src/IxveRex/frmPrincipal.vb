@@ -120,6 +120,7 @@ Friend Class frmPrincipal
             ' Set before any cell write below, so writes to derived columns do not recurse into
             ' this handler.
             cellValueChanging = True
+            Try
             Select Case mclsViewModel.CurrentArchive
 
                 Case eArcDB.Strutture
@@ -390,9 +391,10 @@ Friend Class frmPrincipal
 
             ' Called after the type conversion, so ViewUpdate sees the converted value.
             UpdateValueElemento(e.RowIndex)
-            ' Reset only on this path; any new early exit between here and the set above must
-            ' reset it too.
+            Finally
+            ' Reset in Finally, so it is cleared on every exit, including exceptions.
             cellValueChanging = False
+            End Try
         End If
     End Sub
 
@@ -439,7 +441,7 @@ Friend Class frmPrincipal
             dgvGruppi(e.ColumnIndex, e.RowIndex).Value = CVarType(dgvGruppi(e.ColumnIndex, e.RowIndex).Value, vp)
         End If
 
-        UpdateValueGruppo(e.RowIndex)
+        If e.RowIndex >= 0 Then UpdateValueGruppo(e.RowIndex)
 
         Select Case mclsViewModel.CurrentArchive
 
