@@ -231,7 +231,7 @@ Public Class frmRegolazioni
         If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso grdRegolazione.Columns(e.ColumnIndex).Name = "colKv" Then
             ' Only the Kv column has a command button. The hidden Dp and flow values are passed so
             ' the calculator reopens with the last inputs.
-            Dim frmKv As New frmK(mblnReadOnly, True, CheckDouble(grdRegolazione.Rows(e.RowIndex).Cells("colDpK").Value), _
+            Using frmKv As New frmK(mblnReadOnly, True, CheckDouble(grdRegolazione.Rows(e.RowIndex).Cells("colDpK").Value), _
                                  CheckDouble(grdRegolazione.Rows(e.RowIndex).Cells("colPortK").Value), 2.0R, CheckDouble(grdRegolazione.Rows(e.RowIndex).Cells("colKv").Value), eDpUM.daPa, ePortataUM.kg_h)
 
             If frmKv.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso _
@@ -242,6 +242,7 @@ Public Class frmRegolazioni
                 grdRegolazione.Rows(e.RowIndex).Cells("colDpK").Value = frmKv.DP
                 grdRegolazione.Rows(e.RowIndex).Cells("colPortK").Value = frmKv.Portata
             End If
+            End Using
         End If
 
     End Sub
@@ -256,8 +257,9 @@ Public Class frmRegolazioni
                 dblCurve(I) = CheckDouble(grdRegolazione.Rows(I).Cells("colKv").Value)
             Next
 
-            Dim frmCurve As New frmGraphCurveRegolaz(txtDescrizione.TextS, dblCurve)
-            frmCurve.ShowDialog()
+            Using frmCurve As New frmGraphCurveRegolaz(txtDescrizione.TextS, dblCurve)
+                frmCurve.ShowDialog()
+            End Using
         End If
 
     End Sub
