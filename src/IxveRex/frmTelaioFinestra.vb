@@ -243,8 +243,8 @@ Friend Class frmTelaioFinestra
 
         ' Only the button that copies from the visible tab is enabled, so a copy always goes from
         ' the shown frame to the hidden one.
-        btnCopiaEI.Enabled = (TabTelai.SelectedTab Is tbPgEsterno)
-        btnCopiaIE.Enabled = (TabTelai.SelectedTab Is tbPgInterno)
+        btnCopiaEI.Enabled = (Not mblnReadOnly AndAlso TabTelai.SelectedTab Is tbPgEsterno)
+        btnCopiaIE.Enabled = (Not mblnReadOnly AndAlso TabTelai.SelectedTab Is tbPgInterno)
 
     End Sub
 
@@ -266,11 +266,11 @@ Friend Class frmTelaioFinestra
             dblAreaTelaio = txtAgf_i.TextD
             ' cm × cm × 0.0001 gives m². Example: width 120, height 140, fanlight 30 gives 120 ×
             ' 170 × 0.0001 = 2.04 m².
-            dblAreaSopraluce = mdblLarghezza * (mdblHFinestra + txtHsop_i.TextL) * 0.0001
+            dblAreaSopraluce = mdblLarghezza * (mdblHFinestra + txtHsop_i.TextD) * 0.0001
         ElseIf sender Is txtAgf_e Then
             'Telaio esterno
             dblAreaTelaio = txtAgf_e.TextD
-            dblAreaSopraluce = mdblLarghezza * (mdblHFinestra + txtHsop_e.TextL) * 0.0001
+            dblAreaSopraluce = mdblLarghezza * (mdblHFinestra + txtHsop_e.TextD) * 0.0001
         End If
 
         'Controllo se l'area del telaio supera l'area della finestra comprensiva di sopraluce
@@ -667,6 +667,7 @@ Friend Class frmTelaioFinestra
                  CSng(sngAltezzaTot) _
             )
 
+            sngPen.Dispose()
             objMatrix.Dispose()
         End If
 
@@ -783,6 +784,7 @@ Friend Class frmTelaioFinestra
                         sngPen, _
                         rectSopr _
                     )
+                    dgbBrush.Dispose()
                 End If
             End If
 
@@ -828,6 +830,7 @@ Friend Class frmTelaioFinestra
                     sngPen, _
                     rectHole _
                 )
+                dgbBrush.Dispose()
             End If
 
             If intNV <> 0 Then
@@ -951,6 +954,8 @@ Friend Class frmTelaioFinestra
                 )
             End If
         End If
+
+        sngPen.Dispose()
 
     End Sub
 
