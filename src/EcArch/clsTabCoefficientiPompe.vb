@@ -92,6 +92,7 @@ Namespace EcArch
 
             'svuoto la collection
             Tuple.Clear()
+            RowHeaderColumn.Clear()
 
             While robjDBReader.Read()
 
