@@ -601,7 +601,7 @@ Public Module modStratigrafia
         '*** apro gli archivi 
         intArcIndex = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Strutture)
         If Not TabArchivi.ContainsKey(intArcIndex) Then
-            ApriArchivio(EcDitte.eArcDB.Strutture, EcDitte.eArcType.US, eCodFinestra.Selezione, False)
+            If Not ApriArchivio(EcDitte.eArcDB.Strutture, EcDitte.eArcType.US, eCodFinestra.Selezione, False) Then Return False
         End If
         Dim objArcStrutture As clsArchivioStrutture = TabArchivi(intArcIndex)
         Dim objTabElementi As clsTabElementiStrutture = objArcStrutture.TabElementi
