@@ -169,6 +169,7 @@ Friend Class clsTabElementiStrutture
         If objForm.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnRetValue = True
         End If
+        objForm.Dispose()
 
         Return blnRetValue
     End Function
@@ -217,6 +218,7 @@ Friend Class clsTabElementiStrutture
 
                 RemoveDato(checkInt(Dato(0)))
             End If
+            objForm.Dispose()
         End If
 
         Return RetValue
@@ -355,6 +357,7 @@ Friend Class clsTabElementiStrutture
                     End If
 
                 End With
+                objForm.Dispose()
 
             Case eArcStrutTi.PotFonoIsol, eArcStrutTi.IsolCalpestio
 
@@ -412,21 +415,15 @@ Friend Class clsTabElementiStrutture
 
                     Dim ClFrequenze As clsTabFrequenzeStrutture = CType(DataBase.TrovaTabella(eArcTable.Archivio), clsTabFrequenzeStrutture)
 
-                    ' The lookups below read the filtered rows through modArchivi.CurrentRecord,
-                    ' so this filter has to run right before them. After it, CurrentRecord is
-                    ' Nothing when the element has no band row of this type.
-                    ClFrequenze.FiltraDati(strFiltro, "")
+                    ' The element's band rows of this type; the list is empty when it has none.
+                    Dim lstFrequenze As List(Of Hashtable) = If(ClFrequenze.FiltraDati(strFiltro, ""), New List(Of Hashtable))
 
                     ' A single index replaces the band values. Every band row matching the filter
-                    ' is deleted one by one, and the loop stops when AvanzaDato leaves
-                    ' CurrentRecord at Nothing.
+                    ' is deleted one by one.
                     If objFormFono.IndiceUnico = True Then
-                        While modArchivi.CurrentRecord IsNot Nothing
-                            ClFrequenze.RemoveDato(checkInt(modArchivi.CurrentRecord(0)))
-
-                            modArchivi.AvanzaDato()
-
-                        End While
+                        For Each objFrequenza As Hashtable In lstFrequenze
+                            ClFrequenze.RemoveDato(checkInt(objFrequenza(0)))
+                        Next
                     Else
                         ' The 16 band values are read from R(0) to R(15) in ascending band order,
                         ' from Freq0125 up to Freq16000. The form has to supply at least 16
@@ -453,7 +450,7 @@ Friend Class clsTabElementiStrutture
                         ' No band row exists yet, so one is inserted with a new key, the element
                         ' code and the frequency type. Otherwise UpdateDato rewrites every row
                         ' matching strFiltro with the same 16 values.
-                        If modArchivi.CurrentRecord Is Nothing Then
+                        If lstFrequenze.Count = 0 Then
                             ' se la frequenza è nuova
                             ' inserisce i campi mancanti a livello di aggiornamento dato
                             datoFreq.Add(CInt(eArcTabFrequenzeStrutture.fldCodice), ClFrequenze.NuovaChiave)
@@ -468,6 +465,7 @@ Friend Class clsTabElementiStrutture
                         End If
                     End If
                 End If
+                objFormFono.Dispose()
 
             Case eArcStrutTi.Scheda
 
