@@ -331,7 +331,10 @@ Partial Public Class frmDettagliElemento
 
                 'Aggiorno l'eventuale vecchio record
 
-                If Not mobjTabella.DataBase.ArcReadOnly AndAlso CheckDati() Then
+                If Not mobjTabella.DataBase.ArcReadOnly Then
+                    If Not CheckDati() Then
+                        Exit Sub
+                    End If
                     SalvaDati(intRigaCorrente)
                 End If
 
