@@ -129,13 +129,13 @@ Namespace EcArch
 
             objDatoSel = SelectDato(intCodice)(0)
 
-            With New frmDettagliElemento(eArcDB.Bruciatori, mobjCaratterizzazione, objDatoSel, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
+            Using objDettagli As New frmDettagliElemento(eArcDB.Bruciatori, mobjCaratterizzazione, objDatoSel, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vintIDDitta, vobjGridElementi)
                 ' And does not short-circuit, so the dialog always opens; the read-only flag only
                 ' affects the result.
-                If .ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
+                If objDettagli.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                     blnReturnValue = True
                 End If
-            End With
+            End Using
 
             Return blnReturnValue
         End Function
@@ -159,18 +159,18 @@ Namespace EcArch
                 objDato.Add(CInt(eArcBrucTi.arcbrucCodice), intKey)
                 objDato.Add(CInt(eArcBrucTi.arcbrucPagina), vintIDGruppo)
 
-                With New frmDettagliElemento(eArcDB.Bruciatori, mobjCaratterizzazione, objDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
-                    If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                Using objDettagli As New frmDettagliElemento(eArcDB.Bruciatori, mobjCaratterizzazione, objDato, eTipoDettaglio.Inserimento, vintIDDitta, vobjGridElementi)
+                    If objDettagli.ShowDialog = Windows.Forms.DialogResult.OK Then
                         ' The dialog values are copied into a new Hashtable, inserted, then shown
                         ' in vobjRow. On cancel nothing is inserted.
-                        objDato = New Hashtable(.Valori)
+                        objDato = New Hashtable(objDettagli.Valori)
                         Me.InsertDato(objDato)
 
                         UpdateView(vobjRow, objDato)
 
                         blnReturnValue = True
                     End If
-                End With
+                End Using
             End If
 
             Return blnReturnValue

@@ -170,6 +170,7 @@ Inherits clsGenericElementsTable
         ' Returns True only when the dialog closes with OK and the archive is writable. On a
         ' read-only archive, OK still returns False.
         If frmDettagli.ShowDialog() = DialogResult.OK And (Not DataBase.ArcReadOnly) Then ShowDetailsForm = True
+        frmDettagli.Dispose()
     End Function
 
     ' Inserisce nuovo
@@ -201,6 +202,7 @@ Inherits clsGenericElementsTable
                 ' False and inserts nothing.
                 ShowInsertForm = True
             End If
+            frmDett.Dispose()
         End If
 
     End Function
@@ -264,6 +266,7 @@ Inherits clsGenericElementsTable
                     vobjROw.Cells(CType(mobjCaratterizzazione(eArcCollTi.EspN), TabHelper).Position).Value = FormKdati.Esponente
 
                 End If
+                FormKdati.Dispose()
             ' Only Schema01 opens a diagram editor. Schema02 and Schema03 have no case here.
             Case eArcCollTi.Schema01
                 StandardViewCommands(eViewCommand.Schemi, vintCampo, eArcCollTi.NULL, vobjROw)

@@ -145,6 +145,7 @@ Class clsTabElementiCompAntinc
         Dim frmDettagli As New frmDettagliElemento(eArcDB.Antincendio, mobjCaratterizzazione, objHashT, CType(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), eTipoDettaglio), vintIDDitta, vobjGridElementi)
         ' An OK on a read-only archive still returns False.
         If frmDettagli.ShowDialog() = DialogResult.OK And (Not DataBase.ArcReadOnly) Then ShowDetailsForm = True
+        frmDettagli.Dispose()
     End Function
 
     ' Inserisce nuovo
@@ -174,6 +175,7 @@ Class clsTabElementiCompAntinc
                 UpdateView(vobjRow, objHashT)
                 ShowInsertForm = True
             End If
+            frmDett.Dispose()
         End If
     End Function
 

@@ -119,6 +119,7 @@ Friend Class clsTabElementiCompCentr
         If FrmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             AggiornaMovimento = True
         End If
+        FrmDettagli.Dispose()
         Return AggiornaMovimento
 
     End Function
@@ -146,6 +147,7 @@ Friend Class clsTabElementiCompCentr
                 UpdateView(vobjRow, Hash)
                 AggiornaMovimento = True
             End If
+            FrmDettagli.Dispose()
 
         End If
         Return AggiornaMovimento

@@ -103,6 +103,7 @@ Friend Class clsTabElementiCompL46
         If FrmDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             AggiornaMovimento = True
         End If
+        FrmDettagli.Dispose()
         Return AggiornaMovimento
 
     End Function
@@ -129,6 +130,7 @@ Friend Class clsTabElementiCompL46
 
                 AggiornaMovimento = True
             End If
+            FrmDettagli.Dispose()
 
         End If
         Return AggiornaMovimento

@@ -240,6 +240,7 @@ Friend Class clsTabElementiFinestre
             ' dialog itself does the saving.
             blnupdate = True
         End If
+        frmDettaglio.Dispose()
 
         Return blnupdate
 
@@ -294,6 +295,7 @@ Friend Class clsTabElementiFinestre
                 ' record stays behind.
                 RemoveDato(modUtility.checkInt(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
             End If
+            frmDettago.Dispose()
         End If
 
         Return blnupdate
@@ -324,6 +326,7 @@ Friend Class clsTabElementiFinestre
                     vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcFinestreTi.dblAltezza)), TabHelper).Position).Value = frmEspos.Altezza
                     UpdateDato(objCurrentRow, "@" & eArcFinestreTi.enuCodiceTi & "@=" & modUtility.checkString(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
                 End If
+                frmEspos.Dispose()
             ' After the frame editor, the glass-area cell is recomputed with Ag from the record; the
             ' record saves what the cell shows, and the row then shows the whole saved record.
             Case eArcFinestreTi.dblAreaVetro
@@ -339,6 +342,7 @@ Friend Class clsTabElementiFinestre
                     UpdateDato(objCurrentRow, "@" & eArcFinestreTi.enuCodiceTi & "@=" & modUtility.checkString(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
                     UpdateView(vobjROw, objCurrentRow)
                 End If
+                frmTelaio.Dispose()
             ' Uw and Ug are both recomputed from the record, because the transmittance editor can
             ' change either one; the record saves what the cells show, and the row then shows the
             ' whole saved record.
@@ -357,6 +361,7 @@ Friend Class clsTabElementiFinestre
                     UpdateDato(objCurrentRow, "@" & eArcFinestreTi.enuCodiceTi & "@=" & modUtility.checkString(objCurrentRow.Item(CInt(eArcFinestreTi.enuCodiceTi))))
                     UpdateView(vobjROw, objCurrentRow)
                 End If
+                frmTrasm.Dispose()
 
             Case eArcFinestreTi.dblRw
                 '******richiama il comando di istanza della finestra
@@ -434,6 +439,7 @@ Friend Class clsTabElementiFinestre
                         End If
                     End If
                 End If
+                frmPotFonoIsol.Dispose()
 
             Case eArcFinestreTi.strNote
                 StandardViewCommands(modConstants.eViewCommand.Note, vintCampo, 23, vobjROw, "", "", Nothing, -100)

@@ -173,6 +173,7 @@ Namespace EcArch
             If frmDettagli.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRet = True
             End If
+            frmDettagli.Dispose()
             Return blnRet
 
         End Function
@@ -207,6 +208,7 @@ Namespace EcArch
                     blnRet = True
 
                 End If
+                frmDettagli.Dispose()
             End If
             Return blnRet
         End Function
@@ -262,6 +264,7 @@ Namespace EcArch
                             vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcGenTi.eGene_PortKv)), TabHelper).Position).Value = curfrm.Portata
                         End If
                     End If
+                    curfrm.Dispose()
                 Case eArcGenTi.eGene_CodPompa
                     ' The pump lookup is skipped entirely on a read-only archive, so the cell
                     ' cannot change here.

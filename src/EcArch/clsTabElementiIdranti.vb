@@ -175,6 +175,7 @@ Friend Class clsTabElementiIdranti
         If (objDettagli.ShowDialog = Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
             blnRowInserita = True
         End If
+        objDettagli.Dispose()
 
         Return blnRowInserita
     End Function
@@ -222,6 +223,7 @@ Friend Class clsTabElementiIdranti
                 UpdateView(vobjRow, hshValori)
                 blnRowInserita = True
             End If
+            objDettagli.Dispose()
         End If
         Return blnRowInserita
     End Function

@@ -163,6 +163,7 @@ Friend Class clsTabElementiIsolanti
         If (objDettagli.ShowDialog = Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
             blnRowInserita = True
         End If
+        objDettagli.Dispose()
 
         Return blnRowInserita
     End Function
@@ -213,6 +214,7 @@ Friend Class clsTabElementiIsolanti
                 ' elimina il record eventualmente creato per le prove
                 RemoveDato(checkInt(hshValori(CInt(eArcIsolTi.Codice))))
             End If
+            objDettagli.Dispose()
         End If
         Return blnRowInserita
     End Function
@@ -261,6 +263,7 @@ Friend Class clsTabElementiIsolanti
 
                     End If
                 End If
+                frmSpessore.Dispose()
             Case eArcIsolTi.Scheda
                 StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjROw, String.Empty)
         End Select

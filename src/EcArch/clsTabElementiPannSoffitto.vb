@@ -186,6 +186,7 @@ Namespace EcArch
             If objFrmAggContabili.ShowDialog = Windows.Forms.DialogResult.OK And DataBase.ArcReadOnly = False Then
                 blnAggiornato = True
             End If
+            objFrmAggContabili.Dispose()
 
             Return blnAggiornato
         End Function
@@ -233,6 +234,7 @@ Namespace EcArch
                     ' panel is left behind.
                     RemoveDato(checkInt(hashBreakers(Codice)))
                 End If
+                objFrmElemento.Dispose()
             End If
             Return blnAggiornato
 
@@ -270,6 +272,7 @@ Namespace EcArch
                     If objFrmDettLM.ShowDialog = Windows.Forms.DialogResult.OK Then
                         vobjROw.Cells(DirectCast(mobjCaratterizzazione(Tubazioni), TabHelper).Position).Value = objFrmDettLM.creaStringa(1)
                     End If
+                    objFrmDettLM.Dispose()
 
                 Case Modello
                     ' The output dialog opens in read-only mode when the archive is read-only.
@@ -302,6 +305,7 @@ Namespace EcArch
                             UpdateView(vobjROw, frmDlgPannSoffitto.Dati)
                         End If
                     End If
+                    frmDlgPannSoffitto.Dispose()
                 Case Kv
                     dblDp = checkDouble(vobjROw.Cells(DirectCast(mobjCaratterizzazione(DpKv), TabHelper).Position).Value)
                     dblPort = checkDouble(vobjROw.Cells(DirectCast(mobjCaratterizzazione(PortKv), TabHelper).Position).Value)
@@ -325,6 +329,7 @@ Namespace EcArch
                             vobjROw.Cells(DirectCast(mobjCaratterizzazione(PortKv), TabHelper).Position).Value = frmTmp.Portata
                         End If
                     End If
+                    frmTmp.Dispose()
 
                 Case Scheda
                     ' Scheda opens the production cost command, with -1 as the related field.

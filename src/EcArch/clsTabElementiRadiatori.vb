@@ -122,6 +122,7 @@ Friend Class clsTabElementiRadiatori
         If objFrmDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnNeedRefresh = True
         End If
+        objFrmDettagli.Dispose()
         Return blnNeedRefresh
     End Function
 
@@ -148,6 +149,7 @@ Friend Class clsTabElementiRadiatori
                 UpdateView(vobjRow, hshValori)
                 blnNeedRefresh = True
             End If
+            objFrmDettagli.Dispose()
         End If
         Return blnNeedRefresh
     End Function

@@ -130,6 +130,7 @@ Friend Class clsTabElementiRefrigeratori
         If oDetails.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnUpdate = True
         End If
+        oDetails.Dispose()
 
         Return blnUpdate
 
@@ -170,6 +171,7 @@ Friend Class clsTabElementiRefrigeratori
                 UpdateView(vobjRow, CurrentRecord)
                 blnInsert = True
             End If
+            oDetails.Dispose()
         End If
         Return blnInsert
     End Function
@@ -248,6 +250,7 @@ Friend Class clsTabElementiRefrigeratori
                 If oParent.ShowDialog = DialogResult.OK Then
                     ' In a read-only archive, OK still leaves all three cells unchanged.
                     If DataBase.ArcReadOnly Then
+                        oParent.Dispose()
                         Exit Sub
                     End If
                     ' Kv is taken from the dialog's text box as typed, while pressure drop and
@@ -256,6 +259,7 @@ Friend Class clsTabElementiRefrigeratori
                     vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcRefrigTi.DpKv)), TabHelper).Position).Value = oParent.DP
                     vobjROw.Cells(DirectCast(mobjCaratterizzazione(CInt(eArcRefrigTi.PortKv)), TabHelper).Position).Value = oParent.Portata
                 End If
+                oParent.Dispose()
         End Select
 
     End Sub

@@ -159,6 +159,7 @@ Partial Friend Class clsTabElementiRiduttori
         If objForm.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnFormOk = True
         End If
+        objForm.Dispose()
         Return blnFormOk
     End Function
 
@@ -188,6 +189,7 @@ Partial Friend Class clsTabElementiRiduttori
                 UpdateView(vobjRow, ht)
                 blnFormOk = True
             End If
+            objForm.Dispose()
         End If
 
         Return blnFormOk
@@ -241,6 +243,7 @@ Partial Friend Class clsTabElementiRiduttori
                     ' unchanged.
                     vobjROw.Cells(CInt(infoTabella(eArcRiduttTi.Ar, eDatoTabella.PosizioneRiga))).Value = objForm.Sezione
                 End If
+                objForm.Dispose()
 
             Case eArcRiduttTi.PathFileIMG
 

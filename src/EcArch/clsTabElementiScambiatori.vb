@@ -213,6 +213,7 @@ Namespace EcArch
                 'Esegue l'aggiornamento su File
                 blnReturn = True
             End If
+            frmDettagli.Dispose()
 
             Return blnReturn
 
@@ -265,6 +266,7 @@ Namespace EcArch
 
                     blnReturn = True
                 End If
+                frmDettagli.Dispose()
             End If
 
             Return blnReturn
@@ -340,6 +342,7 @@ Namespace EcArch
                         vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(eArcScambTi.DpKv), TabHelper).Position).Value = frmScambK.DP
                         vobjROw.Cells(DirectCast(mobjCaratterizzazione.Item(eArcScambTi.PortKv), TabHelper).Position).Value = frmScambK.Portata
                     End If
+                    frmScambK.Dispose()
 
                 Case eArcScambTi.Scheda
                     ' -1 passes no linked field.

@@ -137,6 +137,7 @@ Friend Class clsTabElementiUTA
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnModificato = True
         End If
+        dlg.Dispose()
         Return blnModificato
     End Function
     '****************************************************
@@ -163,6 +164,7 @@ Friend Class clsTabElementiUTA
                 UpdateView(vobjRow, lstRecord)
                 blnInserito = True
             End If
+            dlg.Dispose()
         End If
         Return blnInserito
 
@@ -226,6 +228,7 @@ Friend Class clsTabElementiUTA
 
 
                 End If
+                ventDialog.Dispose()
             ' These are the same steps as for the heating coil, using the cooling coil's K,
             ' pressure drop and flow cells.
             Case eArcUTATi.KFreddo
@@ -257,6 +260,7 @@ Friend Class clsTabElementiUTA
                     vobjRow.Cells(CType(mobjCaratterizzazione.Item(eArcUTATi.portataKfreddo), TabHelper).Position).Value = (ventDialog.Portata)
 
                 End If
+                ventDialog.Dispose()
             ' The same steps again, for the post coil cells.
             Case eArcUTATi.KPost
 
@@ -287,6 +291,7 @@ Friend Class clsTabElementiUTA
                     vobjRow.Cells(CType(mobjCaratterizzazione.Item(eArcUTATi.portataKPost), TabHelper).Position).Value = (ventDialog.Portata)
 
                 End If
+                ventDialog.Dispose()
 
             Case eArcUTATi.schedaTec
                 ' -1 passes no second field to the technical sheet command.

@@ -127,6 +127,7 @@ Namespace EcArch
             If objDetailsForm.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnCommitted = True
             End If
+            objDetailsForm.Dispose()
             Return blnCommitted
         End Function
 
@@ -151,6 +152,7 @@ Namespace EcArch
                     UpdateView(vobjRow, newRowData)
                     blnCommitted = True
                 End If
+                objDetailsForm.Dispose()
             End If
             Return blnCommitted
         End Function
@@ -208,6 +210,7 @@ Namespace EcArch
                         vobjRow.Cells(CType(mobjCaratterizzazione(CInt(EcDitte.eArcValvSicTi.p)), TabHelper).Position).Value = objfrmK.Portata
                         vobjRow.Cells(CType(mobjCaratterizzazione(CInt(EcDitte.eArcValvSicTi.espK)), TabHelper).Position).Value = objfrmK.Esponente
                     End If
+                    objfrmK.Dispose()
 
                 Case EcDitte.eArcValvSicTi.schema000
                     ' Only schema000 has a viewer command. Schema02 and Schema03 have no case

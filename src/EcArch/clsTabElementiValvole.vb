@@ -139,6 +139,7 @@ Friend Class clsTabElementiValvole
         If dlg.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnIsUpdated = True
         End If
+        dlg.Dispose()
 
         Return blnIsUpdated
     End Function
@@ -172,6 +173,7 @@ Friend Class clsTabElementiValvole
                 ' A cancelled insert deletes the placeholder, so no empty valve is left behind.
                 RemoveDato(modUtility.checkInt(dict(CInt(Valvano.EcDitte.eArcValvGenTi.Codice))))
             End If
+            dlg.Dispose()
         End If
         Return blnIsUpdated
     End Function
@@ -235,6 +237,7 @@ Friend Class clsTabElementiValvole
                         vobjRow.Cells(CType(mobjCaratterizzazione(CInt(Valvano.EcDitte.eArcValvGenTi.Esp_n)), TabHelper).Position).Value = frm.Esponente
                     End If
                 End If
+                frm.Dispose()
             Case Valvano.EcDitte.eArcValvGenTi.Kv
                 Dim DP As Double = 0
                 Try
@@ -268,6 +271,7 @@ Friend Class clsTabElementiValvole
                         vobjRow.Cells(CType(mobjCaratterizzazione(CInt(Valvano.EcDitte.eArcValvGenTi.PortKv)), TabHelper).Position).Value = frm.Portata
                     End If
                 End If
+                frm.Dispose()
             Case Valvano.EcDitte.eArcValvGenTi.NumRegolazioni
                 Dim frm1 As New EcArch.frmRegolazioni(modUtility.checkInt(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(Valvano.EcDitte.eArcValvGenTi.Codice)), TabHelper).Position).Value), CType(IIf(DataBase.Valvano, Valvano.EcDitte.eArcType.EC, Valvano.EcDitte.eArcType.US), Valvano.EcDitte.eArcType), DataBase.ArcReadOnly)
 
@@ -276,6 +280,7 @@ Friend Class clsTabElementiValvole
                 frm1.ShowDialog()
                 vobjRow.Cells(CType(infoTabella(Valvano.EcDitte.eArcValvGenTi.NumRegolazioni, modConstants.eDatoTabella.PosizioneRiga), Integer)).Value = frm1.NumRegolazioni
                 CType(vobjRow.Cells(CType(infoTabella(Valvano.EcDitte.eArcValvGenTi.NumRegolazioni, modConstants.eDatoTabella.PosizioneRiga), Integer)), Valvano.ECGrid.UecTextDataGridViewCell).DisplayValue = modUtility.checkString(IIf(frm1.NumRegolazioni > 0, My.Resources.strSi, My.Resources.strNo))
+                frm1.Dispose()
             Case Valvano.EcDitte.eArcValvGenTi.Schema01
                 StandardViewCommands(eViewCommand.Schemi, vintCampo, -1, vobjRow)
             Case Valvano.EcDitte.eArcValvGenTi.Prezzo

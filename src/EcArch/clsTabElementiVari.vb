@@ -102,6 +102,7 @@ Namespace EcArch
             If objDett.ShowDialog = System.Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnReturn = True
             End If
+            objDett.Dispose()
             Return blnReturn
         End Function
 
@@ -131,6 +132,7 @@ Namespace EcArch
                     UpdateView(vobjRow, objListaValori)
                     blnRetVal = True
                 End If
+                objDett.Dispose()
             End If
 
             Return blnRetVal
@@ -194,6 +196,7 @@ Namespace EcArch
                         vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcVariTi.Portk)), TabHelper).Position).Value = Kfrm.Portata
                         vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcVariTi.Esponente)), TabHelper).Position).Value = Kfrm.Esponente
                     End If
+                    Kfrm.Dispose()
             End Select
         End Sub
 

@@ -189,9 +189,11 @@ Friend Class clsTabElementiVasiChiusi
         ' caller is told nothing changed.
         If objForm.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             'modifica effettuata
+            objForm.Dispose()
             Return True
         Else
             ' Reached on Cancel, or on OK in a read-only archive.
+            objForm.Dispose()
             Return False
         End If
 
@@ -242,8 +244,10 @@ Friend Class clsTabElementiVasiChiusi
                 'aggiungo i dati alla griglia
                 UpdateView(vobjRow, objData)
 
+                objForm.Dispose()
                 Return True
             End If
+            objForm.Dispose()
         End If
     End Function
 

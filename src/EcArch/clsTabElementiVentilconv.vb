@@ -192,14 +192,14 @@ Friend Class clsTabElementiVentilconv
         ' Only the first record returned for that position is used.
         Dim colValori As Hashtable = SelectDato(intRowPos)(0)
 
-        With New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
+        Using objDettagli As New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
                                      colValori, IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), _
                                      vintIDDitta, vobjGridElementi)
 
-            If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
+            If objDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnValReturn = True
             End If
-        End With
+        End Using
         Return blnValReturn
     End Function
     ''' <summary>
@@ -215,17 +215,17 @@ Friend Class clsTabElementiVentilconv
         If intnewKey > 0 Then
             colValori(eArcVentilCTi.Codice) = intnewKey
             colValori(eArcVentilCTi.Pagina) = vintIDGruppo
-            With New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
+            Using objDettagli As New frmDettagliElemento(eArcDB.VentilConv, mobjCaratterizzazione, _
                                         colValori, eTipoDettaglio.Inserimento, _
                                          vintIDDitta, vobjGridElementi)
 
-                If .ShowDialog() = DialogResult.OK Then
-                    colValori = New Hashtable(.Valori)
+                If objDettagli.ShowDialog() = DialogResult.OK Then
+                    colValori = New Hashtable(objDettagli.Valori)
                     InsertDato(colValori)
                     UpdateView(vobjRow, colValori)
                     blnValReturn = True
                 End If
-            End With
+            End Using
         End If
         Return blnValReturn
     End Function
@@ -289,15 +289,15 @@ Friend Class clsTabElementiVentilconv
                 ' Pressure drop is passed in daPa and flow in kg/h. Values are written back only
                 ' on OK with a writable archive. K is stored as the text typed in the dialog, and
                 ' the other three as the dialog's values.
-                With New frmK(DataBase.ArcReadOnly, False, _k, _Portata, _esponente, _Dp, _
+                Using objK As New frmK(DataBase.ArcReadOnly, False, _k, _Portata, _esponente, _Dp, _
                     eDpUM.daPa, ePortataUM.kg_h)
-                    If .ShowDialog() = DialogResult.OK AndAlso Not DataBase.ArcReadOnly Then
-                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.K), TabHelper).Position).Value = .txtK.Text
-                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.DpK), TabHelper).Position).Value = .DP
-                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.PortK), TabHelper).Position).Value = .Portata
-                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.Esp_n), TabHelper).Position).Value = .Esponente
+                    If objK.ShowDialog() = DialogResult.OK AndAlso Not DataBase.ArcReadOnly Then
+                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.K), TabHelper).Position).Value = objK.txtK.Text
+                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.DpK), TabHelper).Position).Value = objK.DP
+                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.PortK), TabHelper).Position).Value = objK.Portata
+                        vobjRow.Cells(CType(mobjCaratterizzazione(eArcVentilCTi.Esp_n), TabHelper).Position).Value = objK.Esponente
                     End If
-                End With
+                End Using
             Case eArcVentilCTi.Schema01
 
                 ' -1 is passed where the other commands pass AltroAmbiente, so no second field is

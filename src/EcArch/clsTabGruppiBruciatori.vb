@@ -213,6 +213,7 @@ Friend Class clsTabGruppiBruciatori
         If objForm.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnRefresh = True
         End If
+        objForm.Dispose()
         Return blnRefresh
     End Function
 
@@ -241,6 +242,7 @@ Friend Class clsTabGruppiBruciatori
             UpdateView(vobjRow, arrValori)
             blnRefresh = True
         End If
+        objForm.Dispose()
 
         Return blnRefresh
 

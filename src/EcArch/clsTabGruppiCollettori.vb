@@ -115,6 +115,7 @@ Friend Class clsTabGruppiCollettori
         If objForm.DialogResult = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnRefresh = True
         End If
+        objForm.Dispose()
         Return blnRefresh
     End Function
 
@@ -142,6 +143,7 @@ Friend Class clsTabGruppiCollettori
             UpdateView(vobjRow, arrValori)
             blnRefresh = True
         End If
+        objForm.Dispose()
 
         Return blnRefresh
     End Function

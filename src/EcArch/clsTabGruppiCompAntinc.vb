@@ -89,6 +89,7 @@ Friend Class clsTabGruppiCompAntinc
         If f.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             lblnDoUpdate = True
         End If
+        f.Dispose()
 
         Return lblnDoUpdate
     End Function
@@ -107,6 +108,7 @@ Friend Class clsTabGruppiCompAntinc
             UpdateView(vobjRow, lHashData)
             lblnDoUpdate = True
         End If
+        f.Dispose()
         Return lblnDoUpdate
     End Function
 

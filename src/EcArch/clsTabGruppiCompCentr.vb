@@ -123,6 +123,7 @@ Friend Class clsTabGruppiCompCentr
             End If
             lblnDoUpdate = True
         End If
+        f.Dispose()
 
         Return lblnDoUpdate
     End Function
@@ -141,6 +142,7 @@ Friend Class clsTabGruppiCompCentr
             UpdateView(vobjRow, lHashData)
             lblnDoUpdate = True
         End If
+        f.Dispose()
         Return lblnDoUpdate
     End Function
 

@@ -97,6 +97,7 @@ Friend Class clsTabGruppiCompL46
         If (TabDetails.ShowDialog = System.Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
             lblnRet = True
         End If
+        TabDetails.Dispose()
 
         Return lblnRet
 
@@ -117,6 +118,7 @@ Friend Class clsTabGruppiCompL46
             UpdateView(vobjRow, RowData)
             blnRet = True
         End If
+        insertForm.Dispose()
 
         Return blnRet
 

@@ -91,6 +91,7 @@ Friend Class clsTabGruppiFinestre
         If (TabDetails.ShowDialog = System.Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
             lblnRet = True
         End If
+        TabDetails.Dispose()
 
         Return lblnRet
 
@@ -111,6 +112,7 @@ Friend Class clsTabGruppiFinestre
             UpdateView(vobjRow, RowData)
             blnRet = True
         End If
+        insertForm.Dispose()
 
         Return blnRet
 

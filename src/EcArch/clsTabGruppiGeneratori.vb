@@ -219,15 +219,15 @@ Friend Class clsTabGruppiGeneratori
             dittaRow(0)(CInt(EcDitte.eArcGenTg.PotNomGruppo)) = vobjRow.Cells(CInt(infoTabella(EcDitte.eArcGenTg.PotNomGruppo, eDatoTabella.PosizioneRiga))).Value
         End If
 
-        With New frmDettagliGruppo(EcDitte.eArcDB.Generatori, mobjCaratterizzazione, dittaRow(0), CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), vobjRow.DataGridView)
+        Using objDettagli As New frmDettagliGruppo(EcDitte.eArcDB.Generatori, mobjCaratterizzazione, dittaRow(0), CInt(IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente)), vobjRow.DataGridView)
             ' Returns True only when the dialog is confirmed and the archive is writable. Both
             ' sides are always evaluated.
-            If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
+            If objDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
 
                 ShowDetailsForm = True
 
             End If
-        End With
+        End Using
 
 
     End Function
@@ -255,6 +255,7 @@ Friend Class clsTabGruppiGeneratori
             ShowInsertForm = True
 
         End If
+        lobjFrm.Dispose()
 
     End Function
 

@@ -132,6 +132,7 @@ Friend Class clsTabGruppiIdranti
         If mobjDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
             mblnInsert = True
         End If
+        mobjDettagli.Dispose()
         Return mblnInsert
 
     End Function
@@ -157,6 +158,7 @@ Friend Class clsTabGruppiIdranti
 
             mblnInsert = True
         End If
+        mobjDettagli.Dispose()
 
         Return mblnInsert
 

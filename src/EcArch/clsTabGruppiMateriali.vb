@@ -144,6 +144,7 @@ Friend Class clsTabGruppiMateriali
         If objDettagli.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then
             ShowDetailsForm = True
         End If
+        objDettagli.Dispose()
 
     End Function
 
@@ -169,6 +170,7 @@ Friend Class clsTabGruppiMateriali
             ShowInsertForm = True
 
         End If
+        objDettagli.Dispose()
 
     End Function
 
@@ -199,6 +201,7 @@ Friend Class clsTabGruppiMateriali
                     dct.Add(17, CType(frmClassi, frmTipoDisegno).Classe)
                     modArchivi.UpdateDato(eArcDB.Materiali, eArcTable.Elementi, dct, "@" & 1 & "@=" & checkString(vobjRow.Cells(CType(mobjCaratterizzazione(CInt(eArcMatGruppoTg.Pagina)), TabHelper).Position).Value))
                 End If
+                frmClassi.Dispose()
 
                 Exit Select
 

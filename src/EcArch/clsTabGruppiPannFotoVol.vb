@@ -114,6 +114,7 @@ Namespace EcArch
             If objfrmSheet.ShowDialog = System.Windows.Forms.DialogResult.OK And DataBase.ArcReadOnly = False Then
                 vblnRes = True
             End If
+            objfrmSheet.Dispose()
             Return vblnRes
         End Function
 
@@ -135,6 +136,7 @@ Namespace EcArch
                 UpdateView(vobjRow, vobjDati)
                 vblnRes = True
             End If
+            objfrmInsertMarca.Dispose()
 
             Return vblnRes
         End Function

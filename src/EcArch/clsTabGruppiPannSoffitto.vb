@@ -98,6 +98,7 @@ Namespace EcArch
             If objfrmSheet.ShowDialog = System.Windows.Forms.DialogResult.OK And DataBase.ArcReadOnly = False Then
                 vblnRes = True
             End If
+            objfrmSheet.Dispose()
             Return vblnRes
         End Function
 
@@ -118,6 +119,7 @@ Namespace EcArch
                 UpdateView(vobjRow, vobjDati)
                 vblnRes = True
             End If
+            objfrmInsertMarca.Dispose()
 
             Return vblnRes
         End Function

@@ -105,6 +105,7 @@ Friend Class clsTabGruppiPannSol
         If (lFrmDettagli.ShowDialog = Windows.Forms.DialogResult.OK) And Not DataBase.ArcReadOnly Then
             lblnRet = True
         End If
+        lFrmDettagli.Dispose()
         Return lblnRet
     End Function
     Public Overrides Function ShowInsertForm(ByRef vobjRow As DataGridViewRow) As Boolean
@@ -124,6 +125,7 @@ Friend Class clsTabGruppiPannSol
             UpdateView(vobjRow, lhshInsert)
             lblnRet = True
         End If
+        lfrmDettagli.Dispose()
 
         Return lblnRet
     End Function

@@ -195,6 +195,7 @@ Namespace EcArch
                 ' Rinfresco
                 ret = True
             End If
+            FormSer.Dispose()
             Return ret
         End Function
 
@@ -221,6 +222,7 @@ Namespace EcArch
                 'imposto il valore di ritorno
                 ret = True
             End If
+            FormSer.Dispose()
             Return ret
         End Function
 

@@ -151,6 +151,7 @@ Namespace EcArch
                 ' Rinfresco
                 ret = True
             End If
+            FormSer.Dispose()
             Return ret
         End Function
 
@@ -177,6 +178,7 @@ Namespace EcArch
                 'imposto il valore di ritorno
                 ret = True
             End If
+            FormSer.Dispose()
             Return ret
         End Function
 

@@ -205,6 +205,7 @@ Namespace EcArch
                 'scrivo nella tabella 
                 blnReturn = True
             End If
+            objdettagli.Dispose()
             Return blnReturn
         End Function
 
@@ -235,6 +236,7 @@ Namespace EcArch
 
                 blnReturn = True
             End If
+            objdettagli.Dispose()
             Return blnReturn
         End Function
 

@@ -121,6 +121,7 @@ Namespace EcArch
                 'scrivo nella tabella 
                 blnReturn = True
             End If
+            objdettagli.Dispose()
             Return blnReturn
         End Function
 
@@ -150,6 +151,7 @@ Namespace EcArch
                 UpdateView(vobjRow, objColl)
                 blnReturn = True
             End If
+            objdettagli.Dispose()
             Return blnReturn
         End Function
 

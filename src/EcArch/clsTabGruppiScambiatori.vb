@@ -158,6 +158,7 @@ Class clsTabGruppiScambiatori
             blnRitorno = True
 
         End If
+        objForm.Dispose()
 
         Return blnRitorno
 
@@ -188,6 +189,7 @@ Class clsTabGruppiScambiatori
             UpdateView(vobjRow, objValori)
             blnRitorno = True
         End If
+        objForm.Dispose()
 
         ' Cancel touches neither the database nor the grid and returns False.
         Return blnRitorno

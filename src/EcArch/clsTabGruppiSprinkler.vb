@@ -150,6 +150,7 @@ Class clsTabGruppiSprinkler
             blnRitorno = True
 
         End If
+        objForm.Dispose()
 
         Return blnRitorno
 
@@ -180,6 +181,7 @@ Class clsTabGruppiSprinkler
             UpdateView(vobjRow, objValori)
             blnRitorno = True
         End If
+        objForm.Dispose()
 
         ' Cancel leaves the database and grid untouched and returns False.
         Return blnRitorno

@@ -107,6 +107,7 @@ Namespace EcArch
             ' Returns True only when the dialog is confirmed and the archive is writable, so a
             ' read-only archive never reports a change.
             If f.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then blnRet = True
+            f.Dispose()
             Return blnRet
 
         End Function
@@ -129,6 +130,7 @@ Namespace EcArch
                 blnRet = True
 
             End If
+            f.Dispose()
 
             Return blnRet
 

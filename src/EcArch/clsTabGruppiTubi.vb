@@ -125,6 +125,7 @@ Namespace EcArch
             Dim f As New frmDettagliGruppo(eArcDB.Tubi, mobjCaratterizzazione, strRighe.Item(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             ' Returns True only when the dialog is confirmed and the archive is writable.
             If f.ShowDialog = DialogResult.OK And Not DataBase.ArcReadOnly Then blnRet = True
+            f.Dispose()
             Return blnRet
 
         End Function
@@ -157,6 +158,7 @@ Namespace EcArch
                 RemoveDato(checkInt(newHash(eArcTubiTg.Pag)))
 
             End If
+            f.Dispose()
 
             Return blnRet
 
@@ -190,6 +192,7 @@ Namespace EcArch
                         Dim indiceImpieghi As Integer = CInt(infoTabella(eArcTubiTg.Impiego, eDatoTabella.PosizioneRiga))
                         CType(vobjRow.Cells(indiceImpieghi), UecTextDataGridViewCell).DisplayValue = creaStrImpieghiTubi(nuovoTubo, DataBase.Valvano)
                     End If
+                    f.Dispose()
                 Case eArcTubiTg.Scheda
                     StandardViewCommands(eViewCommand.Scheda, vintCampo, -1, vobjRow, "", "", Nothing, -100)
             End Select

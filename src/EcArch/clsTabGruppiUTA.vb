@@ -118,6 +118,7 @@ Friend Class clsTabGruppiUTA
         If dlgFrmDett.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             lblnModificato = True
         End If
+        dlgFrmDett.Dispose()
         Return lblnModificato
     End Function
     Public Overrides Function ShowInsertForm(ByRef vobjRow As System.Windows.Forms.DataGridViewRow) As Boolean
@@ -137,6 +138,7 @@ Friend Class clsTabGruppiUTA
             UpdateView(vobjRow, mlstrDatiGruppo)
             lblnModificato = True
         End If
+        dlgFrmDettInsGrp.Dispose()
 
         Return lblnModificato
     End Function

@@ -115,12 +115,12 @@ Friend Class clsTabGruppiValvSicurezza
         '   recupera dati da DB
         objListaTrovati = FiltraDati("@" & eArcValvSicTg.Pagina & "@=" & intIDPagina, String.Empty)
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Using objDettagli As New frmDettagliGruppo(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             '   se confermato e db non in sola lettura allora potrai modificare
-            If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
+            If objDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRetValue = True
             End If
-        End With
+        End Using
         Return blnRetValue
     End Function
 
@@ -134,18 +134,18 @@ Friend Class clsTabGruppiValvSicurezza
         '   inizializzazioni
         ShowInsertForm = False
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        Using objDettagli As New frmDettagliGruppo(EcDitte.eArcDB.ValvoleSicurezza, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             '   se torna hai fatto clic su conferma
-            If .ShowDialog() = DialogResult.OK Then
+            If objDettagli.ShowDialog() = DialogResult.OK Then
                 '   ok introdotto, aggiorna il db
-                objVals = New Hashtable(.Valori)
+                objVals = New Hashtable(objDettagli.Valori)
                 '   inserisci nuovo record
                 InsertDato(objVals)
                 ' The row is updated only after InsertDato has run.
                 UpdateView(vobjRow, objVals)
                 Return True
             End If
-        End With
+        End Using
         '   ritorna falso se non confermato
         Return False
     End Function

@@ -132,12 +132,12 @@ Friend Class clsTabGruppiValvole
         '   recupera dati da DB
         objListaTrovati = FiltraDati("@" & eArcValvGenTg.Pagina & "@=" & intIDPagina, String.Empty)
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.Valvole, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
+        Using objDettagli As New frmDettagliGruppo(EcDitte.eArcDB.Valvole, mobjCaratterizzazione, objListaTrovati(0), IIf(DataBase.Valvano, eTipoDettaglio.DettagliValvano, eTipoDettaglio.DettagliUtente), vobjRow.DataGridView)
             '   se confermato e db non in sola lettura allora potrai modificare
-            If .ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
+            If objDettagli.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRetValue = True
             End If
-        End With
+        End Using
         Return blnRetValue
     End Function
 
@@ -152,11 +152,11 @@ Friend Class clsTabGruppiValvole
         '   inizializzazioni
         ShowInsertForm = False
         '   riempi le proprietà pubbliche
-        With New frmDettagliGruppo(EcDitte.eArcDB.Valvole, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
+        Using objDettagli As New frmDettagliGruppo(EcDitte.eArcDB.Valvole, mobjCaratterizzazione, objVals, eTipoDettaglio.Inserimento, vobjRow.DataGridView)
             '   se torna hai fatto clic su conferma
-            If .ShowDialog() = DialogResult.OK Then
+            If objDettagli.ShowDialog() = DialogResult.OK Then
                 '   ok introdotto, aggiorna il db
-                objVals = New Hashtable(.Valori)
+                objVals = New Hashtable(objDettagli.Valori)
                 '   inserisci nuovo record
                 InsertDato(objVals)
                 ' The row is updated only after InsertDato, so the grid shows the values that were
@@ -164,7 +164,7 @@ Friend Class clsTabGruppiValvole
                 UpdateView(vobjRow, objVals)
                 Return True
             End If
-        End With
+        End Using
         '   ritorna falso se non confermato
         Return False
     End Function

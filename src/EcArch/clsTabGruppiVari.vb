@@ -128,6 +128,7 @@ Namespace EcArch
             If frmMyform.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRefresh = True
             End If
+            frmMyform.Dispose()
 
             Return blnRefresh
         End Function
@@ -158,6 +159,7 @@ Namespace EcArch
 
 
             End If
+            mfrmInsForm.Dispose()
             ' Cancelling inserts nothing, leaves the row unchanged and returns False.
             Return blnRefresh
         End Function

@@ -102,6 +102,7 @@ Namespace EcArch
             If frmMyform.ShowDialog() = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
                 blnRefresh = True
             End If
+            frmMyform.Dispose()
 
             Return blnRefresh
         End Function
@@ -128,6 +129,7 @@ Namespace EcArch
 
                 blnRefresh = True
             End If
+            mfrmInsForm.Dispose()
             ' Cancelling inserts nothing and returns False.
             Return blnRefresh
         End Function

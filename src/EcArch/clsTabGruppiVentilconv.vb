@@ -112,6 +112,7 @@ Friend Class clsTabGruppiVentilconv
         If objDialog.ShowDialog() = DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnCambiato = True
         End If
+        objDialog.Dispose()
         ShowDetailsForm = blnCambiato
     End Function
 
@@ -128,6 +129,7 @@ Friend Class clsTabGruppiVentilconv
             UpdateView(vobjRow, objNewValori)
             blnCambiato = True
         End If
+        objDialog.Dispose()
 
         ShowInsertForm = blnCambiato
     End Function

@@ -177,6 +177,7 @@ Partial Public Class frmDettagliElemento
             mblnNewImage = True
             mstrNewImagePath = objDia.FileName
         End If
+        objDia.Dispose()
     End Sub
 
 

@@ -43,12 +43,14 @@ Partial Public Class frmDettagliElemento
                     DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = My.Resources.strSpessLibero
                 End If
             End If
+            frmDim.Dispose()
         ElseIf meArchivio = eArcDB.Materiali AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17 Then
             Dim frmTipo As New frmTipoDisegno(checkString(grdDati.Rows(e.RowIndex).Cells("colVal").Value), mobjTabella.TipoFinestra, mobjTabella.AllReadOnly)
             frmTipo.bReadOnly = (mobjTabella.DataBase.ArcReadOnly)
             If frmTipo.ShowDialog = DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmTipo.Classe
             End If
+            frmTipo.Dispose()
         ElseIf meArchivio = eArcDB.Materiali AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3 Then
             ' The conductivity dialog receives rows 11, 10, the clicked row and 12. On OK all four
             ' are overwritten together, so the values stay consistent with one another.
@@ -59,11 +61,13 @@ Partial Public Class frmDettagliElemento
                 grdDati.Rows(GetIndiceRiga(12)).Cells("colVal").Value = frmConduttivita.Spessore
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmConduttivita.Conduttivita
             End If
+            frmConduttivita.Dispose()
         ElseIf (meArchivio = eArcDB.Pannelli AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 20) OrElse (meArchivio = eArcDB.PannSoffitto AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7) Then
             Dim frmPann As New frmTubazioniPannelli(CInt(txtCodice.TextL), mobjTabella.DataBase)
             If frmPann.ShowDialog = DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmPann.creaStringa(1)
             End If
+            frmPann.Dispose()
             ' se il dettaglio è un elemento "pannello soffitto" abilito/disabilito le celle relative a qual'ora è cambiato il tipo di tubazione
             If meArchivio = eArcDB.PannSoffitto Then
                 AbilitaCelleElementoPannSoffitto(DirectCast(mobjTabella, clsTabElementiPannSoffitto), grdDati)
@@ -77,12 +81,14 @@ Partial Public Class frmDettagliElemento
             Dim strDitta As String = checkString(SqlFieldEx(mobjTabella.DataBase.DBConnection, strQuery))
             frmPomp.SetData(CInt(txtCodice.TextL), checkString(grdDati.Rows(e.RowIndex).Cells("colVal").Value), strDitta, Nothing)
             frmPomp.ShowDialog()
+            frmPomp.Dispose()
         ElseIf meArchivio = eArcDB.PannSoffitto AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 2 Then
             ' The dialog receives mobjDatiValori itself. Nothing is written back here, so any
             ' change reaches the record only through that table.
             Dim frmResaPannSoffitto As New frmResaPannSoffitto(mobjTabella.DataBase.ArcReadOnly)
             frmResaPannSoffitto.Dati = mobjDatiValori
             frmResaPannSoffitto.ShowDialog()
+            frmResaPannSoffitto.Dispose()
         ElseIf meArchivio = eArcDB.Strutture AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4 Then
             ' The layer dialog needs the heat-flow field (code 20). When that cell is Nothing the
             ' user is warned and the whole handler exits. An empty or zero value passes this
@@ -171,6 +177,7 @@ Partial Public Class frmDettagliElemento
                 ' earlier cached list in mlstStrati as it was.
                 If Not frmStrati.DatiNoti Then mlstStrati = frmStrati.Strati
             End If
+            frmStrati.Dispose()
             frmStrati = Nothing
             If checkInt(mobjDatiValori(21)) > 0 Then
                 patternSetUp(uecLayers, checkInt(mobjDatiValori(0)), CType(mintFamiglia, eFamStrutture), CType(IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EC, eArcType.US), eArcType))
@@ -275,6 +282,7 @@ Partial Public Class frmDettagliElemento
                     End If
                 End If
             End If
+            frmPotFon.Dispose()
         ElseIf meArchivio = eArcDB.Finestre AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5 Then
             'finestre: calcolo dimensioni telaio e vetro
             Dim frmAltF As New frmAltezzaFinestra(mobjDatiValori, mobjTabella.DataBase.ArcReadOnly)
@@ -282,6 +290,7 @@ Partial Public Class frmDettagliElemento
             If frmAltF.ShowDialog = DialogResult.OK AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
                 grdDati.Rows(GetIndiceRiga(5)).Cells("colVal").Value = frmAltF.Altezza
             End If
+            frmAltF.Dispose()
         ElseIf meArchivio = eArcDB.Finestre AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7 Then
             'Finestre: calcola percentuale telaio
             Dim frmTF As New frmTelaioFinestra(mobjDatiValori, mobjTabella.DataBase.ArcReadOnly)
@@ -289,6 +298,7 @@ Partial Public Class frmDettagliElemento
             If frmTF.ShowDialog = DialogResult.OK AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
                 grdDati.Rows(GetIndiceRiga(7)).Cells("colVal").Value = modCalcoli.Ag(mobjDatiValori)
             End If
+            frmTF.Dispose()
         ElseIf meArchivio = eArcDB.Finestre AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8 Then
             'Finestre: calcola trasmittanza
             Dim frmTF As New frmTrasmFinestra(mobjDatiValori, mobjTabella.DataBase.ArcReadOnly)
@@ -297,6 +307,7 @@ Partial Public Class frmDettagliElemento
                 grdDati.Rows(GetIndiceRiga(8)).Cells("colVal").Value = modCalcoli.Uw(mobjDatiValori)
                 grdDati.Rows(GetIndiceRiga(9)).Cells("colVal").Value = modCalcoli.Ug(mobjDatiValori)
             End If
+            frmTF.Dispose()
         ElseIf meArchivio = eArcDB.Finestre AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 11 Then
             Dim blnEserUW As Boolean = False
             Dim Freq As eStruttureFreqCalc = eStruttureFreqCalc.eRw
@@ -358,6 +369,7 @@ Partial Public Class frmDettagliElemento
                     End If
                 End If
             End If
+            frmPotFon.Dispose()
         ElseIf meArchivio = eArcDB.Piccoli_Elementi AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 7 Then
             Dim Freq As eStruttureFreqCalc = eStruttureFreqCalc.eRw
             Dim strFiltroFreqFine As String = String.Format("@{0}@={1}", 1, checkInt(txtCodice.TextL))
@@ -413,6 +425,7 @@ Partial Public Class frmDettagliElemento
                     End If
                 End If
             End If
+            frmPotFon.Dispose()
         ElseIf (meArchivio = eArcDB.Tubi) AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9) AndAlso Not mobjTabella.DataBase.ArcReadOnly Then
             Dim nSerie As Integer = 0
             ' numTipoTubaz is 0 for Valvano details and 100 otherwise. The thickness archive is
@@ -440,12 +453,14 @@ Partial Public Class frmDettagliElemento
                     If frmSpessLib.ShowDialog = DialogResult.OK Then
                         grdDati.Rows(e.RowIndex).Cells("colVal").Value = checkString(frmSpessLib.Spessore)
                     End If
+                    frmSpessLib.Dispose()
                 Else
                     Dim frmDim As New frmSpessoreIsolanti(nSerie, DirectCast(DirectCast(TabArchivi(5 + numTipoTubaz), clsGenericArchive).TrovaTabella(eArcTable.Dettagli), clsTabSpessoriIsolanti), False, IIf(numTipoTubaz = 0, ECConnection, USConnection), checkInt(grdDati.Rows(e.RowIndex).Cells("colVal").Value))
 
                     If frmDim.ShowDialog = DialogResult.OK Then
                         grdDati.Rows(e.RowIndex).Cells("colVal").Value = checkString(frmDim.SpessoreSelezionato)
                     End If
+                    frmDim.Dispose()
                 End If
             End If
         ElseIf meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 13 Then
@@ -455,11 +470,13 @@ Partial Public Class frmDettagliElemento
             frmRegolaz.ShowDialog()
             grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmRegolaz.NumRegolazioni
             DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = checkString(IIf(frmRegolaz.NumRegolazioni > 0, My.Resources.strSi, My.Resources.strNo))
+            frmRegolaz.Dispose()
         ElseIf meArchivio = eArcDB.Bocchette AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5 Then
             Dim frmArea As New frmAreaRif
             If frmArea.ShowDialog = DialogResult.OK Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmArea.Sezione
             End If
+            frmArea.Dispose()
         ElseIf meArchivio = eArcDB.PompeCalore AndAlso (checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 15 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 16 OrElse checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17) Then
             'scambiatori: frattori correzione pompe di calore
             If meTipoPompa = eTipoPompaCalore11300.ePompaCaloreEndotermica Then
@@ -484,6 +501,7 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori(31) = frmFatt.FattCd03
                     mobjDatiValori(32) = frmFatt.FattCd04
                 End If
+                frmFatt.Dispose()
             ElseIf meTipoPompa = eTipoPompaCalore11300.ePompaCaloreAssorbimento Then
                 Dim frmFatt As frmPompaCalFattCorrAssorbim
                 frmFatt = New frmPompaCalFattCorrAssorbim(mobjTabella.DataBase.ArcReadOnly)
@@ -521,6 +539,7 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori(38) = frmFatt.FattCorr10
                     mobjDatiValori(39) = frmFatt.EditAllFattCorr
                 End If
+                frmFatt.Dispose()
             ElseIf meTipoPompa = eTipoPompaCalore11300.ePompaCaloreElettrica Then
                 Dim frmFatt As frmPompaCalFattCorrElettrica
                 frmFatt = New frmPompaCalFattCorrElettrica(mobjTabella.DataBase.ArcReadOnly)
@@ -620,6 +639,7 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori(92) = frmFatt.fCOP_c
                     mobjDatiValori(93) = frmFatt.fCOP_d
                 End If
+                frmFatt.Dispose()
             End If
         ElseIf meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 10 Then
             'scambiatori: potenza attiva e (COP-1)/COP (EER e EER/(EER+1))
@@ -670,6 +690,7 @@ Partial Public Class frmDettagliElemento
                 mobjDatiValori(56) = frmEER.EditPrestEER(8)
                 mobjDatiValori(57) = frmEER.EditPrestEER(9)
             End If
+            frmEER.Dispose()
         ElseIf meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 9 Then
             'scambiatori: COP/GUE
             Dim SorgentiCalda11300 As eTipoSorgenteCalda11300
@@ -805,6 +826,7 @@ Partial Public Class frmDettagliElemento
                 mobjDatiValori(59) = frmCOP.TempSorgFredda
                 mobjDatiValori(60) = frmCOP.TempSorgCalda
             End If
+            frmCOP.Dispose()
         ElseIf (meArchivio = eArcDB.Vari AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 4) OrElse (meArchivio = eArcDB.Valvole AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) OrElse (meArchivio = eArcDB.VentilConv AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 8) OrElse (meArchivio = eArcDB.Collettori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 3) OrElse (meArchivio = eArcDB.ValvoleSicurezza AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 5) Then
             'ventilconvettori, UTA, generatori, pompe: coefficienti k
             'ks: kp1*Δp1 = kp*Δp
@@ -863,6 +885,7 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori.Add(CampoPortata1, fraKP.Portata)
                 End If
             End If
+            fraKP.Dispose()
 
 
         ElseIf (meArchivio = eArcDB.Generatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 12) OrElse _
@@ -931,6 +954,7 @@ Partial Public Class frmDettagliElemento
                     mobjDatiValori.Add(CampoPortata1, fraKt.Portata)
                 End If
             End If
+            fraKt.Dispose()
         ElseIf ((meArchivio = eArcDB.Generatori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 30) OrElse _
             (meArchivio = eArcDB.Refrigeratori AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 17) OrElse _
             (meArchivio = eArcDB.PompeCalore AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 65) OrElse _
@@ -967,12 +991,14 @@ Partial Public Class frmDettagliElemento
             If frmNote.ShowDialog = DialogResult.OK And Not mobjTabella.DataBase.ArcReadOnly Then
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmNote.rtbNote.Text
             End If
+            frmNote.Dispose()
         ElseIf meArchivio = eArcDB.Anagrafiche AndAlso checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value) = 25 Then
             Dim frmD As New frmData(CDate(grdDati.Rows(e.RowIndex).Cells("colVal").Value))
             If frmD.ShowDialog = DialogResult.OK And Not mobjTabella.DataBase.ArcReadOnly Then
                 DirectCast(grdDati.Rows(e.RowIndex).Cells("colVal"), UecTextDataGridViewCell).DisplayValue = frmD.Valore.ToShortDateString
                 grdDati.Rows(e.RowIndex).Cells("colVal").Value = frmD.Valore
             End If
+            frmD.Dispose()
         ElseIf IsCampoTipoImpiego(meArchivio, GetCodiceTabella(), checkInt(grdDati.Rows(e.RowIndex).Cells("colCodice").Value)) Then
             'dialog finestra scelta impieghi
             Dim ImpiegoCantiere As Integer = 0
@@ -1006,6 +1032,7 @@ Partial Public Class frmDettagliElemento
                     AbilitaCelleElementoAnagrafiche(DirectCast(mobjTabella, clsTabElementiAnagraf), grdDati)
                 End If
             End If
+            opt.Dispose()
         End If
     End Sub
 

@@ -113,6 +113,7 @@ Friend Class clsTabElementiPannFotoVol
         ' True only when the dialog returns OK and the archive is writable. A read-only archive
         ' never reports a change, even after OK.
         If objDettagliForm.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then result = True
+        objDettagliForm.Dispose()
         Return result
     End Function
 
@@ -141,6 +142,7 @@ Friend Class clsTabElementiPannFotoVol
                 UpdateView(vobjRow, Dati)
                 result = True
             End If
+            objDettagliForm.Dispose()
         End If
         Return result
     End Function

@@ -131,6 +131,7 @@ Namespace EcArch
             If intButton = Windows.Forms.DialogResult.OK And DataBase.ArcReadOnly = (False) Then
                 blnRet = True
             End If
+            objForm.Dispose()
 
             Return blnRet
         End Function
@@ -162,6 +163,7 @@ Namespace EcArch
                     UpdateView(vobjRow, valori)
                     blnRet = True
                 End If
+                objForm.Dispose()
             End If
 
             Return blnRet

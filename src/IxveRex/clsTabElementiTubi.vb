@@ -188,6 +188,7 @@ Friend Class clsTabElementiTubi
         If objFrmDettaglio.ShowDialog = Windows.Forms.DialogResult.OK And (Not DataBase.ArcReadOnly) Then
             blnmodificato = True
         End If
+        objFrmDettaglio.Dispose()
 
         Return blnmodificato
     End Function
@@ -226,6 +227,7 @@ Friend Class clsTabElementiTubi
                 Me.UpdateView(vobjRow, marrDati)
                 mblnmodificato = True
             End If
+            mobjFrmDettaglio.Dispose()
         End If
         Return mblnmodificato
     End Function
@@ -299,6 +301,7 @@ Friend Class clsTabElementiTubi
                         If (frmSpessLib.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                             vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.SpessIsol), TabHelper).Position).Value = frmSpessLib.Spessore
                         End If
+                        frmSpessLib.Dispose()
                         Exit Sub
                     End If
 
@@ -309,6 +312,7 @@ Friend Class clsTabElementiTubi
                     If mobjFrmSpessori.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.SpessIsol), TabHelper).Position).Value = mobjFrmSpessori.SpessoreSelezionato
                     End If
+                    mobjFrmSpessori.Dispose()
 
                 End If
             Case EcDitte.eArcTubiTi.Scheda

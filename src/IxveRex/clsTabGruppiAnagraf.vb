@@ -127,6 +127,7 @@ Friend Class clsTabGruppiAnagraf
         If frmDettagli.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnChanged = True
         End If
+        frmDettagli.Dispose()
 
         Return blnChanged
     End Function
@@ -156,6 +157,7 @@ Friend Class clsTabGruppiAnagraf
             blnChanged = True
 
         End If
+        frmDettagli.Dispose()
 
         Return blnChanged
     End Function

@@ -104,6 +104,7 @@ Friend Class clsTabGruppiBocchette
         If frmDettagli.ShowDialog = Windows.Forms.DialogResult.OK And Not DataBase.ArcReadOnly Then
             blnChanged = True
         End If
+        frmDettagli.Dispose()
 
         Return blnChanged
     End Function
@@ -128,6 +129,7 @@ Friend Class clsTabGruppiBocchette
 
             blnChanged = True
         End If
+        frmDettagli.Dispose()
 
         Return blnChanged
 
