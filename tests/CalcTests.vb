@@ -73,6 +73,20 @@ Public Class CalcTests
         Assert.Equal(0.357, dblDp1, 9)
     End Sub
 
+    ' Fixed-speed pump 201: both points fall on the speed-2 curve (the lowest reaching 0.2 bar at
+    ' 12 kg/min); each point's head on its own circuit k W^2 comes back in its own output:
+    ' 0.32 k / (k + 0.000638 * 3600 * 1E-4) = 0.2746 for k = 0.2/144 and 0.2775 for k = 0.15/100.
+    <Fact>
+    Public Sub CalcolaDPPompaFavSfav_FixedSpeedPumpReturnsEachPointsHead()
+        Dim strRun As String = TestData.RunFolder
+        Dim dblCurve(,) As Double = {{0, 12, 0.2, 0.2 / 144, 0, 12}, {0, 10, 0.15, 0.15 / 100, 0, 10}}
+        Dim dblW(1), dblDp(1), dblDp1, dblDp2 As Double, shtCurva(1) As Short, shtCurve As Short
+        Assert.Equal(0L, modArchivi.CalcolaDPPompaFavSfav(201, eArcType.EC, dblCurve, dblW, dblDp, dblDp1, dblDp2, shtCurva, shtCurve))
+        Dim a As Double = 0.000638 * 3600 * 0.0001
+        Assert.InRange(dblDp1, 0.32 * (0.2 / 144) / (0.2 / 144 + a) - 0.001, 0.32 * (0.2 / 144) / (0.2 / 144 + a))
+        Assert.InRange(dblDp2, 0.32 * 0.0015 / (0.0015 + a) - 0.001, 0.32 * 0.0015 / (0.0015 + a))
+    End Sub
+
     ' Job 7 (issue 6): heat pump 101 is rated at (2 °C, 35 °C) COP 3.4, Pu 6.97 and at (7, 35) COP
     ' 4.1, Pu 8.2; at (4, 35) the analytic method interpolates: COP 3.68, Pu 7.462.
     <Fact>

@@ -77,6 +77,10 @@ Public Class JobTests
         Assert.Equal(1, modArchivi.MuoviDato(1))
         Assert.Equal(1, modArchivi.MuoviDato(-5))
         Assert.Equal(202, CInt(modArchivi.CurrentRecord(0)))
+        ' Stepping back from the first record leaves no current record.
+        Assert.Equal(0, modArchivi.MuoviDato(-4))
+        modArchivi.ArretraDato()
+        Assert.Null(modArchivi.CurrentRecord)
     End Sub
 
     ' A uses filter is written with Access INT/MOD over the bits; the connection's SQL must still

@@ -80,6 +80,37 @@ Public Class WindowTests
         EcArch.modArchivi.RemoveDato(eArcDB.Piccoli_Elementi, eArcTable.Gruppi, 1)
     End Sub
 
+    ' Confirming the Rw dialog with a single index deletes the element's own band rows, and only those.
+    <Fact>
+    Public Sub Gestione_SingleRwIndexDeletesOnlyTheElementsBandRows()
+        Assert.NotNull(TestData.RunFolder)
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Piccoli_Elementi, eArcTable.Gruppi, New Hashtable From {{0, 2}, {-1, 1}, {2, "Serramenti Rw"}}))
+        For Each intElem As Integer In {201, 202}
+            Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Piccoli_Elementi, eArcTable.Elementi, New Hashtable From {{0, intElem}, {1, 2}, {2, "Cassonetto " & intElem}, {8, 0}, {9, 0}}))
+            Dim objBande As New Hashtable From {{0, intElem}, {1, intElem}}
+            For intBanda As Integer = 3 To 18 : objBande(intBanda) = 40.0 : Next
+            Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Piccoli_Elementi, eArcTable.Dettagli, objBande))
+        Next
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmPotFonoisolante)(Sub(d)
+                                                                                                         d.IndiceUnico = True
+                                                                                                         Dialogs.Click(d, "cmdOK")
+                                                                                                     End Sub)
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "2")
+                                                       Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
+                                                       Dim intRiga As Integer = dgv.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(Dialogs.Cella(dgv, r.Index, eArcPiccoliElementiTi.Codice).Value) = "201").Index
+                                                       Dialogs.Comando(dgv, intRiga, eArcPiccoliElementiTi.Rw)
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Piccoli_Elementi}, New String() {""}, New String() {""}, eArcType.US)
+
+        Dim blnBande201 As Boolean = EcArch.modArchivi.FiltraDati(eArcDB.Piccoli_Elementi, eArcTable.Dettagli, eArcType.US, "@1@=201", "")
+        Dim blnBande202 As Boolean = EcArch.modArchivi.FiltraDati(eArcDB.Piccoli_Elementi, eArcTable.Dettagli, eArcType.US, "@1@=202", "")
+        EcArch.modArchivi.RemoveDato(eArcDB.Piccoli_Elementi, eArcTable.Gruppi, 2)
+        Assert.False(blnBande201)
+        Assert.True(blnBande202)
+    End Sub
+
     ' A group needs its manufacturer: OK without one is refused with a message and nothing is written.
     <Fact>
     Public Sub Gestione_RefusesAGroupWithoutManufacturer()
