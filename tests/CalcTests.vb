@@ -6,14 +6,14 @@ Imports Valvano.EcDitte
 Imports Valvano.Stratigrafia
 
 ''' <summary>
-''' The calculation jobs on the sample archives (census-own §4: 5 pump duty point, 7 heat-pump
-''' COP/GUE and Pu, 8 valve setting, 11 structure U-value and drawing), with results checked by hand.
+''' The calculation jobs on the sample archives (pump duty point, heat-pump COP/GUE and Pu, valve
+''' setting, structure U-value and drawing), with results checked by hand.
 ''' Sample pumps: 101 electronic, curves dp = c0 + c1 W; 201 three speeds, dp[daPa] = c0 - 0.000638 W^2
 ''' (W [kg/h]), c0 = 1800, 3200, 5000 for the speeds 1, 2, 3.
 ''' </summary>
 Public Class CalcTests
 
-    ' Job 5: the first curve whose head at the flow reaches the request: speed 2 gives
+    ' The first curve whose head at the flow reaches the request: speed 2 gives
     ' 3200 - 0.000638 * 720^2 = 2869.26 daPa (speed 1 only 1469.26).
     <Fact>
     Public Sub GetDpPompa_PicksTheLowestCurveThatReachesTheHead()
@@ -87,7 +87,7 @@ Public Class CalcTests
         Assert.InRange(dblDp2, 0.32 * 0.0015 / (0.0015 + a) - 0.001, 0.32 * 0.0015 / (0.0015 + a))
     End Sub
 
-    ' Job 7 (issue 6): heat pump 101 is rated at (2 °C, 35 °C) COP 3.4, Pu 6.97 and at (7, 35) COP
+    ' Heat pump 101 is rated at (2 °C, 35 °C) COP 3.4, Pu 6.97 and at (7, 35) COP
     ' 4.1, Pu 8.2; at (4, 35) the analytic method interpolates: COP 3.68, Pu 7.462.
     <Fact>
     Public Sub GetPompaCaloreCopGuePu_InterpolatesBetweenRatingPoints()
@@ -129,7 +129,7 @@ Public Class CalcTests
         Assert.Equal(String.Format("{0} - {1}", 5.74, 8.2), strPu)
     End Sub
 
-    ' Job 8: the balancing valve of page 1 whose Kv range holds 1.5 (BIL 15: Kv 1.05 at setting 2,
+    ' The balancing valve of page 1 whose Kv range holds 1.5 (BIL 15: Kv 1.05 at setting 2,
     ' 1.8 at 3), set to 2 + 0.45 / 0.75 = 2.60.
     <Fact>
     Public Sub CercaValvolaBil_FindsTheValveAndItsSetting()
@@ -159,7 +159,7 @@ Public Class CalcTests
         Assert.StartsWith("Non ci sono posizioni", strPosizione)
     End Sub
 
-    ' Job 11: U of the sample wall 101 from its four layers (EN ISO 6946: Rsi 0.13, Rse 0.04).
+    ' U of the sample wall 101 from its four layers (EN ISO 6946: Rsi 0.13, Rse 0.04).
     <Fact>
     Public Sub Trasmittanza_OfAWallFromItsLayers()
         Dim strRun As String = TestData.RunFolder
@@ -169,7 +169,7 @@ Public Class CalcTests
         Assert.Equal(-1, dblUSoff)
     End Sub
 
-    ' Issue 6: a two-layer wall (block 300 mm, EPS 100 mm) saved to the user archive and computed
+    ' A two-layer wall (block 300 mm, EPS 100 mm) saved to the user archive and computed
     ' again from the layers read back.
     <Fact>
     Public Sub SaveStrutturaSuArchivi_TwoLayerWallKeepsItsUValue()

@@ -4,12 +4,12 @@ Imports EcArch
 Imports Valvano.EcDitte
 
 ''' <summary>
-''' The archive jobs a host calls without a window (census-own §4: 3, 12, 13, 14, 15, 18), through
+''' The archive jobs a host calls without a window, through
 ''' clsEcArch and the public modules, on the sample archives of the run's data folder.
 ''' </summary>
 Public Class JobTests
 
-    ' Job 3 (issue 3): the EC library is read and the US archive written through the SQL that the
+    ' The EC library is read and the US archive written through the SQL that the
     ' tables build from field numbers (@n@ tokens), then the row is updated and removed again.
     <Fact>
     Public Sub FiltraDati_ReadsTheLibraryAndInsertDatoWritesTheUserArchive()
@@ -103,7 +103,7 @@ Public Class JobTests
         Assert.Equal("2", DirectCast(aobjDati(1), String())(0))
     End Sub
 
-    ' Job 15: the library's version read from its Versione row, the update date of each archive.
+    ' The library's version read from its Versione row, the update date of each archive.
     <Fact>
     Public Sub DBVersion_ReadsTheLibraryVersion()
         Dim strRun As String = TestData.RunFolder
@@ -125,7 +125,7 @@ Public Class JobTests
         Assert.NotEqual(2, modArchivi.GestDitteID)
     End Sub
 
-    ' Job 12: the groups and elements of one firm in an archive as SpreadsheetML files.
+    ' The groups and elements of one firm in an archive as SpreadsheetML files.
     <Fact>
     Public Sub EsportaXML_WritesGroupsAndElementsOfAFirm()
         Dim strFolder As String = Path.Combine(TestData.RunFolder, "temp", "xml")
@@ -139,7 +139,7 @@ Public Class JobTests
         Assert.DoesNotContain("AE 25-40", strElementi)
     End Sub
 
-    ' Job 12: the user archive packed to a file and unpacked again gives back what it held.
+    ' The user archive packed to a file and unpacked again gives back what it held.
     <Fact>
     Public Sub EsportaImportaArchiviUtente_RestoreTheUserArchive()
         Dim strFile As String = Path.Combine(TestData.RunFolder, "temp", "utente.AUZ2")
@@ -152,7 +152,7 @@ Public Class JobTests
         modArchivi.RemoveDato(eArcDB.Radiatori, eArcTable.Elementi, 9303)
     End Sub
 
-    ' Job 12: a file that is not an archive zip, chosen in the import dialog, is refused with the
+    ' A file that is not an archive zip, chosen in the import dialog, is refused with the
     ' import error and the zip library's text; the user archive stays as it was.
     <Fact>
     Public Sub ImportaArchiviUtente_RefusesAFileThatIsNotAZip()
@@ -168,7 +168,7 @@ Public Class JobTests
         Assert.Equal(abytPrima, File.ReadAllBytes(strSdf))
     End Sub
 
-    ' Job 13: the host's print call, as its first call (a domain of its own, where no archive was
+    ' The host's print call, as its first call (a domain of its own, where no archive was
     ' opened yet), writes the report of each archive passed.
     <Fact>
     Public Sub Stampa_AsTheFirstCallWritesEachArchivesReport()
@@ -183,7 +183,7 @@ Public Class JobTests
         Assert.Contains("TV 25-50", File.ReadAllText(Path.Combine(strRpt, "Pompe.rtf")))
     End Sub
 
-    ' Job 13: a group heading shows the group's own model (Bocchette keep theirs on the group).
+    ' A group heading shows the group's own model (Bocchette keep theirs on the group).
     <Fact>
     Public Sub Stampa_GroupHeadingShowsTheGroupsModel()
         Dim strRun As String = TestData.RunFolder
@@ -199,7 +199,7 @@ Public Class JobTests
         Assert.Contains("GRUPPO: Ditta utente di prova - Griglie di prova}", strRtf)
     End Sub
 
-    ' Job 13: the archive printed as an RTF report: each group with its fields, then its elements.
+    ' The archive printed as an RTF report: each group with its fields, then its elements.
     <Fact>
     Public Sub StampaArchivio_WritesTheReport()
         Dim strRun As String = TestData.RunFolder
@@ -217,7 +217,7 @@ Public Class JobTests
         Assert.Equal(1, (strRtf.Length - strRtf.Replace("{\rtf1", "").Length) \ "{\rtf1".Length)
     End Sub
 
-    ' Job 14: an archive without the placeholder firm -1 gets it; a missing file is reported.
+    ' An archive without the placeholder firm -1 gets it; a missing file is reported.
     <Fact>
     Public Sub CheckDittaFittizia_AddsThePlaceholderFirm()
         Dim strRun As String = TestData.RunFolder
@@ -234,7 +234,7 @@ Public Class JobTests
         Assert.StartsWith("File not found", modArchivi.CheckDittaFittizia(Path.Combine(strRun, "temp", "nessuno.sdf")))
     End Sub
 
-    ' Job 18: numbers typed in the user's culture become SQL text and back.
+    ' Numbers typed in the user's culture become SQL text and back.
     <Fact>
     Public Sub Float2SQL_ConvertsBetweenCultureAndSql()
         Dim objCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
@@ -249,7 +249,7 @@ Public Class JobTests
         End Try
     End Sub
 
-    ' Job 18: a firm's image copied from the library's image folder to the user archive's.
+    ' A firm's image copied from the library's image folder to the user archive's.
     <Fact>
     Public Sub CopiaFile_CopiesAnImageToTheUserArchive()
         Dim strRun As String = TestData.RunFolder
@@ -261,7 +261,7 @@ Public Class JobTests
         Assert.Equal("immagine", File.ReadAllText(Path.Combine(strRun, "EcArchDitte", "US_ARCH", "US_IMG", "3", "scheda.png")))
     End Sub
 
-    ' Job 5, electronic pump: the band's top is pump 101's highest curve (two coefficients, CURVE602
+    ' Electronic pump: the band's top is pump 101's highest curve (two coefficients, CURVE602
     ' Punti = 2) at 720 kg/h, (4200 - 0.875 * 720) 1E-4 = 0.357 bar.
     <Fact>
     Public Sub CalcolaDPPompaEx_ElectronicPumpBandTopIsItsHighestCurve()
