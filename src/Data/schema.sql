@@ -1,5 +1,5 @@
 -- Tables of the EC library and the US user archive (ECLibrary.sdf, SQLite here), version 2.26.
--- Columns and types as the createHelper maps of src/EcArch/clsTab*.vb and src/IxveRex/clsTab*.vb treat them.
+-- Columns and types as the createHelper maps of src/EcArch/clsTab*.vb treat them.
 -- Integrity rules as AggiornaDB_* in src/EcArch/modDBManagement.vb write them (ON UPDATE/DELETE CASCADE): a group's
 -- IDMarca to its firm, an element's Pagina to its group, and a detail's Pagina to the row that its table class
 -- keys it to (the element; a pump curve for PUNTI603 and COEFFICIENTI604, a panel's piping row for ROTOLI2103).
