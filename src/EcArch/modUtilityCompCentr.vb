@@ -40,7 +40,7 @@ Partial Public Module modUtility
     End Function
 
     ''' <summary>
-    ''' Fills mastrCompCentrDato01..10 and mastrCompCentrUMDato01..10 (modUtility.6), index by
+    ''' Fills mastrCompCentrDato01..10 and mastrCompCentrUMDato01..10 (modUtility.SQLCelle.vb), index by
     ''' index with maintCompCentrIDTipologia, with the captions Dato1..Dato10 and units
     ''' UMDato1..UMDato10 that the EC library (the user archive when only that one is open) gives
     ''' to the groups of each typology in PAGINE400 (first group by Pagina). A typology with no
