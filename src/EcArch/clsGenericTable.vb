@@ -1141,8 +1141,8 @@ lblExit:
     Protected mblnCondixioniPrecedenti As Boolean = True
     Protected mobjNomeMarcaCol As New Valvano.ECGrid.UecDataGridViewColumn
     Protected mstrName As String = String.Empty
-    Private mobjTipoTab As Valvano.EcDitte.eArcTable = CType(-1, Valvano.EcDitte.eArcTable)
-    Private mobjArchivio As Valvano.EcDitte.eArcDB = CType(-1, Valvano.EcDitte.eArcDB)
+    Private mobjTipoTab As Valvano.EcDitte.eArcTable = Valvano.EcDitte.eArcTable.None
+    Private mobjArchivio As Valvano.EcDitte.eArcDB = Valvano.EcDitte.eArcDB.None
     Private mobjTipoFinestra As modConstants.eCodFinestra
     Private mblnAllReadOnly As Boolean
 

@@ -277,7 +277,7 @@ Friend Class clsTabElementiFinestre
             objCurrentRow.Item(CInt(eArcFinestreTi.ProvenienzaDati)) = modConstants.eProvenienzaDati.Altro
 
             'inserisce il nuovo caso nella tabella
-            InsertDato(objCurrentRow, CType(-1, eArcDB), CType(-1, eArcTable))
+            InsertDato(objCurrentRow, eArcDB.None, eArcTable.None)
 
             ' The record was already inserted above, so the form edits an existing row. On cancel
             ' it is removed again further down.
@@ -433,7 +433,7 @@ Friend Class clsTabElementiFinestre
                         If modArchivi.CurrentRecord Is Nothing Then
                             objTemp.Add(0, tabFreq.NuovaChiave)
                             objTemp.Add(1, intKey)
-                            tabFreq.InsertDato(objTemp, CType(-1, eArcDB), CType(-1, eArcTable))
+                            tabFreq.InsertDato(objTemp, eArcDB.None, eArcTable.None)
                         Else
                             tabFreq.UpdateDato(objTemp, strCriterio)
                         End If

@@ -137,7 +137,7 @@ Friend Class clsTabElementiPannFotoVol
                 ' update use them.
                 Dati = New Hashtable(objDettagliForm.Valori)
                 ' inserisco nel DB
-                InsertDato(Dati, CType(-1, eArcDB), CType(-1, eArcTable))
+                InsertDato(Dati, eArcDB.None, eArcTable.None)
                 'refresh della vista
                 UpdateView(vobjRow, Dati)
                 result = True

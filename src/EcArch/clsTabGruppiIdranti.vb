@@ -10,7 +10,7 @@ Friend Class clsTabGruppiIdranti
     ''' index.
     ''' </summary>
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
-        MyBase.New(EcDitte.eArcDB.Idranti, CType(0, EcDitte.eArcTable), robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.Idranti, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
 

@@ -8,7 +8,7 @@ Friend Class clsTabGruppiIsolanti
     Public Sub New(ByRef robjArchivio As clsGenericArchive, ByVal vobjTipoFinestra As modConstants.eCodFinestra, ByVal vblnAllReadOnly As Boolean)
         ' The table is opened on the "PAGINE" table with table code 0, like the other group
         ' tables.
-        MyBase.New(EcDitte.eArcDB.Isolanti, CType(0, EcDitte.eArcTable), robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
+        MyBase.New(EcDitte.eArcDB.Isolanti, EcDitte.eArcTable.Gruppi, robjArchivio, vobjTipoFinestra, vblnAllReadOnly, "PAGINE")
     End Sub
 
 

@@ -150,7 +150,7 @@ Namespace EcArch
                 ' then both work on that same copy.
                 mhstDatiNuovi = New Hashtable(mfrmInsForm.Valori)
                 ' The database insert happens before the grid row is updated with the same values.
-                Me.InsertDato(mhstDatiNuovi, CType(-1, EcDitte.eArcDB), CType(-1, EcDitte.eArcTable))
+                Me.InsertDato(mhstDatiNuovi, EcDitte.eArcDB.None, EcDitte.eArcTable.None)
 
                 'aggiorna dati visualizzati
                 Me.UpdateView(vobjRow, mhstDatiNuovi)

@@ -122,7 +122,7 @@ Namespace EcArch
                 ' The form's values are copied into a new table, and that copy is used for both
                 ' the insert and the grid update.
                 mhstDatiNuovi = New Hashtable(mfrmInsForm.Valori)
-                Me.InsertDato(mhstDatiNuovi, CType(-1, EcDitte.eArcDB), CType(-1, EcDitte.eArcTable))
+                Me.InsertDato(mhstDatiNuovi, EcDitte.eArcDB.None, EcDitte.eArcTable.None)
 
                 'aggiorna dati visualizzati
                 Me.UpdateView(vobjRow, mhstDatiNuovi)

@@ -45,7 +45,7 @@ Friend Class clsViewModel
     ''' <summary>
     ''' -1 means no type preselected.
     ''' </summary>
-    Private mobjSelectedType As eArcType = CType(-1, eArcType)
+    Private mobjSelectedType As eArcType = eArcType.None
 
     ''' <summary>
     ''' True until the first loadDati, which then applies mintSelectedArchive.
@@ -56,7 +56,7 @@ Friend Class clsViewModel
     ''' Type passed at construction, kept unchanged while CurrentArchiveType follows the user's
     ''' switches.
     ''' </summary>
-    Private meOperationArcType As eArcType = CType(-1, eArcType)
+    Private meOperationArcType As eArcType = eArcType.None
 
     Sub New(ByVal vobjArcType As eArcType, ByVal vshtArchivi() As eArcDB, ByVal vobjTipoFinestra As eCodFinestra, ByVal vshtSelected As Int16, ByVal vstrObjSelected As String, ByVal vblnMultiselection As Boolean, ByVal vblnAllReadOnly As Boolean)
 
@@ -101,7 +101,7 @@ Friend Class clsViewModel
             End If
         End If
 
-        If vobjArcType <> CType(-1, eArcType) Then
+        If vobjArcType <> eArcType.None Then
             mobjSelectedType = vobjArcType
         Else
             mobjSelectedType = eArcType.EC
@@ -675,7 +675,7 @@ Friend Class clsViewModel
     ''' moves the selection. vobjArcType matters only for the last path on archive 0.
     ''' </summary>
     Friend Sub CambiaArchivio(ByVal vintArchivio As Integer, _
-                              Optional ByVal vobjArcType As eArcType = CType(-1, eArcType), _
+                              Optional ByVal vobjArcType As eArcType = eArcType.None, _
                               Optional ByVal vintID As Integer = -1)
 
         Dim objTipoCambioArchivio As eCambioArchivio
@@ -1569,7 +1569,7 @@ Friend Class clsViewModel
         Dim intCodTab(1) As Integer
 
         If vintIDDitta > 0 OrElse CurrentArchive = 29 Then
-            If vstrNomeImmagine.Length > 0 AndAlso CurrentArchiveType <> CType(-1, eArcType) Then
+            If vstrNomeImmagine.Length > 0 AndAlso CurrentArchiveType <> eArcType.None Then
                 strImageName = GetImagePath(CurrentArchiveType, CType(CurrentArchive, eArcDB), vintIDDitta)
                 ' The folder and name are joined with a separator. Folder P and name n.png give
                 ' P\n.png.

@@ -306,7 +306,7 @@ Public Class ctlArchMater
                     Dim strCodice As String = modUtility.checkString(mydrT.Item(CStr(objInfoTab.infoTabella(0, modConstants.eDatoTabella.NomeCampo))))
                     ' TrimStart with a character array removes every leading 'e' and 'p' (or 'u'
                     ' and 'p'), not the prefix as a string: "ep1203" gives "1203".
-                    Dim vbyArcType As eArcType = CType(-1, eArcType)
+                    Dim vbyArcType As eArcType = eArcType.None
                     Dim vintCodice As Integer = -1
                     Dim vintGruppo As Integer = -1
                     ' "ep"/"up" must be tested before "e"/"u", because a panel code also starts
@@ -430,7 +430,7 @@ Public Class ctlArchMater
                 ' queries above.
                 objData.Add(0, vstrCodice)
                 objData.Add(1, vbytFamiglia)
-                blnRet = objInfoTab.InsertDato(objData, CType(-1, EcDitte.eArcDB), CType(-1, EcDitte.eArcTable))
+                blnRet = objInfoTab.InsertDato(objData, EcDitte.eArcDB.None, EcDitte.eArcTable.None)
                 If blnRet Then MessageBox.Show(My.Resources.strMsgBoxPreferitiAggiunto, My.Resources.strCtrlArcMat, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
@@ -479,7 +479,7 @@ Public Class ctlArchMater
         Dim blnIsPannello As Boolean
         Dim strCodice As String = Trim(rstrCode)
         rblnValvano = True
-        Dim objArcType As eArcType = CType(-1, eArcType)
+        Dim objArcType As eArcType = eArcType.None
         Dim vintGruppo As Integer
         '
         ' *** controlla se il codice inizia con 

@@ -274,7 +274,7 @@ Partial Public Class frmDettagliElemento
                             ElemArch.Add(0, tb.NuovaChiave)
                             ElemArch.Add(1, checkInt(txtCodice.TextL))
                             ElemArch.Add(2, CInt(Freq))
-                            tb.InsertDato(ElemArch, CType(-1, eArcDB), CType(-1, eArcTable))
+                            tb.InsertDato(ElemArch, eArcDB.None, eArcTable.None)
                         Else
                             'ripeto comando update nella tabella
                             tb.UpdateDato(ElemArch, strFiltroFreqStrut)
@@ -362,7 +362,7 @@ Partial Public Class frmDettagliElemento
                     If CurrentRecord Is Nothing Then
                         ElemArch.Add(0, tb.NuovaChiave)
                         ElemArch.Add(1, checkInt(txtCodice.TextL))
-                        tb.InsertDato(ElemArch, CType(-1, eArcDB), CType(-1, eArcTable))
+                        tb.InsertDato(ElemArch, eArcDB.None, eArcTable.None)
                     Else
                         'ripeto comando update nella tabella
                         tb.UpdateDato(ElemArch, strFiltroFreqFine)
@@ -418,7 +418,7 @@ Partial Public Class frmDettagliElemento
                     If CurrentRecord Is Nothing Then
                         ElemArch.Add(0, tb.NuovaChiave)
                         ElemArch.Add(1, checkInt(txtCodice.TextL))
-                        tb.InsertDato(ElemArch, CType(-1, eArcDB), CType(-1, eArcTable))
+                        tb.InsertDato(ElemArch, eArcDB.None, eArcTable.None)
                     Else
                         'ripeto comando update nella tabella
                         tb.UpdateDato(ElemArch, strFiltroFreqFine)

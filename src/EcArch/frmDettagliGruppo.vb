@@ -563,7 +563,7 @@ Public Class frmDettagliGruppo
         Try
             Return CType(aintCodiciTabelle(0), EcDitte.eArcTable)
         Catch ex As Exception
-            Return CType(-1, EcDitte.eArcTable)
+            Return EcDitte.eArcTable.None
         End Try
 
     End Function

@@ -745,9 +745,9 @@ Partial Public Module modArchivi
 
       Return 0
     Else
-      CurrentRecordArchive = CType(-1, eArcDB)
-      CurrentRecordTable = CType(-1, eArcTable)
-      CurrentArchiveType = CType(-1, eArcType)
+      CurrentRecordArchive = eArcDB.None
+      CurrentRecordTable = eArcTable.None
+      CurrentArchiveType = eArcType.None
       mintCurrent = -1
       mlstData = Nothing
     End If

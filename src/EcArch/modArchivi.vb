@@ -14,8 +14,8 @@ Partial Public Module modArchivi
     Private mstrDitta As String = String.Empty
     Private mlstData As New List(Of Hashtable)
     Private mintCurrent As Integer = 0
-    Private mobjCurrentTable As eArcTable = CType(-1, eArcTable)
-    Private mobjCurrentArcType As eArcType = CType(-1, eArcType)
+    Private mobjCurrentTable As eArcTable = eArcTable.None
+    Private mobjCurrentArcType As eArcType = eArcType.None
     Private mobjCurrentGroup As Hashtable
     Private mintApertiEc As Integer = 0
     Private mintApertiUs As Integer = 0
@@ -139,7 +139,7 @@ Partial Public Module modArchivi
                 blnRet = modDBManagement.CheckVersioni(eArcType.EC, vblnShowError)
             Else
                 ' -1 is passed instead of eEc, so the version check is not restricted to EC masks.
-                blnRet = modDBManagement.CheckVersioni(CType(-1, eArcType), vblnShowError)
+                blnRet = modDBManagement.CheckVersioni(eArcType.None, vblnShowError)
             End If
 
             ' bisogna escludere il check per i dati US

@@ -321,7 +321,7 @@ Partial Public Module modArchivi
         End If
     End Sub
 
-    Public Sub Gestione(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, ByVal vblnAllReadOnly As Boolean, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing, Optional ByVal vobjArcType As EcDitte.eArcType = CType(-1, EcDitte.eArcType))
+    Public Sub Gestione(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, ByVal vblnAllReadOnly As Boolean, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing, Optional ByVal vobjArcType As EcDitte.eArcType = EcDitte.eArcType.None)
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -363,17 +363,17 @@ Partial Public Module modArchivi
     ''' <summary>
     ''' Same as the full overload with everything editable.
     ''' </summary>
-    Public Sub Gestione(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing, Optional ByVal vobjArcType As EcDitte.eArcType = CType(-1, EcDitte.eArcType))
+    Public Sub Gestione(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing, Optional ByVal vobjArcType As EcDitte.eArcType = EcDitte.eArcType.None)
         Gestione(frmOwner, vshtArchivi, False, vobjOrderG, vobjOrderI, vobjArcType)
     End Sub
 
-    Public Function Selezione(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vshtArcSel As Short = -1, Optional ByVal vblnMultiSelection As Boolean = False, Optional ByVal vobjECArch As EcDitte.eArcType = CType(-1, EcDitte.eArcType), Optional ByVal vstrSelected As String = "", Optional ByVal vobjWhereG As Hashtable = Nothing, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjWhereI As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing) As Long
+    Public Function Selezione(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vshtArcSel As Short = -1, Optional ByVal vblnMultiSelection As Boolean = False, Optional ByVal vobjECArch As EcDitte.eArcType = EcDitte.eArcType.None, Optional ByVal vstrSelected As String = "", Optional ByVal vobjWhereG As Hashtable = Nothing, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjWhereI As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing) As Long
         Return IntSelezione(False, frmOwner, vshtArchivi, vshtArcSel, vblnMultiSelection, vobjECArch, vstrSelected, vobjWhereG, vobjOrderG, vobjWhereI, vobjOrderI)
     End Function
-    Public Function SelezionePag(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vshtArcSel As Short = -1, Optional ByVal vblnMultiSelection As Boolean = False, Optional ByVal vobjECArch As EcDitte.eArcType = CType(-1, EcDitte.eArcType), Optional ByVal vstrSelected As String = "", Optional ByVal vobjWhereG As Hashtable = Nothing, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjWhereI As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing) As Long
+    Public Function SelezionePag(ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vshtArcSel As Short = -1, Optional ByVal vblnMultiSelection As Boolean = False, Optional ByVal vobjECArch As EcDitte.eArcType = EcDitte.eArcType.None, Optional ByVal vstrSelected As String = "", Optional ByVal vobjWhereG As Hashtable = Nothing, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjWhereI As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing) As Long
         Return IntSelezione(True, frmOwner, vshtArchivi, vshtArcSel, vblnMultiSelection, vobjECArch, vstrSelected, vobjWhereG, vobjOrderG, vobjWhereI, vobjOrderI)
     End Function
-    Friend Function IntSelezione(ByVal vblnSelPagina As Boolean, ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vshtArcSel As Short = -1, Optional ByVal vblnMultiSelection As Boolean = False, Optional ByVal vobjECArch As EcDitte.eArcType = CType(-1, EcDitte.eArcType), Optional ByVal vstrSelected As String = "", Optional ByVal vobjWhereG As Hashtable = Nothing, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjWhereI As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing) As Long
+    Friend Function IntSelezione(ByVal vblnSelPagina As Boolean, ByVal frmOwner As IWin32Window, ByVal vshtArchivi() As EcDitte.eArcDB, Optional ByVal vshtArcSel As Short = -1, Optional ByVal vblnMultiSelection As Boolean = False, Optional ByVal vobjECArch As EcDitte.eArcType = EcDitte.eArcType.None, Optional ByVal vstrSelected As String = "", Optional ByVal vobjWhereG As Hashtable = Nothing, Optional ByVal vobjOrderG As Hashtable = Nothing, Optional ByVal vobjWhereI As Hashtable = Nothing, Optional ByVal vobjOrderI As Hashtable = Nothing) As Long
 
         Cursor.Current = Cursors.WaitCursor
         Dim mobjViewModel As clsViewModel
@@ -460,7 +460,7 @@ Partial Public Module modArchivi
     End Function
 
     'SRI (Stampa Report Integrata)
-    Public Sub Stampa(Optional ByVal vshtArchivi() As Integer = Nothing, Optional ByVal vobjECArch As EcDitte.eArcType = CType(-1, EcDitte.eArcType))
+    Public Sub Stampa(Optional ByVal vshtArchivi() As Integer = Nothing, Optional ByVal vobjECArch As EcDitte.eArcType = EcDitte.eArcType.None)
         Dim frmOwner As New Form
         For Each intArchivio As Integer In If(vshtArchivi, New Integer() {})
             'Apro l'archivio se non è già aperto, come EsportaXML
@@ -631,7 +631,7 @@ Partial Public Module modArchivi
         'Inizializzo la struttura degli archivi
         ARCHIVIOInit(False, True)
         'Vedo se sono in edicola
-        If vobjECArch = CType(-1, EcDitte.eArcType) Or vobjECArch = EcDitte.eArcType.EC Then
+        If vobjECArch = EcDitte.eArcType.None Or vobjECArch = EcDitte.eArcType.EC Then
             'Se procedo in edicola, devo aprire anche gli archivi dell'utente
             mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Pompe)
             ' Type -1 opens both EC and US archives. Each open is skipped if already in
@@ -640,7 +640,7 @@ Partial Public Module modArchivi
             mintLngKey = checkArcType(EcDitte.eArcType.EC, EcDitte.eArcDB.Ditte)
             If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Ditte, EcDitte.eArcType.EC, eCodFinestra.Selezione, True)
         End If
-        If vobjECArch = CType(-1, EcDitte.eArcType) Or vobjECArch = EcDitte.eArcType.US Then 'Apro l'archivio della ditta per prendere eventuali copie personalizzate
+        If vobjECArch = EcDitte.eArcType.None Or vobjECArch = EcDitte.eArcType.US Then 'Apro l'archivio della ditta per prendere eventuali copie personalizzate
             mintLngKey = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Pompe)
             If Not TabArchivi.ContainsKey(mintLngKey) Then mblnOk = mblnOk And ApriArchivio(EcDitte.eArcDB.Pompe, EcDitte.eArcType.US, eCodFinestra.Selezione, True)
             mintLngKey = checkArcType(EcDitte.eArcType.US, EcDitte.eArcDB.Ditte)

@@ -655,15 +655,15 @@ Module modDBManagement
                     ' and the references of two items are never merged. Archives not listed here
                     ' only renumber their own table.
                     Select Case vobjArchivio
-                        Case CType(2, EcDitte.eArcDB)
+                        Case EcDitte.eArcDB.Bruciatori
 
                             ' Selects rows of archive 3, table 1 whose field 25 begins with the
                             ' old code's digits. The prefix test also matches longer values that
                             ' start with the same digits, e.g. old code 705 matches a value
                             ' beginning 7051.
-                            FiltraDati(CType(3, EcDitte.eArcDB), _
-                                        CType(1, EcDitte.eArcTable), _
-                                        CType(1, EcDitte.eArcType), _
+                            FiltraDati(EcDitte.eArcDB.Generatori, _
+                                        EcDitte.eArcTable.Elementi, _
+                                        EcDitte.eArcType.US, _
                                         "MID(@" & CStr(25) & "@,1," & intOldID.ToString.Trim.Length & ") = '" & intOldID.ToString.Trim & "'", _
                                         "")
 
@@ -680,15 +680,15 @@ Module modDBManagement
                                 avoid.Add(25, newVal)
                                 ' And evaluates both sides, so UpdateDato still runs for every
                                 ' filtered row after an earlier failure; only blnOk stays False.
-                                blnOk = blnOk And UpdateDato(CType(3, EcDitte.eArcDB), _
-                                                           CType(1, EcDitte.eArcTable), _
+                                blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Generatori, _
+                                                           EcDitte.eArcTable.Elementi, _
                                                            avoid, _
                                                            "@" & CStr(0) & "@=" & checkInt(CurrentRecord.Item(0)))
                                 AvanzaDato()
 
                             End While
 
-                        Case CType(22, EcDitte.eArcDB)
+                        Case EcDitte.eArcDB.Materiali
 
                             ' Fields 2 and 99 of archive 23, table 2 hold this archive's code
                             ' behind a "u" prefix, so "u705" becomes "u702". Only field 2 is used
@@ -696,78 +696,78 @@ Module modDBManagement
                             avoid = New Hashtable
                             avoid.Add(2, "u" & CStr(intCurrId))
                             avoid.Add(99, "u" & CStr(intCurrId))
-                            blnOk = blnOk And UpdateDato(CType(23, EcDitte.eArcDB), _
-                                                       CType(2, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Strutture, _
+                                                       EcDitte.eArcTable.Dettagli, _
                                                        avoid, _
                                                        "@" & CStr(2) & "@='u" & CStr(intOldID) & "'")
 
                             avoid = New Hashtable
                             avoid.Add(2, intCurrId)
-                            blnOk = blnOk And UpdateDato(CType(21, EcDitte.eArcDB), _
-                                                       CType(1, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Pannelli, _
+                                                       EcDitte.eArcTable.Elementi, _
                                                        avoid, _
                                                        "@" & CStr(2) & "@=" & CStr(intOldID))
 
-                        Case CType(5, EcDitte.eArcDB)
+                        Case EcDitte.eArcDB.Isolanti
 
                             ' Numeric references are matched by plain equality; for example, field
                             ' 8 of archive 17 equal to 705 becomes 702.
                             avoid = New Hashtable
                             avoid.Add(8, intCurrId)
-                            blnOk = blnOk And UpdateDato(CType(17, EcDitte.eArcDB), _
-                                                       CType(1, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Tubi, _
+                                                       EcDitte.eArcTable.Elementi, _
                                                        avoid, _
                                                        "@" & CStr(8) & "@=" & CStr(intOldID))
 
-                        Case CType(21, EcDitte.eArcDB)
+                        Case EcDitte.eArcDB.Pannelli
 
                             avoid = New Hashtable
                             ' For this archive the prefix is "up". Field 20 is updated where it
                             ' equals "up" plus the old code, then fields 2 and 99 where field 2
                             ' does. Example: "up705" becomes "up702".
                             avoid.Add(20, "up" & intCurrId.ToString.Trim)
-                            blnOk = blnOk And UpdateDato(CType(23, EcDitte.eArcDB), _
-                                                       CType(2, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Strutture, _
+                                                       EcDitte.eArcTable.Dettagli, _
                                                        avoid, _
                                                        "@" & CStr(20) & "@='up" & intOldID.ToString.Trim & "'")
 
                             avoid = New Hashtable
                             avoid.Add(2, "up" & intCurrId.ToString.Trim)
                             avoid.Add(99, "up" & intCurrId.ToString.Trim)
-                            blnOk = blnOk And UpdateDato(CType(23, EcDitte.eArcDB), _
-                                                         CType(2, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Strutture, _
+                                                         EcDitte.eArcTable.Dettagli, _
                                                          avoid, _
                                                          "@" & CStr(2) & "@='up" & intOldID.ToString.Trim & "'")
 
-                        Case CType(6, EcDitte.eArcDB)
+                        Case EcDitte.eArcDB.Pompe
 
                             avoid = New Hashtable
                             avoid.Add(30, intCurrId)
-                            blnOk = blnOk And UpdateDato(CType(3, EcDitte.eArcDB), _
-                                                       CType(1, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Generatori, _
+                                                       EcDitte.eArcTable.Elementi, _
                                                        avoid, _
                                                        "@" & CStr(30) & "@=" & CStr(intOldID))
 
                             avoid = New Hashtable
                             avoid.Add(17, intCurrId)
-                            blnOk = blnOk And UpdateDato(CType(8, EcDitte.eArcDB), _
-                                                       CType(1, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Refrigeratori, _
+                                                       EcDitte.eArcTable.Elementi, _
                                                        avoid, _
                                                        "@" & CStr(17) & "@=" & CStr(intOldID))
 
                             avoid = New Hashtable
                             avoid.Add(65, intCurrId)
-                            blnOk = blnOk And UpdateDato(CType(31, EcDitte.eArcDB), _
-                                                       CType(1, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.PompeCalore, _
+                                                       EcDitte.eArcTable.Elementi, _
                                                        avoid, _
                                                        "@" & CStr(65) & "@=" & CStr(intOldID))
 
-                        Case CType(17, EcDitte.eArcDB)
+                        Case EcDitte.eArcDB.Tubi
 
                             avoid = New Hashtable
                             avoid.Add(2, intCurrId)
-                            blnOk = blnOk And UpdateDato(CType(21, EcDitte.eArcDB), _
-                                                       CType(2, EcDitte.eArcTable), _
+                            blnOk = blnOk And UpdateDato(EcDitte.eArcDB.Pannelli, _
+                                                       EcDitte.eArcTable.Dettagli, _
                                                        avoid, _
                                                        "@" & CStr(2) & "@=" & CStr(intOldID))
 
