@@ -87,9 +87,7 @@ Partial Public Class frmDettagliElemento
                 End If
                 ' An existing sheet with the same name is overwritten; a sheet already in that
                 ' folder is not copied onto itself.
-                If String.Compare(Path.GetFullPath(mstrNewSchedaPath), Path.GetFullPath(EcSystem.AddSlash(Path.GetDirectoryName(Me.PathImmagine)) & txtScheda.TextS), True) <> 0 Then
-                    File.Copy(mstrNewSchedaPath, EcSystem.AddSlash(Path.GetDirectoryName(Me.PathImmagine)) & txtScheda.TextS, True)
-                End If
+                CopiaFileSovrascrivendo(mstrNewSchedaPath, EcSystem.AddSlash(Path.GetDirectoryName(Me.PathImmagine)) & txtScheda.TextS)
             End If
         End If
         ' Grid values are written after the fixed fields, so a grid row with the same code

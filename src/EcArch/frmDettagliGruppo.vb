@@ -955,9 +955,7 @@ Public Class frmDettagliGruppo
                 ' The destination folder comes from PathImmagine, which follows the currently
                 ' selected manufacturer. An existing file with the same name is overwritten; a
                 ' sheet already in that folder is not copied onto itself.
-                If String.Compare(System.IO.Path.GetFullPath(Me.mstrNewSchedaPath), System.IO.Path.GetFullPath(AddSlash(System.IO.Path.GetDirectoryName(PathImmagine)) & txtScheda.TextS), True) <> 0 Then
-                    System.IO.File.Copy(Me.mstrNewSchedaPath, AddSlash(System.IO.Path.GetDirectoryName(PathImmagine)) & txtScheda.TextS, True)
-                End If
+                CopiaFileSovrascrivendo(Me.mstrNewSchedaPath, AddSlash(System.IO.Path.GetDirectoryName(PathImmagine)) & txtScheda.TextS)
             End If
         End If
 

@@ -195,9 +195,7 @@ Public Class frmSchemi
             ' have an empty path and are already in the folder.
             If checkString(oRow.Cells("colPath").Value).Length > 0 Then
                 If Not Directory.Exists(strPath) Then Directory.CreateDirectory(strPath)
-                If String.Compare(Path.GetFullPath(checkString(oRow.Cells("colPath").Value)), Path.GetFullPath(AddSlash(strPath) & checkString(oRow.Cells("colNome").Value)), True) <> 0 Then
-                    File.Copy(checkString(oRow.Cells("colPath").Value), AddSlash(strPath) & checkString(oRow.Cells("colNome").Value), True)
-                End If
+                CopiaFileSovrascrivendo(checkString(oRow.Cells("colPath").Value), AddSlash(strPath) & checkString(oRow.Cells("colNome").Value))
             End If
         Next
 

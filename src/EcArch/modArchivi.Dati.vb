@@ -238,13 +238,12 @@ Partial Public Module modArchivi
                 File.Copy(Valvano.EcSystem.AddSlash(My.Application.Info.DirectoryPath) & "Settings.ArcEnable", Valvano.EcSystem.AddSlash(strTmpPath) & "Settings.ArcEnable")
                 ' The trailing backslash is trimmed so Zip receives a plain folder path.
                 blnResult = Valvano.EcBase.Zip(strTmpPath.TrimEnd("\"c), vstrPathFile, True)
-                ' The temporary folder is always deleted after zipping, whether Zip succeeded or not.
-                Directory.Delete(strTmpPath, True)
             Else
                 MessageBox.Show(My.Resources.strSaveArchErr01 & " " & My.Resources.strSaveArchErr03, My.Resources.strWarning, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 blnResult = False
             End If
         Finally
+            ' The temporary folder is always deleted, whether Zip succeeded, failed or threw.
             If Directory.Exists(strTmpPath) Then
                 Directory.Delete(strTmpPath, True)
             End If

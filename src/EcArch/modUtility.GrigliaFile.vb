@@ -249,6 +249,16 @@ Partial Module modUtility
 
     End Sub
 
+    ''' <summary>
+    ''' File.Copy with overwrite, skipped when source and destination are the same file, which
+    ''' File.Copy refuses.
+    ''' </summary>
+    Friend Sub CopiaFileSovrascrivendo(ByVal vstrSorgente As String, ByVal vstrDestinazione As String)
+        If String.Compare(Path.GetFullPath(vstrSorgente), Path.GetFullPath(vstrDestinazione), True) <> 0 Then
+            File.Copy(vstrSorgente, vstrDestinazione, True)
+        End If
+    End Sub
+
     Public Sub CopiaFile(ByVal veSourceArchType As eArcType, _
                          ByVal vintSourceFactory As Integer, _
                          ByVal veDestArchType As eArcType, _
