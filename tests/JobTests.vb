@@ -176,7 +176,9 @@ Public Class JobTests
         For Each strNome As String In {"Radiatori.rtf", "Pompe.rtf"}
             File.Delete(Path.Combine(strRpt, strNome))
         Next
-        Dim objDominio As AppDomain = AppDomain.CreateDomain("PrimaChiamata", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Dim objSetup As AppDomainSetup = AppDomain.CurrentDomain.SetupInformation
+        objSetup.ApplicationBase = Path.GetDirectoryName(GetType(TestData).Assembly.Location)
+        Dim objDominio As AppDomain = AppDomain.CreateDomain("PrimaChiamata", Nothing, objSetup)
         objDominio.DoCallBack(Sub() modArchivi.Stampa({eArcDB.Radiatori, eArcDB.Pompe}, eArcType.EC))
         AppDomain.Unload(objDominio)
         Assert.Contains("Aria 800", File.ReadAllText(Path.Combine(strRpt, "Radiatori.rtf")))

@@ -23,7 +23,7 @@ Public Module TestData
     Public ReadOnly Property RunFolder As String
         Get
             If mstrRun Is Nothing Then
-                Dim strBase As String = AppDomain.CurrentDomain.BaseDirectory
+                Dim strBase As String = Path.GetDirectoryName(GetType(TestData).Assembly.Location)
                 mstrRun = Path.Combine(Path.GetTempPath(), "ecarch-tests-" & Process.GetCurrentProcess().Id)
                 CopyFolder(Path.Combine(strBase, "EcArchDitte"), Path.Combine(mstrRun, "EcArchDitte"))
                 File.Copy(Path.Combine(strBase, "EcArch.ini"), Path.Combine(mstrRun, "EcArch.ini"), True)
