@@ -177,7 +177,7 @@ Public Class JobTests
             File.Delete(Path.Combine(strRpt, strNome))
         Next
         Dim objSetup As AppDomainSetup = AppDomain.CurrentDomain.SetupInformation
-        objSetup.ApplicationBase = Path.GetDirectoryName(GetType(TestData).Assembly.Location)
+        objSetup.ApplicationBase = TestData.BinFolder
         Dim objDominio As AppDomain = AppDomain.CreateDomain("PrimaChiamata", Nothing, objSetup)
         objDominio.DoCallBack(Sub() modArchivi.Stampa({eArcDB.Radiatori, eArcDB.Pompe}, eArcType.EC))
         AppDomain.Unload(objDominio)

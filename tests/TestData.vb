@@ -20,18 +20,20 @@ Public Module TestData
         End Get
     End Property
 
+    ''' <summary>The folder of Tests.dll, where the build puts the data folder, EcArch.ini and the media server's files.</summary>
+    Public ReadOnly Property BinFolder As String = Path.GetDirectoryName(GetType(TestData).Assembly.Location)
+
     Public ReadOnly Property RunFolder As String
         Get
             If mstrRun Is Nothing Then
-                Dim strBase As String = Path.GetDirectoryName(GetType(TestData).Assembly.Location)
                 mstrRun = Path.Combine(Path.GetTempPath(), "ecarch-tests-" & Process.GetCurrentProcess().Id)
-                CopyFolder(Path.Combine(strBase, "EcArchDitte"), Path.Combine(mstrRun, "EcArchDitte"))
-                File.Copy(Path.Combine(strBase, "EcArch.ini"), Path.Combine(mstrRun, "EcArch.ini"), True)
+                CopyFolder(Path.Combine(BinFolder, "EcArchDitte"), Path.Combine(mstrRun, "EcArchDitte"))
+                File.Copy(Path.Combine(BinFolder, "EcArch.ini"), Path.Combine(mstrRun, "EcArch.ini"), True)
                 Directory.CreateDirectory(Path.Combine(mstrRun, "temp"))
                 Environment.SetEnvironmentVariable("ECARCH_INSTALL", mstrRun)
                 Environment.SetEnvironmentVariable("ECARCH_COMMONAPPDATA", mstrRun)
                 Environment.SetEnvironmentVariable("ECARCH_TEMP", Path.Combine(mstrRun, "temp"))
-                mobjServer = New MediaServer(Path.Combine(strBase, "MediaServer"), Path.Combine(mstrRun, "MediaServer.log"))
+                mobjServer = New MediaServer(Path.Combine(BinFolder, "MediaServer"), Path.Combine(mstrRun, "MediaServer.log"))
                 mobjServer.ScriviIni(Path.Combine(mstrRun, "EcArch.ini"), True)
             End If
             Return mstrRun

@@ -137,7 +137,7 @@ Public Class WindowTests
     <Fact>
     Public Sub Scheda_DownloadsTheGroupDataSheetFromTheMediaServer()
         Dim objServer As MediaServer = TestData.Server
-        Dim strRemoto As String = Path.Combine(Path.GetDirectoryName(GetType(TestData).Assembly.Location), "MediaServer", "EC_IMG", "2", "Tubo.pdf")
+        Dim strRemoto As String = Path.Combine(TestData.BinFolder, "MediaServer", "EC_IMG", "2", "Tubo.pdf")
         Dim strLocale As String = Path.Combine(TestData.RunFolder, "EcArchDitte", "EC_ARCH", "EC_IMG", "2", "Tubo.pdf")
         Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
                                                        Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvGruppi
