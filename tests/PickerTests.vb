@@ -62,6 +62,21 @@ Public Class PickerTests
         Assert.Equal(201, intGen)
     End Sub
 
+    ' Searched in both archives, the host is told which one the chosen model belongs to.
+    <Fact>
+    Public Sub ScegliGeneratore_FromBothArchivesGivesTheArchiveOfTheChoice()
+        Assert.NotNull(TestData.RunFolder)
+        Dialogs.WhenShown(Of EcArch.frmSceltaGeneratore)(Sub(f)
+                                                             Dialogs.ScegliRiga(f, "dgvElementi", "Gamma B 70", "colModello")
+                                                             Dialogs.Click(f, "cmdOK")
+                                                         End Sub)
+        Dim intArc As Integer = eArcType.None
+        Dim intGen As Integer
+        Assert.Equal(0, New EcArch.clsEcArch().ScegliGeneratore(0, intArc, intGen, 30, 1300, 1000, 1))
+        Assert.Equal(201, intGen)
+        Assert.Equal(CInt(eArcType.EC), intArc)
+    End Sub
+
     <Fact>
     Public Sub ScegliRefrigeratore_GivesTheChosenModel()
         Assert.NotNull(TestData.RunFolder)

@@ -111,6 +111,29 @@ Public Class WindowTests
         Assert.True(blnBande202)
     End Sub
 
+    ' The note command of a heat exchanger row opens the element's note, not its other-room text.
+    <Fact>
+    Public Sub Gestione_NoteCommandOfAHeatExchangerShowsItsNote()
+        Assert.NotNull(TestData.RunFolder)
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Scambiatori, eArcTable.Gruppi, New Hashtable From {{0, 1}, {-1, 1}, {CInt(eArcScambTg.Serie), "Piastre"}}))
+        Assert.True(EcArch.modArchivi.InsertDato(eArcDB.Scambiatori, eArcTable.Elementi, New Hashtable From {{0, 101}, {CInt(eArcScambTi.NPag), 1}, {CInt(eArcScambTi.Modello), "SP 20"},
+                                                                                                          {CInt(eArcScambTi.Note), "Guarnizioni in EPDM"}, {CInt(eArcScambTi.AltroAmbiente), "Sottotetto"}}))
+        Dim strNota As String = Nothing
+        Dialogs.WhenShown(Of EcArch.frmArchiviNew)(Sub(f)
+                                                       Dialogs.WhenShown(Of EcArch.frmNote)(Sub(d)
+                                                                                                strNota = d.rtbNote.Text
+                                                                                                Dialogs.Click(d, "cmdAnnulla")
+                                                                                            End Sub)
+                                                       Dialogs.ScegliRiga(f, "dgvGruppi", "1")
+                                                       Dim dgv As DataGridView = Application.OpenForms.OfType(Of EcArch.frmPrincipal)().First().dgvElementi
+                                                       Dialogs.Comando(dgv, 0, eArcScambTi.Note)
+                                                       Dialogs.Premi(f.cmdExit)
+                                                   End Sub)
+        CreateObject("EcArch.clsEcArch").Gestione(0, New Integer() {eArcDB.Scambiatori}, New String() {""}, New String() {""}, eArcType.US)
+        EcArch.modArchivi.RemoveDato(eArcDB.Scambiatori, eArcTable.Gruppi, 1)
+        Assert.Equal("Guarnizioni in EPDM", strNota)
+    End Sub
+
     ' A group needs its manufacturer: OK without one is refused with a message and nothing is written.
     <Fact>
     Public Sub Gestione_RefusesAGroupWithoutManufacturer()

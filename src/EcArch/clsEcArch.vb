@@ -91,15 +91,21 @@ Public Class clsEcArch
 
 #Region "Funzioni di selezione impianto termico"
     Public Function ScegliGeneratore(ByVal frmOwner As Integer, ByRef vobjECArch As Integer, ByRef vobjGenCode As Integer, ByVal dblPotenzaRich As Double, ByVal PortataRich As Double, ByVal DpRich As Double, ByVal NumGeneratori As Integer) As Integer
-        Return CInt(ModArchivi.ScegliGeneratore(Nothing, CType(vobjECArch, eArcType), vobjGenCode, dblPotenzaRich, PortataRich, DpRich, NumGeneratori))
+        Dim eArcScelto As eArcType = CType(vobjECArch, eArcType)
+        ScegliGeneratore = CInt(ModArchivi.ScegliGeneratore(Nothing, eArcScelto, vobjGenCode, dblPotenzaRich, PortataRich, DpRich, NumGeneratori))
+        vobjECArch = eArcScelto
     End Function
 
     Public Function ScegliRefrigeratore(ByVal frmOwner As Integer, ByRef vobjECArch As Integer, ByRef vobjGenCode As Integer, ByVal dblPotenzaRich As Double, ByVal PortataRich As Double, ByVal DpRich As Double) As Integer
-        Return CInt(ModArchivi.ScegliRefrigeratore(Nothing, CType(vobjECArch, eArcType), vobjGenCode, dblPotenzaRich, PortataRich, DpRich))
+        Dim eArcScelto As eArcType = CType(vobjECArch, eArcType)
+        ScegliRefrigeratore = CInt(ModArchivi.ScegliRefrigeratore(Nothing, eArcScelto, vobjGenCode, dblPotenzaRich, PortataRich, DpRich))
+        vobjECArch = eArcScelto
     End Function
 
     Public Function ScegliPompaCalore(ByVal frmOwner As Integer, ByRef vobjECArch As Integer, ByRef vobjGenCode As Integer, ByRef rintTempSorgFredda As Integer, ByVal veServizio As Integer, ByVal dblPotenzaRich As Double, ByVal PortataRich As Double, ByVal DpRich As Double, ByVal vdblTempMandata As Double, ByVal vintNumGeneratori As Integer) As Integer
-        Return CInt(ModArchivi.ScegliPompaCalore(Nothing, CType(vobjECArch, eArcType), vobjGenCode, rintTempSorgFredda, CType(veServizio, modConstants.ePompeCaloreServizio), dblPotenzaRich, PortataRich, DpRich, vdblTempMandata, vintNumGeneratori))
+        Dim eArcScelto As eArcType = CType(vobjECArch, eArcType)
+        ScegliPompaCalore = CInt(ModArchivi.ScegliPompaCalore(Nothing, eArcScelto, vobjGenCode, rintTempSorgFredda, CType(veServizio, modConstants.ePompeCaloreServizio), dblPotenzaRich, PortataRich, DpRich, vdblTempMandata, vintNumGeneratori))
+        vobjECArch = eArcScelto
     End Function
 
     Public Function GetPompaCaloreCopGuePu(ByVal vobjECArch As Integer, ByVal vobjGenCode As Integer, ByVal vintTempSorgfredda As Integer, ByVal vintTempSorgCalda As Integer, ByRef rdblCopGue As Double, ByRef rdblPu As Double) As Integer

@@ -61,7 +61,7 @@ Friend MustInherit Class clsGenericTable
         ' createHelper has to run before this line, because it fills mobjCaratterizzazione and the
         ' key column name is read from that map. Moving the call below this line leaves the map
         ' empty and the DirectCast fails.
-        mstrChiave = DirectCast(mobjCaratterizzazione(lngArray(lngArray(0))), TabHelper).NomeCampo
+        mstrChiave = DirectCast(mobjCaratterizzazione(lngArray(0)), TabHelper).NomeCampo
     End Sub
 
     Protected Function Replace(ByVal vstrSource As String) As String Implements IGenericTable.Replace
@@ -417,7 +417,7 @@ Friend MustInherit Class clsGenericTable
                             End If
 
                             If objStandardCommand = eViewCommand.IMG Then
-                                Dim frmImg As New frmIMG(mstrPathImages, mstrFile, False, mobjArchivio, CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value))
+                                Dim frmImg As New frmIMG(mstrPathImages, mstrFile, False, mobjArchivio, CType(IIf(DataBase.Valvano, EcDitte.eArcType.EC, EcDitte.eArcType.US), EcDitte.eArcType), If(lngPosImg1 > -1, modUtility.checkInt(vobjRow.Cells(lngPosImg1).Value), -1))
                                 frmImg.stretchImage = True
                                 frmImg.ShowDialog()
                             Else

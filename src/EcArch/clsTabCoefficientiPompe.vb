@@ -46,11 +46,10 @@ Namespace EcArch
 
             objColTemplate.CellTemplate = objCellTemplate
 
-            ' All three entries are the same column object. Setting a property on one of them sets
-            ' it for all three.
+            ' Each entry is its own copy of the template column.
             ColsList.Add(objColTemplate)
-            ColsList.Add(objColTemplate)
-            ColsList.Add(objColTemplate)
+            ColsList.Add(CType(objColTemplate.Clone, DataGridViewColumn))
+            ColsList.Add(CType(objColTemplate.Clone, DataGridViewColumn))
 
             '1 colonna - ID
             '2 colonna  - ID Pagina

@@ -299,7 +299,7 @@ Namespace EcArch
                     StandardViewCommands(eViewCommand.IMG, vintCampo, eArcScambTi.AltroAmbiente, vobjROw, DataBase.TrovaTabella(eArcTable.Gruppi).Name)
                 Case eArcScambTi.Note
                     'Utilizza la risorsa popolata nella proprietà DataSource di DataGridViewComboBoxCell
-                    StandardViewCommands(eViewCommand.Note, eArcScambTi.AltroAmbiente, vintCampo, vobjROw, "")
+                    StandardViewCommands(eViewCommand.Note, vintCampo, eArcScambTi.AltroAmbiente, vobjROw, "")
 
                 ' Each value falls back to 0 if its cell cannot be read, so the form always opens.
                 Case eArcScambTi.K

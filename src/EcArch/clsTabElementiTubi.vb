@@ -264,15 +264,15 @@ Friend Class clsTabElementiTubi
             Case EcDitte.eArcTubiTi.CodIsol
                 Dim mstrFiltroSQL As String = ""
                 Dim mvarCampo As String = checkString(vobjROw.Cells(CType(mobjCaratterizzazione(vintCampo), TabHelper).Position).Value)
-                ' Only a numeric current value becomes a filter, prefixed with "u". Otherwise the
-                ' selection opens unfiltered.
+                ' Only a numeric current value becomes a filter, prefixed with "e" or "u" for the
+                ' insulation archive of this catalogue. Otherwise the selection opens unfiltered.
                 If IsNumeric(mvarCampo) Then
-                    mstrFiltroSQL = "u" & mvarCampo
+                    mstrFiltroSQL = IIf(DataBase.Valvano, "e", "u") & mvarCampo
                 End If
 
                 ' The cell is updated only when Selezione returns 0 and a current record exists.
                 ' Otherwise the value is left unchanged.
-                If Selezione(gfrmOwner, arrDB, -1, False, EcDitte.eArcType.US, mstrFiltroSQL) = 0 Then
+                If Selezione(gfrmOwner, arrDB, -1, False, mobjDatabase, mstrFiltroSQL) = 0 Then
                     If CurrentRecord Is Nothing Then Exit Sub
                     vobjROw.Cells(CType(mobjCaratterizzazione(EcDitte.eArcTubiTi.CodIsol), TabHelper).Position).Value = CurrentRecord.Item(EcDitte.eArcIsolTi.Codice)
                 End If

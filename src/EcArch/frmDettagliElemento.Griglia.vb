@@ -254,8 +254,10 @@ Partial Public Class frmDettagliElemento
             Case eArcDB.Tubi
                 tabsel(0) = eArcDB.Isolanti
                 Dim strFiltroTubo As String = ""
-                If IsNumeric(checkString(mobjCellaTemp.Value)) Then strFiltroTubo = "u" & checkString(mobjCellaTemp.Value)
-                If Selezione(Me, tabsel, -1, False, eArcType.US, strFiltroTubo, Nothing, Nothing, Nothing, Nothing) = 0 Then
+                ' The insulation comes from the archive of the pipe's own catalogue, as its thickness does.
+                Dim eTipoIsolanti As eArcType = CType(IIf(meTipoDettaglio = eTipoDettaglio.DettagliValvano, eArcType.EC, eArcType.US), eArcType)
+                If IsNumeric(checkString(mobjCellaTemp.Value)) Then strFiltroTubo = IIf(eTipoIsolanti = eArcType.EC, "e", "u") & checkString(mobjCellaTemp.Value)
+                If Selezione(Me, tabsel, -1, False, eTipoIsolanti, strFiltroTubo, Nothing, Nothing, Nothing, Nothing) = 0 Then
                     If CurrentRecord Is Nothing Then Exit Sub
                     mobjCellaTemp.Value = checkString(CurrentRecord(0))
                 End If

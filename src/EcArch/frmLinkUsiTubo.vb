@@ -42,19 +42,34 @@ Public Class frmLinkUsiTubo
         Next
 
         'Salvo
-        If eseguiComandoSQL("DELETE FROM LINK_IMPIEGHI WHERE Pagina=" & mintCodTubo.ToString, USConnection).Equals(String.Empty) = True Then
-            ' The old links are deleted first, so with nothing ticked the pipe is left with no
-            ' uses linked.
-            If Not IsNothing(aintUtilizzi) Then
-                ' New link codes continue from the highest existing Codice, one per ticked use:
-                ' with a maximum of 41 and three uses ticked, the rows get 42, 43 and 44.
-                Dim al_CODICE As Integer = checkInt(SqlFieldEx(USConnection, "SELECT MAX(Codice) FROM LINK_IMPIEGHI", 0, VariantType.Integer)) + 1
-                For IndiceUtilizzi = LBound(aintUtilizzi) To UBound(aintUtilizzi)
-                    eseguiComandoSQL("Insert into LINK_IMPIEGHI (Codice, Pagina, Impiego) VALUES (" &
-                                     al_CODICE.ToString & "," & mintCodTubo.ToString & "," & aintUtilizzi(IndiceUtilizzi).ToString & ")", USConnection)
-                    al_CODICE += 1
-                Next IndiceUtilizzi
+        ' The delete and the inserts run in one transaction: if one fails, the old links stay and
+        ' the dialog stays open.
+        Dim blnAperta As Boolean = False
+        Dim strErrore As String = "eseguiComandoSQL error"
+        If apriConnessione(USConnection, blnAperta) Then
+            Dim objTransazione As Common.DbTransaction = USConnection.BeginTransaction()
+            strErrore = EcSqlExecEx(USConnection, "DELETE FROM LINK_IMPIEGHI WHERE Pagina=" & mintCodTubo.ToString, 0, objTransazione)
+            If strErrore.Equals(String.Empty) = True Then
+                ' The old links are deleted first, so with nothing ticked the pipe is left with no
+                ' uses linked.
+                If Not IsNothing(aintUtilizzi) Then
+                    ' New link codes continue from the highest existing Codice, one per ticked use:
+                    ' with a maximum of 41 and three uses ticked, the rows get 42, 43 and 44.
+                    Dim al_CODICE As Integer = checkInt(SqlFieldEx(USConnection, "SELECT MAX(Codice) FROM LINK_IMPIEGHI", 0, VariantType.Integer, objTransazione)) + 1
+                    For IndiceUtilizzi = LBound(aintUtilizzi) To UBound(aintUtilizzi)
+                        strErrore = EcSqlExecEx(USConnection, "Insert into LINK_IMPIEGHI (Codice, Pagina, Impiego) VALUES (" &
+                                         al_CODICE.ToString & "," & mintCodTubo.ToString & "," & aintUtilizzi(IndiceUtilizzi).ToString & ")", 0, objTransazione)
+                        If strErrore.Length > 0 Then Exit For
+                        al_CODICE += 1
+                    Next IndiceUtilizzi
+                End If
             End If
+            If strErrore.Length = 0 Then objTransazione.Commit() Else objTransazione.Rollback()
+            If Not CanKeepOpen(USConnection) AndAlso Not blnAperta Then chiudiConnessione(USConnection)
+        End If
+        If strErrore.Length > 0 Then
+            MsgBox(My.Resources.strDbErr06 & vbCrLf & strErrore, MsgBoxStyle.Exclamation, My.Resources.strMsgboxTitle)
+            Exit Sub
         End If
 
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -293,14 +293,12 @@ Namespace EcArch
             'Ricava Qmin e Qmax della curva selezionata
             If dgvCurve.RowCount > 0 Then
                 ' The circuit curve always starts at zero flow and runs to the largest maximum of
-                ' any row. A non-numeric maximum resets it to -1, so if that is the last row the
-                ' circuit curve is not drawn.
+                ' any row. A row with a non-numeric maximum is skipped.
                 vdblQmin = 0
                 For j As Integer = 0 To dgvCurve.RowCount - 1
                     Try
                         vdblQmax = Math.Max(vdblQmax, Convert.ToDouble(dgvCurve.Rows(j).Cells(CInt(mobjTabCurve.infoTabella(5, eDatoTabella.PosizioneRiga))).Value))
                     Catch ex As Exception
-                        vdblQmax = -1
                     End Try
                 Next
             End If

@@ -13,6 +13,7 @@ Public Class frmSceltaGeneratore
 #Region "Variabili"
     Protected meArcType As eArcType
     Private mlstElementi As New List(Of clsGenCompatibile)
+    Private mlstTipi As New List(Of eArcType)
 #End Region
 
 #Region "Proprietà"
@@ -21,6 +22,7 @@ Public Class frmSceltaGeneratore
     Public Property DpRich As Double
     Public Property NumGeneratori As Integer
     Public Property lngCodiceGenScelto As Long = -1
+    Public Property intArchiveType As eArcType = eArcType.None
 #End Region
 
 #Region "Costruttore"
@@ -84,6 +86,7 @@ Public Class frmSceltaGeneratore
         Cursor.Current = Cursors.WaitCursor
         lblRichiesta.Text = DescrizioneRichiesta()
         mlstElementi.Clear()
+        mlstTipi.Clear()
         For Each eTipo As eArcType In New eArcType() {eArcType.EC, eArcType.US}
             If meArcType = eArcType.None OrElse meArcType = eTipo Then CaricaElementi(eTipo)
         Next
@@ -118,6 +121,7 @@ Public Class frmSceltaGeneratore
                     objGen.DpPompa = dblDpPompa
                 End If
                 mlstElementi.Add(objGen)
+                mlstTipi.Add(veTipo)
             End If
         Next
     End Sub
@@ -128,6 +132,7 @@ Public Class frmSceltaGeneratore
             Exit Sub
         End If
         lngCodiceGenScelto = CType(dgvElementi.CurrentRow.DataBoundItem, clsGenCompatibile).ModelID
+        intArchiveType = mlstTipi(mlstElementi.IndexOf(CType(dgvElementi.CurrentRow.DataBoundItem, clsGenCompatibile)))
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 

@@ -129,6 +129,7 @@ Partial Public Module modArchivi
                 .NumGeneratori = vintNumGeneratori
                 If .ShowDialog(frmOwner) = Windows.Forms.DialogResult.OK Then
                     robjGenCode = CInt(.lngCodiceGenScelto)
+                    robjECArch = .intArchiveType
                     ' Written back only on OK. On cancel the caller keeps its own value and gets
                     ' 1.
                     rintTempSorgFredda = .TempSorgFredda
@@ -445,6 +446,7 @@ Partial Public Module modArchivi
                     ' CInt throws OverflowException if the chosen code is outside the Integer
                     ' range.
                     vobjGenCode = CInt(.lngCodiceGenScelto)
+                    vobjECArch = .intArchiveType
                     lngRetVal = 0
                 End If
             End With
@@ -509,6 +511,7 @@ Partial Public Module modArchivi
                     ' The chiller dialog exposes its choice as lngCodiceRefrScelto, not
                     ' lngCodiceGenScelto.
                     vobjGenCode = CInt(.lngCodiceRefrScelto)
+                    vobjECArch = .intArchiveType
                     lngRetVal = 0
                 End If
             End With

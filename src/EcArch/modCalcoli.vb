@@ -337,6 +337,11 @@ Module modCalcoli
   End Sub
 
 
+  ' Levels of the reference floor: with vblnStratoAgg the input holds a covering's reductions, and
+  ' the floor with the covering is this minus them.
+  Private ReadOnly adblL440() As Double = _
+    New Double() {67.0, 67.5, 68.0, 68.5, 69.0, 69.5, 70.0, 70.5, 71.0, 71.5, 72.0, 72.0, 72.0, 72.0, 72.0, 72.0}
+
   Friend Function CalcolaLnw(ByVal vadblL() As Double, ByVal vblnStratoAgg As Boolean) As Double
     If vadblL Is Nothing Then Throw New Exception(My.Resources.strAcusticaErr01)
 
@@ -344,9 +349,6 @@ Module modCalcoli
 
     Dim adblCurvaRiferimentoL() As Double = _
       New Double() {62.0, 62.0, 62.0, 62.0, 62.0, 62.0, 61.0, 60.0, 59.0, 58.0, 57.0, 54.0, 51.0, 48.0, 45.0, 42.0}
-
-    Dim adblL440() As Double = _
-      New Double() {67.0, 67.5, 68.0, 68.5, 69.0, 69.5, 70.0, 70.5, 71.0, 71.5, 72.0, 72.0, 72.0, 72.0, 72.0, 72.0}
 
     Dim dblMinRef As Double = 10000000000.0
     Dim dblMaxRef As Double = -10000000000.0
@@ -413,15 +415,15 @@ Module modCalcoli
     If vadblL.Length < 16 Then Throw New Exception(My.Resources.strAcusticaErr02)
 
     Dim dblSommatoria As Double = 0
-    ' Only bands 0 to 14 enter the energy sum, and the raw input is used even when vblnStratoAgg
-    ' is set. For a flat spectrum of 60 with Lnw 66: 10·log10(15·10^6) - 15 - 66 = -9.24, which
-    ' rounds to -9.
+    ' Only bands 0 to 14 enter the energy sum. For a flat spectrum of 60 with Lnw 66:
+    ' 10·log10(15·10^6) - 15 - 66 = -9.24, which rounds to -9. With vblnStratoAgg the sum is of the
+    ' reference floor with the covering, and vdblLnw, its reduction index, gives its level 78 - vdblLnw.
     For lngCanale As Integer = 0 To 14
-      Dim dblAppoggio As Double = Math.Pow(10, vadblL(lngCanale) / 10)
+      Dim dblAppoggio As Double = Math.Pow(10, If(vblnStratoAgg, adblL440(lngCanale) - vadblL(lngCanale), vadblL(lngCanale)) / 10)
       dblSommatoria += dblAppoggio
     Next
 
-    dblSommatoria = 10 * Math.Log10(dblSommatoria) - 15 - vdblLnw
+    dblSommatoria = 10 * Math.Log10(dblSommatoria) - 15 - If(vblnStratoAgg, 78 - vdblLnw, vdblLnw)
 
     dblSommatoria = Math.Round(dblSommatoria)
 

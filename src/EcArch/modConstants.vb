@@ -439,7 +439,7 @@ Public Module modConstants
 
     Public Enum eRiduttImpiego
         eAcqua = 1
-        eAria = 2
+        eAria = 4
         eGas = 2
     End Enum
 

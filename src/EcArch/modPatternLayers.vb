@@ -101,19 +101,19 @@ Public Module modPatternLayers
         Dim objHashDati As New Hashtable
         Dim objChiave As IEcPattern = mlstPatterns.GetItem("Code", vstrClass)
 
-        ' The in-memory pattern and the column values are set only when the code is already
-        ' cached.
+        ' The in-memory pattern is set only when the code is already cached; the row is updated
+        ' either way.
         If objChiave IsNot Nothing Then
             objChiave.Description = vstrDescription
             objChiave.DrawPatternWrapMode = vobjWrapMode
             ' The bitmap is loaded from the PatternImages folder, not from resources as in
             ' buildPattern.
             objChiave.Bitmap = modUtility.CreaBitmapDaFile(PathUSImages & "PatternImages\" & vstrIMGPath)
-
-            objHashDati.Add(modModelliArchitettonici.eColPatterns.Description, vstrDescription)
-            objHashDati.Add(modModelliArchitettonici.eColPatterns.WrapMode, vobjWrapMode)
-            objHashDati.Add(modModelliArchitettonici.eColPatterns.Image, vstrIMGPath)
         End If
+
+        objHashDati.Add(modModelliArchitettonici.eColPatterns.Description, vstrDescription)
+        objHashDati.Add(modModelliArchitettonici.eColPatterns.WrapMode, vobjWrapMode)
+        objHashDati.Add(modModelliArchitettonici.eColPatterns.Image, vstrIMGPath)
 
         Return UpdateDato(eArcDB.Materiali, modModelliArchitettonici.eTables.ImmaginiMateriali, objHashDati, "@" & modModelliArchitettonici.eColPatterns.Pattern & "@=" & SqlFormatField(vstrClass))
     End Function

@@ -559,6 +559,7 @@ Public Module modStampe
             End If
 
             mblnTabGruppi = True
+            mobjGruppoCorrente = objCurrent
             mstrNomeDitta = checkString(objCurrent(CampiTabCorrente(2)))
             mintIDDitta = checkInt(objCurrent(CampiTabCorrente(1)))
             mstrModello = checkString(objCurrent(CampiTabCorrente(11)))
@@ -862,9 +863,9 @@ Public Module modStampe
             Case "CMP.Modello"
                 strRet = mstrModello
             Case "CMP.Valore"
-                ' The field value comes from mobjCurrentRecord. The row passed in is used only by
-                ' the derived-field cases.
-                strRet = substValore(CurrentRecord)
+                ' The field value comes from mobjCurrentRecord. The row passed in, the group being
+                ' printed or the current item, is used only by the derived-field cases.
+                strRet = substValore(If(mblnTabGruppi, mobjGruppoCorrente, CurrentRecord))
             Case "CMP.CampoGruppo"
                 ' mobjCurrentRecord must already point at the field being printed. The print loops
                 ' set it before each row template.

@@ -464,9 +464,10 @@ Partial Module modUtility
         Try
             ' Returns Nothing when the file is missing or cannot be read as an image.
             If File.Exists(vstrFilePath) Then
-                Dim objStream As New FileStream(vstrFilePath, FileMode.Open, FileAccess.Read)
+                ' The image keeps reading its stream, so the stream is an in-memory copy that stays
+                ' open, and the file itself is not held.
+                Dim objStream As New MemoryStream(File.ReadAllBytes(vstrFilePath))
                 objBitmap = CType(Image.FromStream(objStream), Bitmap)
-                objStream.Close()
             End If
         Catch ex As Exception
         End Try

@@ -1286,7 +1286,7 @@ Partial Public Module modUtility
                         intArray(7) = 20
                         intArray(9) = -10
                         intArray(11) = 25
-                        intArray(10) = 17
+                        intArray(10) = 24
                         intArray(2) = -10
                         intArray(12) = 17
                         intArray(13) = -10
