@@ -159,6 +159,16 @@ Public Class CalcTests
         Assert.StartsWith("Non ci sono posizioni", strPosizione)
     End Sub
 
+    ' A floor covering that takes 20 dB off every band (EN ISO 717-2): the reference floor drops from 78 to 58,
+    ' so the reduction index is 20 and its spectrum term is the reference floor's own, -11 - (-11) = 0.
+    <Fact>
+    Public Sub CalcolaLnw_FlatCoveringReductionGivesItsIndexAndNoSpectrumTerm()
+        Dim dblLnw As Double, dblCI As Double
+        modCalcoli.CalcolaLnw(Enumerable.Repeat(20.0, 16).ToArray(), dblLnw, dblCI, True)
+        Assert.Equal(20.0, dblLnw)
+        Assert.Equal(0.0, dblCI)
+    End Sub
+
     ' U of the sample wall 101 from its four layers (EN ISO 6946: Rsi 0.13, Rse 0.04).
     <Fact>
     Public Sub Trasmittanza_OfAWallFromItsLayers()
