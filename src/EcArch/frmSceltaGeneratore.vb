@@ -131,8 +131,9 @@ Public Class frmSceltaGeneratore
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Exit Sub
         End If
-        lngCodiceGenScelto = CType(dgvElementi.CurrentRow.DataBoundItem, clsGenCompatibile).ModelID
-        intArchiveType = mlstTipi(mlstElementi.IndexOf(CType(dgvElementi.CurrentRow.DataBoundItem, clsGenCompatibile)))
+        Dim objScelto As clsGenCompatibile = CType(dgvElementi.CurrentRow.DataBoundItem, clsGenCompatibile)
+        lngCodiceGenScelto = objScelto.ModelID
+        intArchiveType = mlstTipi(mlstElementi.IndexOf(objScelto))
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
