@@ -50,21 +50,9 @@ Public Class PickerTests
         Assert.Equal(101, Convert.ToInt32(New EcArch.clsEcArch().GetCurrentRecordValue(eArcPompeTi.Chiave)))
     End Sub
 
+    ' Searched in both archives, the host is also told which one the chosen model belongs to.
     <Fact>
-    Public Sub ScegliGeneratore_GivesTheChosenModel()
-        Assert.NotNull(TestData.RunFolder)
-        Dialogs.WhenShown(Of EcArch.frmSceltaGeneratore)(Sub(f)
-                                                             Dialogs.ScegliRiga(f, "dgvElementi", "Gamma B 70", "colModello")
-                                                             Dialogs.Click(f, "cmdOK")
-                                                         End Sub)
-        Dim intGen As Integer
-        Assert.Equal(0, New EcArch.clsEcArch().ScegliGeneratore(0, eArcType.EC, intGen, 30, 1300, 1000, 1))
-        Assert.Equal(201, intGen)
-    End Sub
-
-    ' Searched in both archives, the host is told which one the chosen model belongs to.
-    <Fact>
-    Public Sub ScegliGeneratore_FromBothArchivesGivesTheArchiveOfTheChoice()
+    Public Sub ScegliGeneratore_GivesTheChosenModelAndItsArchive()
         Assert.NotNull(TestData.RunFolder)
         Dialogs.WhenShown(Of EcArch.frmSceltaGeneratore)(Sub(f)
                                                              Dialogs.ScegliRiga(f, "dgvElementi", "Gamma B 70", "colModello")
