@@ -51,4 +51,21 @@ Public Class ArchiveTests
             Assert.Equal(objCaso.Valore, objTabella.SelectDato(objCaso.Codice)(0)(objCaso.Campo))
         Next
     End Sub
+
+    ' A table copied from an OLE DB source gets a SQL type for each of its currency, decimal, binary and GUID columns.
+    <Fact>
+    Public Sub CreaStringaCreate_GivesEachColumnKindItsType()
+        Dim objColonne As New System.Data.DataTable()
+        For Each strColonna As String In {"ColumnName", "ColumnOrdinal", "DataType", "ColumnSize", "ProviderType", "NumericPrecision", "NumericScale", "AllowDBNull", "IsAutoIncrement", "IsKey"}
+            objColonne.Columns.Add(strColonna, If(strColonna = "DataType", GetType(Type), GetType(Object)))
+        Next
+        objColonne.Rows.Add("Codice", 0, GetType(Integer), 4, System.Data.OleDb.OleDbType.Integer, 10, 0, False, False, True)
+        objColonne.Rows.Add("Prezzo", 1, GetType(Decimal), 8, System.Data.OleDb.OleDbType.Currency, 19, 0, True, False, False)
+        objColonne.Rows.Add("Sconto", 2, GetType(Decimal), 19, System.Data.OleDb.OleDbType.Numeric, 5, 2, True, False, False)
+        objColonne.Rows.Add("Impronta", 3, GetType(Byte()), 16, System.Data.OleDb.OleDbType.Binary, 0, 0, True, False, False)
+        objColonne.Rows.Add("Foto", 4, GetType(Byte()), Integer.MaxValue, System.Data.OleDb.OleDbType.LongVarBinary, 0, 0, True, False, False)
+        objColonne.Rows.Add("Id", 5, GetType(Guid), 16, System.Data.OleDb.OleDbType.Guid, 0, 0, True, False, False)
+        Assert.Equal("CREATE TABLE [Nuova] ([Codice] integer, [Prezzo] money NULL, [Sconto] numeric(5, 2) NULL, [Impronta] varbinary(16) NULL, " &
+                     "[Foto] image NULL, [Id] uniqueidentifier NULL, PRIMARY KEY([Codice]))", modUtility.creaStringaCreate("Vecchia", "Nuova", objColonne, Nothing))
+    End Sub
 End Class

@@ -169,6 +169,22 @@ Public Class CalcTests
         Assert.Equal(0.0, dblCI)
     End Sub
 
+    ' A window 100 x 150 cm, 110 cm below a 40 cm top light (EN ISO 10077-1), frames 10 cm, top-light frame 5 cm,
+    ' Ug 1.0, Uf 2.0, psi 0.1: glass 0.72 + 0.27 m2, frame 1.5 - 0.99 = 0.51 m2, edge 2 x (80 + 90) cm = 3.4 m below
+    ' and 2 x (90 + 30) cm = 2.4 m above, so Uw = (0.99 + 1.02 + 0.58) / 1.5.
+    <Fact>
+    Public Sub Uw_WindowWithTopLightTakesTheLowerPartAtItsOwnHeight()
+        Dim objDati As New Hashtable From {{eFinestreSerr.dblFinestraTelaio_L, 100.0}, {eFinestreSerr.dblFinestraTelaio_H, 150.0},
+            {eFinestreSerr.dblFinestraTelaio_H_f, 110.0}, {eFinestreSerr.blnFinestraTelaioModulare, True}, {eFinestreSerr.dblFinestraTelaio_H_sop, 40.0},
+            {eFinestreSerr.dblFinestraTelaio_in_G, 5.0}, {eFinestreSerr.blnUgNoSerr, True}, {eFinestreSerr.Ug_val_user, 1.0},
+            {eFinestreSerr.dblFinestraTelaio_in_uf_user, 2.0}, {eFinestreSerr.dblFinestraTelaio_in_psi_user, 0.1}}
+        For Each intLato As Integer In {eFinestreSerr.dblFinestraTelaio_in_A, eFinestreSerr.dblFinestraTelaio_in_B, eFinestreSerr.dblFinestraTelaio_in_C, eFinestreSerr.dblFinestraTelaio_in_D}
+            objDati(intLato) = 10.0
+        Next
+        Assert.Equal(3.4, modCalcoli.Lg_f(objDati, True), 6)
+        Assert.Equal(2.59 / 1.5, modCalcoli.Uw(objDati), 6)
+    End Sub
+
     ' U of the sample wall 101 from its four layers (EN ISO 6946: Rsi 0.13, Rse 0.04).
     <Fact>
     Public Sub Trasmittanza_OfAWallFromItsLayers()

@@ -505,8 +505,7 @@ Module modCalcoli
     Dim dblAg As Double = Ag_f(vobjDati, vblnTelaioInterno) + Ag_s(vobjDati, vblnTelaioInterno)
     Dim dblAf As Double = Af_f(vobjDati, vblnTelaioInterno) + Af_s(vobjDati, vblnTelaioInterno)
     Dim dblLg As Double = Lg_f(vobjDati, vblnTelaioInterno) + Lg_s(vobjDati, vblnTelaioInterno)
-    ' Ag plus Af always equals Aw(vobjDati). For a square modular frame with a top light it is Aw
-    ' plus [As], because Af_f and Af_s are each derived by subtracting the glass areas.
+    ' Ag plus Af always equals Aw(vobjDati), a top light included.
     Dim dblAw As Double = dblAg + dblAf
     If dblAw <> 0 Then
       Dim dblUf As Double = _
@@ -680,7 +679,7 @@ Module modCalcoli
                                     checkDouble(vobjDati(eFinestreSerr.dblPerimetroTelaioEsterno))))
       Else
         Dim dblL As Double = checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaio_L))
-        Dim dblH As Double = checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaio_H))
+        Dim dblH As Double = checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaio_H_f))
         Dim dblB As Double = checkDouble(IIf(vblnTelaioInterno, _
                                              checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaio_in_B)), _
                                              checkDouble(vobjDati(eFinestreSerr.dblFinestraTelaio_fin_B))))
@@ -721,7 +720,6 @@ Module modCalcoli
                       ByVal vintNO As Integer, ByVal vintNV As Integer) As Double
     Dim dblReturn As Double = 0
 
-    ' Height is read from dblFinestraTelaio_H here, while Ag_f reads dblFinestraTelaio_H_f.
     Dim dblHg As Double = _
       vdblL - _
       (vintNV * vdblF) - _
@@ -793,8 +791,9 @@ Module modCalcoli
 
   Friend Function Af_f(ByVal vobjDati As Hashtable, ByVal vblnTelaioInterno As Boolean) As Double
 
-    ' vobjDati must not be Nothing, because Ag_f indexes it without a check.
-    Return Aw(vobjDati) - Ag_f(vobjDati, vblnTelaioInterno)
+    ' vobjDati must not be Nothing, because Ag_f indexes it without a check. The top light's glass
+    ' and frame, which Ag_s and Af_s count, are left out.
+    Return Aw(vobjDati) - Ag_f(vobjDati, vblnTelaioInterno) - Ag_s(vobjDati, vblnTelaioInterno) - Af_s(vobjDati, vblnTelaioInterno)
 
   End Function
 

@@ -136,6 +136,28 @@ Partial Module modUtility
 
             strCampo += " bit"
 
+        ElseIf mobjDataType.Equals(GetType(Decimal)) Then
+
+            ' A currency column becomes money; any other decimal keeps its precision and scale.
+            If CInt(vobjRow("ProviderType")) = OleDbType.Currency Then
+                strCampo += " money"
+            Else
+                strCampo += " numeric(" + vobjRow("NumericPrecision").ToString + ", " + vobjRow("NumericScale").ToString + ")"
+            End If
+
+        ElseIf mobjDataType.Equals(GetType(Byte())) Then
+
+            ' Binary data up to 8000 bytes keeps its size; a larger or long column becomes image.
+            If CInt(vobjRow("ColumnSize")) > 0 AndAlso CInt(vobjRow("ColumnSize")) <= 8000 Then
+                strCampo += " varbinary(" + vobjRow("ColumnSize").ToString + ")"
+            Else
+                strCampo += " image"
+            End If
+
+        ElseIf mobjDataType.Equals(GetType(Guid)) Then
+
+            strCampo += " uniqueidentifier"
+
         End If
 
         Return strCampo
